@@ -263,7 +263,7 @@ Partial Class SpcmsMain
         '
         Me.PJLToolStripMenuItem.Name = My.Resources.Resources.PJLToolStripMenuItem
         Me.PJLToolStripMenuItem.Size = New System.Drawing.Size(153, 24)
-        Me.PJLToolStripMenuItem.Text = My.Resources.Resources.PJL
+        Me.PJLToolStripMenuItem.Text = My.Resources.Resources.ResourceManager.GetString("PJL", My.Resources.Resources.Culture)
         '
         'DJToolStripMenuItem
         '
@@ -435,7 +435,7 @@ Partial Class SpcmsMain
         Me.ButtonSave.ImageTransparentColor = System.Drawing.Color.Magenta
         Me.ButtonSave.Name = My.Resources.Resources.ButtonSave
         Me.ButtonSave.Size = New System.Drawing.Size(59, 24)
-        Me.ButtonSave.Text = My.Resources.Resources.SAVE
+        Me.ButtonSave.Text = My.Resources.Resources.ResourceManager.GetString("SAVE", My.Resources.Resources.Culture)
         '
         'ToolStripButtonDel
         '

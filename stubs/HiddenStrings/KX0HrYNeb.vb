@@ -1,0 +1,11 @@
+' Stands in for the hidden-string helper vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb, which is missing here.
+' It decodes nothing and puts no plain text in the place of a hidden string: it returns a stable
+' token made from its argument (the same argument always gives the same token).
+' Numeric ids give "S" & id, as every numeric hidden-string helper does, so one id is one token.
+Namespace vJiGl01UUJfXfNWas3
+    Friend NotInheritable Class DyyVDbaRvM1YfIq9il
+        Public Shared Function KX0HrYNeb(ByVal id As Integer) As String
+            Return "S" & id
+        End Function
+    End Class
+End Namespace
