@@ -1,0 +1,7 @@
+-- Schema of the database file sports.mdb beside sports.exe; the build makes the file from it with sqlite3.
+CREATE TABLE "form_model" ("select_value" TEXT, "name" TEXT, "s_colume" TEXT, "s_width" TEXT, "s_height" TEXT, "col_name" TEXT, "col_color" TEXT, "col_first_name" TEXT, "col_seed_name" TEXT, "col_third_name" TEXT, "col_first_col" TEXT, "col_seed_col" TEXT, "col_third_col" TEXT);
+CREATE TABLE "item" ("Name" TEXT, "CJGS" TEXT, "aunum" TEXT);
+CREATE TABLE "item_columnwidth" ("项目" TEXT);
+CREATE TABLE "itemgs" ("数据格式" TEXT, "项目" TEXT, "分组" TEXT);
+CREATE TABLE "Users" ("ID" INTEGER);
+CREATE TABLE "项目" ("数据格式" TEXT, "项目" TEXT, "分组" TEXT);
