@@ -33,7 +33,7 @@ CREATE TABLE "gameTime" ("datemonth" TEXT, "dateweek" TEXT, "dateday" TEXT, "pla
 CREATE TABLE "grade" ("athlerno" TEXT);
 CREATE TABLE "group" ("groupname" TEXT, "jlgroup" TEXT, "base" TEXT, "item" TEXT);
 CREATE TABLE "group1" ("id" TEXT);
-CREATE TABLE "group_name" ("item" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
+CREATE TABLE "group_name" ("item" TEXT, "c1" BOOLEAN, "c2" BOOLEAN, "c3" BOOLEAN);
 CREATE TABLE "GroupDiv" ("ggname" TEXT);
 CREATE TABLE "GroupItem" ("PKid" TEXT, "ITEM3" TEXT, "SEX" TEXT, "Gname" TEXT, "ItemName" TEXT);
 CREATE TABLE "GroupName" ("Fz_name" TEXT, "Item" TEXT, "Item_name" TEXT);
