@@ -102,6 +102,8 @@ Namespace Global.System.Data.OleDb
         Inherits JetFunction
         Protected Overrides Function Calc(args As Object()) As Object
             Dim pattern = Convert.ToString(args(1), CultureInfo.InvariantCulture)
+            ' Jet's h is the 24-hour clock unless the pattern has AM/PM.
+            If pattern.IndexOf("AM/PM", StringComparison.OrdinalIgnoreCase) < 0 Then pattern = pattern.Replace("h"c, "H"c)
             Dim d As Date
             If TypeOf args(0) Is String AndAlso Date.TryParse(CStr(args(0)), CultureInfo.InvariantCulture, DateTimeStyles.None, d) Then
                 Return Strings.Format(d, pattern)

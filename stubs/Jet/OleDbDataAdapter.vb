@@ -72,6 +72,10 @@ Namespace Global.System.Data.OleDb
         Public Sub New(adapter As OleDbDataAdapter)
             QuotePrefix = "["
             QuoteSuffix = "]"
+            ' Rows are found again by their key alone: SQLite keeps some values in another form than
+            ' the one read back (a date written as text, a number in a text column), so comparing
+            ' every original value would report changes that no one made.
+            ConflictOption = ConflictOption.OverwriteChanges
             DataAdapter = adapter
         End Sub
 
@@ -103,11 +107,12 @@ Namespace Global.System.Data.OleDb
         End Function
 
         Protected Overrides Sub SetRowUpdatingHandler(adapter As DbDataAdapter)
+            ' Called with the old adapter to let go of it, then with the new one before it is set.
             Dim a = DirectCast(adapter, OleDbDataAdapter)
             If a Is DataAdapter Then
-                AddHandler a.RowUpdating, AddressOf OnRowUpdating
-            Else
                 RemoveHandler a.RowUpdating, AddressOf OnRowUpdating
+            Else
+                AddHandler a.RowUpdating, AddressOf OnRowUpdating
             End If
         End Sub
 
