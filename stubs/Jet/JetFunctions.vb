@@ -1,4 +1,4 @@
-' Stands in for the Jet expression functions that the program's SQL calls (cint, clng, int, val, len, left, right, format), as SQLite user functions.
+' Stands in for the Jet expression functions that the program's SQL calls (cint, clng, int, val, len, left, format; iif and round are SQLite's own), as SQLite user functions.
 Imports System.Globalization
 Imports Mono.Data.Sqlite
 
@@ -11,7 +11,7 @@ Namespace Global.System.Data.OleDb
         Friend Sub Register()
             If _registered Then Return
             For Each t In {GetType(JetCInt), GetType(JetCLng), GetType(JetInt), GetType(JetVal), GetType(JetLen),
-                           GetType(JetLeft), GetType(JetRight), GetType(JetFormat)}
+                           GetType(JetLeft), GetType(JetFormat)}
                 SqliteFunction.RegisterFunction(t)
             Next
             _registered = True
@@ -85,14 +85,6 @@ Namespace Global.System.Data.OleDb
         Inherits JetFunction
         Protected Overrides Function Calc(args As Object()) As Object
             Return Strings.Left(Convert.ToString(args(0), CultureInfo.InvariantCulture), CInt(Num(args(1))))
-        End Function
-    End Class
-
-    <SqliteFunction(Name:="jetright", Arguments:=2, FuncType:=FunctionType.Scalar)>
-    Friend Class JetRight
-        Inherits JetFunction
-        Protected Overrides Function Calc(args As Object()) As Object
-            Return Strings.Right(Convert.ToString(args(0), CultureInfo.InvariantCulture), CInt(Num(args(1))))
         End Function
     End Class
 

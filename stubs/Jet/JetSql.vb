@@ -217,10 +217,13 @@ Namespace Global.System.Data.OleDb
                         x.Text = "" : t(nx).Text = ""
                     ElseIf u = "DELETE" AndAlso Txt(t, nx) = "*" Then
                         t(nx).Text = ""
-                    ElseIf (u = "LEFT" OrElse u = "RIGHT") AndAlso Txt(t, nx) = "(" Then
-                        ' LEFT and RIGHT are join keywords in SQLite; the functions go by other names
+                    ElseIf u = "LEFT" AndAlso Txt(t, nx) = "(" Then
+                        ' LEFT is a join keyword in SQLite; the function goes by another name
                         x.Text = "jet" & u
                     End If
+                ElseIf x.Kind = "s"c AndAlso NumberComparedWithJetNumber(t, i) Then
+                    ' Jet compares Int(x)='5' as numbers; SQLite would compare a number with text
+                    x.Text = x.Text.Trim("'"c)
                 ElseIf x.Kind = "p"c Then
                     If x.Text = "&" Then
                         x.Text = "||"
@@ -236,6 +239,28 @@ Namespace Global.System.Data.OleDb
                 tail.Append(" LIMIT " & limits(k).Value)
             Next
             Return Join(t) & tail.ToString()
+        End Function
+
+        ' A quoted number after a comparison with int(...), cint(...), clng(...), val(...) or len(...).
+        Private Function NumberComparedWithJetNumber(t As List(Of Tok), i As Integer) As Boolean
+            Dim inner = t(i).Text.Trim("'"c)
+            If Not Double.TryParse(inner, NumberStyles.Float, CultureInfo.InvariantCulture, Nothing) Then Return False
+            Dim j = PrevSig(t, i)
+            If j < 0 OrElse "=<>".IndexOf(Txt(t, j)) < 0 OrElse Txt(t, j).Length <> 1 Then Return False
+            If "<>".Contains(Txt(t, PrevSig(t, j))) AndAlso Txt(t, PrevSig(t, j)).Length = 1 Then j = PrevSig(t, j)
+            j = PrevSig(t, j)
+            If Txt(t, j) <> ")" Then Return False
+            Dim depth = 0
+            While j >= 0
+                If t(j).Text = ")" Then depth += 1
+                If t(j).Text = "(" Then depth -= 1
+                If depth = 0 Then Exit While
+                j -= 1
+            End While
+            Select Case Up(t, PrevSig(t, j))
+                Case "INT", "CINT", "CLNG", "VAL", "LEN" : Return True
+            End Select
+            Return False
         End Function
 
         ' Column types in CREATE TABLE (...) and ALTER TABLE ... ADD [COLUMN] name type.
