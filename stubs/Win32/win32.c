@@ -110,14 +110,39 @@ static int next_line(const char **pos, ini_line *l)
 static int copy_out(char *buf, int size, const char *s, size_t n)
 {
     if (size <= 0) return 0;
-    if (n > (size_t)size - 1) n = size - 1;
+    if (n > (size_t)size - 1) {
+        n = size - 1;
+        while (n > 0 && ((unsigned char)s[n] & 0xC0) == 0x80) n--; /* whole UTF-8 characters */
+    }
     memcpy(buf, s, n);
     buf[n] = '\0';
     return (int)n;
 }
 
-int GetPrivateProfileStringA(const char *app, const char *key, const char *def,
-                             char *buf, int size, const char *file)
+/* A Declare's ByVal String goes to native code as a UTF-8 copy that Mono reads back into the
+ * caller's variable afterwards (VB's VBByRefStr), taking as many bytes as the string had UTF-16
+ * units. For non-ASCII text that span ends inside a character and Mono throws. So once a call
+ * has used its strings, each is cut to the whole characters that fit in that span, NUL-padded:
+ * the variable comes back shortened, as none of the callers reads it again. */
+static void fit_copy_back(char *s)
+{
+    if (!s) return;
+    size_t len = strlen(s), units = 0, i = 0;
+    for (size_t j = 0; j < len; j++) {
+        unsigned char c = s[j];
+        if ((c & 0xC0) != 0x80) units += c >= 0xF0 ? 2 : 1;
+    }
+    while (i < len) {
+        unsigned char c = s[i];
+        size_t n = c < 0x80 ? 1 : c >= 0xF0 ? 4 : c >= 0xE0 ? 3 : 2;
+        if (i + n > units) break;
+        i += n;
+    }
+    if (i < units) memset(s + i, 0, units - i);
+}
+
+static int get_profile(const char *app, const char *key, const char *def,
+                       char *buf, int size, const char *file)
 {
     if (!def) def = "";
     const char *ds = def, *de = def + strlen(def);
@@ -146,8 +171,7 @@ int GetPrivateProfileStringA(const char *app, const char *key, const char *def,
 
 /* Writes key=value into section app (both made if missing, the file too); a NULL value
  * deletes the key, a NULL key deletes the whole section. Returns nonzero on success. */
-int WritePrivateProfileStringA(const char *app, const char *key, const char *value,
-                               const char *file)
+static int write_profile(const char *app, const char *key, const char *value, const char *file)
 {
     if (!app || !file) return 0;
     char *path = resolve_path(file);
@@ -194,9 +218,35 @@ int WritePrivateProfileStringA(const char *app, const char *key, const char *val
     return ok;
 }
 
+/* Value of key in section app of the INI file, or def; returns the length copied to buf. */
+int GetPrivateProfileStringA(char *app, char *key, char *def, char *buf, int size, char *file)
+{
+    int r = get_profile(app, key, def, buf, size, file);
+    fit_copy_back(app);
+    fit_copy_back(key);
+    fit_copy_back(def);
+    fit_copy_back(file);
+    return r;
+}
+
+int WritePrivateProfileStringA(char *app, char *key, char *value, char *file)
+{
+    int r = write_profile(app, key, value, file);
+    fit_copy_back(app);
+    fit_copy_back(key);
+    fit_copy_back(value);
+    fit_copy_back(file);
+    return r;
+}
+
 /* ---- user32: no other window of the program is found, so nothing is restored or raised ---- */
 
-void *FindWindowA(const char *cls, const char *title) { return NULL; }
+void *FindWindowA(char *cls, char *title)
+{
+    fit_copy_back(cls);
+    fit_copy_back(title);
+    return NULL;
+}
 int IsIconic(void *hwnd) { return 0; }
 int OpenIcon(void *hwnd) { return 0; }
 int SetForegroundWindow(void *hwnd) { return 0; }
