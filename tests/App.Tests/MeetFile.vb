@@ -1,0 +1,26 @@
+Imports System.IO
+Imports System.Data.OleDb
+
+' A meet file made from the db.mdb schema (the template that a new meet is copied from), opened as the
+' program opens one: OpenFileName points at it.
+Module MeetFile
+    Function NewMeet() As String
+        Dim template = Path.Combine(Path.GetDirectoryName(GetType(MeetFile).Assembly.Location), "db.mdb")
+        Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".mdb")
+        IO.File.Copy(template, file)
+        drareno.ModuleMain.OpenFileName = file
+        Return file
+    End Function
+
+    Sub Exec(ByVal file As String, ByVal sql As String, ParamArray values() As Object)
+        Using cn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
+            cn.Open()
+            Using cmd As New OleDbCommand(sql, cn)
+                For Each v In values
+                    cmd.Parameters.AddWithValue("?", v)
+                Next
+                cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Sub
+End Module

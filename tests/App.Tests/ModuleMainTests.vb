@@ -1,0 +1,24 @@
+Imports Xunit
+Imports drareno
+
+Public Class ModuleMainTests
+    ' Results exist once the result table holds a row: the checks before grouping and renumbering rest on it.
+    <Fact>
+    Public Sub IsnullResultTableSeesAResultRow()
+        Dim file = NewMeet()
+        Assert.True(ModuleMain.isnull_Result_table())
+        Exec(file, "insert into result (AUNumber, itemname, GroupName) values (?, ?, ?)", "0101", "100米", "甲组")
+        Assert.False(ModuleMain.isnull_Result_table())
+    End Sub
+
+    ' The result format of an event is read per group, or by name alone when the name holds "#group#".
+    <Fact>
+    Public Sub GetItemCJGSReadsTheEventsFormat()
+        Dim file = NewMeet()
+        Exec(file, "insert into item (Name, groups, free) values (?, ?, ?)", "100米", "甲组", "秒")
+        Exec(file, "insert into item (Name, groups, free) values (?, ?, ?)", "跳远#乙组#", "", "米")
+        Assert.Equal("秒", ModuleMain.Get_ItemCJGS("100米", "甲组"))
+        Assert.Equal("米", ModuleMain.Get_ItemCJGS("跳远#乙组#", "乙组"))
+        Assert.Equal("", ModuleMain.Get_ItemCJGS("100米", "乙组"))
+    End Sub
+End Class
