@@ -9,8 +9,6 @@ Partial Public Class SpcmsMain
     Inherits Form
 
 #Region "API Declarations"
-    Private Declare Function IsIconic Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
-    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
 #End Region
 
 #Region "Declarations"

@@ -45,7 +45,6 @@ Partial Public Class SpcmsMain
     Friend WithEvents ToolStripSeparator9 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents adminToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
-    Dim y As Single
     ''' <summary>
     ''' Public, so other forms can read and set these flags. Both start False.
     ''' </summary>
