@@ -1,8 +1,8 @@
 Imports System.Threading
 Imports FlexCell
-Imports peldafennet.excelpub
-Imports peldafennet.fileini
-Imports peldafennet.sqldbfun
+Imports morfungnet.excelpub
+Imports morfungnet.fileini
+Imports morfungnet.sqldbfun
 Imports System.Text
 Imports System.Runtime.InteropServices
 Imports System.Data.SqlClient

@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports FlexCell
 Imports System.IO
-Imports peldafennet
+Imports morfungnet
 
 Namespace drareno
 Public Class GoldList

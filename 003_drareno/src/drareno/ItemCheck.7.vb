@@ -1,4 +1,4 @@
-Imports peldafennet
+Imports morfungnet
 Imports vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il
 Namespace drareno
 Partial Public Class ItemCheck

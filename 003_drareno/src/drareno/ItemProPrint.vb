@@ -1,5 +1,5 @@
 Imports System.Data.OleDb
-Imports peldafennet
+Imports morfungnet
 Imports FlexCell
 Namespace drareno
 ''' <summary>

@@ -1,6 +1,6 @@
 Imports System.Text
 Imports System.Runtime.InteropServices
-Imports peldafennet
+Imports morfungnet
 Imports drareno.XlsReader
 Imports System.Drawing.Printing
 
@@ -97,7 +97,7 @@ Partial Public Class ItemProgamList
                     If gg = 0 Then
                         HardCode = Microsoft.VisualBasic.Left(HardCode, HardCode.Length - 1)
                     End If
-                    Dim testNet As peldafennet.mornet = New peldafennet.mornet
+                    Dim testNet As morfungnet.mornet = New morfungnet.mornet
                     ' NTLogin is called twice, and only this second result is checked.
                     nRet = NT88API.NTLogin(username)
 
@@ -344,7 +344,7 @@ Partial Public Class ItemProgamList
         ' while the dongle path is still active.
         If (NT888 And RegUserCode = MD5.GetCode(RegUnit, RegUsername)) Or (RegUserCode = MD5.GetCode32(RegUnit, RegUsername)) Then
 
-            Dim testNet As peldafennet.mornet = New peldafennet.mornet
+            Dim testNet As morfungnet.mornet = New morfungnet.mornet
 
             If Not testNet.netok(MD5.MD5CODE(RegUserCode, 16), Application.StartupPath & "\res\win.ini") Then
                 Dim aa As String

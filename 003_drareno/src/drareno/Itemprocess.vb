@@ -1,6 +1,6 @@
 Imports FlexCell
 Imports System.Management
-Imports peldafennet
+Imports morfungnet
 Imports System.Threading
 
 Namespace drareno

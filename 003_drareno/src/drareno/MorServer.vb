@@ -5,7 +5,7 @@ Imports System.Management
 Imports Aspose.Cells
 Imports System.Data.OleDb
 
-Imports peldafennet
+Imports morfungnet
 Imports Aspose.BarCode
 
 

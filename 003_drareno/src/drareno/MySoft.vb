@@ -62,7 +62,7 @@ Public Class MySoft
                     returnedvaluel = NT88API.NTLogin(currVersion)
                     HardCode = Trim(ConvertByteArrayToString(x))
                     If Asc(Strings.Right(HardCode, 1)) = 0 Then HardCode = Strings.Left(HardCode, HardCode.Length - 1)
-                    Dim mornet As New peldafennet.mornet
+                    Dim mornet As New morfungnet.mornet
                     returnedvaluel = NT88API.NTLogin(currVersion)
                     If 0 <> returnedvaluel Then
                         MsgBox("登录许可时出现错误！错误代码为：" & returnedvaluel.ToString, MsgBoxStyle.Critical, "")

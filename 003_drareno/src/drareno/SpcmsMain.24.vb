@@ -1,7 +1,7 @@
 Imports System.Data.OleDb
 Imports System.IO
 Imports System.Drawing.Printing
-Imports peldafennet
+Imports morfungnet
 Imports System.IO.Path
 
 Namespace drareno

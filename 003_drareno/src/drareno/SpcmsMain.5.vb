@@ -4,7 +4,7 @@ Imports System.Management
 Imports System.Data
 Imports System.Runtime.InteropServices
 
-Imports peldafennet
+Imports morfungnet
 
 Imports FlexCell
 Imports Aspose.Words

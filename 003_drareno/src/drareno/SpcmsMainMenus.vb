@@ -812,13 +812,13 @@ Partial Public Class SpcmsMain
                     ' executable size differs from 3563520 bytes.
                     If cpath <> "SportChinaL.exe" Then
                         If OpenFileName <> "" Then
-                            Dim dbNet As New peldafennet.mornet
+                            Dim dbNet As New morfungnet.mornet
                             dbNet.netmordb((OpenFileName))
                         End If
                     Else
                         If fsize <> 3563520 Then
                             If OpenFileName <> "" Then
-                                Dim dbNet2 As New peldafennet.mornet
+                                Dim dbNet2 As New morfungnet.mornet
                                 dbNet2.netmordb((OpenFileName))
                             End If
                         End If

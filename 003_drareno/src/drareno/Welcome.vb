@@ -1,5 +1,5 @@
 Imports vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il
-Imports peldafennet
+Imports morfungnet
 Imports System.IO
 
 Imports ADODB

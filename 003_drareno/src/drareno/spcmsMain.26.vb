@@ -1,6 +1,6 @@
 Imports FlexCell
 Imports System.Data.OleDb
-Imports peldafennet
+Imports morfungnet
 
 Namespace drareno
 Partial Public Class SpcmsMain
