@@ -62,7 +62,7 @@ Namespace FlexCell
         Private ReadOnly rowList As New List(Of RowData)
         Private ReadOnly colList As New List(Of ColData)
         Private ReadOnly merges As New List(Of MergeArea)
-        Private ReadOnly combos As New Dictionary(Of Integer, FlexCell.ComboBox)
+        Private ReadOnly combos As New Dictionary(Of Integer, GridComboBox)
         Private ReadOnly fontCache As New Dictionary(Of String, Font)
         Private mFixedRows As Integer = 1
         Private mFixedCols As Integer = 1
@@ -75,7 +75,7 @@ Namespace FlexCell
         Private ReadOnly vsb As New VScrollBar()
         Private ReadOnly hsb As New HScrollBar()
         Private WithEvents editor As New TextBox()
-        Private activeCombo As FlexCell.ComboBox
+        Private activeCombo As GridComboBox
         Private editing As Boolean
         Private editRow, editCol As Integer
         Private dragSelect As Boolean
@@ -284,10 +284,10 @@ Namespace FlexCell
         End Function
 
         ''' <summary>The drop-down list used by ComboBox cells of a column.</summary>
-        Public Function ComboBox(col As Integer) As FlexCell.ComboBox
-            Dim cb As FlexCell.ComboBox = Nothing
+        Public Function ComboBox(col As Integer) As GridComboBox
+            Dim cb As GridComboBox = Nothing
             If Not combos.TryGetValue(col, cb) Then
-                cb = New FlexCell.ComboBox()
+                cb = New GridComboBox()
                 cb.Visible = False
                 AddHandler cb.SelectionChangeCommitted, Sub() If editing Then EndEdit(True)
                 AddHandler cb.Leave, Sub() If editing Then EndEdit(True)

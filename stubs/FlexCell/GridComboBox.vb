@@ -1,7 +1,7 @@
-' Stands in for the FlexCell grid control: the drop-down list that a ComboBox column edits with.
+' Stands in for the FlexCell grid control: the drop-down list that a ComboBox column edits with (Grid.ComboBox).
 Namespace FlexCell
 
-    Public Class ComboBox
+    Public Class GridComboBox
         Inherits System.Windows.Forms.ComboBox
 
         ''' <summary>Completes typed text from the items.</summary>
