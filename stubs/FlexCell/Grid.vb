@@ -74,7 +74,7 @@ Namespace FlexCell
         Private moveSerial As Integer
         Private ReadOnly vsb As New VScrollBar()
         Private ReadOnly hsb As New HScrollBar()
-        Private WithEvents editor As New TextBox()
+        Private WithEvents editor As New CellEditor()
         Private activeCombo As GridComboBox
         Private editing As Boolean
         Private editRow, editCol As Integer
@@ -630,8 +630,9 @@ Namespace FlexCell
         Private Sub ClampPositions()
             Dim maxR As Integer = Math.Max(0, Rows - 1)
             Dim maxC As Integer = Math.Max(0, Cols - 1)
-            activeRow = Math.Min(Math.Max(activeRow, 0), maxR)
-            activeCol = Math.Min(Math.Max(activeCol, 0), maxC)
+            ' The active cell stays out of the fixed rows and columns while the grid has others.
+            activeRow = Math.Min(Math.Max(activeRow, Math.Min(mFixedRows, maxR)), maxR)
+            activeCol = Math.Min(Math.Max(activeCol, Math.Min(mFixedCols, maxC)), maxC)
             anchorRow = Math.Min(Math.Max(anchorRow, 0), maxR)
             anchorCol = Math.Min(Math.Max(anchorCol, 0), maxC)
             mTopRow = Math.Max(mFixedRows, Math.Min(mTopRow, maxR))
@@ -640,9 +641,9 @@ Namespace FlexCell
 
         Friend Sub SelectRange(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
             EndEdit(True)
-            anchorRow = r1 : anchorCol = c1
-            activeRow = r2 : activeCol = c2
-            ClampPositions()
+            Dim maxR As Integer = Math.Max(0, Rows - 1), maxC As Integer = Math.Max(0, Cols - 1)
+            activeRow = Math.Min(Math.Max(r1, 0), maxR) : activeCol = Math.Min(Math.Max(c1, 0), maxC)
+            anchorRow = Math.Min(Math.Max(r2, 0), maxR) : anchorCol = Math.Min(Math.Max(c2, 0), maxC)
             Changed()
         End Sub
 
@@ -659,7 +660,7 @@ Namespace FlexCell
             End If
             EndEdit(True)
             If serial <> moveSerial Then Return
-            If raiseLeave AndAlso activeRow < Rows AndAlso activeCol < Cols Then
+            If raiseLeave AndAlso activeRow < Rows AndAlso activeCol < Cols AndAlso Not IsFixed(activeRow, activeCol) Then
                 RaiseEvent LeaveCell(Me, New LeaveCellEventArgs(activeRow, activeCol))
                 If serial <> moveSerial Then Return
             End If
@@ -1093,6 +1094,18 @@ Namespace FlexCell
 #End Region
 
 #Region "Editing"
+        ''' <summary>The in-cell text box; it keeps Enter, Esc, Tab and the arrows for the grid rather than the form.</summary>
+        Private Class CellEditor
+            Inherits TextBox
+            Protected Overrides Function IsInputKey(keyData As Keys) As Boolean
+                Select Case keyData And Keys.KeyCode
+                    Case Keys.Enter, Keys.Escape, Keys.Tab, Keys.Up, Keys.Down
+                        Return True
+                End Select
+                Return MyBase.IsInputKey(keyData)
+            End Function
+        End Class
+
         Public ReadOnly Property EditorVisible As Boolean
             Get
                 Return editing
@@ -1454,6 +1467,7 @@ Namespace FlexCell
             EndEdit(True)
             boundSource = source
             boundView = view
+            colList.Clear()
             LoadBound()
         End Sub
 
