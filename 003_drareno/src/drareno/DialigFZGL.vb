@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Namespace drareno
 ''' <summary>
 ''' 添加分组：在分组管理表格（NowTable = "zx"，SUBFZGL 整表显示）中添加一条记录。
-''' 表格显示 zx 的全部列，所以这里按 zx 的列逐一列出输入框（自动编号列除外），
+''' 表格显示 zx 的全部列，所以这里按 zx 的列逐一列出输入框（自动编号列留空即可），
 ''' 把填了值的列按列类型插入一行；调用者随后用 SUBFZGL 重新显示表格。
 ''' </summary>
 Public Class DialigFZGL
@@ -18,7 +18,7 @@ Public Class DialigFZGL
         Dim da As New OleDbDataAdapter("SELECT * FROM " & TableName & " WHERE 1=0", cnn)
         Try
             cnn.Open()
-            da.FillSchema(ds, SchemaType.Source, TableName)
+            da.Fill(ds, TableName)
             cnn.Close()
         Catch ex As Exception
             cnn.Close()
@@ -29,19 +29,17 @@ Public Class DialigFZGL
         OK_Button.Enabled = True
         Columns = ds.Tables(TableName).Columns
         For Each col As DataColumn In Columns
-            If Not col.AutoIncrement Then
-                Dim lab As New Label
-                lab.Text = col.ColumnName
-                lab.AutoSize = True
-                lab.Anchor = AnchorStyles.Left
-                Dim box As New TextBox
-                box.Name = col.ColumnName
-                box.Dock = DockStyle.Fill
-                TableLayoutPanelFields.RowCount += 1
-                TableLayoutPanelFields.RowStyles.Add(New RowStyle(SizeType.AutoSize))
-                TableLayoutPanelFields.Controls.Add(lab, 0, TableLayoutPanelFields.RowCount - 1)
-                TableLayoutPanelFields.Controls.Add(box, 1, TableLayoutPanelFields.RowCount - 1)
-            End If
+            Dim lab As New Label
+            lab.Text = col.ColumnName
+            lab.AutoSize = True
+            lab.Anchor = AnchorStyles.Left
+            Dim box As New TextBox
+            box.Name = col.ColumnName
+            box.Dock = DockStyle.Fill
+            TableLayoutPanelFields.RowCount += 1
+            TableLayoutPanelFields.RowStyles.Add(New RowStyle(SizeType.AutoSize))
+            TableLayoutPanelFields.Controls.Add(lab, 0, TableLayoutPanelFields.RowCount - 1)
+            TableLayoutPanelFields.Controls.Add(box, 1, TableLayoutPanelFields.RowCount - 1)
         Next
     End Sub
 
