@@ -1,6 +1,10 @@
 Imports System.Data.OleDb
 Namespace drareno
 Partial Public Class Dialog_CGPF
+    '等级定义库: 程序目录下的 sports.mdb (表 PESCOREGRAD, PESCOREGRAD_SCORE); Jet 连接串前缀; DataSet 中的表名
+    Private Const DatabaseLocal As String = "\sports.mdb"
+    Private Const DBdriver As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const test_record As String = "PESCOREGRAD"
     ''' <summary>
     ''' Shared by grid1_list, grid2_list and the Save button. Save writes back through whichever
     ''' list method last assigned these, so the adapter's SelectCommand decides which table and

@@ -5,6 +5,8 @@ Imports System.IO
 
 Namespace drareno
 Public Class LoadOldSteded
+    'Access (Jet 4.0) 连接串前缀: strOLEDB & 数据库文件
+    Private Const strOLEDB As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
 
     ''' <summary>
     ''' Errors are reported inside LoadOtherDB and never reach here, so the dialog closes with OK

@@ -1,5 +1,6 @@
 Namespace drareno
 Public Class unlock
+    Private Const Msg As String = "提示"
     Dim code As String
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Case-insensitive match against the code drawn in unlock_Load.
