@@ -195,7 +195,7 @@ Public Class DialogFenshu
 
     End Sub
 
-    Private Sub Grid1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Grid1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Grid1.Load
 
     End Sub
 
