@@ -42,7 +42,8 @@ Public Class DialogFenshu
         Dim j, i As Integer : Dim s As String : Dim values() As String
         s = load_fengzhi()
         Dim fenshu() As String
-        fenshu = Split(s, ",")
+        ' load_fengzhi joins the events with "#".
+        fenshu = Split(s, "#")
         For i = 0 To UBound(fenshu)
             ' Empty entries, such as one from a trailing comma, get no column.
             If fenshu(i) <> "" Then

@@ -673,7 +673,8 @@ Module ModuleMain
             If IIs >= 1 Then
                 PaoDao = PaoDao & IIs & "#"
             End If
-            If IIs <= Int(AllPaoDao) Then
+            ' The outer lane is added only while it is on the track, so an odd count ends at its last lane.
+            If ddd <= Int(AllPaoDao) Then
                 PaoDao = PaoDao & ddd & "#"
             End If
 

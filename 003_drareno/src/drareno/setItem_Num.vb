@@ -7,8 +7,8 @@ Namespace drareno
 ''' </summary>
 Public Class setItem_Num
     ''' <summary>
-    ''' Pipe-separated list of 15 counts in the order J1 to J12, then QN1 to QN3. If it is Nothing,
-    ''' has no "|" or has fewer than 15 fields, the INI file is used instead.
+    ''' Comma-separated list of 15 counts (as the group's cell holds them) in the order J1 to J12, then QN1 to QN3. If it is Nothing,
+    ''' has no "," or has fewer than 15 fields, the INI file is used instead.
     ''' </summary>
     Public num_str As String '接收传递过来的数据
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
@@ -72,8 +72,8 @@ Public Class setItem_Num
     End Sub
 
     Private Sub setItem_Num_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If InStr(num_str, "|") > 0 Then
-            Dim numArray() As String = Split(num_str, "|")
+        If InStr(num_str, ",") > 0 Then
+            Dim numArray() As String = Split(num_str, ",")
             Dim N As Integer = numArray.Length
 
             ' Fields after the fifteenth are ignored. Each of the first 15 must be numeric and

@@ -1,0 +1,261 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports Xunit
+Imports drareno
+
+' The meet set-up dialogs (issue 13), each driven as the main window drives it, on a meet file made from
+' the schema. Files the dialogs open beside the program (Application.StartupPath, under the test host the
+' host's own folder) are placed there fresh from the test output and removed after each test.
+Public Class SetupDialogTests
+    Implements IDisposable
+
+    Private ReadOnly placed As New List(Of String)
+
+    Private Function Beside(ByVal name As String) As String
+        Dim target = Path.Combine(Application.StartupPath, name)
+        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), name)
+        If File.Exists(source) Then File.Copy(source, target, True) Else File.Delete(target)
+        placed.Add(target)
+        Return target
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In placed
+            File.Delete(f)
+        Next
+    End Sub
+
+    Private Shared Function Rows(ByVal file As String, ByVal sql As String, ParamArray values() As Object) As DataRowCollection
+        Dim t As New DataTable
+        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
+            For Each v In values
+                da.SelectCommand.Parameters.AddWithValue("?", v)
+            Next
+            da.Fill(t)
+        End Using
+        Return t.Rows
+    End Function
+
+    ' Input mode: the dialog shows the saved mode and OK writes the chosen one to setting.ini.
+    <Fact>
+    Public Sub InputModeIsWrittenToSettingIni()
+        Dim ini = Beside("setting.ini")
+        ModuleMain.WriteINI("Setting", "ProUnitItemNEW", "False", ini)
+        Using f As New Dialog_sportmode
+            f.Show()
+            Assert.True(f.RadioButtonNT.Checked)
+            f.RadioButtonT.Checked = True
+            f.new_mode.Checked = True
+            f.OK_Button.PerformClick()
+        End Using
+        Assert.Equal("True", ModuleMain.GetINI("Setting", "ProUnitItemNEW", "", ini))
+        Assert.Equal("False", ModuleMain.GetINI("Setting", "new_mode", "", ini))
+    End Sub
+
+    ' Meet password: OK hands the typed password to the program.
+    <Fact>
+    Public Sub MeetPasswordIsTakenOnOk()
+        ModuleMain.InputPass = ""
+        Using f As New ItemPass
+            f.Show()
+            f.TextBox1.Text = "mima8"
+            f.OK_Button.PerformClick()
+        End Using
+        Assert.Equal("mima8", ModuleMain.InputPass)
+    End Sub
+
+    ' Retype-the-code confirmation: a wrong code is refused with a message, the drawn code in any case passes.
+    <Fact>
+    Public Sub UnlockPassesOnlyTheDrawnCode()
+        Using f As New unlock
+            f.Show()
+            Dim code = CStr(GetType(unlock).GetField("code", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+            Assert.Equal(4, code.Length)
+            f.TextBoxCode.Text = "!!!!"
+            FormDriver.Shown.Clear()
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            Assert.Equal(DialogResult.None, f.DialogResult)
+            Assert.Single(FormDriver.Shown)
+            f.TextBoxCode.Text = code.ToLower()
+            f.OK_Button.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
+    ' Rounds per group: the group's cell (15 comma-separated counts, as the main window writes it back) is shown.
+    <Fact>
+    Public Sub RoundsPerGroupShowTheGroupsCounts()
+        Using f As New setItem_Num
+            f.num_str = "1,2,3,4,5,6,7,8,9,10,11,12,13,14,15"
+            f.Show()
+            Assert.Equal(5D, f.Num_J5.Value)
+            Assert.Equal(12D, f.Num_J12.Value)
+            Assert.Equal(15D, f.Num_QN3.Value)
+            f.OK_Button.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
+    ' Unit sections: each unit of the classes gets its section in part (a blank section stays empty).
+    <Fact>
+    Public Sub UnitSectionsAreSavedToPart()
+        Dim file = NewMeet()
+        Exec(file, "insert into class (unit) values (?)", "一中")
+        Exec(file, "insert into class (unit) values (?)", "二中")
+        Using f As New Unit_pastern
+            f.Show()
+            Assert.Equal(3, f.Grid1.Rows)
+            f.Grid1.Cell(1, 2).Text = "东部"
+            f.OK_Button.PerformClick()
+        End Using
+        Assert.Equal("东部", Rows(file, "select part from part where unit=?", "一中")(0)(0))
+        Assert.Equal(1, Rows(file, "select * from part where unit=?", "二中").Count)
+    End Sub
+
+    ' Unit quotas (past the registration gate): the coefficients typed per unit are stored in Unit.
+    <Fact>
+    Public Sub UnitQuotasAreSavedToUnit()
+        Dim file = NewMeet()
+        ModuleMain.ProUnitItem = False
+        Exec(file, "insert into ProjItemList (Unit, UnitCode) values (?, ?)", "一中", "01")
+        Using f As New UnitNumfw
+            f.Show()
+            Assert.Equal("一中", f.Grid1.Cell(1, 2).Text)
+            f.Grid1.Cell(1, 3).Text = "1.5"
+            f.OK_Button.PerformClick()
+        End Using
+        Dim r = Rows(file, "select UnitNum1, UnitNum2 from Unit where UnitCode=? and UnitName=?", "01", "一中")
+        Assert.Equal("1.5", r(0)(0))
+        Assert.True(IsDBNull(r(0)(1)))
+    End Sub
+
+    ' Age limits: the summary the main window stores for the group.
+    <Fact>
+    Public Sub AgeLimitsGiveTheGroupsSummary()
+        Using f As New ageset
+            f.Show()
+            f.dates.Value = New Date(2026, 5, 1)
+            f.Num1.Value = 10 : f.Num2.Value = 16 : f.Num3.Value = 10 : f.Num4.Value = 16
+            Assert.EndsWith("；10~16", f.Label8.Text)
+            f.Num4.Value = 15
+            Assert.EndsWith("；10~16；10~15", f.Label8.Text)
+            Assert.StartsWith("Fri, 01 May 2026", f.Label8.Text)
+        End Using
+    End Sub
+
+    ' Team grading: OK stores the six grade points of the group, and the dialog shows them again.
+    <Fact>
+    Public Sub TeamGradesAreStoredForTheGroup()
+        Dim file = NewMeet()
+        Exec(file, "create table [甲组] (ID integer, TeamScore text, DataName text)")
+        Using f As New Teamgrade With {.TGroupName = "甲组"}
+            f.Show()
+            Assert.Equal("30", f.MaskedTextBox1.Text)
+            f.MaskedTextBox1.Text = "40"
+            f.OK_Button.PerformClick()
+        End Using
+        Assert.Equal("40#25#20#15#10#5", Rows(file, "select TeamScore from [甲组]")(0)(0))
+        Using f As New Teamgrade With {.TGroupName = "甲组"}
+            f.Show()
+            Assert.Equal("40", f.MaskedTextBox1.Text)
+        End Using
+    End Sub
+
+    ' Add and remove rounds: 计分 to 排名 adds the ranking and points-entry rounds; 计分 to 积分 removes the
+    ' points-entry round with its results.
+    <Fact>
+    Public Sub RoundsAreAddedAndRemoved()
+        Dim change = Sub(oldsc As String, sc As String)
+                         Using f As New EditSaiCheng With {.Gname = "甲组", .Iname = "跳远", .oldsc = oldsc}
+                             f.Show()
+                             f.ComboBoxItemType.Text = sc
+                             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+                         End Using
+                     End Sub
+        Dim file = NewMeet()
+        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)
+        change("计分", "排名")
+        Assert.Equal({"排名", "积分", "积分输入"}, Rows(file, "select sc from item order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+
+        file = NewMeet()
+        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)
+        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "积分输入", 2)
+        Exec(file, "insert into result (rowid, itemname) values (?, ?)", 2, "跳远")
+        change("计分", "积分")
+        Assert.Equal({"积分"}, Rows(file, "select sc from item").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal(0, Rows(file, "select * from result").Count)
+    End Sub
+
+    ' Points per place: the points typed under an event are saved to tb_fenshu.
+    <Fact>
+    Public Sub PointsPerPlaceAreSaved()
+        Dim file = NewMeet()
+        Exec(file, "insert into fz (FZ) values (?)", "径赛")
+        Exec(file, "insert into tb_fenshu (xmvalue, xmtext) values (?, ?)", "", "径赛")
+        Using f As New DialogFenshu
+            f.Show()
+            Assert.Equal("径赛", f.Grid1.Cell(0, 1).Text)
+            f.Grid1.Cell(1, 1).Text = "7"
+            f.Grid1.Cell(2, 1).Text = "5"
+            f.OK_Button.PerformClick()
+        End Using
+        Assert.Equal("7,5", Rows(file, "select xmvalue from tb_fenshu where xmtext=?", "径赛")(0)(0))
+    End Sub
+
+    ' Standard events: the events of LSRP.mdb are offered.
+    <Fact>
+    Public Sub StandardEventsAreListed()
+        Dim db = Beside("LSRP.mdb")
+        Exec(db, "insert into allitem (c0, c1, c2) values (?, ?, ?)", "1", "田径", "跳高")
+        Using f As New AllitemADD
+            f.Show()
+            Assert.Equal("跳高", f.Grid1.Cell(1, 2).Text)
+        End Using
+    End Sub
+
+    ' Combined-event series: an edited series is saved to ItemBase.mdb.
+    <Fact>
+    Public Sub CombinedSeriesAreSaved()
+        Dim db = Beside("ItemBase.mdb")
+        NewMeet()
+        Exec(db, "insert into Items (c1, c2) values (?, ?)", "01", "全能")
+        Using f As New AllItemForm
+            f.Show()
+            Assert.Equal("全能", f.Grid1.Cell(1, 3).Text)
+            f.Grid1.Cell(1, 3).Text = "七项全能"
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Assert.Equal("七项全能", Rows(db, "select c2 from Items where c1=?", "01")(0)(0))
+    End Sub
+
+    ' Heats and lanes: the heats of an event are found, merged by template and given lanes from the middle out.
+    <Fact>
+    Public Sub HeatsGetLanesFromTheMiddle()
+        Dim file = NewMeet()
+        Exec(file, "insert into itemnames (itemgroup, itemname, isgroup, itemtype) values (?, ?, ?, ?)", "甲组", "100米", "8", "1")
+        For Each s In {"1", "2", "3"}
+            Exec(file, "insert into items (itemname, itemtype, itemsequence, itemtext, itemtext2, itemplay) values (?, ?, ?, ?, ?, ?)", "100米", "甲组", s, "", "", "")
+        Next
+        Using f As New ItemDcEdit
+            f.Show()
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            f.ComboBoxItemType.Text = "1"
+            f.ButtonFind.PerformClick()
+            Assert.Equal(4, f.Grid1.Rows)
+            f.ButtonHB.PerformClick()
+            Assert.Equal({"4", "5", "3"}, {f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
+            Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
+        End Using
+        Assert.Equal("5", Rows(file, "select itemplaytouid from items where itemsequence=?", "2")(0)(0))
+    End Sub
+
+    ' Lane order from the lane count: middle lanes first, then outwards, never past the last lane.
+    <Theory>
+    <InlineData(8, "4#5#3#6#2#7#1#8#")>
+    <InlineData(7, "4#5#3#6#2#7#1#")>
+    <InlineData(6, "3#4#2#5#1#6#")>
+    Public Sub LaneOrderFromTheLaneCount(ByVal lanes As Integer, ByVal order As String)
+        Assert.Equal(order, ModuleMain.PaoDao(lanes))
+    End Sub
+End Class
