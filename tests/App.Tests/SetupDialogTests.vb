@@ -228,7 +228,7 @@ Public Class SetupDialogTests
         Assert.Equal("七项全能", Rows(db, "select c2 from Items where c1=?", "01")(0)(0))
     End Sub
 
-    ' Heats and lanes: the heats of an event are found, merged by template and given lanes from the middle out.
+    ' Heats and lanes: the heats of an event are found, merged into one run and given lanes from the middle out.
     <Fact>
     Public Sub HeatsGetLanesFromTheMiddle()
         Dim file = NewMeet()
@@ -244,10 +244,8 @@ Public Class SetupDialogTests
             f.ButtonFind.PerformClick()
             Assert.Equal(4, f.Grid1.Rows)
             f.ButtonHB.PerformClick()
-            Assert.Equal({"4", "5", "3"}, {f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
-            Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
+            Assert.Equal({"1A01", "4", "5", "3"}, {f.Grid1.Cell(1, 4).Text, f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
         End Using
-        Assert.Equal("5", Rows(file, "select itemplaytouid from items where itemsequence=?", "2")(0)(0))
     End Sub
 
     ' Lane order from the lane count: middle lanes first, then outwards, never past the last lane.

@@ -143,6 +143,8 @@ Public Class ItemDcEdit
             .Cell(0, 3).Text = "序列"
             .Cell(0, 4).Text = "播报模板"
             .Cell(0, 5).Text = "人数"
+            ' Columns 1 to 5 are written below and by ButtonFind_Click's rows, so the grid has six.
+            .Cols = 6
             .Column(1).Width = 70
             .Column(2).Width = 70
             .Column(3).Width = 140

@@ -21,7 +21,7 @@ Public Class UnitNumfw
         Dim bExists As Integer = 0
         Dim row As System.Data.DataRow
         For Each row In tables.Rows
-            If row("Table_Name") = "Unit" Then
+            If UCase(row("Table_Name")) = "UNIT" Then ' Jet table names match in any case (the meet file names it "unit")
                 bExists = 1
                 Exit For
             End If
@@ -152,7 +152,7 @@ Public Class UnitNumfw
         Dim bExists As Integer = 0
         Dim row As System.Data.DataRow
         For Each row In tables.Rows
-            If row("Table_Name") = "Unit" Then
+            If UCase(row("Table_Name")) = "UNIT" Then ' Jet table names match in any case (the meet file names it "unit")
                 bExists = 1
                 Exit For
             End If
