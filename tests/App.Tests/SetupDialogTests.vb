@@ -11,9 +11,10 @@ Public Class SetupDialogTests
 
     Private ReadOnly placed As New List(Of String)
 
-    Private Function Beside(ByVal name As String) As String
+    Private Function Beside(ByVal name As String, Optional ByVal built As String = Nothing) As String
         Dim target = Path.Combine(Application.StartupPath, name)
-        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), name)
+        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), If(built, name))
+        Directory.CreateDirectory(Path.GetDirectoryName(target))
         If File.Exists(source) Then File.Copy(source, target, True) Else File.Delete(target)
         placed.Add(target)
         Return target
@@ -141,6 +142,41 @@ Public Class SetupDialogTests
             Assert.EndsWith("；10~16；10~15", f.Label8.Text)
             Assert.StartsWith("Fri, 01 May 2026", f.Label8.Text)
         End Using
+    End Sub
+
+    ' Events to groups: an event of the library ticked under a group is added to the meet's items for that group.
+    <Fact>
+    Public Sub EventsAreAssignedToGroups()
+        Dim catalogue = Beside("database/sportname.mdb", "Database/sportname.mdb")
+        Exec(catalogue, "insert into sportname (c0) values (?)", "跳高")
+        Exec(catalogue, "create table [跳高] (c0 text, c1 text, item text, bz1 text, mcselect text, mc1 text, mc2 text, mc3 text, mc4 text, mc5 text, samenum integer)")
+        Exec(catalogue, "insert into [跳高] values ('', '', '跳高', '米', 'cj', '1', '2', '3', '4', '5', 2)")
+        Dim file = NewMeet()
+        Exec(file, "insert into group_name (item, c1, c2, c3) values (?, ?, ?, ?)", "甲组", False, True, False)
+        Dim col = CStr(ModuleMain.getsexgroup("malesign", "甲组"))
+        Exec(file, "create table [" & col & "] (item text)")
+        Using f As New DiaLog_Add_Item
+            Answering(DialogResult.OK, Sub() f.Show())
+            Assert.Equal({"跳高", col}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(0, 3).Text})
+            f.Grid1.Cell(1, 3).Text = "√"
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Dim r = Rows(file, "select bz1, mc3, samenum from items where item=? and itemsource=?", "跳高", col)
+        Assert.Equal({"米", "3", "2"}, {CStr(r(0)(0)), CStr(r(0)(1)), CStr(r(0)(2))})
+    End Sub
+
+    ' System event library: the parameters edited in the grid are saved to sports.mdb.
+    <Fact>
+    Public Sub SystemLibraryParametersAreSaved()
+        Dim db = Beside("sports.mdb")
+        Exec(db, "insert into setsysitem (c1, c3) values (?, ?)", "页眉", "校运会")
+        Using f As New SetSYSItem
+            f.Show()
+            Assert.Equal("校运会", f.Grid1.Cell(1, 4).Text)
+            f.Grid1.Cell(1, 4).Text = "市运会"
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Assert.Equal("市运会", Rows(db, "select c3 from setsysitem where c1=?", "页眉")(0)(0))
     End Sub
 
     ' Team grading: OK stores the six grade points of the group, and the dialog shows them again.

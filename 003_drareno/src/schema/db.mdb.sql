@@ -70,7 +70,7 @@ CREATE TABLE "itemnames" ("itemgroup" TEXT, "itemname" TEXT, "isgroup" TEXT, "it
 CREATE TABLE "ItemProgam" ("Article_num" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "Item_num" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
 CREATE TABLE "itemprop" ("项目类别" TEXT, "项目序号" TEXT, "项目名称" TEXT, "NNNN1" TEXT, "IID" TEXT, "INME" TEXT, "ILTM" TEXT, "ICLA" TEXT, "ICSO" INTEGER, "IPNM" TEXT, "IPCD" TEXT, "IRRE" TEXT, "IPRO" TEXT, "ILID" TEXT);
 CREATE TABLE "ItemResult" ("schoolname" TEXT, "Sex" TEXT, "class" TEXT, "No" INTEGER);
-CREATE TABLE "items" ("itemplay" TEXT, "itemplaytouid" TEXT, "itemsequence" TEXT, "itemname" TEXT, "itemtype" TEXT, "itemtext" TEXT, "itemtext2" TEXT, "Item_Record" TEXT, "GROUPID" TEXT, "NAME" TEXT, "SEQUENCE" TEXT);
+CREATE TABLE "items" ("itemplay" TEXT, "itemplaytouid" TEXT, "itemsequence" TEXT, "itemname" TEXT, "itemtype" TEXT, "itemtext" TEXT, "itemtext2" TEXT, "Item_Record" TEXT, "GROUPID" TEXT, "NAME" TEXT, "SEQUENCE" TEXT, "item" TEXT, "bz1" TEXT, "mcselect" TEXT, "mc1" TEXT, "mc2" TEXT, "mc3" TEXT, "mc4" TEXT, "mc5" TEXT, "itemsource" TEXT, "samenum" INTEGER, "bz2" BOOLEAN);
 CREATE TABLE "itemset_cj" ("groupname" TEXT, "itemname" TEXT, "itemsequence" TEXT);
 CREATE TABLE "ItemTMCç" ("cj" TEXT);
 CREATE TABLE "ItemType" ("Itemtype" TEXT, "Itemname" TEXT, "itemgroup" TEXT);

@@ -3,5 +3,6 @@ CREATE TABLE "form_model" ("select_value" TEXT, "name" TEXT, "s_colume" TEXT, "s
 CREATE TABLE "item" ("Name" TEXT, "CJGS" TEXT, "aunum" TEXT);
 CREATE TABLE "item_columnwidth" ("项目" TEXT);
 CREATE TABLE "itemgs" ("数据格式" TEXT, "项目" TEXT, "分组" TEXT);
+CREATE TABLE "setsysitem" ("sno" INTEGER PRIMARY KEY AUTOINCREMENT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT, "c10" TEXT, "c11" TEXT);
 CREATE TABLE "Users" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
 CREATE TABLE "项目" ("数据格式" TEXT, "项目" TEXT, "分组" TEXT);
