@@ -72,14 +72,13 @@ Public Class SetupDialogTests
             f.Show()
             Dim code = CStr(GetType(unlock).GetField("code", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
             Assert.Equal(4, code.Length)
-            f.TextBoxCode.Text = "!!!!"
             FormDriver.Shown.Clear()
-            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
-            Assert.Equal(DialogResult.None, f.DialogResult)
+            For Each typed In {"!!!!", code.ToLower()}
+                f.TextBoxCode.Text = typed
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+                Assert.Equal(If(typed = code.ToLower(), DialogResult.OK, DialogResult.None), f.DialogResult)
+            Next
             Assert.Single(FormDriver.Shown)
-            f.TextBoxCode.Text = code.ToLower()
-            f.OK_Button.PerformClick()
-            Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
     End Sub
 
