@@ -118,29 +118,19 @@ Public Class SetupDialogTests
         Dim file = NewMeet()
         ModuleMain.ProUnitItem = False
         Exec(file, "insert into ProjItemList (Unit, UnitCode) values (?, ?)", "一中", "01")
-        Using f As New UnitNumfw
-            f.Show()
-            Assert.Equal("一中", f.Grid1.Cell(1, 2).Text)
-            f.Grid1.Cell(1, 3).Text = "1.5"
-            f.OK_Button.PerformClick()
-        End Using
+        Try
+            Using f As New UnitNumfw
+                f.Show()
+                Assert.Equal("一中", f.Grid1.Cell(1, 2).Text)
+                f.Grid1.Cell(1, 3).Text = "1.5"
+                f.OK_Button.PerformClick()
+            End Using
+        Finally
+            ModuleMain.ProUnitItem = True
+        End Try
         Dim r = Rows(file, "select UnitNum1, UnitNum2 from Unit where UnitCode=? and UnitName=?", "01", "一中")
         Assert.Equal("1.5", r(0)(0))
         Assert.True(IsDBNull(r(0)(1)))
-    End Sub
-
-    ' Age limits: the summary the main window stores for the group.
-    <Fact>
-    Public Sub AgeLimitsGiveTheGroupsSummary()
-        Using f As New ageset
-            f.Show()
-            f.dates.Value = New Date(2026, 5, 1)
-            f.Num1.Value = 10 : f.Num2.Value = 16 : f.Num3.Value = 10 : f.Num4.Value = 16
-            Assert.EndsWith("；10~16", f.Label8.Text)
-            f.Num4.Value = 15
-            Assert.EndsWith("；10~16；10~15", f.Label8.Text)
-            Assert.StartsWith("Fri, 01 May 2026", f.Label8.Text)
-        End Using
     End Sub
 
     ' Events to groups: an event of the library ticked under a group is added to the meet's items for that group.
@@ -182,6 +172,7 @@ Public Class SetupDialogTests
     <Fact>
     Public Sub TeamGradesAreStoredForTheGroup()
         Dim file = NewMeet()
+        ' The group's own table, as the dialog's insert (three values) and its read (TeamScore) take it.
         Exec(file, "create table [甲组] (ID integer, TeamScore text, DataName text)")
         Using f As New Teamgrade With {.TGroupName = "甲组"}
             f.Show()
@@ -290,5 +281,24 @@ Public Class SetupDialogTests
     <InlineData(6, "3#4#2#5#1#6#")>
     Public Sub LaneOrderFromTheLaneCount(ByVal lanes As Integer, ByVal order As String)
         Assert.Equal(order, ModuleMain.PaoDao(lanes))
+    End Sub
+
+    ' Age limits: the summary the main window stores for a group gives one range (or one pair of birth dates)
+    ' when men and women share it, and both otherwise.
+    <Fact>
+    Public Sub AgeLimitsCollapseWhenBothDivisionsAgree()
+        Using f As New ageset
+            f.Show()
+            f.dates.Value = New Date(2026, 5, 1)
+            f.Num1.Value = 10 : f.Num2.Value = 16 : f.Num3.Value = 10 : f.Num4.Value = 16
+            Assert.Equal("Fri, 01 May 2026 00:00:00 GMT；10~16", f.Label8.Text)
+            f.Num4.Value = 15
+            Assert.EndsWith("；10~16；10~15", f.Label8.Text)
+            f.DateTimeM1.Value = New Date(2010, 1, 1) : f.DateTimeW1.Value = New Date(2010, 1, 1)
+            f.DateTimeM2.Value = New Date(2012, 12, 31) : f.DateTimeW2.Value = New Date(2012, 12, 31)
+            Assert.Equal("Fri, 01 Jan 2010 00:00:00 GMT；Mon, 31 Dec 2012 00:00:00 GMT", f.Label8.Text)
+            f.DateTimeW2.Value = New Date(2013, 12, 31)
+            Assert.Equal(4, f.Label8.Text.Split("；"c).Length)
+        End Using
     End Sub
 End Class
