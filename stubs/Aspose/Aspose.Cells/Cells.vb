@@ -78,8 +78,9 @@ Namespace Aspose.Cells
             Me.Value = value
         End Sub
 
+        ''' <summary>Takes a copy: later changes to the style object do not reach this cell.</summary>
         Public Sub SetStyle(style As Style)
-            Me.Style = style
+            Me.Style = style.Copy()
         End Sub
     End Class
 

@@ -39,6 +39,23 @@ Namespace Aspose.Cells
         Public Property VerticalAlignment As TextAlignmentType
         Public Property IsTextWrapped As Boolean
 
+        Friend Function Copy() As Style
+            Dim s As New Style() With {.HorizontalAlignment = HorizontalAlignment, .VerticalAlignment = VerticalAlignment, .IsTextWrapped = IsTextWrapped}
+            s.Font.Name = Font.Name
+            s.Font.Size = Font.Size
+            s.Font.IsBold = Font.IsBold
+            For Each t As BorderType In [Enum].GetValues(GetType(BorderType))
+                s.Borders(t).LineStyle = Borders(t).LineStyle
+            Next
+            Return s
+        End Function
+
+        ''' <summary>Equal for styles that look the same, so that the saved file shares one cell style between them.</summary>
+        Friend Function Key() As String
+            Dim b = String.Join(",", [Enum].GetValues(GetType(BorderType)).Cast(Of BorderType)().Select(Function(t) CInt(Borders(t).LineStyle)))
+            Return String.Join("|", HorizontalAlignment, VerticalAlignment, IsTextWrapped, Font.Name, Font.Size, Font.IsBold, b)
+        End Function
+
         Friend Function ToNpoi(wb As IWorkbook) As ICellStyle
             Dim cs = wb.CreateCellStyle()
             Select Case HorizontalAlignment

@@ -58,7 +58,7 @@ Namespace Aspose.Cells
 
         Public Sub Save(fileName As String, format As SaveFormat)
             Dim wb As IWorkbook = If(format = SaveFormat.Excel97To2003, CType(New HSSFWorkbook(), IWorkbook), New XSSFWorkbook())
-            Dim styles As New Dictionary(Of Style, ICellStyle)
+            Dim styles As New Dictionary(Of String, ICellStyle)
             For Each ws In Worksheets
                 Dim sh = wb.CreateSheet(ws.Name)
                 For Each kv In ws.Cells.ColumnWidths
@@ -83,8 +83,9 @@ Namespace Aspose.Cells
                     End If
                     Dim st = kv.Value.Style
                     If st IsNot Nothing Then
-                        If Not styles.ContainsKey(st) Then styles(st) = st.ToNpoi(wb)
-                        c.CellStyle = styles(st)
+                        Dim key = st.Key()
+                        If Not styles.ContainsKey(key) Then styles(key) = st.ToNpoi(wb)
+                        c.CellStyle = styles(key)
                     End If
                 Next
                 For Each m In ws.Cells.MergedAreas

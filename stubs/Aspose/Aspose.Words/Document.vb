@@ -55,6 +55,8 @@ Namespace Aspose.Words
             Get
                 Dim body = X.Document.body
                 If body.sectPr Is Nothing Then body.sectPr = New CT_SectPr()
+                If body.sectPr.headerReference Is Nothing Then body.sectPr.headerReference = New List(Of CT_HdrFtrRef)()
+                If body.sectPr.footerReference Is Nothing Then body.sectPr.footerReference = New List(Of CT_HdrFtrRef)()
                 Return body.sectPr
             End Get
         End Property

@@ -14,6 +14,7 @@ Namespace Aspose.Words
         Private table As XWPFTable
         Private row As XWPFTableRow
         Private cell As XWPFTableCell
+        Private cells As Integer
 
         Public ReadOnly Property Font As New Font()
         Public ReadOnly Property ParagraphFormat As New ParagraphFormat()
@@ -64,26 +65,36 @@ Namespace Aspose.Words
             EndTable()
         End Sub
 
-        ''' <summary>Starts a cell in the current row, a row in the current table, or a new table.</summary>
+        ''' <summary>Starts a cell in the current row, a row in the current table, or a new table. CellFormat
+        ''' set after this call still applies to the new cell, up to the next InsertCell or EndRow.</summary>
         Public Sub InsertCell()
+            If cell IsNot Nothing Then CellFormat.ApplyTo(cell)
             If table Is Nothing Then
                 header = Nothing
                 table = doc.X.CreateTable()
                 row = table.GetRow(0)
-                cell = row.GetCell(0)
+                cells = 0
             ElseIf row Is Nothing Then
-                row = table.InsertNewTableRow(table.NumberOfRows)
-                cell = row.AddNewTableCell()
-            Else
-                cell = row.AddNewTableCell()
+                row = table.CreateRow()
+                cells = 0
             End If
+            ' A new row comes with as many cells as the first row; they are used first.
+            cell = If(cells < row.GetTableCells().Count, row.GetCell(cells), row.AddNewTableCell())
+            cells += 1
             CellFormat.ApplyTo(cell)
             RowFormat.ApplyTo(row)
             para = cell.Paragraphs(0)
         End Sub
 
+        ''' <summary>Ends the row, dropping cells of the row that were not inserted.</summary>
         Public Sub EndRow()
-            If row IsNot Nothing Then RowFormat.ApplyTo(row)
+            If cell IsNot Nothing Then CellFormat.ApplyTo(cell)
+            If row IsNot Nothing Then
+                RowFormat.ApplyTo(row)
+                For i = row.GetTableCells().Count - 1 To cells Step -1
+                    row.RemoveCell(i)
+                Next
+            End If
             row = Nothing
             cell = Nothing
             para = Nothing
@@ -116,14 +127,19 @@ Namespace Aspose.Words
             Dim policy = If(doc.X.GetHeaderFooterPolicy(), New XWPFHeaderFooterPolicy(doc.X, doc.SectPr))
             Select Case headerFooterType
                 Case HeaderFooterType.HeaderFirst
-                    header = If(policy.GetFirstPageHeader(), policy.CreateHeader(XWPFHeaderFooterPolicy.FIRST))
+                    header = If(policy.GetFirstPageHeader(), policy.CreateHeader(XWPFHeaderFooterPolicy.FIRST, NewParagraphs()))
                 Case HeaderFooterType.HeaderEven
-                    header = If(policy.GetEvenPageHeader(), policy.CreateHeader(XWPFHeaderFooterPolicy.EVEN))
+                    header = If(policy.GetEvenPageHeader(), policy.CreateHeader(XWPFHeaderFooterPolicy.EVEN, NewParagraphs()))
                 Case Else
-                    header = If(policy.GetDefaultHeader(), policy.CreateHeader(XWPFHeaderFooterPolicy.DEFAULT))
+                    header = If(policy.GetDefaultHeader(), policy.CreateHeader(XWPFHeaderFooterPolicy.DEFAULT, NewParagraphs()))
             End Select
             para = If(header.Paragraphs.Count > 0, header.Paragraphs(header.Paragraphs.Count - 1), Nothing)
         End Sub
+
+        ''' <summary>One empty paragraph for a new header (NPOI 2.4.1 fails on a header made without one).</summary>
+        Private Function NewParagraphs() As XWPFParagraph()
+            Return {New XWPFParagraph(New CT_P(), doc.X)}
+        End Function
 
         ''' <summary>Moves to the end of the paragraph holding the bookmark; False when there is none.</summary>
         Public Function MoveToBookmark(bookmarkName As String) As Boolean
