@@ -47,16 +47,10 @@ Namespace Aspose.Words.Tables
         Bottom
     End Enum
 
-    ''' <summary>A preferred table width; the program only makes one and drops it.</summary>
+    ''' <summary>A preferred table width; the program only makes one and drops it, so it sets nothing.</summary>
     Public NotInheritable Class PreferredWidth
-        Public ReadOnly Property Percent As Double
-
-        Private Sub New(percent As Double)
-            Me.Percent = percent
-        End Sub
-
         Public Shared Function FromPercent(percent As Double) As PreferredWidth
-            Return New PreferredWidth(percent)
+            Return New PreferredWidth()
         End Function
     End Class
 
