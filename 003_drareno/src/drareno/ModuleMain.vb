@@ -74,6 +74,9 @@ Module ModuleMain
     Public HmsSeting As Boolean
     '--------代码精简之处------------------------------
     Public All_CJGS As String = "1"
+    ' 评分库（评分等级表 PESCOREGRAD 所在的库）：Dialog_CGPF 与 Dialog_ADD_GRADE 共用。
+    Public Const DatabaseLocal As String = "\sports.mdb"
+    Public Const DBdriver As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
 
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
