@@ -16,6 +16,8 @@ Namespace drareno
 ''' unit into the chosen Word template.
 ''' </summary>
 Public Class DialogAllJZH
+    ' 径赛（按时间）项目名中的单位字：含此字的项目成绩按 sj 升序排
+    Private Const DrawItem1 As String = "米"
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Blocks a second click while the merge runs. It is enabled again before the dialog
         ' closes.

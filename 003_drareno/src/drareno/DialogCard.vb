@@ -170,7 +170,7 @@ Public Class DialogCard
                 ' The photo path is the database path minus its 4-character extension, then
                 ' columns 4, 3 and 2, then column 0 with "-" and "。" removed, e.g. "D:\a\reg.mdb"
                 ' gives "D:\a\reg-<4>-<3>-<2>-<0>.jpg".
-                docfacefile = Left(OpenFileName, Len(OpenFileName) - 4)
+                docfacefile = Microsoft.VisualBasic.Left(OpenFileName, Len(OpenFileName) - 4)
                 docfacefile = docfacefile & "-" & CStr(Ds.Tables("器材购买").Rows(i)(4)) & "-" & CStr(Ds.Tables("器材购买").Rows(i)(3)) & "-" & CStr(Ds.Tables("器材购买").Rows(i)(2)) & "-"
                 Dim facepicfile As String = docfacefile + Cardpic + ".jpg"
                 If IO.File.Exists(facepicfile) Then

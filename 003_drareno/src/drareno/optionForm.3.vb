@@ -7,7 +7,7 @@ Partial Public Class optionForm
     ''' fields and only then copied to the controls, so the fields hold the stored values even where
     ''' a control shows a fallback.
     ''' </summary>
-    Private Sub optionForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub optionForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The INI file is read from the program's own folder, so each installation keeps its own
         ' settings.
         Dim fileParteINI As String = Application.StartupPath & "\Profile.ini"

@@ -13,7 +13,7 @@ Partial Public Class optionForm
 
             ' The INI file sits beside the executable, so every user of this install shares one
             ' settings file.
-            Dim iniFile As String = Application.StartupPath & "\sport.ini"
+            Dim iniFile As String = Application.StartupPath & "\Profile.ini"
             WriteINI("系统设置", "开机欢迎", CheckBoxWelcome.Checked, iniFile)
             WriteINI("系统设置", "计时间隔", numTimeJG.Value, iniFile)
 
