@@ -1,6 +1,11 @@
 Imports System.Data.OleDb
 Namespace drareno
 Public Class ItemClass
+    Private Const PromptString As String = "提示"
+    ' 空白的破纪录、下轮格填的占位符
+    Private Const FillStarString As String = "*"
+    ' 项目格为空的行即为表尾
+    Private Const WithdrawString As String = ""
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim strconn As String

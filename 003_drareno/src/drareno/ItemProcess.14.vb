@@ -2,6 +2,13 @@ Imports FlexCell
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
+    ' 与 ItemPprocess_Load 读回的 config.ini [项目设置] 的节、键、值一致
+    Private Const Option1 As String = "项目设置"
+    Private Const optionSelectGroup As String = "当前组别"
+    Private Const OptionGrade As String = "1"
+    Private Const CancelGrade As String = "0"
+    Private Const LineTable As String = "1"
+    Private Const UnLineTable As String = "0"
 
     Private Function getJLRecord(ByVal gname As String) As String
         Dim aRecordset As DataSet
@@ -90,7 +97,7 @@ Partial Public Class Itemprocess
     End Sub
 
     Private Sub CheckGrade_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckGrade.CheckedChanged
-        Dim inifilename As String = Application.StartupPath & "\DrareNo.ini"
+        Dim inifilename As String = Application.StartupPath & "\config.ini"
         ' The ComboBox1 text is saved on every toggle, checked or not, before the grade option
         ' itself is written.
         WriteINI(Option1, optionSelectGroup, Me.ComboBox1.Text, inifilename)
@@ -98,10 +105,10 @@ Partial Public Class Itemprocess
             ComboBox1.Enabled = True
             Thisgrade.Name = "小学"
             GeadeBList()
-            WriteINI(Option1, "StudentList", OptionGrade, inifilename)
+            WriteINI(Option1, "分组规则设置", OptionGrade, inifilename)
         Else
             ComboBox1.Enabled = False
-            WriteINI(Option1, "StudentList", CancelGrade, inifilename)
+            WriteINI(Option1, "分组规则设置", CancelGrade, inifilename)
         End If
 
     End Sub
@@ -151,12 +158,12 @@ Partial Public Class Itemprocess
     End Sub
 
     Private Sub CheckBoxline_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxline.CheckedChanged
-        Dim inifilename As String = Application.StartupPath & "\DrareNo.ini"
+        Dim inifilename As String = Application.StartupPath & "\config.ini"
         If CheckBoxline.Checked Then
-            WriteINI(Option1, "Linetable", LineTable, inifilename)
+            WriteINI(Option1, "按行次分", LineTable, inifilename)
         Else
             ComboBox1.Enabled = False
-            WriteINI(Option1, "Linetable", UnLineTable, inifilename)
+            WriteINI(Option1, "按行次分", UnLineTable, inifilename)
         End If
     End Sub
 

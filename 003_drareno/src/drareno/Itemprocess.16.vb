@@ -1,6 +1,13 @@
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
+    Private Const ConnPrefix As String = "provider=microsoft.jet.oledb.4.0;data source="
+    ' 上传成绩的设置与 result_toNet 读的是同一个文件、同一节
+    Private Const SettingsIniFile As String = "\PeldaFenWin.INI"
+    Private Const NetSection As String = HeadSection
+    ' pubitem 中数据格式、排序方式的字段，与 groupi 的字段同名
+    Private Const ItemKey As String = "ItemSJGS"
+    Private Const ItemPX As String = "ItemPXFS"
 
     Private Sub Btn_back_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Btn_back.Click
         ' With no group, event or sequence chosen, this opens the search instead of stepping,

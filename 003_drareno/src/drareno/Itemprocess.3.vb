@@ -4,6 +4,7 @@ Imports System.Data.OleDb
 Namespace drareno
 Partial Public Class Itemprocess
 	Inherits System.Windows.Forms.Form
+	Private Const PROVIDER As String = "provider=microsoft.jet.oledb.4.0;data source="
 
 	Private Sub LoadListItem()
 		Dim i As Integer

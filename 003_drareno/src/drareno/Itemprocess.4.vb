@@ -1,8 +1,12 @@
 Imports System.Data.OleDb
+Imports VB = Hidden_Itemprocess_VB
 
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
+    ' 与 Itemprocess.5 相同：含 "+" 或 "-" 的成绩先经 get_cj_num、dec_cj_num 还原
+    Private Const KeyChar1 As String = "+"
+    Private Const KeyChar2 As String = "-"
 
     ''' <summary>
     ''' Fills GridDJ with six grade rows for GroupName and stores the scores in Thisgrade.A and the

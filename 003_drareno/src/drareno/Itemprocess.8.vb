@@ -13,6 +13,9 @@ Imports System.Net
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
+    Private Const tis As String = "提示"
+    ' PeldaFenWin.INI 中上传成绩设置所在的节（Netlabel_Click 读同一节）
+    Private Const HeadSection As String = "窗体"
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
         ' Column 5 holds the result unless it is marked as a foul. Full-width input is narrowed
