@@ -173,24 +173,24 @@ Partial Public Class Itemprocess
 
     Private Sub CheckBox_Num_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_Num.CheckedChanged
         Dim buf As String
-        buf = System.Windows.Forms.Application.StartupPath + "\Data\Sports6.ini"
+        buf = System.Windows.Forms.Application.StartupPath + "\config.ini"
         ' "1" is saved only when the box is checked and Can_CheckNum allows it. Otherwise "0" is
         ' stored even if the box shows checked.
         If CheckBox_Num.Checked = True And Can_CheckNum = True Then
-            Call WriteINI("sports", "CheckBox_Num", "1", buf)
+            Call WriteINI("项目设置", "分组检录", "1", buf)
         Else
-            Call WriteINI("sports", "CheckBox_Num", "0", buf)
+            Call WriteINI("项目设置", "分组检录", "0", buf)
         End If
     End Sub
 
 
     Private Sub ComboBox_C_Num_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox_C_Num.SelectedIndexChanged
         Dim buf As String
-        buf = System.Windows.Forms.Application.StartupPath + "\Data\Sports6.ini"
+        buf = System.Windows.Forms.Application.StartupPath + "\config.ini"
 
         ' The chosen series text is stored on every change, so the last choice is restored from
         ' Sports6.ini.
-        Call WriteINI("sports", "C_Num_strs", ComboBox_C_Num.Text, buf)
+        Call WriteINI("项目设置", "随机检录项目", ComboBox_C_Num.Text, buf)
 
     End Sub
 
@@ -323,14 +323,14 @@ Partial Public Class Itemprocess
 
     Private Sub CheckBox_team_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox_team.CheckedChanged
         Dim buf As String
-        buf = System.Windows.Forms.Application.StartupPath + "\Data\Sports6.ini"
+        buf = System.Windows.Forms.Application.StartupPath + "\config.ini"
         ' The panel's visibility and the stored setting always change together.
         If CheckBox_team.Checked Then
             Panel2.Visible = True
-            Call WriteINI("sports", "CheckBox_team", "1", buf)
+            Call WriteINI("项目设置", "组队比赛", "1", buf)
         Else
             Panel2.Visible = False
-            Call WriteINI("sports", "CheckBox_team", "0", buf)
+            Call WriteINI("项目设置", "组队比赛", "0", buf)
         End If
 
     End Sub

@@ -119,7 +119,7 @@ Partial Public Class Itemprocess
     Private Sub Promotion_type_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Promotion_type.Click
         MsgBox("①.全部晋级：就是第一项目晋级的所有选手[只适用于第一、第二项目]。" & vbCrLf & "②.指定人数晋级：就是选择前面几位晋级，人数可以自己调整！注意(1~18门选择八名进入决赛；19~36门选择名进入决赛，依此类推每增加18门增加八名决赛选手)" & vbCrLf & "③.指定组号晋级：就是选择在某个组号前面的选手晋级，比如选择第五、第六小组的前八名为进入决赛选手，具体检录人数不确定。不要选择到前面有当日弃权的选手，如遇这种情况，请选择指定人数晋级！但是比赛中允许增加组别[就是改变已完成几个组，到第几个组，这样就可以插入之前的弃权选手】", MsgBoxStyle.Information, Me.Text)
     End Sub
-    Private Sub Itemprocess_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Itemprocess_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Resize
     End Sub
     Private Sub Grid1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Grid1.Load
     End Sub
