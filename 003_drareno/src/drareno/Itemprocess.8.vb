@@ -203,7 +203,7 @@ Partial Public Class Itemprocess
             If clood <> "," Then
                 clood = clood.Replace(",,", "")
 
-                result = PostData("http://results.example:4060/GetResult.ashx", "net_id=" & net_id & "," & net_code & "," & curGroup & "," & curItem & "," & itemseq & "," & clood)
+                result = PostData(GetINI(HeadSection, "NetResultURL", "http://results.example:4060/GetResult.ashx", INIPath), "net_id=" & net_id & "," & net_code & "," & curGroup & "," & curItem & "," & itemseq & "," & clood)
 
                 ' Only the listed keywords get a message; "cyclecompeititem" and any other reply
                 ' pass silently.
