@@ -4,6 +4,26 @@ Imports FlexCell.Grid
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const fcjdir As String = "\system\config.xml"
+    Private Const ReEndSpSet As String = "排序"
+    Private Const SpSetFilesRECJ2Y As String = "成绩格式"
+    Private Const NReportListNameExtn As String = "（个人）"
+    Private Const Nogroupname As String = "组别"
+    Private Const constr As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const manstring As String = "男子"
+    Private Const womanstring As String = "女子"
+    Private Const hwString As String = "混合"
+    Private Const note0 As String = manstring
+    Private Const note1 As String = womanstring
+    Private Const note0with As String = hwString
+    Private Const SleCodeG As String = "决赛"
+    Private Const itogfmtstring As String = "（预赛）"
+    Private Const chjlstring As String = "（"
+    Private Const chjlstringr As String = "）"
+    Private Const Tuiji3 As String = "备注："
+    Private Function FormatNormal(ByVal col As Integer, ByVal text As String) As String
+        Return text & vbTab
+    End Function
 
     Private Sub Nreportlist2(ByVal NGroupName As String, ByVal rowsn As Integer)
 

@@ -3,6 +3,9 @@ Imports FlexCell
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits Form
+    Private Const strConn As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const getmingcheng As String = "男子"
+    Private Const Getnvmingcheng As String = "女子"
 
     Private Sub Nreportlist(ByVal NGroupName As String, ByVal rowsn As Integer)
         ' groupnum is the number of events per entrant. It picks the header rows and bounds the

@@ -4,6 +4,8 @@ Imports FlexCell
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const vbMainC As String = "运动员一览表"
+    Private Const vbMainD As String = "记录"
 
     ''' <summary>
     ''' Counts every row of the table named "&lt;Iname&gt;_&lt;Gname&gt;" (Iname "A", Gname "B"

@@ -2,6 +2,26 @@ Imports System.Data.OleDb
 Namespace drareno
 Partial Public Class SpcmsMain
 	Inherits System.Windows.Forms.Form
+	Private Const Msg_sTitle As String = "提示"
+	Private Const StrmyConnection As String = "provider=microsoft.jet.oledb.4.0;data source="
+	Private Const nametitle As String = "I_name"
+	Private Const typesTitle As String = "I_type"
+	Private Const groupstitle As String = "G_name"
+	Private Const TimecostsTitle As String = "i_Timecost"
+	Private Const NumbersTable As String = "报名表"
+	Private Const GroupsTable As String = "rST_Group"
+	Private Const ex33 As String = "保存失败，请检查输入的数据！"
+	Private Const ex64 As String = "保存完毕！"
+	Private Const ex123 As String = "有项目尚未设置比赛用时，是否从标准资料中读取？"
+	Private Const ex121 As String = "标准资料文件 mdb\namelist.mdb 不存在！"
+	Private Const excel_filter1 As String = "Excel 文件(*.xls)|*.xls"
+	Private Const ex14 As String = "导出完毕！"
+	Private Const ex3 As String = "您还没有注册本软件，只有注册用户才能使用此功能。"
+	Private Const excel_version As String = "control userpasswords2"
+	Private Const sid534 As String = "已经编过号码，重新编号请输入页面中字符"
+	Private Const ex34 As String = "尚未设置项目，请先设置项目！"
+	Private Const ex35 As String = "分组完毕，是否现在编排时间？"
+	Private Const peldafen_versiom As String = "rundll32.exe url.dll,FileProtocolHandler http://219.159.81.17/login.htm"
 
 	Private Sub savegrid_1()
 		Dim i,j,k As Integer
@@ -233,6 +253,10 @@ Partial Public Class SpcmsMain
         SUBAthleTABLE
 	end sub
 
+	Private Sub LinkLabel7_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel7.LinkClicked
+		showlabel(2)
+		time_process.ShowDialog()
+	end sub
 	Private Sub LinkLabel6_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel6.LinkClicked
 		showlabel(2)
 		ExcelToItem.ShowDialog()

@@ -2,6 +2,9 @@ Imports System.IO
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const Sname As String = "提示"
+    Private Const AckReg As String = "您还没有注册本软件，只有注册用户才能使用此功能。"
+    Private Const GetReg As String = "control userpasswords2"
 
 #Region "项目管理"
     '项目资料

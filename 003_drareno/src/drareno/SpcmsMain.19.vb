@@ -1,6 +1,9 @@
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const msgboxstart As String = "提示"
+    Private Const rSt_BMITEM As String = "items"
+    Private Const hzk As String = "宋体"
 
     ''' <summary>
     ''' Lays out the side navigation as an accordion. n chooses the open section (1 to 5), and any
@@ -239,7 +242,7 @@ Partial Public Class SpcmsMain
         showlabel(5)
     End Sub
 
-    Private Sub SpcmsMain_Resize(sender As Object, e As EventArgs)
+    Private Sub SpcmsMain_Resize(sender As Object, e As EventArgs) Handles Me.Resize
         MenuStrip.Top = 0
         ToolStrip.Top = 25
     End Sub
@@ -340,6 +343,10 @@ Partial Public Class SpcmsMain
     Private Sub Label22_Click(sender As Object, e As EventArgs) Handles Label_12.Click
         ExcelToItem.ShowDialog()
 
+    End Sub
+
+    Private Sub Label24_Click(sender As Object, e As EventArgs) Handles Label_13.Click
+        time_process.ShowDialog()
     End Sub
 
     Private Sub Label23_Click(sender As Object, e As EventArgs) Handles Label_15.Click

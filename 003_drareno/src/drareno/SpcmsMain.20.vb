@@ -12,6 +12,20 @@ Partial Public Class SpcmsMain
     ''' a multi-row paste is checked row by row. Nothing runs unless cellchangeed is set. The text
     ''' of LabelDQWZ picks which grid view's rules apply.
     ''' </summary>
+    Private Sub Grid1_CellChange(ByVal Sender As Object, ByVal e As FlexCell.Grid.CellChangeEventArgs) Handles Grid1.CellChange
+        cellchangeed = True
+    End Sub
+
+    Private Sub Grid1_LeaveCell(ByVal Sender As Object, ByVal e As FlexCell.Grid.LeaveCellEventArgs) Handles Grid1.LeaveCell
+        checkgrid1(e.Row, e.Col, pasteRowNum)
+        cellchangeed = False
+    End Sub
+
+    Private Sub Grid1_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.Leave
+        checkgrid1(Grid1.ActiveCell.Row, Grid1.ActiveCell.Col, 0)
+        cellchangeed = False
+    End Sub
+
     Private Sub checkgrid1(ByVal rows As Integer, ByVal cols As Integer, ByVal row_n As Integer)
         If cellchangeed Then
             Dim row0 As Integer = rows

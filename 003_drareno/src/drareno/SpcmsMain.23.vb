@@ -6,6 +6,10 @@ Partial Public Class SpcmsMain
         Call Label27_Click(sender, e)
     End Sub
 
+    Private Sub Label27_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label_28.Click
+        SUBQLXMGL()
+    End Sub
+
 
     Private Sub Label38_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label_29.Click
         ItemDcEdit.ShowDialog()

@@ -7,6 +7,7 @@ Imports System.IO.Path
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const ProjTitle As String = "运动会管理系统"
 
     ''' <summary>
     ''' Opens a competition database, checks its registration data and optional password, then

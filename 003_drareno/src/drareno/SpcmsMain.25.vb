@@ -148,7 +148,7 @@ Partial Public Class SpcmsMain
         x.ShowDialog()
     End Sub
 
-    Private Sub Label44_Click(sender As System.Object, e As System.EventArgs)
+    Private Sub Label44_Click(sender As System.Object, e As System.EventArgs) Handles Label_26.Click
         MyMsz.Visible = False
         MyMxd.Visible = True
         Panel1.Enabled = True

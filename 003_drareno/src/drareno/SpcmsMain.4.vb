@@ -133,16 +133,16 @@ Partial Public Class SpcmsMain
 #End Region
 
 #Region "Disposing Form"
-    Private Sub SpcmsMain_Disposed(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SpcmsMain_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Disposed
         ' Ends the whole process, including other open forms and foreground threads, with the
         ' current exit code.
         Environment.Exit(Environment.ExitCode)
     End Sub
 
-    Private Sub SpcmsMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub SpcmsMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim hwnd As IntPtr
         Dim str As String = "morserverwindowsxp"
-        hwnd = FindWindow(vbNullString, str)
+        hwnd = FindWindow("", str)
         ' The prompt appears only when a window titled morserverwindowsxp exists. Answering No
         ' cancels the close.
         If Not hwnd.Equals(IntPtr.Zero) Then
@@ -190,7 +190,7 @@ Partial Public Class SpcmsMain
 #End Region
 
     'toolstrip问题
-    Private Sub SpcmsMain_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs)
+    Private Sub SpcmsMain_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs) Handles Me.Invalidated
         ' Puts the menu strip back at the top and the tool strip 25 pixels below it on every
         ' invalidation.
         MenuStrip.Top = 0

@@ -12,7 +12,7 @@ Imports Aspose.Words
 Namespace drareno
 Partial Public Class SpcmsMain
 
-    Private Sub Explorer1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Explorer1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ' The rest of startup runs only when this executable sits in the startup folder. Without
         ' it the form is closed, but the size capture and setTag at the end still run.

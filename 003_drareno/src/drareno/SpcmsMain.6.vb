@@ -164,6 +164,15 @@ Partial Public Class SpcmsMain
             vb.MsgBox("载入数据时发生错误，错误代码:" & Err.Number & "", vb.MsgBoxStyle.Critical, "消息")
         End Try
     End Sub
+    Private Sub Button12_Click_1(sender As Object, e As EventArgs) Handles Button12.Click
+        If ComboBox4.Text <> "" Then
+            Grid1.DataSource = Nothing
+            Grid1.Rows = 1
+            Grid1.Cols = 8
+            Nreportlist2(ComboBox4.Text, 0)
+        End If
+    End Sub
+
     Private Sub LoadList4()
         Dim i As Integer
 

@@ -10,6 +10,8 @@ Imports System.Management
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const CommitteData As String = "女"
+    Private Const OperateJifn As String = "汉回"
 
     ''' <summary>
     ''' Appends one sheet block below row myRow: title, number and date, an optional category row,

@@ -4,6 +4,9 @@ Imports Aspose.Cells
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
+    Private Const mystr As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const dalistN1 As String = "全部单位"
+    Private Const dalistN3 As String = ""
 
     ''' <summary>
     ''' Builds the team-score sheet: title rows, one column per event code from 考生名单, and one row

@@ -82,9 +82,9 @@ Public Class Welcome
     Private Sub filelist_set()
         Dim STR2 As String
 
-        Dim R_num As Integer = Val(GetSetting(A_Name, S_Name, "recentID", "0"))
+        Dim R_num As Integer = Val(GetSetting(A_Name, S_Name, KX0HrYNeb(20738), "0"))
         Dim Str1 As String
-        Str1 = GetSetting(A_Name, S_Name, "recentfile" & R_num, "")
+        Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
         Dim i As Integer = 0
         ' Here And is bitwise: Len(Str1) And True gives the length, which is nonzero only for a
         ' non-empty string. Both sides are always evaluated.
@@ -109,7 +109,7 @@ Public Class Welcome
                 scenodFile = Str1
             End If
             R_num = IIf((R_num + 1 < MaxRFiles), R_num + 1, 0)
-            Str1 = GetSetting(A_Name, S_Name, "recentfile" & R_num, "")
+            Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
             i = i + 1
         End While
         ' With no entries FirstFile stays empty, so clicking the placeholder does nothing.
@@ -757,14 +757,14 @@ Public Class Welcome
         ' recentID itself is checked last. For example, with MaxRFiles = 4 and recentID = 2 it
         ' checks slots 3, 0, 1, 2. If several slots match, the last one checked wins. If none
         ' match the result is 0, the same as a match in slot 0.
-        Dim R_num As Integer = Val(GetSetting(A_Name, S_Name, "recentID", "0"))
+        Dim R_num As Integer = Val(GetSetting(A_Name, S_Name, KX0HrYNeb(20738), "0"))
         Dim Str1 As String
-        Str1 = GetSetting(A_Name, S_Name, "recentfile" & R_num, "")
+        Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
         Dim i As Integer = 0
 
         While i < MaxRFiles
             R_num = IIf((R_num + 1 < MaxRFiles), R_num + 1, 0)
-            Str1 = GetSetting(A_Name, S_Name, "recentfile" & R_num, "")
+            Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
             If Str1 = strFile Then
                 InRegFiles = R_num
 
@@ -784,23 +784,23 @@ Public Class Welcome
         ' Every slot number below comes from InRegFiles, so a path not in the list is treated as
         ' slot 0.
         Dim delfilenumb As Integer = InRegFiles(strFiles)
-        R_num = Val(GetSetting(A_Name, S_Name, "recentID", "0"))
+        R_num = Val(GetSetting(A_Name, S_Name, KX0HrYNeb(20738), "0"))
         empty_next = 0
         ' When the most recent entry is deleted, recentID moves one slot forward (wrapping to 0)
         ' and the old slot is emptied.
         If delfilenumb = R_num Then
             next_num = IIf((R_num + 1 < MaxRFiles), R_num + 1, 0)
-            SaveSetting(A_Name, S_Name, "recentID", next_num & "")
-            SaveSetting(A_Name, S_Name, "recentfile" & delfilenumb, "")
+            SaveSetting(A_Name, S_Name, KX0HrYNeb(20738), next_num & "")
+            SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & delfilenumb, "")
 
         Else
             next_num = IIf((R_num + 1 < MaxRFiles), delfilenumb + 1, 0)
             If next_num = R_num Then
-                SaveSetting(A_Name, S_Name, "recentfile" & delfilenumb, "")
+                SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & delfilenumb, "")
             Else
-                Str1 = GetSetting(A_Name, S_Name, "recentfile" & next_num, "")
+                Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & next_num, "")
                 If Str1 = "" Then
-                    SaveSetting(A_Name, S_Name, "recentfile" & delfilenumb, "")
+                    SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & delfilenumb, "")
                 Else
                     ' Each later entry is copied back one slot until the next slot is recentID or
                     ' empty. The last slot copied from is then emptied. The loop runs at most
@@ -808,15 +808,15 @@ Public Class Welcome
                     j = delfilenumb
                     While empty_num < MaxRFiles
 
-                        SaveSetting(A_Name, S_Name, "recentfile" & j, Str1)
+                        SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & j, Str1)
                         empty_next = IIf((R_num + 1 < MaxRFiles), next_num + 1, 0)
                         If empty_next = R_num Then
-                            SaveSetting(A_Name, S_Name, "recentfile" & next_num, "")
+                            SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & next_num, "")
                             Exit Sub
                         End If
-                        Str1 = GetSetting(A_Name, S_Name, "recentfile" & empty_next, "")
+                        Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & empty_next, "")
                         If Str1 = "" Then
-                            SaveSetting(A_Name, S_Name, "recentfile" & next_num, "")
+                            SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & next_num, "")
                             Exit Sub
                         Else
                             next_num = IIf((R_num + 1 < MaxRFiles), next_num + 1, 0)
@@ -838,16 +838,16 @@ Public Class Welcome
     Private Sub ReadRecentFiles()
 
         Dim R_num As Integer
-        R_num = Val(GetSetting(A_Name, S_Name, "recentID", "0"))
+        R_num = Val(GetSetting(A_Name, S_Name, KX0HrYNeb(20738), "0"))
         Dim Str1 As String
-        Str1 = GetSetting(A_Name, S_Name, "recentfile" & R_num, "")
+        Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
         Dim i As Integer = 0
         SpcmsMain.MenuStrip1.DropDownItems.Clear()
         While Len(Str1) And i < MaxRFiles
             SpcmsMain.MenuStrip1.DropDownItems.Add(Str1)
 
             R_num = IIf((R_num + 1 < MaxRFiles), R_num + 1, 0)
-            Str1 = GetSetting(A_Name, S_Name, "recentfile" & R_num, "")
+            Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
             i = i + 1
         End While
         If i = 0 Then
