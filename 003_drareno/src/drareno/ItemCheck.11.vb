@@ -5,6 +5,8 @@ Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
+    Private Const Msg_title As String = "提示"
+
     Private Sub Button6_Click(sender As System.Object, e As System.EventArgs) Handles Button6.Click, mnuPageSetup.Click
         Dim paper_name As String
         Dim paper_width As Integer

@@ -1,11 +1,12 @@
 Imports System.Data.Odbc
 Imports System.Data.OleDb
 Imports System.Math
-Imports System.String
 Imports FlexCell
 Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
+
+    Private Const DBstr As String = "provider=microsoft.jet.oledb.4.0;data source="
 
     '================================
     '    WRITTEN ON:     5/19/09

@@ -11,6 +11,30 @@ Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
+    ' 组别/项目/类型列表的查询（本场比赛库 item 表，sports.mdb 的 item 表）
+    Private Const strcn As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const tb As String = "item"
+    Private Const tb1 As String = "item"
+    Private Const strsql As String = "select Itemname, itemtype from item where itemgroup in ('"
+    Private Const stritemid As String = "select * from item where Name='"
+    Private Const strID As String = "'"
+    Private Const stritemsex As String = "select itemtype from item where Itemname='"
+    Private Const strgroupex As String = "' and itemgroup in ('"
+    ' 窗口状态存入 reportset.ini（ItemCheck_Load 读同一键：1 最大化，2 最小化）
+    Private Const strINIFile As String = "\reportset.ini"
+    Private Const strScreen As String = "窗口设置"
+    Private Const strSizeTypeItemcheck As String = "窗口状态"
+    Private Const strSizeMaxim As String = "1"
+    Private Const strSizeMini As String = "2"
+    Private Const strSizeNormal As String = "0"
+    Private Const errTitle As String = "提示"
+    Private Const errNotExist As String = "sports.mdb 不存在!"
+    Private Const errScreenPosition As String = "保存窗口状态时出错."
+    Private Const rec1Seeds As String = "项目类型有误!"
+    Private Const recnotExist1 As String = "组别 "
+    Private Const recnotExist2 As String = " 的项目 "
+    Private Const recnotExist3 As String = " 没有类型!"
+
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -101,11 +125,11 @@ Partial Public Class ItemCheck
     End Sub
 
 
-    Private Sub ItemCheck_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ItemCheck_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
 
     End Sub
 
-    Private Sub ItemCheck_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ItemCheck_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             Dim pathHight As String
             pathHight = Application.StartupPath & strINIFile

@@ -6,7 +6,7 @@ Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
-    Private Sub ItemCheck_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ItemCheck_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Try
             all_mpp_itme = head_mpp_sports()
             Dim MCINIPath As String = Application.StartupPath & "\" & "reportset.ini"

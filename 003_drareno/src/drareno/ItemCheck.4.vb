@@ -287,7 +287,7 @@ Namespace drareno
                                 ' inner Try, so the outer handler shows 操作失败 and building stops.
                                 headText = Replace(headText, "{不定}", Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1))
                                 headText = Replace(headText, "{时间}", Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")))
-                                headText = Replace(headText, "{赛制}", recourd.recours(ItemName, GroupName, ItemSequence))
+                                headText = Replace(headText, "{赛制}", recourd.get_recours(ItemName, GroupName, ItemSequence))
 
                                 ' A failure while styling or merging one block is reported here,
                                 ' and building continues with the next rows.
@@ -624,7 +624,7 @@ Namespace drareno
                                 ' The title block is 75 + 25 + 20 high, so pgbk starts each block
                                 ' at 120. s_r keeps the running total for the whole page.
                                 pgbk = 75
-                                Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & " " & recourd.recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
+                                Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & " " & recourd.get_recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
                                 rowIdx = rowIdx + 1
                                 Grid1.Cell(rowIdx, 1).Alignment = FlexCell.AlignmentEnum.CenterGeneral
                                 Grid1.Range(rowIdx, 1, rowIdx, 6).Merge()
@@ -814,7 +814,7 @@ Namespace drareno
                                 Grid1.Cell(rowIdx, 1).FontSize = 12
                                 Grid1.Row(rowIdx).Height = 100
                                 pgbk = 100
-                                Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & " " & recourd.recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
+                                Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & " " & recourd.get_recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
                                 rowIdx = rowIdx + 1
                                 Grid1.Cell(rowIdx, 1).Alignment = FlexCell.AlignmentEnum.CenterGeneral
                                 Grid1.Range(rowIdx, 1, rowIdx, Grid1.Cols - 1).Merge()
@@ -1032,7 +1032,7 @@ Namespace drareno
                                     Grid1.Cell(rowIdx, 1).FontSize = 12
                                     Grid1.Row(rowIdx).Height = 50
                                     pgbk = 50
-                                    Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & ")" & recourd.recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
+                                    Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & ")" & recourd.get_recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
                                     rowIdx = rowIdx + 1
                                     Grid1.Range(rowIdx, 1, rowIdx, 10).Merge()
                                     Grid1.Cell(rowIdx, 1).Alignment = FlexCell.AlignmentEnum.CenterGeneral
@@ -1188,7 +1188,7 @@ Namespace drareno
                                     Grid1.Cell(rowIdx, 1).FontSize = 12
                                     Grid1.Row(rowIdx).Height = 100
                                     pgbk = 100
-                                    Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & ")" & recourd.recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
+                                    Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & ")" & recourd.get_recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
                                     rowIdx = rowIdx + 1
                                     Grid1.Range(rowIdx, 1, rowIdx, 6).Merge()
                                     Grid1.Cell(rowIdx, 1).FontSize = 12
@@ -1310,7 +1310,7 @@ Namespace drareno
                                 Grid1.Cell(rowIdx, 1).FontSize = 12
                                 Grid1.Row(rowIdx).Height = 100
                                 pgbk = 100
-                                Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & ")" & recourd.recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
+                                Grid1.AddItem("(" & GroupName & ItemName & ItemSequence & ")" & recourd.get_recours(ItemName, GroupName, ItemSequence) & "   出场顺序:" & Microsoft.VisualBasic.Left(key, InStr(key, "-") - 1) & "  " & Microsoft.VisualBasic.Right(key, key.Length - InStr(key, "-")) & "）", True)
                                 rowIdx = rowIdx + 1
                                 Grid1.Range(rowIdx, 1, rowIdx, 6).Merge()
                                 Grid1.Cell(rowIdx, 1).FontSize = 12

@@ -5,6 +5,8 @@ Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
+    Private Const OLEDBC As String = "provider=microsoft.jet.oledb.4.0;data source="
+
 #Region "affiche les infos a partir de la combobox (exercice et nomindividu)"
     Private Sub gridshow2()
         Dim mat, Nomindividu, nomTeam, typematche, score, j, query2 As String
@@ -311,7 +313,7 @@ Partial Public Class ItemCheck
                         Dim hauteur_ligne As Integer = 75       'hauteur de ligne
                         ' nomTeam must contain "_" for the Left and Right split, in the same way
                         ' as oldcat.
-                        .AddItem(mat & Nomindividu & typematche & recourd.recours(Nomindividu, mat, typematche) & Microsoft.VisualBasic.Left(nomTeam, InStr(nomTeam, "_") - 1) & Microsoft.VisualBasic.Right(nomTeam, nomTeam.Length - InStr(nomTeam, "_")), True)
+                        .AddItem(mat & Nomindividu & typematche & recourd.get_recours(Nomindividu, mat, typematche) & Microsoft.VisualBasic.Left(nomTeam, InStr(nomTeam, "_") - 1) & Microsoft.VisualBasic.Right(nomTeam, nomTeam.Length - InStr(nomTeam, "_")), True)
                         somme_hai = somme_hai + 1
                         Grid1.Cell(somme_hai, 1).Alignment = AlignmentEnum.GeneralCenter
                         Grid1.Range(somme_hai, 1, somme_hai, 4).Merge()

@@ -4,6 +4,9 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
+    ' 未注册版超过 120 行时写在文末（与 ItemProgamList.13 的提示相同）
+    Private Const strRetValue As String = "试用软件，打印名单数有限..."
+
     ''' <summary>
     ''' Writes a title, then makes two passes over every group. The first pass expands "man" rows
     ''' into their checked-in members; the second pass lists each group row by its own name. Only

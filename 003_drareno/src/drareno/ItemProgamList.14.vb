@@ -179,7 +179,7 @@ Partial Public Class ItemProgamList
                 If RadioStyle1.Checked Then
                     For J = 0 To i
                         If NextTeam <> CurTeam Then
-                            ChangciNum = TemNum(Item_group, Item_name, Item_type, NextTeam)
+                            ChangciNum = get_TemNum(Item_group, Item_name, Item_type, NextTeam)
                             oWordApplic.ParagraphFormat.Alignment = ParagraphAlignment.Center
                             oWordApplic.Font.Size = Me.TitleFontsize
                             oWordApplic.Font.Name = Me.TitleFont

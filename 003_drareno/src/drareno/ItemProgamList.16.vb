@@ -14,6 +14,12 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
+    Private Const Notitle As String = "提示"
+    Private Const Message_Nulldatetime As String = "比赛日程中有项目没有日期或时间，不能按日程顺序导出！"
+    Private NotInheritable Class cosrt
+        Public Const DBtype As String = "provider=microsoft.jet.oledb.4.0;data source="
+    End Class
+
     ''' <summary>
     ''' Counts the athletes in 运动员 that match the given group, unit and sex.
     ''' </summary>

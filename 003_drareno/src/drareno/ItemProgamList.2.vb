@@ -45,7 +45,7 @@ Partial Public Class ItemProgamList
         Adapter.Dispose()
     End Function
 
-    Private Sub ItemProgamList_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub ItemProgamList_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         Try
             ' Any exception here, including t never having been assigned, is swallowed so closing
             ' goes on.

@@ -8,7 +8,9 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
-    Private Sub ItemProgamList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Const msgtitle As String = "提示"
+
+    Private Sub ItemProgamList_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Panel3.Hide()
         Panel5.Show()
         ButtonBack.Hide()

@@ -7,6 +7,9 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
+    ' allgroupnames() 以 "#" 分隔组名，得分串同样以 "#" 分隔
+    Private Const splitchar As String = "#"
+
     Private Sub makeword()
         ' ###########################
         ' 初始化word

@@ -148,7 +148,7 @@ Partial Public Class ItemProgamList
                 Else
                     sGroupCode = rGroupName
                 End If
-                tName = LQMC(rName, sGroupCode)
+                tName = getItemLQMC(rName, sGroupCode)
                 ExcelCW = ExcelCW + 1
                 SubItemName = IIf(IsDBNull(ds1.Tables("tbSportItemName_delete").Rows(i).Item(9)), "", ds1.Tables("tbSportItemName_delete").Rows(i).Item(9))
                 ' WriteCell_ItemTable returns the next free row. ExcelCW numbers items within the
