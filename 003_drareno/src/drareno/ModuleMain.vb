@@ -81,6 +81,8 @@ Module ModuleMain
     Public Const ConnStr1 As String = "provider=microsoft.jet.oledb.4.0;data source="
     ' 项目用时表（checkTimecost 补填项目用时所用的表）。
     Public Const FzglTable As String = "T_Item"
+    ' Jet 连接串前缀（itemcheck.10、ItemTimecost 以 Provider 引用，后接数据库文件路径）。
+    Public Const Provider As String = "provider=microsoft.jet.oledb.4.0;data source="
 
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer

@@ -70,10 +70,6 @@ Module recourd
         End If
 
     End Function
-    ' ItemCheck calls the same lookup under this name.
-    Function recours(ByVal item_name As String, ByVal gorup_name As String, ByVal Item_Sequence As String) As Object
-        Return get_recours(item_name, gorup_name, Item_Sequence)
-    End Function
     Private Function findNowRecord(ByVal NowItem As String, ByVal NowSc As String, ByVal Recordgroup As String, ByVal JLJB As String) As String
         Dim Item_row As Integer, sext_name As String
         sext_name = ""
