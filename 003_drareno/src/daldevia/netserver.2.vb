@@ -6,10 +6,16 @@ Imports System.Management
 Imports System.Security.Cryptography
 Imports Aspose.Cells
 Imports Interop.ADOX
+Imports drareno
 
 Namespace daldevia
 Partial Public Class netserver
     Inherits System.Windows.Forms.Form
+
+    '比赛文件的连接串前缀 (DB.OpenGame & OpenFileName)
+    Private NotInheritable Class DB
+        Public Const OpenGame As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    End Class
 
 #Region "获取键值"
     ''//****************************************************************************
@@ -197,7 +203,7 @@ Partial Public Class netserver
             If IsDBNull(ds.Tables("app").Rows(Count).Item(2)) Then
                 ItemQTDM = ""
             Else
-                ItemQTDM = NumtoVioce(ds.Tables("app").Rows(Count).Item(2))
+                ItemQTDM = MorServer.NumtoVioce(ds.Tables("app").Rows(Count).Item(2))
             End If
             ' A row with an empty first column adds no ID segment, only its name part.
             If IPaveGold <> "" Then

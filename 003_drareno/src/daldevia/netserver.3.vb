@@ -1,4 +1,5 @@
 Imports System.Data.OleDb
+Imports drareno
 
 Namespace daldevia
 Partial Public Class netserver

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Text.RegularExpressions
+Imports drareno
 
 Namespace daldevia
 Partial Public Class netserver
@@ -15,6 +16,9 @@ Partial Public Class netserver
 
     Private Address() As IPAddress
 
+    '比赛文件的连接串前缀
+    Private Const connstring As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+
     ''' <summary>
     ''' Returns one string with every field prefixed by vbCr, nine fields per row, so it starts with
     ''' vbCr. No rows gives "".
@@ -26,7 +30,7 @@ Partial Public Class netserver
         Dim x As Integer
         Dim sqlstr1 As String
         Dim dtLoad As System.Data.OleDb.OleDbDataAdapter
-        Dim newCon As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ModuleMain.connstring & ModuleMain.OpenFileName)
+        Dim newCon As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(connstring & ModuleMain.OpenFileName)
         Dim ds As New System.Data.DataSet
         newCon.Open()
 
@@ -106,7 +110,7 @@ Partial Public Class netserver
         Dim x As Integer
         Dim sqlstr1 As String
         Dim dtLoad As System.Data.OleDb.OleDbDataAdapter
-        Dim newCon As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(ModuleMain.connstring & ModuleMain.OpenFileName)
+        Dim newCon As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(connstring & ModuleMain.OpenFileName)
         Dim ds As New System.Data.DataSet
         newCon.Open()
 
@@ -175,7 +179,7 @@ Partial Public Class netserver
             Dim sqlstr, yxstr, cz As String
             sqlstr = ""
             yxstr = ""
-            Dim myConn As New System.Data.OleDb.OleDbConnection(ModuleMain.connstring & ModuleMain.OpenFileName)
+            Dim myConn As New System.Data.OleDb.OleDbConnection(connstring & ModuleMain.OpenFileName)
             Dim objdel As System.Data.OleDb.OleDbCommand
             Dim carr() As String
             ' Empty segments, such as the one after a trailing "$", are skipped.
@@ -243,13 +247,13 @@ Partial Public Class netserver
     End Sub
 
 
-    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
+    Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click, Button2.Click
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
-    Public WithEvents MyClient As TCPServer
+    Public WithEvents MyClient As New TCPServer(2345, 10, 1024, 30)
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click, startToolStripMenuItem.Click
         Dim hostname As String
         Dim i As Integer
         ' Starting twice is refused, so StartServer runs at most once per server instance.
@@ -273,10 +277,91 @@ Partial Public Class netserver
     End Sub
 
 #Region "Server"
-    Private Sub NetServer_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NetServer_Disposed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Disposed
 
     End Sub
 #End Region
+
+#Region "Receive"
+    ''' <summary>
+    ''' 收到站点的消息: 记下站点地址, 按消息头交给请求函数, 回复发到站点的 2346 端口。
+    ''' "10JRC" 开头是 loadgameCg, 另外三种消息头就是 loadgameJZ, loadGametable, UserLogin 自己去掉的那一段;
+    ''' 别的消息进消息列表 (taskmsg)。
+    ''' </summary>
+    Private Sub MyClient_DataArrival(ByVal ClientIP As String, ByVal Data As String) Handles MyClient.DataArrival
+        Try
+            If Not ClientListBox.Items.Contains(ClientIP) Then ClientListBox.Items.Add(ClientIP)
+            If Data.StartsWith("10JRC") Then
+                sendmessage(ClientIP, loadgameCg(Data))
+            ElseIf Data.StartsWith(GetStringEncrypt("ubFPue2oWC6WpObUEQe5o8OyZbKraQJs3RWvOyO1TH2u7vVj0j6vCqUd431Yg+euZHIPMNQBPH21Fc3De4ag3u0wRtcQbD61zrPuXBaVtAs=")) Then
+                sendmessage(ClientIP, loadgameJZ(Data))
+            ElseIf Data.StartsWith(GetStringEncrypt("O/BOHIYNwwVcD6N9zBnNDZfEoyC9WGm0aR6ryiRd+P8=")) Then
+                sendmessage(ClientIP, loadGametable(Data))
+            ElseIf Data.StartsWith(GetStringEncrypt("lfNv1XwSt41qKq+JVbZqgA==")) Then
+                UserLogin(ClientIP, Data)
+            Else
+                taskmsg(ClientIP, Data)
+            End If
+        Catch ex As Exception
+            HistoryRichText.AppendText(ClientIP & "：" & ex.Message & System.Environment.NewLine)
+        End Try
+    End Sub
+#End Region
+
+    ''' <summary>
+    ''' 断线提示: 逐个连接站点列表里的站点 (2346 端口), 连不上的在消息列表里用红字提示。
+    ''' </summary>
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+        Dim s As String
+        For Each str As Object In ClientListBox.Items
+            s = str
+            Try
+                MytoClient = New TCPClient(s, 2346, 1024, 30)
+                MytoClient.ConnectHost()
+                MytoClient.Close()
+            Catch ex As IOException
+                HistoryRichText.SelectionColor = Color.Red
+                HistoryRichText.AppendText(s & " 已断线" & System.Environment.NewLine)
+            End Try
+        Next
+        HistoryRichText.SelectionColor = Color.Black
+    End Sub
+
+    ''' <summary>
+    ''' 保存: 把选中行第6列的成绩用 savecj 写入, 第8列记下结果 (同 taskmsg)。
+    ''' </summary>
+    Private Sub ButtonSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButtonSave.Click
+        Dim i, l_row_first, l_row_last As Integer
+        l_row_first = Grid1.Selection.FirstRow
+        l_row_last = Grid1.Selection.LastRow
+        If l_row_first > 0 Then
+            For i = l_row_first To l_row_last
+                If savecj(Grid1.Cell(i, 6).Text) Then
+                    Grid1.Cell(i, 8).Text = "成绩写入成功"
+                    Grid1.Range(i, 1, i, 8).BackColor = Color.Coral
+                Else
+                    Grid1.Cell(i, 8).Text = "成绩写入失败"
+                    Grid1.Range(i, 1, i, 8).BackColor = Color.White
+                End If
+            Next
+        Else
+            MsgBox("您没有选中任何记录", MsgBoxStyle.Information + MsgBoxStyle.OkOnly, "提示")
+        End If
+    End Sub
+
+    Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
+        If MsgBox("确定关闭集成服务吗?", vbQuestion + vbYesNo, "提示") = vbYes Then
+            ' TCPServer has no stop call: dropping MyClient unhooks DataArrival; the listener ends with the program.
+            MyClient = Nothing
+            NotifyIcon1.Dispose()
+            Me.Dispose()
+        End If
+    End Sub
+
+    Private Sub showoolStripMenuItem_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles showoolStripMenuItem.Click, NotifyIcon1.DoubleClick
+        Me.Show()
+        FindAndOpenWindow(Me.Text)
+    End Sub
 
 #Region "Send"
     Private Sub SentButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SentButton.Click
@@ -342,7 +427,7 @@ Partial Public Class netserver
     ''' Closing is always cancelled and the form only hides to the tray. The warning shows once,
     ''' until Load resets msgok.
     ''' </summary>
-    Private Sub netserver_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub netserver_FormClosing(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         e.Cancel = True
         NotifyIcon1.Visible = True
         Me.Hide()
@@ -353,7 +438,7 @@ Partial Public Class netserver
     End Sub
 
 
-    Private Sub NetServer_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub NetServer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         NotifyIcon1.Visible = False
         serveron = False
         ' Rows = 1 leaves only the header row. Column 0 is left unlabelled on both grids.

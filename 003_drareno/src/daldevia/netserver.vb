@@ -3,6 +3,7 @@ Imports Microsoft.Win32
 Imports System.Runtime.InteropServices
 Imports System.Data.OleDb
 Imports System.Management
+Imports drareno
 Namespace daldevia
 Partial Public Class netserver
     Inherits System.Windows.Forms.Form
@@ -38,8 +39,13 @@ Partial Public Class netserver
     Friend WithEvents startToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents ExitToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
 
-    Dim MyClient As New TCPServer(2345, 10, 1024, 30)
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
 
+    Private Declare Function OpenIcon Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
+    Private Declare Function IsIconic Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
+    Private Declare Function SetForegroundWindow Lib "user32.dll" (ByVal hWnd As IntPtr) As Integer
+    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
 
     Sub New()
         InitializeComponent()
@@ -104,7 +110,7 @@ Partial Public Class netserver
             End If
             ds.Clear()
         End If
-        loadgameCg = getcj(ms(0), ms(1), ms(2))
+        loadgameCg = MorServer.getcj(ms(0), ms(1), ms(2))
         ' An empty result is answered with the fixed code "10JRC201".
         If loadgameCg = "" Then
             loadgameCg = "10JRC201"

@@ -8,6 +8,9 @@ Namespace drareno
 Partial Public Class Etiming
     Inherits System.Windows.Forms.Form
 
+    '名单导出读比赛文件的连接串前缀
+    Private Const connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+
     ''' <summary>
     ''' Exports the entries for grid row Ri. Cells 4, 5 and 6 of that row supply the unit, gender
     ''' and team used to filter the athlete query, and also form the default file name.

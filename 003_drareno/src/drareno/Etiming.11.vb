@@ -24,7 +24,7 @@ Partial Public Class Etiming
             MsgBox(ChrW(35831) & ChrW(20808) & ChrW(36873) & ChrW(25321) & ChrW(25972) & ChrW(20010) & ChrW(39033) & ChrW(30446), MsgBoxStyle.Critical, ChrW(25552) & ChrW(31034))
         End If
     End Sub
-    Private Sub Etiming_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Etiming_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Panel2.Visible = False
         Panel2.Left = 100
     End Sub

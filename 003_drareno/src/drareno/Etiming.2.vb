@@ -4,6 +4,13 @@ Namespace drareno
 Partial Public Class Etiming
     Inherits System.Windows.Forms.Form
 
+    '消息框标题
+    Private Const myname As String = "提示"
+    'projectpara 第3列的项目类型: 电子计时、手工计时、犯规计数
+    Private Const Pjt_Etiming As String = "电子计时"
+    Private Const Pjt_editime As String = "手工计时"
+    Private Const Pjt_Ecounterff As String = "犯规计数"
+
     ''' <param name="dbname">文件名</param>
     ''' <param name="GID">组别名</param>
     Private Sub fpdb_writeItem(ByVal dbname As String, ByVal GID As Integer)

@@ -92,7 +92,7 @@ Partial Public Class Etiming
         Return True
     End Function
 
-    Private Sub Etiming_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs)
+    Private Sub Etiming_Invalidated(ByVal sender As Object, ByVal e As System.Windows.Forms.InvalidateEventArgs) Handles Me.Invalidated
         ItemList()
     End Sub
 
@@ -143,6 +143,55 @@ Partial Public Class Etiming
         Else
             MsgBox("", MsgBoxStyle.Critical, "")
         End If
+    End Sub
+
+    '登记单位: 把比赛文件 Unit 表的参赛单位写入计时库的 unit 表 (figurecode = 比赛号), 已有的不重复写
+    Private Sub fpdb_writeunit(ByVal dbname As String, ByVal GID As Integer)
+        If dbname = "" Then
+            MsgBox("没有任何数据文件名，不合并！", MsgBoxStyle.Critical, myname)
+            Exit Sub
+        End If
+        If GID = -1 Then
+            MsgBox("没有组别，不合并！", MsgBoxStyle.Critical, myname)
+            Exit Sub
+        End If
+
+        Labelmsg.Text = "正在写入参赛单位...."
+        Panel2.Refresh()
+
+        Dim conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & OpenFileName)
+        Dim oledbdata As New DataSet
+        Dim odapter1 As New OleDbDataAdapter("SELECT DISTINCT UnitCode, UnitName FROM Unit", conn)
+        odapter1.Fill(oledbdata, "Unit")
+        If oledbdata.Tables("Unit").Rows.Count > 0 Then
+            Dim conn1ac As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & dbname)
+            Dim oledbdata1ac As New DataSet
+            Dim cmd As OleDbCommand
+            conn1ac.Open()
+            ProgressBar1.Maximum = oledbdata.Tables("Unit").Rows.Count - 1
+            For i As Integer = 0 To oledbdata.Tables("Unit").Rows.Count - 1
+                ProgressBar1.Value = i
+                ProgressBar1.Refresh()
+                Dim unitname As String = oledbdata.Tables("Unit").Rows(i).Item(1).ToString()
+                Dim odapter1ac As New OleDbDataAdapter("SELECT * FROM unit WHERE figurecode=? AND unitname=?", conn1ac)
+                odapter1ac.SelectCommand.Parameters.AddWithValue("?", GID)
+                odapter1ac.SelectCommand.Parameters.AddWithValue("?", unitname)
+                oledbdata1ac.Clear()
+                odapter1ac.Fill(oledbdata1ac, "unit")
+                If oledbdata1ac.Tables("unit").Rows.Count < 1 Then
+                    cmd = New OleDbCommand("INSERT INTO unit (figurecode, unitcode, unitname) VALUES (?,?,?)", conn1ac)
+                    cmd.Parameters.AddWithValue("?", GID)
+                    cmd.Parameters.AddWithValue("?", oledbdata.Tables("Unit").Rows(i).Item(0).ToString())
+                    cmd.Parameters.AddWithValue("?", unitname)
+                    cmd.ExecuteNonQuery()
+                End If
+            Next
+            conn1ac.Close()
+        Else
+            MsgBox("没有参赛单位，不合并！", MsgBoxStyle.Critical, myname)
+        End If
+        odapter1.Dispose()
+        oledbdata.Dispose()
     End Sub
 
     Private Sub Gridinitialize(ByVal gridm As FlexCell.Grid, ByVal type As String)

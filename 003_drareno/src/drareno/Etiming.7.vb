@@ -62,8 +62,8 @@ Partial Public Class Etiming
             subeventname = Replace(Replace(group, LNG.ReadMsg(2442), ""), LNG.ReadMsg(2456), "")
             If (InStr(Item_name, LNG.ReadMsg(272)) > 0 _
                 And InStr(Item_name, LNG.ReadMsg(92754)) > 0) Then
-                Item_type = Left(Item_name, InStr(Item_name, LNG.ReadMsg(272)) - 1)             'strItemType
-                Item_sc = Right(Item_name, Len(Item_name) - InStr(Item_name, LNG.ReadMsg(272)))            'strItemSc
+                Item_type = Microsoft.VisualBasic.Left(Item_name, InStr(Item_name, LNG.ReadMsg(272)) - 1)             'strItemType
+                Item_sc = Microsoft.VisualBasic.Right(Item_name, Len(Item_name) - InStr(Item_name, LNG.ReadMsg(272)))            'strItemSc
 
                 Sqlstring = LNG.ReadMsg(192988) & classs & LNG.ReadMsg(193126) & subeventname & LNG.ReadMsg(193176) & Itemclass & LNG.ReadMsg(193204) & GameID1 & LNG.ReadMsg(191100) & Item_type & LNG.ReadMsg(187654) & Item_sc & LNG.ReadMsg(700)
             Else

@@ -5,7 +5,10 @@ Namespace drareno
 Partial Public Class MorServer
     Inherits System.Windows.Forms.Form
 
-    Private Function getcj(ByVal Gname As String, ByVal Iname As String, ByVal Itype As String) As String
+    '比赛文件的连接串前缀
+    Private Const conn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+
+    Friend Shared Function getcj(ByVal Gname As String, ByVal Iname As String, ByVal Itype As String) As String
         Dim itemcj As String
         Dim tcj As String
         Dim teamname As String
@@ -99,7 +102,7 @@ Partial Public Class MorServer
     ''' Each Replace works on the output of the one before it, so changing the order changes the
     ''' result.
     ''' </summary>
-    Private Function NumtoVioce(ByVal Numstr As String)
+    Friend Shared Function NumtoVioce(ByVal Numstr As String)
         Numstr = Numstr.Replace("球", "球爷")
         Numstr = Numstr.Replace("局", "局爷")
         Numstr = Numstr.Replace("盘", "盘爷")

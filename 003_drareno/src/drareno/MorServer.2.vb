@@ -23,7 +23,7 @@ Partial Public Class MorServer
         End If
     End Sub
 
-    Private Sub MorServer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs)
+    Private Sub MorServer_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         e.Cancel = True
         NotifyIcon1.Visible = True
         Me.Hide()
@@ -53,7 +53,7 @@ Partial Public Class MorServer
         End If
     End Sub
 
-    Private Sub MorServer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MorServer_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Grid1.Rows = 1
         Grid1.Cols = 9
@@ -252,7 +252,7 @@ Partial Public Class MorServer
             While True
                 ' 模拟线程启动端口
                 Dim s As Socket = myListener.AcceptSocket
-                Dim thClient As New Thread(AddressOf doRequest)
+                Dim thClient As New Thread(AddressOf HttpThread)
                 thClient.Start(s)
             End While
 

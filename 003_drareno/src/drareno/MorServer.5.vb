@@ -27,7 +27,7 @@ Partial Public Class MorServer
         Call SendHeader("peldafen", "", contentLength, "text/html", sockets)
         Call SendData(response, sockets)
     End Sub
-    Private Sub StartButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartButton.Click
+    Private Sub StartButton_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles StartButton.Click, startToolStripMenuItem.Click
         Try
             Dim ipadr As IPAddress()
             Dim myip As IPAddress
@@ -38,22 +38,22 @@ Partial Public Class MorServer
             Dim t1 = New Thread(New ThreadStart(AddressOf web_show))
             t1.Start()
             '-------------------
-            xdoc = XDocument.Load("Server.xml") '读取服务器配置文件
+            xdoc = XDocument.Load("system.xml") '读取服务器配置文件
             errorMessage = "<HTML><HEAD><TITLE>What you said cause an error</TITLE></HEAD><BODY><P>The server encountered an error while processing your request.</P></BODY></HTML>" & vbCrLf
             badRequest = "<HTML><HEAD><TITLE>What you said is a bad request</TITLE></HEAD><BODY><P>Your browser sent a GET message that What said might understand.</P></BODY></HTML>" & vbCrLf
             errAlert = "<script language='javascript' type='text/javascript'>alert('WEB端登陆密码错误');location.href='Login.html';</script>" & vbCrLf
             ' Non-numeric port text throws here, before the config is changed or saved; the
             ' message goes to the history box and the button stays enabled for another try.
             PortNumber = ServerPort.Text '检查有无端口号
-            xdoc.Element("Severconfig").Element("PortNumber").Element("port").Value = ServerPort.Text '写端口号到文件中
-            SERVER_NAME = xdoc.Element("Severconfig").Element("ServerName").Value
+            xdoc.Element("system").Element("server").Element("port").Value = ServerPort.Text '写端口号到文件中
+            SERVER_NAME = xdoc.Element("system").Element("ServerName").Value
             serverRoot = Application.StartupPath + "\Server"
             ' Turns off the cross-thread check so that controls on this form can be touched from
             ' threads other than the UI thread.
             Control.CheckForIllegalCrossThreadCalls = False
             ' The port is saved before the listener starts, so a port that fails to bind is still
-            ' written to Server.xml.
-            xdoc.Save("Server.xml")
+            ' written to system.xml.
+            xdoc.Save("system.xml")
             myListener = New TcpListener(IPAddress.Any, PortNumber) '在端口号进行侦听
             myListener.Start()
             threadls.Start()

@@ -6,6 +6,8 @@ Namespace drareno
 Partial Public Class MorServer
     Inherits System.Windows.Forms.Form
 
+    '比赛文件和用户库 (dat\mormsg.mdb) 的连接串前缀
+    Private Const lstr_DBConn1 As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
 
 #Region "load game DB"
     Private Function loadGametable(ByVal msg As String)

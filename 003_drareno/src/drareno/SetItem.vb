@@ -11,6 +11,17 @@ Public Class SetItem
   Dim myDataAdapter As System.Data.OleDb.OleDbDataAdapter
   Dim myDataSet As DataSet
 
+  Private Const OleDBHead As String = "provider=microsoft.jet.oledb.4.0;data source="
+  ' 分组的列表: 第1列(隐藏)是组别与项目连成的编号, 第2~4列是组别、项目、比赛规则。
+  Private Const gSql_selectGrades As String = "SELECT [IA组别] & '-' & [IB项目] AS 编号, [IA组别], [IB项目], [成绩] FROM 分组"
+  ' 按组别筛选: gSql_selectGrades1 & 组别 & gSql_selectGrades2
+  Private Const gSql_selectGrades1 As String = gSql_selectGrades & " WHERE [IA组别] = '"
+  Private Const gSql_selectGrades2 As String = "' ORDER BY [IB项目]"
+  ' 计分.赛制 里的赛段 (isYuSai 在 ",值1,值2," 中查找, 所以两边带逗号): 1 预赛, 2 复赛, 3 半决赛
+  Private Const gSql_YuSai1 As String = ",预赛,"
+  Private Const gSql_YuSai2 As String = ",复赛,"
+  Private Const gSql_YuSai3 As String = ",半决赛,"
+
   ''' <summary>
   ''' Columns 0, 1 and 2 of each 分组 row are read as group, event and rule. For rules 积分, 原始得分 and
   ''' 预赛, the 计分 rows of that type are deleted and the entrants' 个人成绩 and 得分 are emptied.
