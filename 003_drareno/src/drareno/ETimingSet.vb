@@ -447,7 +447,7 @@ Public Class ETimingSet
             ac = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
             ds = New DataSet
             ac.Open()
-            sel = "select ID as 单位 from C单位名称表 where 姓名='" & Me.G_name & " where 项目名称='" & Replace(Me.I_name, "'", "''") & "' and 组别='" & Replace(Me.I_type, "'", "''") & "'"
+            sel = "select ID as 单位 from C单位名称表 where 姓名='" & Me.G_name & "' and 项目名称='" & Replace(Me.I_name, "'", "''") & "' and 组别='" & Replace(Me.I_type, "'", "''") & "'"
             ds.Clear()
             da = New OleDb.OleDbDataAdapter(sel, ac)
             da.Fill(ds, "报名名称")
