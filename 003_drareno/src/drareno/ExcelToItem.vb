@@ -210,7 +210,7 @@ Partial Public Class ExcelToItem
 
     End Sub
 
-    Private Sub ExcelToItem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExcelToItem_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
 
         ' Row 0 holds these headings, so every row loop starts at 1.

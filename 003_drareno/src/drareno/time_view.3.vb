@@ -307,7 +307,7 @@ skk:
         Next i
     End Sub
 
-    Private Sub time_view_FormClosed(sender As Object, e As FormClosedEventArgs)
+    Private Sub time_view_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         Item_list.Close()
         Dim filename As String
         filename = Application.StartupPath + "\数据2.txt"

@@ -8,7 +8,7 @@ Partial Public Class time_view
     Public OLD_item_id As String
     Private timemessasg As Boolean
 
-    Private Sub time_view_Load(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub time_view_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' The form stays hidden until the grid is loaded or built, and is shown maximized at the
         ' end.
         Me.Hide()
