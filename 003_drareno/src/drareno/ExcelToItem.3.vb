@@ -6,6 +6,9 @@ Imports Aspose.Cells
 Namespace drareno
 Partial Public Class ExcelToItem
     Inherits System.Windows.Forms.Form
+    ' 打开报名库所用的 Jet 提供程序；拼 insert 语句时各值之间的分隔（值已用单引号括起）。
+    Private Const XLSRevision As String = "Microsoft.Jet.OLEDB.4.0"
+    Private Const UnitFolder As String = "','"
 
     Private Sub readallexcel()
         Dim irow As Integer = 0

@@ -4,6 +4,9 @@ Imports Aspose.Cells
 Namespace drareno
 Partial Public Class ExcelToItem
     Inherits System.Windows.Forms.Form
+    ' 运动员导入：第 2 列按性别归类（先“男”后“女”，其余为“混合”），归类值作为性别交给 add_auth2；编号随之而定。
+    Private Const jsx As String = "男", dans As String = "女", txs As String = "混合"
+    Private Const itemjs As String = "1", itemds As String = "2", itemtxs As String = "3"
 
     Private Delegate Function fbCallBack(ByVal hWnd As Integer, ByVal uMsg As Integer, ByVal lParam As Integer, ByVal lpData As Integer) As Integer
 

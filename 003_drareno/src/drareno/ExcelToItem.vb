@@ -202,7 +202,7 @@ Partial Public Class ExcelToItem
 
     End Sub
 
-    Private Sub ExcelToItem_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub ExcelToItem_FormClosed(ByVal sender As System.Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
 
 
         ' Restores the help text saved in Load.
