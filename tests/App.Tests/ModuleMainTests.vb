@@ -22,3 +22,17 @@ Public Class ModuleMainTests
         Assert.Equal("", ModuleMain.Get_ItemCJGS("100米", "乙组"))
     End Sub
 End Class
+
+Public Class RoundOrderTests
+    ' The next round of an event follows the rounds' numeric order (cint(sc) in the SQL), not their text order.
+    <Fact>
+    Public Sub WillscGivesTheNextRoundInNumericOrder()
+        Dim file = NewMeet()
+        Exec(file, "insert into exam (itemname, groups, itemtype, sc) values (?, ?, ?, ?)", "100米", "甲组", "决赛", "10")
+        Exec(file, "insert into exam (itemname, groups, itemtype, sc) values (?, ?, ?, ?)", "100米", "甲组", "预赛", "1")
+        Exec(file, "insert into exam (itemname, groups, itemtype, sc) values (?, ?, ?, ?)", "100米", "甲组", "复赛", "2")
+        Assert.Equal("复赛", ModuleMain.willsc("100米", "甲组", "预赛"))
+        Assert.Equal("决赛", ModuleMain.willsc("100米", "甲组", "复赛"))
+        Assert.Equal("", ModuleMain.willsc("100米", "甲组", "决赛"))
+    End Sub
+End Class
