@@ -303,6 +303,9 @@ Namespace FlexCell
                 If SelectionMode = SelectionModeEnum.ByRow Then
                     Return New FlexCell.Range(Me, anchorRow, mFixedCols, activeRow, Math.Max(mFixedCols, Cols - 1))
                 End If
+                ' a merged cell selected alone is selected as its whole merged area
+                Dim m As MergeArea = If(anchorRow = activeRow AndAlso anchorCol = activeCol, FindMerge(activeRow, activeCol), Nothing)
+                If m IsNot Nothing Then Return New FlexCell.Range(Me, m.R1, m.C1, m.R2, m.C2)
                 Return New FlexCell.Range(Me, anchorRow, anchorCol, activeRow, activeCol)
             End Get
         End Property

@@ -91,7 +91,13 @@ Namespace Global.System.Data.OleDb
                     t.Add(New Tok("p"c, "?"))
                 ElseIf IsWordChar(c) Then
                     While j < n AndAlso IsWordChar(sql(j)) : j += 1 : End While
-                    t.Add(New Tok(If(Char.IsDigit(c), "n"c, "w"c), sql.Substring(i, j - i)))
+                    Dim w = sql.Substring(i, j - i)
+                    If Char.IsDigit(c) AndAlso Not Double.TryParse(w, NumberStyles.Float, CultureInfo.InvariantCulture, Nothing) Then
+                        ' Jet takes a name that starts with a digit (FROM 1_hdw); SQLite needs it bracketed
+                        t.Add(New Tok("b"c, "[" & w & "]"))
+                    Else
+                        t.Add(New Tok(If(Char.IsDigit(c), "n"c, "w"c), w))
+                    End If
                 Else
                     t.Add(New Tok("p"c, c.ToString()))
                 End If

@@ -70,7 +70,7 @@ Public Class SetGrade
         MyConn = New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & MDBname)
         DS = New DataSet()
         MyConn.Open()
-        sql = "select * from time where wek =" + fs + " order by jh; "
+        sql = "select * from time where wek ='" + fs + "' order by jh; "
         DS = New DataSet()
         dataA = New OleDbDataAdapter(sql, MyConn)
         dataA.Fill(DS, "DS")

@@ -73,32 +73,33 @@ Partial Public Class time_view
             i = ds.Tables("times").Rows.Count
             ' Each time comes from the first row of times only; the literal after Else is used
             ' when times has no rows.
+            ' Each fill adds its column to the one "times" table, so each value is read by name.
             If i > 0 Then starttime = ds.Tables("times").Rows(0).Item(0) Else starttime = "necsitys"
             ds.Clear()
             oleDA = New OleDbDataAdapter("select endtime from times", conn)
             oleDA.Fill(ds, "times")
             i = ds.Tables("times").Rows.Count
-            If i > 0 Then endtime = ds.Tables("times").Rows(0).Item(0) Else endtime = "sat 17:30"
+            If i > 0 Then endtime = ds.Tables("times").Rows(0).Item("endtime") Else endtime = "sat 17:30"
             ds.Clear()
             oleDA = New OleDbDataAdapter("select mbegintime from times", conn)
             oleDA.Fill(ds, "times")
             i = ds.Tables("times").Rows.Count
-            If i > 0 Then mstarttime = ds.Tables("times").Rows(0).Item(0) Else mstarttime = "necsitys"
+            If i > 0 Then mstarttime = ds.Tables("times").Rows(0).Item("mbegintime") Else mstarttime = "necsitys"
             ds.Clear()
             oleDA = New OleDbDataAdapter("select mendtime from times", conn)
             oleDA.Fill(ds, "times")
             i = ds.Tables("times").Rows.Count
-            If i > 0 Then mendtime = ds.Tables("times").Rows(0).Item(0) Else mendtime = "sun 11:30"
+            If i > 0 Then mendtime = ds.Tables("times").Rows(0).Item("mendtime") Else mendtime = "sun 11:30"
             ds.Clear()
             oleDA = New OleDbDataAdapter("select obegintime from times", conn)
             oleDA.Fill(ds, "times")
             i = ds.Tables("times").Rows.Count
-            If i > 0 Then ostarttime = ds.Tables("times").Rows(0).Item(0) Else ostarttime = "sun 13:30"
+            If i > 0 Then ostarttime = ds.Tables("times").Rows(0).Item("obegintime") Else ostarttime = "sun 13:30"
             ds.Clear()
             oleDA = New OleDbDataAdapter("select oendtime from times", conn)
             oleDA.Fill(ds, "times")
             i = ds.Tables("times").Rows.Count
-            If i > 0 Then oendtime = ds.Tables("times").Rows(0).Item(0) Else oendtime = "sat 17:30"
+            If i > 0 Then oendtime = ds.Tables("times").Rows(0).Item("oendtime") Else oendtime = "sat 17:30"
         End If
 
         ds = Nothing

@@ -54,7 +54,7 @@ Partial Public Class time_view
             ' This adds one row per event per day, so a three-day range gives three consecutive
             ' rows per event for the merge below to join.
             For a = 0 To ghearch - 1 '对所有的天数循环
-                a1 = Format(DateAdd(DateInterval.Day, a, date1), "yyyy-") '天数加日期
+                a1 = Format(DateAdd(DateInterval.Day, a, date1), "yyyy-MM-dd") '天数加日期
                 Me.Grid1.AddItem(ds.Tables("事件名称信息表").Rows(i)(0) & Chr(9) & ds.Tables("事件名称信息表").Rows(i)(1) & Chr(9) & ds.Tables("事件名称信息表").Rows(i)(2) & Chr(9) & a1, True)
             Next a
 

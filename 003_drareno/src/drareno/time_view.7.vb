@@ -191,7 +191,8 @@ Partial Public Class time_view
     ''' AddItem (id, event, venue, date); the time columns follow from column 5.
     ''' </summary>
     Private Sub Grid1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Grid1.Load
-        If Grid1.Rows > 1 Then Exit Sub
+        ' A fresh grid has empty rows (FlexCell's default); only one with events is left as it is.
+        If Grid1.Rows > 1 AndAlso Grid1.Cell(1, 4).Text <> "" Then Exit Sub
         Grid1.Rows = 1
         Grid1.Cols = 5
         Grid1.Cell(0, 1).Text = "编号"

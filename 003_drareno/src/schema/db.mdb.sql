@@ -15,7 +15,7 @@ CREATE TABLE "CLoadNewGroup" ("sile" TEXT, "Gname" TEXT, "ItemName" TEXT, "sname
 CREATE TABLE "COMPBUY" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "TNU" TEXT, "ITXX" TEXT, "MSXX" TEXT, "MSDX" TEXT, "ITDXX" TEXT, "MSLC" TEXT, "FCXX" TEXT, "MSDX1" TEXT);
 CREATE TABLE "COMPBUYF" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "TNU" TEXT, "ITXX" TEXT, "MSXX" TEXT, "MSDX" TEXT, "ITXX1" TEXT, "xian" TEXT, "MSXX1" TEXT, "MSDX1" TEXT);
 CREATE TABLE "CrossGroup" ("Gname" TEXT);
-CREATE TABLE "C单位名称表" ("ID" TEXT, "姓名" TEXT, "组别" TEXT);
+CREATE TABLE "C单位名称表" ("ID" TEXT, "姓名" TEXT, "组别" TEXT, "项目名称" TEXT);
 CREATE TABLE "dataitem" ("instr" TEXT, "c1" TEXT);
 CREATE TABLE "Date_Ttime" ("Group_name" TEXT, "item_time" TEXT, "Date" TEXT);
 CREATE TABLE "dates" ("begindate" TEXT, "enddate" TEXT);
@@ -136,7 +136,7 @@ CREATE TABLE "sysset4" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "
 CREATE TABLE "T_GameResult" ("Score" TEXT, "GCode" TEXT, "Grp" TEXT);
 CREATE TABLE "T_Item" ("I_num" TEXT, "modified" BOOLEAN, "I_type" TEXT, "G_name" TEXT, "I_name" TEXT, "i_Timecost" TEXT);
 CREATE TABLE "T_REGISTEREDPROJECT" ("Item_Class" TEXT, "GroupNAME" TEXT, "Item" TEXT);
-CREATE TABLE "T_Timecost" ("G_name" TEXT, "i_Item" TEXT, "I_name" TEXT, "I_num" TEXT, "I_type" TEXT, "I_cnt" TEXT);
+CREATE TABLE "T_Timecost" ("G_name" TEXT, "i_Item" TEXT, "I_name" TEXT, "I_num" TEXT, "I_type" TEXT, "I_cnt" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT);
 CREATE TABLE "tb_fenshu" ("xmvalue" TEXT, "xmtext" TEXT);
 CREATE TABLE "tbl1" ("GROUP" TEXT, "code" TEXT, "BMName" TEXT, "item" TEXT, "xb" TEXT, "Result" DOUBLE, "id" TEXT, "Code2" TEXT);
 CREATE TABLE "tbl2" ("PROGRAMENAME" TEXT, "code" TEXT, "programenum" TEXT, "item" TEXT, "groupname" TEXT, "tbl2" TEXT, "table2" TEXT, "xxcode" TEXT, "newxxcode" TEXT);
@@ -167,11 +167,11 @@ CREATE TABLE "zctrack" ("zcnum" TEXT, "zctrack1" TEXT, "zctrack2" TEXT, "zctrack
 CREATE TABLE "【参赛裁判】" ("【裁判名称】" TEXT, "【裁判身份】" TEXT);
 CREATE TABLE "【场地名称】" ("id" TEXT, "【场地名称】" TEXT);
 CREATE TABLE "【比赛通知】" ("item_01id" TEXT, "EnableArrangeReferee" BOOLEAN, "referee" TEXT, "表" TEXT);
-CREATE TABLE "【裁判名称】" ("id" TEXT, "name" TEXT, "场地名称" TEXT);
-CREATE TABLE "【裁判设置】" ("bl_havengotgroups" BOOLEAN, "id" INTEGER PRIMARY KEY AUTOINCREMENT, "name" TEXT, "description" BOOLEAN, "name_index" INTEGER, "description_index" INTEGER);
+CREATE TABLE "【裁判名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "name" TEXT, "场地名称" TEXT);
+CREATE TABLE "【裁判设置】" ("id" INTEGER, "name" TEXT, "description" TEXT, "name_index" INTEGER, "description_index" INTEGER, "bl_havengotgroups" BOOLEAN);
 CREATE TABLE "事件信息表" ("opentime" TEXT, "c1" TEXT, "c2" TEXT);
 CREATE TABLE "体育数据" ("用户名" TEXT, "ID" INTEGER PRIMARY KEY AUTOINCREMENT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT);
-CREATE TABLE "分组" ("成绩" TEXT, "IA组别" TEXT, "IB项目" TEXT);
+CREATE TABLE "分组" ("IA组别" TEXT, "IB项目" TEXT, "成绩" TEXT);
 CREATE TABLE "单位ID编号表" ("单位简称" TEXT, "单位ID编号" TEXT, "项目编号" TEXT, "单位编号" TEXT);
 CREATE TABLE "单位报名表" ("性别" TEXT);
 CREATE TABLE "单位项目编号表" ("项目编号" DOUBLE, "单位ID编号" DOUBLE, "报名编号" TEXT);
@@ -218,3 +218,4 @@ CREATE TABLE "项目总表" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "项目成绩" ("Unitname" TEXT, "item" TEXT);
 CREATE TABLE "项目编号表" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "项目设置" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
+CREATE TABLE "1_hdw" ("stime" TEXT, "etime" TEXT);

@@ -1,0 +1,335 @@
+Imports System.Data.OleDb
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports drareno
+Imports Xunit
+
+' Issue 11: meet dates and session times, event durations, referees, scoring rule, weekly slots,
+' the timetable (time_view) and the timing database / results file (Etiming, ETimingSet).
+Public Class TimingTests
+    Implements IDisposable
+
+    ' The program's folder (under the test host, the host's own): files that a job opens or writes
+    ' there are placed fresh from the test output and removed after each test.
+    Private Shared ReadOnly Exe As String = Application.StartupPath
+    Private ReadOnly placed As New List(Of String)
+
+    Private Function Beside(ByVal name As String) As String
+        Dim target = IO.Path.Combine(Exe, name)
+        Dim source = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(TimingTests).Assembly.Location), name)
+        IO.Directory.CreateDirectory(IO.Path.GetDirectoryName(target))
+        If IO.File.Exists(source) Then IO.File.Copy(source, target, True) Else IO.File.Delete(target)
+        placed.Add(target)
+        Return target
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In placed.Concat(IO.Directory.GetFiles(Exe, "数据2*.txt"))
+            IO.File.Delete(f)
+        Next
+        If IO.Directory.Exists(Exe & "/excel") Then IO.Directory.Delete(Exe & "/excel", True)
+    End Sub
+
+    Public Sub New()
+        ModuleMain.NT888 = False
+        ModuleMain.RegUnit = "未注册用户"
+        ModuleMain.RegUsername = "未注册"
+        ModuleMain.RegUserCode = "NO Code"
+    End Sub
+
+    ' Runs a private routine of a form, as its own handlers call it.
+    Private Shared Function Run(ByVal target As Object, ByVal name As String, ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
+    End Function
+
+    ' Like FormDriver.Answering, but presses the named button of a modal dialog that has one.
+    Private Shared Sub Pressing(ByVal button As String, ByVal job As Action)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If Not f.Modal Then Continue For
+                                   Dim b = f.Controls.Find(button, True)
+                                   FormDriver.Shown.Add(f.Text)
+                                   If b.Length > 0 Then CType(b(0), Button).PerformClick() Else f.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Stop() : t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataTable
+        Dim dt As New DataTable
+        Using cn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
+            cn.Open()
+            Using da As New OleDbDataAdapter(sql, cn)
+                da.Fill(dt)
+            End Using
+        End Using
+        Return dt
+    End Function
+
+    ' --- meet dates and session times ---
+
+    <Fact>
+    Public Sub SessionTimesAreSavedByTimeProcess()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO gxsj VALUES ('2026-05-01','2026-05-03')")
+        Dim tp As New time_process
+        tp.Show()
+        Assert.Equal(New Date(2026, 5, 1), tp.Date1.Value.Date)
+        tp.starttime.Text = "09:30"
+        tp.Mendtime.Text = "11:45"
+        Run(tp, "endtime_TextChanged", tp.starttime, EventArgs.Empty)
+        FormDriver.Answering(DialogResult.OK, Sub() tp.OK_Button.PerformClick())
+        Assert.Equal("09:30", Rows(meet, "SELECT time FROM start").Rows(0)(0))
+        Assert.Equal("11:45", Rows(meet, "SELECT time FROM mending").Rows(0)(0))
+        Assert.Equal(1, Rows(meet, "SELECT time FROM oending").Rows.Count)
+    End Sub
+
+    ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
+    ' 60 days in order is taken (OK); a longer or reversed range is refused with a warning.
+    ' (Under Mono a DateTimePicker's Text is empty once ShowDialog has closed its window, so the
+    ' callers' reads of SetHDW.Date1.Text after the dialog cannot be run here.)
+    <Fact>
+    Public Sub SetHDWTakesUpToSixtyDaysAndRefusesLongerOrReversedRanges()
+        NewMeet()
+        For Each range In {({#2026-01-01#, #2026-03-01#, DialogResult.OK}), ({#2026-01-01#, #2026-03-15#, DialogResult.None}), ({#2026-02-10#, #2026-02-01#, DialogResult.None})}
+            Dim d As New SetHDW
+            d.Show()
+            d.Date1.Value = range(0) : d.Date2.Value = range(1)
+            FormDriver.Shown.Clear()
+            FormDriver.Answering(DialogResult.OK, Sub() d.OK_Button.PerformClick())
+            Assert.Equal(range(2), d.DialogResult)
+            Assert.Equal(range(2) = DialogResult.None, FormDriver.Shown.Any(Function(s) s.StartsWith("警告")))
+            d.Dispose()
+        Next
+    End Sub
+
+    ' --- event durations, referees, scoring rule, weekly slots ---
+
+    ' The first OK works each T_Timecost row's minutes out (type min: c6 minutes per c8 hours times
+    ' I_num: 20 / 8 * 3 = 7) into the grid and T_Item.i_Timecost; the second closes the dialog.
+    <Fact>
+    Public Sub EventDurationIsWorkedOutAndWrittenToTItem()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO T_Timecost VALUES ('A组','游泳','x','3','2','min','20',Null,'8')")
+        Exec(meet, "INSERT INTO T_Item (I_num, I_type, G_name, I_name) VALUES ('3','x','A组','游泳')")
+        Beside("DB_templet/Timecost_templet.mdb")
+        Dim f As New ItemTimecost
+        f.Show()
+        Assert.Equal("A组", f.Grid1.Cell(1, 1).Text)
+        f.OK_Button.PerformClick()
+        Assert.Equal("7", f.Grid1.Cell(1, 6).Text)
+        Assert.Equal("7", Rows(meet, "SELECT i_Timecost FROM T_Item").Rows(0)(0))
+        f.OK_Button.PerformClick()
+        Assert.Equal(DialogResult.OK, f.DialogResult)
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub RefereeRolesAreSeededAndTickedRoleIsSaved()
+        Dim meet = NewMeet()
+        Dim f As New referee_Dialog
+        f.Show()
+        Assert.Equal(4, Rows(meet, "SELECT * FROM 【裁判名称】").Rows.Count)
+        Assert.Equal("男子组", f.Grid1.Cell(1, 2).Text)
+        Assert.Equal("皮卡", f.ComboBox_name.Text)
+        f.Grid1.Cell(1, 1).Text = "True"
+        Run(f, "Grid1_LostFocus", f.Grid1, EventArgs.Empty)
+        Dim r = Rows(meet, "SELECT 【裁判名称】, 【裁判身份】 FROM 【参赛裁判】")
+        Assert.Equal(1, r.Rows.Count)
+        Assert.Equal("皮卡", r.Rows(0)(0))
+        Assert.Equal("男子组", r.Rows(0)(1))
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ScoringRuleConfirmRewritesRuleAndClearsScores()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO 分组 (IA组别, IB项目, 成绩) VALUES ('A组','100米','积分')")
+        Exec(meet, "INSERT INTO 报名 (个人成绩, 得分, ID组别, IE项目) VALUES ('9.8','3','A组','100米')")
+        Dim f As New SetItem
+        f.Show()
+        Assert.Equal("100米", f.Grid1.Cell(1, 3).Text)
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal("淘汰赛", Rows(meet, "SELECT 成绩 FROM 分组").Rows(0)(0))
+        Dim r = Rows(meet, "SELECT 个人成绩, 得分 FROM 报名").Rows(0)
+        Assert.Equal("", r(0))
+        Assert.Equal("", r(1))
+    End Sub
+
+    <Fact>
+    Public Sub WeeklySlotsAreListedAndClassTimesSavedToSzIni()
+        Exec(Beside("career.mdb"), "INSERT INTO time (jh, wek, c2, 星期一上課時間) VALUES ('1','星','第一節','08:10')")
+        Dim ini = Beside("sz.ini")
+        Dim f As New SetGrade
+        f.Show()
+        Assert.Equal("08:10", f.Grid1.Cell(1, 4).Text)
+        f.MaskedTextBox1.Text = "0730"
+        Dim typed = f.MaskedTextBox1.Text
+        f.CloseButton.PerformClick()
+        Assert.NotEqual("", typed)
+        Assert.Equal(typed, ModuleMain.GetINI("設定", "星期一上課時間", "", ini))
+    End Sub
+
+    ' --- the timetable ---
+
+    ' Two days, sessions 08:00-10:00 and 14:00-16:00 in 60-minute slots, one event with id 1.
+    Private Shared Function Timetable(ByVal meet As String) As time_view
+        Exec(meet, "INSERT INTO dates (begindate, enddate) VALUES ('2026-05-01','2026-05-02')")
+        Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
+        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
+        Exec(meet, "INSERT INTO folder_qx (items_date) VALUES ('')")
+        ModuleMain.timeJG = 60
+        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
+            IO.File.Delete(f)
+        Next
+        ' time_view is not shown (its Shown runs gettimes, whose SQL is empty in the given code): the
+        ' routines that Load, the buttons and the menu run are called as they call them.
+        Dim tv As New time_view
+        Run(tv, "Grid1_Load", tv.Grid1, EventArgs.Empty)
+        Run(tv, "load_time")
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "grid_start"))
+        Return tv
+    End Function
+
+    Private Shared Sub Book(ByVal tv As time_view, ByVal text As String, ByVal c1 As Integer, ByVal c2 As Integer)
+        tv.Grid1.Locked = False
+        tv.Grid1.Cell(1, c1).Text = text
+        If c2 > c1 Then tv.Grid1.Range(1, c1, 1, c2).MergeCells = True
+        tv.Grid1.Range(1, c1, 1, c2).SelectCells()
+    End Sub
+
+    Private Const Booking As String = "张三" & vbCrLf & "138" & vbCrLf & "备注"
+
+    <Fact>
+    Public Sub TimetableIsBuiltFromDatesSessionsAndEvents()
+        Dim tv = Timetable(NewMeet())
+        Dim g = tv.Grid1
+        Assert.Equal(3, g.Rows)
+        Assert.Equal(11, g.Cols)
+        Assert.Equal("游泳", g.Cell(1, 2).Text)
+        Assert.Equal("2026-05-01", g.Cell(1, 4).Text)
+        Assert.Equal("2026-05-02", g.Cell(2, 4).Text)
+        Assert.Equal({"08:00", "09:00", "10:00", "14:00", "15:00", "16:00"}, Enumerable.Range(5, 6).Select(Function(c) g.Cell(0, c).Text).ToArray())
+        Assert.Equal(480, tv.CanUseTime)
+    End Sub
+
+    <Fact>
+    Public Sub BookingIsExtendedThenShortened()
+        Dim meet = NewMeet()
+        Dim tv = Timetable(meet)
+        Book(tv, Booking, 5, 6)
+        Run(tv, "Tool_Edit_A_Click", Nothing, EventArgs.Empty)
+        Assert.True(tv.Grid1.Cell(1, 7).MergeCell)
+        Dim r = Rows(meet, "SELECT items_date, value_time, tname, tel, bz FROM folder_qx").Rows(0)
+        Assert.Equal({"2026-05-01", "08:00-14:00", "张三", "138", "备注"}, r.ItemArray.Select(Function(x) CStr(x)).ToArray())
+
+        tv.Grid1.Range(1, 5, 1, 7).SelectCells()
+        Run(tv, "Tool_Edit_S_Click", Nothing, EventArgs.Empty)
+        Assert.False(tv.Grid1.Cell(1, 7).MergeCell)
+        Assert.True(tv.Grid1.Cell(1, 6).MergeCell)
+        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub BookingIsMovedToAFreeSlot()
+        Dim meet = NewMeet()
+        Dim tv = Timetable(meet)
+        Book(tv, Booking, 5, 6)
+        Run(tv, "Tool_Move_Click", Nothing, EventArgs.Empty)
+        Assert.Equal("", tv.Grid1.Cell(1, 5).Text)
+        ' the mouse over 15:00 of the same row, then a left click drops the booking there
+        Dim rc = tv.Grid1.Cell(1, 9).Bounds
+        GetType(FlexCell.Grid).GetMethod("OnMouseMove", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tv.Grid1, {New MouseEventArgs(MouseButtons.None, 0, rc.X + 2, rc.Y + 2, 0)})
+        Assert.Equal(9, tv.Grid1.MouseCol)
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Grid1_MouseClick", tv.Grid1, New MouseEventArgs(MouseButtons.Left, 1, rc.X + 2, rc.Y + 2, 0)))
+        Assert.Equal(Booking, tv.Grid1.Cell(1, 9).Text)
+        Assert.True(tv.Grid1.Cell(1, 10).MergeCell)
+        Assert.Equal("15:00-16:00", Rows(meet, "SELECT value_time FROM folder_qx").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub CompactMovesBookingsToTheFirstFreeSlot()
+        Dim meet = NewMeet()
+        Dim tv = Timetable(meet)
+        Book(tv, Booking, 8, 9)
+        tv.Grid1.Range(1, 5, 1, 9).SelectCells()
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "MoveFMenuItem_Click", Nothing, EventArgs.Empty))
+        Assert.Equal(Booking, tv.Grid1.Cell(1, 5).Text)
+        Assert.Equal("", tv.Grid1.Cell(1, 8).Text)
+        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub DeletedBookingGoesBackToTheItemList()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO 订单总表 (内容, 组名, 项目, 按日期, 具体时间) VALUES ('决赛','A组','游泳','2026-05-01','08:00')")
+        Dim tv = Timetable(meet)
+        Book(tv, "A组 游泳 决赛", 5, 6)
+        FormDriver.Answering(DialogResult.Yes, Sub() Run(tv, "Button3_Click", Nothing, EventArgs.Empty))
+        Assert.Equal("", tv.Grid1.Cell(1, 5).Text)
+        Assert.False(tv.Grid1.Cell(1, 6).MergeCell)
+        Dim r = Rows(meet, "SELECT 按日期, 具体时间 FROM 订单总表").Rows(0)
+        Assert.True(IsDBNull(r(0)) And IsDBNull(r(1)))
+        ' the default Item_list form that the program's own code fills
+        Dim forms = GetType(time_view).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim list = CType(forms.GetType().GetProperty("Item_list").GetValue(forms), Item_list)
+        Assert.Equal("游泳", list.Grid1.Cell(1, 2).Text)
+    End Sub
+
+    <Fact>
+    Public Sub ClearEmptiesTheTimetableTableAndSaveWritesTheGridFiles()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO time_itable DEFAULT VALUES")
+        Dim tv = Timetable(meet)
+        FormDriver.Answering(DialogResult.Yes, Sub() Run(tv, "ButtonAuto_Click", Nothing, EventArgs.Empty))
+        Assert.Equal(0, Rows(meet, "SELECT * FROM time_itable").Rows.Count)
+
+        Dim saved = Exe & "\excel\" & MD5.MD5CODE(meet, 16) & "\run_time.xls"
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Button1_Click", Nothing, EventArgs.Empty))
+        Assert.True(IO.File.Exists(saved))
+        Dim back As New FlexCell.Grid
+        back.OpenFile(saved)
+        Assert.Equal("游泳", back.Cell(1, 2).Text)
+    End Sub
+
+    ' --- timing database and results file ---
+
+    <Fact>
+    Public Sub UnitsAreWrittenIntoTheTimingDatabaseOnce()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO unit (UnitCode, unitname) VALUES ('U1','一中')")
+        Dim timing = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".mdb")
+        IO.File.WriteAllBytes(timing, {})
+        Exec(timing, "CREATE TABLE unit (figurecode INTEGER, unitcode TEXT, unitname TEXT)")
+        Dim f As New Etiming
+        Run(f, "fpdb_writeunit", timing, 5)
+        Run(f, "fpdb_writeunit", timing, 5)
+        Dim r = Rows(timing, "SELECT figurecode, unitcode, unitname FROM unit")
+        Assert.Equal(1, r.Rows.Count)
+        Assert.Equal({"5", "U1", "一中"}, r.Rows(0).ItemArray.Select(Function(x) CStr(x)).ToArray())
+        f.Dispose()
+    End Sub
+
+    <Fact>
+    Public Sub ResultsTextFileIsReadWithItsUnitFromTheHeader()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO C单位名称表 (ID, 姓名, 组别, 项目名称) VALUES ('A01','男子组','决赛','100米')")
+        ModuleMain.WriteINI("setup_jg", "cx_start_line", "7", Beside("config.ini"))
+        Dim txt = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".txt")
+        IO.File.WriteAllLines(txt, {"男子组100米决赛3", "-", "-", "-", "-", "-", "1 张三 12.50", "2 李四 作弊警告", "3  王五   13.10"}, New Text.UTF8Encoding(True))
+        Dim f As New ETimingSet With {.G_name = "男子组", .I_name = "100米", .I_type = "决赛"}
+        Dim before = f.Grid1.Rows
+        Run(f, "ReadTxt", txt)
+        Assert.Equal("A01_003", f.Label4.Text)
+        Assert.Equal(before + 2, f.Grid1.Rows)
+        Assert.Equal("王五", f.Grid1.Cell(before + 1, 2).Text)
+        Assert.Equal("13.10", f.Grid1.Cell(before + 1, 3).Text)
+        f.Dispose()
+    End Sub
+End Class
