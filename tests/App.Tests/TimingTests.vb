@@ -300,6 +300,21 @@ Public Class TimingTests
 
     ' --- timing database and results file ---
 
+    ' The timing window opens from the main window only with a dongle and its licence: without one,
+    ' a message and no window.
+    <Fact>
+    Public Sub TimingWindowIsRefusedWithoutTheDongle()
+        NewMeet()
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim main = forms.GetType().GetProperty("SpcmsMain").GetValue(forms)
+        FormDriver.Shown.Clear()
+        FormDriver.Answering(DialogResult.OK, Sub() Run(main, "Label46_Click", Nothing, EventArgs.Empty))
+        Assert.Equal(1, FormDriver.Shown.Count)
+        Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
+    End Sub
+
+    ' Etiming's write of the meet into the timing database: the units (WriteFP_DB_Click runs this
+    ' after getgameID, whose connection string is a hidden string, so the button itself stops there).
     <Fact>
     Public Sub UnitsAreWrittenIntoTheTimingDatabaseOnce()
         Dim meet = NewMeet()
