@@ -147,14 +147,22 @@ Public Class TimingTests
         f.Dispose()
     End Sub
 
+    ' SetItem: a rule picked for an event is saved at once (分组.成绩 and the entrants' 得分); OK then
+    ' rewrites 积分/原始得分/预赛 events as 淘汰赛 and empties their entrants' scores.
     <Fact>
-    Public Sub ScoringRuleConfirmRewritesRuleAndClearsScores()
+    Public Sub ScoringRuleIsSavedWhenPickedAndConfirmClearsScores()
         Dim meet = NewMeet()
-        Exec(meet, "INSERT INTO 分组 (IA组别, IB项目, 成绩) VALUES ('A组','100米','积分')")
+        Exec(meet, "INSERT INTO 分组 (IA组别, IB项目, 成绩) VALUES ('A组','100米','个人赛')")
         Exec(meet, "INSERT INTO 报名 (个人成绩, 得分, ID组别, IE项目) VALUES ('9.8','3','A组','100米')")
         Dim f As New SetItem
         f.Show()
         Assert.Equal("100米", f.Grid1.Cell(1, 3).Text)
+        ' a rule picked in column 4 is written at once
+        f.Grid1.Cell(1, 4).Text = "原始得分"
+        Dim changing = Activator.CreateInstance(GetType(FlexCell.Grid.CellChangingEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {1, 4}, Nothing)
+        Run(f, "Grid1_CellChanging", f.Grid1, changing)
+        Assert.Equal("原始得分", Rows(meet, "SELECT 成绩 FROM 分组").Rows(0)(0))
+        Assert.Equal("原始得分", Rows(meet, "SELECT 得分 FROM 报名").Rows(0)(0))
         FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         Assert.Equal("淘汰赛", Rows(meet, "SELECT 成绩 FROM 分组").Rows(0)(0))
         Dim r = Rows(meet, "SELECT 个人成绩, 得分 FROM 报名").Rows(0)
