@@ -13,6 +13,9 @@ Imports System.Net
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
+    Private Const tis As String = "提示"
+    ' PeldaFenWin.INI 中上传成绩设置所在的节（Netlabel_Click 读同一节）
+    Private Const HeadSection As String = "窗体"
 
     Private Sub Button5_Click(sender As System.Object, e As System.EventArgs) Handles Button5.Click
         ' Column 5 holds the result unless it is marked as a foul. Full-width input is narrowed
@@ -200,7 +203,7 @@ Partial Public Class Itemprocess
             If clood <> "," Then
                 clood = clood.Replace(",,", "")
 
-                result = PostData("http://results.example:4060/GetResult.ashx", "net_id=" & net_id & "," & net_code & "," & curGroup & "," & curItem & "," & itemseq & "," & clood)
+                result = PostData(GetINI(HeadSection, "NetResultURL", "http://results.example:4060/GetResult.ashx", INIPath), "net_id=" & net_id & "," & net_code & "," & curGroup & "," & curItem & "," & itemseq & "," & clood)
 
                 ' Only the listed keywords get a message; "cyclecompeititem" and any other reply
                 ' pass silently.
