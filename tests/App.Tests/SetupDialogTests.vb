@@ -26,6 +26,12 @@ Public Class SetupDialogTests
         Next
     End Sub
 
+    ' The main window, as the program's dialogs reach it (its default instance).
+    Private Shared Function MainWindow() As SpcmsMain
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+    End Function
+
     Private Shared Function Rows(ByVal file As String, ByVal sql As String, ParamArray values() As Object) As DataRowCollection
         Dim t As New DataTable
         Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
@@ -94,6 +100,41 @@ Public Class SetupDialogTests
             f.OK_Button.PerformClick()
             Assert.Equal(DialogResult.OK, f.DialogResult)
         End Using
+    End Sub
+
+    ' Add a unit: the code and name typed are inserted into unit (the unit-list mode: no group column).
+    <Fact>
+    Public Sub UnitIsAdded()
+        Dim file = NewMeet()
+        Beside("Config.ini")
+        ModuleMain.ProUnitItem = False
+        Try
+            Using f As New Dialog_Unit_Add
+                f.Show()
+                f.TextBoxNum.Text = "05"
+                f.TextBoxName.Text = "三中"
+                f.OK_Button.PerformClick()
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+            End Using
+        Finally
+            ModuleMain.ProUnitItem = True
+        End Try
+        Assert.Equal(1, Rows(file, "select * from unit where id=? and unitname=?", "05", "三中").Count)
+    End Sub
+
+    ' Unit quotas and the import of historical records are for registered users: unregistered, the
+    ' main window shows its notice (by its title) instead of the dialog.
+    <Fact>
+    Public Sub QuotasAndRecordImportAreRefusedUnregistered()
+        NewMeet()
+        Dim main = MainWindow()
+        For Each gate In {({"Button2_Click", "S376|"}), ({"InputLSJLToolStripMenuItem_Click", "提示|"})}
+            FormDriver.Shown.Clear()
+            ' The notice is followed by a Shell of the registration command, which is not there under Mono.
+            Record.Exception(Sub() Answering(DialogResult.OK, Sub() GetType(SpcmsMain).GetMethod(gate(0), Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(main, {Nothing, EventArgs.Empty})))
+            Assert.Single(FormDriver.Shown)
+            Assert.StartsWith(gate(1), FormDriver.Shown(0))
+        Next
     End Sub
 
     ' Unit sections: each unit of the classes gets its section in part (a blank section stays empty).
@@ -272,6 +313,23 @@ Public Class SetupDialogTests
             f.ButtonHB.PerformClick()
             Assert.Equal({"1A01", "4", "5", "3"}, {f.Grid1.Cell(1, 4).Text, f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
         End Using
+    End Sub
+
+    ' Find in the grid: the next cell of the main window's grid holding the text gets the focus.
+    <Fact>
+    Public Sub FindMovesToTheCellHoldingTheText()
+        Dim grid = MainWindow().Grid1
+        grid.Rows = 6 : grid.Cols = 4
+        grid.Cell(4, 2).Text = "第三中学"
+        grid.Cell(1, 1).SetFocus()
+        Using f As New FindAS
+            f.Show()
+            f.RadioAll.Checked = True
+            f.CheckBox1.Checked = True
+            f.TextBox1.Text = "三中"
+            f.OK_Button.PerformClick()
+        End Using
+        Assert.Equal({4, 2}, {grid.ActiveCell.Row, grid.ActiveCell.Col})
     End Sub
 
     ' Lane order from the lane count: middle lanes first, then outwards, never past the last lane.
