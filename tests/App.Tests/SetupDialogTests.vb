@@ -327,7 +327,7 @@ Public Class SetupDialogTests
             f.RadioAll.Checked = True
             f.CheckBox1.Checked = True
             f.TextBox1.Text = "三中"
-            f.OK_Button.PerformClick()
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         End Using
         Assert.Equal({4, 2}, {grid.ActiveCell.Row, grid.ActiveCell.Col})
     End Sub
