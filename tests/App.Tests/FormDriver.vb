@@ -4,6 +4,7 @@ Imports System.Windows.Forms
 ' answered (closed with the given result) so that a test is not held by them; their texts are kept.
 Module FormDriver
     Public Shown As New List(Of String)
+    Public Said As New List(Of String)
 
     Sub Answering(ByVal answer As DialogResult, ByVal job As Action)
         Dim t As New Timer With {.Interval = 50}
@@ -11,7 +12,15 @@ Module FormDriver
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
                                    If f.Modal Then
                                        Shown.Add(f.Text & "|" & String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
-                                       f.DialogResult = answer
+                                       ' Mono's message box draws its text: it is kept in Said.
+                                       Dim text = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                       If text IsNot Nothing Then Said.Add(CStr(text.GetValue(f)))
+                                       ' Mono's file dialogs are forms whose result is set by their Save/Open button.
+                                       If answer = DialogResult.OK AndAlso f.GetType().DeclaringType Is GetType(CommonDialog) Then
+                                           f.AcceptButton.PerformClick()
+                                       Else
+                                           f.DialogResult = answer
+                                       End If
                                    End If
                                Next
                            End Sub

@@ -74,10 +74,10 @@ Public Class Dialog_cj_toExcel
 
     Private Sub Dialog_cj_toExce_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         Dim allname As String = allgroupnames()
-        Dim names() As String = Split(allname, "˙")
+        Dim names() As String = Split(allname, "#")
         CheckedListGroup.Items.Clear()
         For i As Integer = 0 To UBound(names)
-            ' Empty pieces of the "˙"-separated list are dropped, and every group starts checked.
+            ' Empty pieces of the "#"-separated list are dropped, and every group starts checked.
             If names(i) <> "" Then CheckedListGroup.Items.Add(names(i), True)
         Next
     End Sub

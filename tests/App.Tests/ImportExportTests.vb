@@ -1,0 +1,195 @@
+Imports System.IO
+Imports System.Net
+Imports System.Net.Sockets
+Imports System.Data.OleDb
+Imports Xunit
+Imports drareno
+Imports drareno.ModuleMain
+
+' Reports, exports, registration and the event portal (issue 14), each through its form's own code,
+' started as the unregistered program starts.
+Public Class ImportExportTests
+    Public Sub New()
+        NT888 = False
+        RegUnit = "未注册用户"
+        RegUsername = "未注册"
+        RegUserCode = "NO Code"
+        Shown.Clear()
+        Said.Clear()
+    End Sub
+
+    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataRowCollection
+        Dim t As New DataTable
+        Using cn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
+            Call New OleDbDataAdapter(sql, cn).Fill(t)
+        End Using
+        Return t.Rows
+    End Function
+
+    Private Shared Sub Until(ByVal done As Func(Of Boolean))
+        Dim limit = Now.AddSeconds(20)
+        While Not done() AndAlso Now < limit
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        End While
+    End Sub
+
+    ' A web server on 127.0.0.1 (also usable as the proxy): each request line is kept and answered with reply(line).
+    Private Shared Function Serve(ByVal reply As Func(Of String, Byte()), ByVal requests As List(Of String)) As TcpListener
+        Dim l As New TcpListener(IPAddress.Loopback, 0)
+        l.Start()
+        Dim t As New Threading.Thread(
+            Sub()
+                Try
+                    Do
+                        Using c = l.AcceptTcpClient(), s = c.GetStream(), r As New StreamReader(s)
+                            Dim line = r.ReadLine(), h = "", n = 0
+                            Do
+                                h = r.ReadLine()
+                                If h.StartsWith("Content-Length:", StringComparison.OrdinalIgnoreCase) Then n = CInt(h.Substring(15))
+                            Loop Until h = ""
+                            r.Read(New Char(n) {}, 0, n)
+                            SyncLock requests
+                                requests.Add(line)
+                            End SyncLock
+                            Dim body = reply(line)
+                            Dim head = Text.Encoding.ASCII.GetBytes("HTTP/1.1 200 OK" & vbCrLf & "Content-Length: " & body.Length & vbCrLf & "Connection: close" & vbCrLf & vbCrLf)
+                            s.Write(head, 0, head.Length)
+                            s.Write(body, 0, body.Length)
+                        End Using
+                    Loop
+                Catch ex As Exception When TypeOf ex Is SocketException OrElse TypeOf ex Is ObjectDisposedException
+                End Try
+            End Sub) With {.IsBackground = True}
+        t.Start()
+        Return l
+    End Function
+
+    ' G3: showing the medal table resets the counts and lists the chosen type's teams, ranked; unregistered, its export is refused.
+    <Fact>
+    Public Sub GoldListListsTheTypesTeamsAndRefusesTheExport()
+        Dim file = NewMeet()
+        Exec(file, "insert into Input (TeamN) values (?)", "甲组")
+        Exec(file, "insert into Team (GoldM, GoldF, Team, Sex, Type, Bz) values (?, ?, ?, ?, ?, ?)", 2, 1, "一队", "男子", "甲组", "a")
+        Exec(file, "insert into Team (GoldM, GoldF, Team, Sex, Type, Bz) values (?, ?, ?, ?, ?, ?)", 5, 0, "二队", "女子", "甲组", "b")
+        Exec(file, "insert into Team (GoldM, GoldF, Team, Sex, Type, Bz) values (?, ?, ?, ?, ?, ?)", 9, 9, "三队", "男子", "乙组", "c")
+        Using f As New GoldList
+            f.Show()
+            ' The rebuild runs on the first Activated, which Xvfb without a window manager does not send.
+            GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {EventArgs.Empty})
+            Assert.All(Rows(file, "select GoldM, GoldF from Team").Cast(Of DataRow), Sub(r) Assert.Equal("0|0", String.Join("|", r.ItemArray)))
+            Assert.Equal(3, f.Grid1.Rows)
+            Assert.Equal({"1", "二队", "2", "一队"}, {f.Grid1.Cell(1, 0).Text, f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 0).Text, f.Grid1.Cell(2, 5).Text})
+
+            Dim xls = Path.Combine(Environment.CurrentDirectory, "甲组_金牌榜.xls")
+            ' After the refusal it runs write.exe, which Linux has not: FileNotFoundException.
+            Record.Exception(Sub() Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick()))
+            Assert.Contains("尚未注册，不能保存！！", Said)
+            Assert.False(IO.File.Exists(xls))
+        End Using
+    End Sub
+
+    ' H1: the summary export writes a sheet per group: its units, and each unit's entrants under the place headings.
+    <Fact>
+    Public Sub ResultsToExcelWritesTheGroupsSheet()
+        Dim file = NewMeet()
+        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "1", "0", "0")
+        Exec(file, "create table max甲男组 (名次号 TEXT)")
+        Exec(file, "insert into max甲男组 (名次号) values (?)", "A")
+        Exec(file, "create table max甲男组总分 (单位名称 TEXT, 分组号 TEXT, 原名次号 TEXT, 原成绩 TEXT, 原得分 TEXT, 项目 TEXT, allsex TEXT)")
+        Exec(file, "insert into max甲男组总分 values (?, ?, ?, ?, ?, ?, ?)", "3", "1", "2", "12.5", "7", "甲男组", "男女")
+        Exec(file, "create table max (UnitLongname TEXT, Stud_GroupID TEXT, EventResult DOUBLE, cj TEXT, EventSource TEXT, 单位号数 TEXT, 单位名称 TEXT, 项目 TEXT)")
+        Exec(file, "insert into max values (?, ?, ?, ?, ?, ?, ?, ?)", "5", "张三", 85, "", "", "3", "A", "甲男组")
+        Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
+        Using f As New Dialog_cj_toExcel
+            f.Show()
+            Assert.Equal({"甲男组"}, f.CheckedListGroup.Items.Cast(Of String)())
+            ' OK_Button hands the checked groups and the file to a worker thread; Mono's forms cannot be
+            ' shown from one, so the export runs here with what OK_Button hands it.
+            Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+            f.GetType().GetField("Groups", bf).SetValue(f, "甲男组˙")
+            f.GetType().GetField("OutPut_Files", bf).SetValue(f, xls)
+            Answering(DialogResult.No, Sub() f.GetType().GetMethod("Get_Excel_Score1", bf).Invoke(f, Nothing))
+        End Using
+        Using s = IO.File.OpenRead(xls)
+            Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheet("甲男组")
+            Assert.Equal("A", sheet.GetRow(0).GetCell(5).StringCellValue)
+            Assert.Equal({"1", "2", "甲男组", "张三"}, {0, 1, 2, 6}.Select(Function(c) sheet.GetRow(2).GetCell(c).StringCellValue))
+            Assert.Equal(85.0, sheet.GetRow(2).GetCell(7).NumericCellValue)
+        End Using
+        IO.File.Delete(xls)
+    End Sub
+
+    ' M1: a wrong key is refused and the stored registration is cleared.
+    <Fact>
+    Public Sub RegistrationRefusesAWrongKey()
+        Dim ini = Path.Combine(Application.StartupPath, "longestin.ini")
+        Try
+            Using f As New MySoft
+                ' Its Load cannot read the machine code on Mono (no WMI baseboard, no disk serial): it says so.
+                Answering(DialogResult.OK, Sub() f.Show())
+                f.TextBox1.Text = "某单位"
+                f.TextBox2.Text = "0000-1111-2222-3333"
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+            Assert.Contains("输入的硬件设备号或软件序列号不匹配!", Said)
+            Assert.Equal("NODATA", RegUserCode)
+            Assert.Equal("NODATA", GetINI("Setting", "Rere", "", ini))
+        Finally
+            IO.File.Delete(ini)
+        End Try
+    End Sub
+
+    ' K1: logging in stores the account the portal hands back (the portal reached through a proxy on 127.0.0.1).
+    <Fact>
+    Public Sub PortalLoginStoresTheAccount()
+        Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
+        Dim requests As New List(Of String)
+        Dim server = Serve(Function(line) Text.Encoding.UTF8.GetBytes(If(line.Contains("get_key.php"), "abc|def", "")), requests)
+        Dim proxy = WebRequest.DefaultWebProxy
+        WebRequest.DefaultWebProxy = New WebProxy("http://" & server.LocalEndpoint.ToString())
+        Try
+            Using f As New Login51YDH
+                f.Show()
+                f.user_name.Text = "u1"
+                f.pass_word.Text = "p1"
+                Answering(DialogResult.OK, Sub() f.OK.PerformClick())
+            End Using
+            Assert.Contains("get_key.php?borrow_username=u1&pass_word=p1", requests(0))
+            Assert.Equal("abc", GetINI("borrow_infs", "user_name", "", ini))
+            Assert.Equal("def", GetINI("borrow_infs", "pass_word", "", ini))
+        Finally
+            WebRequest.DefaultWebProxy = proxy
+            server.Stop()
+            IO.File.Delete(ini)
+        End Try
+    End Sub
+
+    ' K4: the meet file named in sports.ini is looked up on the portal (the sportlink setting) and saved.
+    <Fact>
+    Public Sub DownloadSavesTheMeetFile()
+        Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        Dim requests As New List(Of String)
+        Dim server = Serve(Function(line) Text.Encoding.UTF8.GetBytes(If(line.Contains("queryfile.aspx"), "7^meet", "MEETDATA")), requests)
+        Try
+            WriteINI("setting", "sportlink", "http://" & server.LocalEndpoint.ToString() & "/", ini)
+            WriteINI("setting", "filename", "F1", ini)
+            WriteINI("setting", "Password", "P1", ini)
+            WriteINI("setting", "FileDBPath", folder, ini)
+            Using f As New file_download
+                Answering(DialogResult.OK,
+                          Sub()
+                              f.Show()
+                              Until(Function() f.IsDisposed)
+                          End Sub)
+            End Using
+            Assert.Contains("/queryfile.aspx?filename=F1&password=P1", requests(0))
+            Assert.Equal("MEETDATA", IO.File.ReadAllText(Path.Combine(folder, "meet.exe")))
+        Finally
+            server.Stop()
+            IO.File.Delete(ini)
+        End Try
+    End Sub
+End Class
