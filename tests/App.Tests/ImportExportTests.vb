@@ -120,6 +120,19 @@ Public Class ImportExportTests
         IO.File.Delete(xls)
     End Sub
 
+    ' B9 (b): unregistered, importing a whole folder of entry forms is refused and no import starts.
+    <Fact>
+    Public Sub ExcelFolderImportIsRefusedUnregistered()
+        NewMeet()
+        Using f As New ExcelToItem
+            f.Show()
+            ' After the refusal it runs explorer, which Linux has not: FileNotFoundException.
+            Record.Exception(Sub() Answering(DialogResult.OK, Sub() f.Button3.PerformClick()))
+            Assert.Contains(Said, Function(s) s.Contains("在使用本软件时您需要获得使用授权"))
+            Assert.Null(f.GetType().GetField("t", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+        End Using
+    End Sub
+
     ' M1: a wrong key is refused and the stored registration is cleared.
     <Fact>
     Public Sub RegistrationRefusesAWrongKey()
@@ -190,6 +203,7 @@ Public Class ImportExportTests
         Finally
             server.Stop()
             IO.File.Delete(ini)
+            Directory.Delete(folder, True)
         End Try
     End Sub
 End Class
