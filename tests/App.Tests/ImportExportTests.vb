@@ -153,15 +153,14 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ' K1: logging in stores the account the portal hands back (the portal reached through a proxy on 127.0.0.1).
+    ' K1: logging in stores the account the portal hands back (the portal address is the sportlink setting, here 127.0.0.1).
     <Fact>
     Public Sub PortalLoginStoresTheAccount()
         Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
         Dim requests As New List(Of String)
         Dim server = Serve(Function(line) Text.Encoding.UTF8.GetBytes(If(line.Contains("get_key.php"), "abc|def", "")), requests)
-        Dim proxy = WebRequest.DefaultWebProxy
-        WebRequest.DefaultWebProxy = New WebProxy("http://" & server.LocalEndpoint.ToString())
         Try
+            WriteINI("setting", "sportlink", "http://" & server.LocalEndpoint.ToString() & "/", ini)
             Using f As New Login51YDH
                 f.Show()
                 f.user_name.Text = "u1"
@@ -172,7 +171,6 @@ Public Class ImportExportTests
             Assert.Equal("abc", GetINI("borrow_infs", "user_name", "", ini))
             Assert.Equal("def", GetINI("borrow_infs", "pass_word", "", ini))
         Finally
-            WebRequest.DefaultWebProxy = proxy
             server.Stop()
             IO.File.Delete(ini)
         End Try

@@ -9,7 +9,7 @@ Public Class Login51YDH
         Dim Arr As Integer
 
         If pass_word.Text <> "" And user_name.Text <> "" Then
-            weblogin = PostData("http://www.platform.example/get_key.php?borrow_username=" & user_name.Text & "&pass_word=" & pass_word.Text, "")
+            weblogin = PostData(sportlink & "get_key.php?borrow_username=" & user_name.Text & "&pass_word=" & pass_word.Text, "")
             read_ini = Application.StartupPath & "\sports.ini"
             WriteINI("borrow_infs", "user_name", "", read_ini)
             WriteINI("borrow_infs", "pass_word", "", read_ini)
@@ -78,7 +78,7 @@ exit_button:
         password = GetINI("borrow_infs", "pass_word", "", read_ini)
 
         If username <> "" And password <> "" Then
-            weblogin = PostData("http://www.platform.example/borrow_member_login.php", "user_name=" + username + "|" + password)
+            weblogin = PostData(sportlink & "borrow_member_login.php", "user_name=" + username + "|" + password)
             Dim tmp_pwd As New Object
             Dim Byte4() As Byte
             tmp_pwd = New System.Security.Cryptography.SHA384Managed

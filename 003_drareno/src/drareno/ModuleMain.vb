@@ -83,6 +83,12 @@ Module ModuleMain
     Public Const FzglTable As String = "T_Item"
     ' Jet 连接串前缀（itemcheck.10、ItemTimecost 以 Provider 引用，后接数据库文件路径）。
     Public Const Provider As String = "provider=microsoft.jet.oledb.4.0;data source="
+    ' 平台地址：sports.ini [setting] sportlink，以 "/" 结尾，调用处直接接上页面名（file_download 与 Login51YDH 共用）
+    Public ReadOnly Property sportlink As String
+        Get
+            Return GetINI("setting", "sportlink", "http://www.platform.example/", Application.StartupPath & "\sports.ini")
+        End Get
+    End Property
 
     Private Declare Function WritePrivateProfileString Lib "kernel32" Alias "WritePrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
     Private Declare Function GetPrivateProfileString Lib "kernel32" Alias "GetPrivateProfileStringA" (ByVal lpApplicationName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer

@@ -6,12 +6,6 @@ Public Class file_download
     Dim filename As String
     Public Downfilename As String = ""
     Private Const sMsgTitle As String = "提示"
-    ' 平台地址：sports.ini [setting] sportlink，以 "/" 结尾，调用处直接接上页面名
-    Private ReadOnly Property sportlink As String
-        Get
-            Return GetINI("setting", "sportlink", "http://www.platform.example/", Application.StartupPath & "\sports.ini")
-        End Get
-    End Property
     Private Sub file_download_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         myWebClient = New WebClient()
         AddHandler myWebClient.DownloadFileCompleted, AddressOf DownloadDataCompleted
