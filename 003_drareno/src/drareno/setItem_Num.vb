@@ -7,8 +7,9 @@ Namespace drareno
 ''' </summary>
 Public Class setItem_Num
     ''' <summary>
-    ''' Comma-separated list of 15 counts (as the group's cell holds them) in the order J1 to J12, then QN1 to QN3. If it is Nothing,
-    ''' has no "," or has fewer than 15 fields, the INI file is used instead.
+    ''' Comma-separated list of 15 counts (as the group's cell holds them) in the order J1 to J12,
+    ''' then QN1 to QN3. If it is Nothing, has no "," or has fewer than 15 fields, the INI file is
+    ''' used instead.
     ''' </summary>
     Public num_str As String '接收传递过来的数据
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
