@@ -1,0 +1,258 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports drareno
+
+' The main window and the start (issue 15). The main window is the program's own default instance,
+' never shown (its Load runs the start gates) and never closed (its Disposed ends the process): each
+' test sets the state that the unregistered start leaves, opens a meet file made from the schema and
+' drives the window's menu items and handlers.
+Public Class MainWindowTests
+    Const Flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    Private Shared Function Main() As SpcmsMain
+        Dim my = GetType(SpcmsMain).Assembly.GetType("My.MyProject")
+        Dim forms = my.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim m = DirectCast(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
+        ' The recent list's registry names, as Welcome reads them.
+        GetType(SpcmsMain).GetField("A_Name", Flags).SetValue(m, "morsports50")
+        GetType(SpcmsMain).GetField("S_Name", Flags).SetValue(m, "setupfile")
+        ModuleMain.MaxRFiles = 5
+        Return m
+    End Function
+
+    Private Shared Sub Run(ByVal m As SpcmsMain, ByVal handler As String, ByVal ParamArray args() As Object)
+        GetType(SpcmsMain).GetMethod(handler, Flags).Invoke(m, args)
+    End Sub
+
+    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataRowCollection
+        Dim t As New DataTable
+        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
+            da.Fill(t)
+        End Using
+        Return t.Rows
+    End Function
+
+    ' Answers a job's dialogs: a file dialog by its Save button (the name it was given), a message by OK.
+    Private Shared Sub Saving(ByVal job As Action)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If Not f.Modal Then Continue For
+                                   Dim save = All(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                                   If save IsNot Nothing Then save.PerformClick() Else f.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    ' Mono keeps a control's own visibility apart from its (unshown) parents'.
+    Private Shared Function OwnVisible(ByVal c As Control) As Boolean
+        Return CBool(GetType(Control).GetField("is_visible", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c))
+    End Function
+
+    ' Started plainly, the program stops at its first gate (no companion program): exit code 0 and
+    ' no unhandled exception.
+    <Fact>
+    Public Sub PlainStartStopsAtTheFirstGate()
+        Dim root = New DirectoryInfo(Path.GetDirectoryName(GetType(SpcmsMain).Assembly.Location))
+        While Not Directory.Exists(Path.Combine(root.FullName, "003_drareno"))
+            root = root.Parent
+        End While
+        Dim appDir = Path.Combine(root.FullName, "003_drareno", "src", "bin", "Debug", "net48")
+        Dim psi As New ProcessStartInfo("mono", "sports.exe") With {.WorkingDirectory = appDir, .UseShellExecute = False, .RedirectStandardError = True, .RedirectStandardOutput = True}
+        Using p = Process.Start(psi)
+            Dim err = p.StandardError.ReadToEndAsync()
+            p.StandardOutput.ReadToEndAsync()
+            If Not p.WaitForExit(60000) Then
+                p.Kill()
+                Assert.Fail("sports.exe did not stop")
+            End If
+            Assert.Equal(0, p.ExitCode)
+            Assert.DoesNotContain("Exception", err.Result)
+        End Using
+    End Sub
+
+    ' Open a meet through the recent-files routine, close it, and reopen it from the recent list.
+    ' The routine reads its settings from sportinfo20.ini beside the program, two of them as Boolean.
+    <Fact>
+    Public Sub MeetOpensClosesAndReopensFromTheRecentList()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Dim ini = Path.Combine(Application.StartupPath, "sportinfo20.ini")
+        ModuleMain.WriteINI("部分欢迎界面", "不显示欢迎窗口的条件", "False", ini)
+        ModuleMain.WriteINI("部分查询窗口", "项目名称设置代码", "False", ini)
+        Exec(file, "insert into sportinfo (c0, c1, c3) values (?, ?, ?)", "秋季运动会", "False", "田径")
+        ModuleMain.OpenFileName = ""
+        Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(file))))
+        Assert.Equal(file, ModuleMain.OpenFileName)
+        Assert.Equal("田径", ModuleMain.Sport_Type)
+        Assert.True(m.Panel1.Enabled)
+        Dim recent = m.MenuStrip1.DropDownItems(0)
+        Assert.Equal(file, recent.Text)
+
+        m.CloseDb.PerformClick()
+        Assert.Equal("", ModuleMain.OpenFileName)
+        Assert.Equal("", ModuleMain.NowTable)
+
+        Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(recent)))
+        Assert.Equal(file, ModuleMain.OpenFileName)
+        IO.File.Delete(ini)
+    End Sub
+
+    ' Welcome lists the meets the main window wrote to the recent list, newest first.
+    <Fact>
+    Public Sub WelcomeShowsTheRecentMeets()
+        Dim m = Main()
+        Dim older = NewMeet()
+        Dim newer = NewMeet()
+        m.FilesTomenu(older)
+        m.FilesTomenu(newer)
+        Using w As New Welcome
+            w.Show()
+            Assert.Equal(newer, w.LinkLabelfilename1.Text)
+            Assert.Equal(older, w.LinkLabelfilename2.Text)
+            Assert.False(m.MenuStrip.Enabled)
+        End Using
+        Assert.True(m.MenuStrip.Enabled)
+    End Sub
+
+    ' Units grid: the dw table is shown, a cell edit and a new row reach the meet file on save.
+    <Fact>
+    Public Sub UnitGridEditsAreSaved()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into dw (单位名称) values (?)", "一中")
+        m.FormUNLock()
+        m.dwglToolStripMenuItem.PerformClick()
+        Assert.Equal("dw", ModuleMain.NowTable)
+        Assert.Equal("一中", m.Grid1.Cell(1, 2).Text)
+        m.Grid1.Cell(1, 2).Text = "实验一中"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal("实验一中", Rows(file, "select 单位名称 from dw")(0)(0))
+    End Sub
+
+    ' Groups grid: the zx table is shown with the rows the group dialog adds.
+    <Fact>
+    Public Sub GroupGridShowsTheGroups()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into zx (组名) values (?)", "甲组")
+        m.FormUNLock()
+        m.FZGLToolStripMenuItem.PerformClick()
+        Assert.Equal("zx", ModuleMain.NowTable)
+        Assert.Equal("甲组", m.Grid1.Cell(1, 2).Text)
+    End Sub
+
+    ' Duplicate bibs: a repeated number is marked red, the first one stays.
+    <Fact>
+    Public Sub DuplicateBibsAreMarked()
+        Dim m = Main()
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 4
+        m.Grid1.Cols = 4
+        m.Grid1.Cell(1, 3).Text = "0101"
+        m.Grid1.Cell(2, 3).Text = "0102"
+        m.Grid1.Cell(3, 3).Text = "0101"
+        m.Grid1.Cell(3, 3).ForeColor = Color.Black
+        m.Grid1.Cell(1, 3).ForeColor = Color.Black
+        Answering(DialogResult.OK, Sub() Run(m, "Button3_Click", m.Button3, EventArgs.Empty))
+        Assert.Equal(Color.Red, m.Grid1.Cell(3, 3).ForeColor)
+        Assert.Equal(Color.Black, m.Grid1.Cell(1, 3).ForeColor)
+    End Sub
+
+    ' Grid to Excel is refused when unregistered: the notice, then the purchase program is started
+    ' (absent here), and no file is written.
+    <Fact>
+    Public Sub GridToExcelIsRefusedWhenUnregistered()
+        Dim m = Main()
+        Dim file = NewMeet()
+        m.FormUNLock()
+        m.dwglToolStripMenuItem.PerformClick()
+        Dim xls = Path.ChangeExtension(file, ".xls")
+        m.LabelDQWZ.Text = xls
+        Dim err As Exception = Nothing
+        Saving(Sub()
+                                       Try
+                                           m.ToolStripButtonToExcel.PerformClick()
+                                       Catch ex As Exception
+                                           err = ex
+                                       End Try
+                                   End Sub)
+        Assert.IsType(Of FileNotFoundException)(err)
+        Assert.False(IO.File.Exists(xls))
+    End Sub
+
+    ' Backup: a copy of the open meet goes to the backup folder.
+    <Fact>
+    Public Sub BackupCopiesTheMeet()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ' The meet's path as the program sees it on Windows: the backup takes the name after the last "\".
+        ModuleMain.OpenFileName = Path.GetDirectoryName(file) & "\" & Path.GetFileName(file)
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        ModuleMain.FileBackPath = folder
+        Try
+            Answering(DialogResult.OK, Sub() m.SaveAsToolStripMenuItem.PerformClick())
+        Catch ex As ComponentModel.Win32Exception
+            ' Opening the folder in a file manager: none under the test display.
+        End Try
+        Dim copies = Directory.GetFiles(folder, "*.sbf")
+        Assert.Single(copies)
+        Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(copies(0)))
+    End Sub
+
+    ' Font size: the big font scales the tagged panes by 1.5, the small one restores them.
+    <Fact>
+    Public Sub FontSizeScalesThePanes()
+        Dim m = Main()
+        Dim b = m.Button01
+        Dim size = b.Font.Size
+        Run(m, "setTag", m)
+        m.ToolStripMenuItem_FontBig.PerformClick()
+        Assert.Equal(size * 1.5F, b.Font.Size, 1)
+        Assert.True(m.ToolStripMenuItem_FontBig.Checked)
+        m.ToolStripMenuItem_FontSmall.PerformClick()
+        Assert.Equal(size, b.Font.Size, 1)
+        Assert.False(m.ToolStripMenuItem_FontBig.Checked)
+    End Sub
+
+    ' Show/hide panes: tool bar, status bar and the folder pane toggle with their menu items.
+    <Fact>
+    Public Sub PanesShowAndHide()
+        Dim m = Main()
+        Dim bar = OwnVisible(m.ToolStrip)
+        m.ToolBarToolStripMenuItem.Checked = bar
+        m.ToolBarToolStripMenuItem.PerformClick()
+        Assert.Equal(Not bar, OwnVisible(m.ToolStrip))
+        m.ToolBarToolStripMenuItem.PerformClick()
+        Assert.Equal(bar, OwnVisible(m.ToolStrip))
+        Dim status = OwnVisible(m.StatusStrip)
+        m.statusBarToolStripMenuItem.Checked = status
+        m.statusBarToolStripMenuItem.PerformClick()
+        Assert.Equal(Not status, OwnVisible(m.StatusStrip))
+        Dim folders = m.SplitContainer.Panel1Collapsed
+        m.FoldersToolStripMenuItem.PerformClick()
+        Assert.Equal(Not folders, m.SplitContainer.Panel1Collapsed)
+    End Sub
+
+    ' A form whose designer reads My.Resources (issue 6) is made without error, with its image.
+    <Fact>
+    Public Sub DesignerResourcesLoad()
+        Using f As New ItemPass
+            Assert.NotNull(f.PictureBox1.BackgroundImage)
+        End Using
+    End Sub
+End Class
