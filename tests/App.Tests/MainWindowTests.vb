@@ -194,6 +194,79 @@ Public Class MainWindowTests
         Assert.False(IO.File.Exists(xls))
     End Sub
 
+    ' Entry check on leaving an edited cell: full-width digits become half-width, a quantity that is
+    ' not a number is refused and cleared.
+    <Fact>
+    Public Sub EditedCellIsChecked()
+        Dim m = Main()
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 3
+        m.Grid1.Cols = 9
+        m.LabelDQWZ.Text = "单据查询"
+        m.Grid1.Cell(1, 7).SetFocus()
+        m.Grid1.Cell(1, 7).Text = "１２"
+        Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+        m.Grid1.Cell(2, 7).SetFocus()
+        Assert.Equal("12", m.Grid1.Cell(1, 7).Text)
+        m.Grid1.Cell(2, 7).Text = "十二"
+        Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+        Answering(DialogResult.OK, Sub() m.Grid1.Cell(1, 7).SetFocus())
+        Assert.Equal("", m.Grid1.Cell(2, 7).Text)
+        m.Grid1.Cell(1, 7).Text = "x"
+        m.Grid1.Cell(2, 7).SetFocus()
+        Assert.Equal("x", m.Grid1.Cell(1, 7).Text)
+    End Sub
+
+    ' Team-event counts: per group and team event, the athletes entered, or none at all (red).
+    <Fact>
+    Public Sub TeamEventCountsAreListed()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ModuleMain.ItemName_LF = True
+        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "乙组", "True", "False", "False")
+        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x100", "男", True, "男甲组")
+        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x200", "男", True, "男乙组")
+        Exec(file, "insert into 项目分组 (iid, groupname) values (?, ?)", "1", "男甲组")
+        Exec(file, "insert into 运动员 (运动员编号, 性别, iid) values (?, ?, ?)", "0101", "男", "1")
+        Answering(DialogResult.OK, Sub() Run(m, "LinkLabelJCGL_LinkClicked", m.LinkLabelJCGL, Nothing))
+        Assert.Equal(3, m.Grid1.Rows)
+        Assert.Equal("男甲组", m.Grid1.Cell(1, 1).Text)
+        Assert.Equal("4x100", m.Grid1.Cell(1, 2).Text)
+        Assert.Equal("运动员不足1人", m.Grid1.Cell(1, 4).Text)
+        Assert.Equal("男乙组", m.Grid1.Cell(2, 1).Text)
+        Assert.Equal("未发生报名", m.Grid1.Cell(2, 4).Text)
+        Assert.Equal(Color.Red, m.Grid1.Cell(2, 4).ForeColor)
+    End Sub
+
+    ' Athletes list: the first column of its rows is offered in the unit filter. (Choosing a unit then
+    ' rebinds the grid to a table named by a hidden string: not reachable here.)
+    <Fact>
+    Public Sub AthleteListOffersItsUnits()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into 运动员一览表 (c0) values (?)", "一中")
+        m.FormUNLock()
+        Answering(DialogResult.OK, Sub() Run(m, "LinkLabel2_LinkClicked", m.LinkLabel2, Nothing))
+        Assert.Equal({"所有", "一中"}, m.ComboBoxUnit.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray())
+        Assert.Equal("所有参赛队员一览表", m.LabelDQWZ.Text)
+    End Sub
+
+    ' Records grid: a record edited in the grid reaches the meet file.
+    <Fact>
+    Public Sub RecordGridEditsAreSaved()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into 记录 (记录, 成绩) values (?, ?)", "100米", "10.9")
+        m.FormUNLock()
+        m.jlglToolStripMenuItem.PerformClick()
+        Assert.Equal("记录", ModuleMain.NowTable)
+        Assert.Equal("10.9", m.Grid1.Cell(1, 3).Text)
+        m.Grid1.Cell(1, 3).Text = "10.8"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal("10.8", Rows(file, "select 成绩 from 记录")(0)(0))
+    End Sub
+
     ' Backup: a copy of the open meet goes to the backup folder.
     <Fact>
     Public Sub BackupCopiesTheMeet()

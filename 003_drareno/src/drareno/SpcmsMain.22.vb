@@ -264,8 +264,8 @@ Partial Public Class SpcmsMain
             osprinfoDataset = New DataSet
             Dim str As String
             conn.Open()
-            ' Groups come from allgroupnames() as a comma list; empty entries are skipped.
-            Dim MyIname() As String = Split(allgroupnames(), ",")
+            ' Groups come from allgroupnames() as a "#" list; empty entries are skipped.
+            Dim MyIname() As String = Split(allgroupnames(), "#")
             For K As Integer = 0 To (MyIname.Length - 1)
                 If MyIname(K) <> "" Then
                     Dim groupname As String = MyIname(K)
@@ -306,15 +306,15 @@ Partial Public Class SpcmsMain
                         da.SelectCommand.Parameters.AddWithValue("?", myproject)
                         da.Fill(oDS, "tmp")
                         n = oDS.Tables("tmp").Rows.Count
-                        ' Both zero gives "未发生报名". When only n is zero, i alone is reported; for
+                        ' AddItem's fields are tab-separated (they were joined with ","). Both zero gives "未发生报名". When only n is zero, i alone is reported; for
                         ' example, i=3 gives "运动员不足3人". Column 5 gets "-" when mysex is none of 男,
                         ' 女 or 不限.
                         If n = 0 And i = 0 Then
-                            Grid1.AddItem(groupname & "," & myproject & "," & mysex & "," & "未发生报名" & "," & IIf(mysex <> "男" And mysex <> "女" And mysex <> "不限", "-", ""), True)
+                            Grid1.AddItem(groupname & vbTab & myproject & vbTab & mysex & vbTab & "未发生报名" & vbTab & IIf(mysex <> "男" And mysex <> "女" And mysex <> "不限", "-", ""), True)
                         ElseIf (n = 0 And i > 0) Then
-                            Grid1.AddItem(groupname & "," & myproject & "," & mysex & "," & "运动员不足" & i & "人" & "," & IIf(mysex <> "男" And mysex <> "女" And mysex <> "不限", "-", ""), True)
+                            Grid1.AddItem(groupname & vbTab & myproject & vbTab & mysex & vbTab & "运动员不足" & i & "人" & vbTab & IIf(mysex <> "男" And mysex <> "女" And mysex <> "不限", "-", ""), True)
                         Else
-                            Grid1.AddItem(groupname & "," & myproject & "," & mysex & ",运动员不足" & i & ",运动员多出" & n & "人", True)
+                            Grid1.AddItem(groupname & vbTab & myproject & vbTab & mysex & vbTab & "运动员不足" & i & vbTab & "运动员多出" & n & "人", True)
                         End If
 
                         ' Red marks rows with no entries and rows whose sex value is not one of

@@ -205,7 +205,7 @@ CREATE TABLE "計劃項目記錄Master" ("運動名稱" TEXT, "組別C" TEXT, "�
 CREATE TABLE "计分" ("IA组别" TEXT, "IB项目" TEXT, "IL项目类型" TEXT, "赛制" TEXT);
 CREATE TABLE "计数器" ("项目" TEXT, "组别" TEXT, "类型" TEXT, "小分组" TEXT, "分标题" TEXT);
 CREATE TABLE "订单总表" ("内容" TEXT, "组名" TEXT, "项目" TEXT, "按日期" TEXT, "到访数量" TEXT, "顾客性质" TEXT, "类型" TEXT, "具体时间" TEXT, "按具体时间" TEXT, "Item_Type" TEXT, "时间段数量" TEXT, "费用" TEXT, "ID" TEXT);
-CREATE TABLE "记录" ("记录" TEXT, "成绩" TEXT);
+CREATE TABLE "记录" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "记录" TEXT, "成绩" TEXT);
 CREATE TABLE "赛程确定" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "赛程设置" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "赛程设置明细" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
