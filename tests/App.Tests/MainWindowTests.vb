@@ -267,6 +267,65 @@ Public Class MainWindowTests
         Assert.Equal("10.8", Rows(file, "select 成绩 from 记录")(0)(0))
     End Sub
 
+    ' Results per group: the group's report is headed with its name and the result columns; the page
+    ' orientation is kept in options.ini.
+    <Fact>
+    Public Sub GroupResultsReportIsHeaded()
+        Dim m = Main()
+        NewMeet()
+        ModuleMain.Sportifo = ""
+        m.table_vertical.Checked = True
+        ' No sex chosen: the heading alone (the results query orders by a column spcms lacks).
+        m.CheckBoxMan.Checked = False : m.CheckBoxWoman.Checked = False : m.CheckBoxHw.Checked = False
+        m.ComboBox2.Text = "甲组"
+        Answering(DialogResult.OK, Sub() Run(m, "Button4_Click", m.Button4, EventArgs.Empty))
+        Assert.Equal("甲组（个人）", m.Grid1.Cell(1, 1).Text)
+        Assert.Equal("甲组", m.Grid1.Cell(2, 2).Text)
+        Assert.Equal("总名次", m.Grid1.Cell(2, 3).Text)
+        Dim ini = Path.Combine(Application.StartupPath, "options.ini")
+        Assert.Equal("True", ModuleMain.GetINI("Options", "ReportVerticalPage", "", ini))
+        IO.File.Delete(ini)
+    End Sub
+
+    ' Unit totals: one column per checked event, under the unit's title.
+    <Fact>
+    Public Sub UnitTotalsHaveAColumnPerEvent()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ModuleMain.Sportifo = ""
+        ModuleMain.ProUnitItem = False
+        For Each it In {"100米", "跳远", "铅球"}
+            Exec(file, "insert into itemck (itemname, itemorder) values (?, ?)", it, "1")
+        Next
+        ' No sex chosen: its query is not well formed (sexField and the group name without "=").
+        m.CheckBoxManJ.Checked = False : m.CheckBoxWomanJ.Checked = False : m.CheckBoxHHJ.Checked = False
+        m.ComboBox3.Text = "一中"
+        Answering(DialogResult.OK, Sub() Run(m, "Button5_Click", m.Button5, EventArgs.Empty))
+        Assert.Equal(3 + 3, m.Grid1.Cols)
+        Assert.Equal("一中体检表", m.Grid1.Cell(1, 1).Text)
+    End Sub
+
+    ' The results overview and the grade report are refused when unregistered: the notice, then the
+    ' accounts panel is started (absent here); the grid is left as it was.
+    <Fact>
+    Public Sub OverviewAndGradeReportAreRefusedWhenUnregistered()
+        Dim m = Main()
+        NewMeet()
+        For Each handler In {"Label53_Click", "Label54_Click"}
+            m.LabelDQWZ.Text = "-"
+            Dim err As Exception = Nothing
+            Answering(DialogResult.OK, Sub()
+                                           Try
+                                               Run(m, handler, m, EventArgs.Empty)
+                                           Catch ex As TargetInvocationException
+                                               err = ex.InnerException
+                                           End Try
+                                       End Sub)
+            Assert.IsType(Of FileNotFoundException)(err)
+            Assert.Equal("-", m.LabelDQWZ.Text)
+        Next
+    End Sub
+
     ' Backup: a copy of the open meet goes to the backup folder.
     <Fact>
     Public Sub BackupCopiesTheMeet()
