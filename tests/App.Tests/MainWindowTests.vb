@@ -128,7 +128,23 @@ Public Class MainWindowTests
         Assert.True(m.MenuStrip.Enabled)
     End Sub
 
-    ' Units grid: the dw table is shown, a cell edit and a new row reach the meet file on save.
+    ' Welcome's open link: Welcome steps aside for the main window's open dialog and comes back when
+    ' it is cancelled, with no meet open.
+    <Fact>
+    Public Sub WelcomeOpenLinkComesBackWhenCancelled()
+        Dim m = Main()
+        ModuleMain.OpenFileName = ""
+        Using w As New Welcome
+            w.Show()
+            FormDriver.Shown.Clear()
+            Answering(DialogResult.Cancel, Sub() GetType(Welcome).GetMethod("LinkLabel2_LinkClicked", Flags).Invoke(w, {w, Nothing}))
+            Assert.NotEmpty(FormDriver.Shown)
+            Assert.True(w.Visible)
+            Assert.Equal("", ModuleMain.OpenFileName)
+        End Using
+    End Sub
+
+    ' Units grid: the dw table is shown and a cell edit reaches the meet file on save.
     <Fact>
     Public Sub UnitGridEditsAreSaved()
         Dim m = Main()
