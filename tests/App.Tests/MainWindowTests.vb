@@ -171,6 +171,17 @@ Public Class MainWindowTests
         Assert.Equal("甲组", m.Grid1.Cell(1, 2).Text)
     End Sub
 
+    ' Events per group: with no groups set up it falls back to the groups grid. (With groups, the grid
+    ' binds to a table named by a hidden string: not reachable here.)
+    <Fact>
+    Public Sub EventsPerGroupFallsBackToGroupsWhenNoneAreSetUp()
+        Dim m = Main()
+        Dim file = NewMeet()
+        m.FormUNLock()
+        Answering(DialogResult.OK, Sub() m.fzxmglToolStripMenuItem.PerformClick())
+        Assert.Equal("zx", ModuleMain.NowTable)
+    End Sub
+
     ' Duplicate bibs: a repeated number is marked red, the first one stays.
     <Fact>
     Public Sub DuplicateBibsAreMarked()

@@ -135,7 +135,7 @@ CREATE TABLE "sysset2" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "
 CREATE TABLE "sysset3" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT, "c10" TEXT, "c11" TEXT, "LColNNY" INTEGER, "RColNNY" INTEGER);
 CREATE TABLE "sysset4" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "OK5B2" INTEGER);
 CREATE TABLE "T_GameResult" ("Score" TEXT, "GCode" TEXT, "Grp" TEXT);
-CREATE TABLE "T_Item" ("I_num" TEXT, "modified" BOOLEAN, "I_type" TEXT, "G_name" TEXT, "I_name" TEXT, "i_Timecost" TEXT);
+CREATE TABLE "T_Item" ("I_num" TEXT, "modified" BOOLEAN, "I_type" TEXT, "G_name" TEXT, "I_name" TEXT, "i_Timecost" TEXT, "ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "T_REGISTEREDPROJECT" ("Item_Class" TEXT, "GroupNAME" TEXT, "Item" TEXT);
 CREATE TABLE "T_Timecost" ("G_name" TEXT, "i_Item" TEXT, "I_name" TEXT, "I_num" TEXT, "I_type" TEXT, "I_cnt" TEXT);
 CREATE TABLE "tb_fenshu" ("xmvalue" TEXT, "xmtext" TEXT);
