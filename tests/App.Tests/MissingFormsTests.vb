@@ -119,6 +119,31 @@ Public Class MissingFormsTests
         Assert.Equal("少年组", Rows(file, "select 组名 from zx")(0)(0))
     End Sub
 
+    ' Grade scale: a new grade is checked (numeric bounds) and added to PESCOREGRAD in sports.mdb beside
+    ' the program.
+    <Fact>
+    Public Sub GradeIsAddedToTheScale()
+        Dim db = Path.Combine(Application.StartupPath, "sports.mdb")
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MissingFormsTests).Assembly.Location), "sports.mdb"), db, True)
+        Try
+            Using f As New Dialog_ADD_GRADE
+                f.Show()
+                f.ComboBoxItem.Text = "跳远"
+                f.TextBoxGrade.Text = "优秀"
+                f.TextBoxStart.Text = "五"
+                f.TextBoxEnd.Text = "6.5"
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+                Assert.Equal(0, Rows(db, "select * from PESCOREGRAD").Count)
+                f.TextBoxStart.Text = "5.8"
+                f.OK_Button.PerformClick()
+            End Using
+            Dim r = Rows(db, "select 体育项目, 性别, 评分等级, 评分起点, 起点比较 from PESCOREGRAD")(0)
+            Assert.Equal({"跳远", "男", "优秀", "5.8", ">="}, r.ItemArray.Select(Function(v) Convert.ToString(v, Globalization.CultureInfo.InvariantCulture)).ToArray())
+        Finally
+            IO.File.Delete(db)
+        End Try
+    End Sub
+
     ' Entries per unit of an event: OK stores the number in item.aunum.
     <Fact>
     Public Sub EntriesPerUnitAreStored()

@@ -5,3 +5,4 @@ CREATE TABLE "item_columnwidth" ("项目" TEXT);
 CREATE TABLE "itemgs" ("数据格式" TEXT, "项目" TEXT, "分组" TEXT);
 CREATE TABLE "Users" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
 CREATE TABLE "项目" ("数据格式" TEXT, "项目" TEXT, "分组" TEXT);
+CREATE TABLE "PESCOREGRAD" ("体育项目" TEXT, "性别" TEXT, "评分等级" TEXT, "评分起点" DOUBLE, "起点比较" TEXT, "评分止点" DOUBLE, "线下标识" TEXT, "评分" TEXT, "建立日期" DATETIME, "建立人" TEXT, "评分方式" TEXT);
