@@ -40,7 +40,7 @@ Public Class MainWindowTests
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
                                For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not f.Modal Then Continue For
+                                   If Not (f.Modal AndAlso f.IsHandleCreated AndAlso f.Visible) Then Continue For
                                    Dim save = All(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
                                    If save IsNot Nothing Then save.PerformClick() Else f.DialogResult = DialogResult.OK
                                Next
@@ -93,6 +93,14 @@ Public Class MainWindowTests
         Dim ini = Path.Combine(Application.StartupPath, "sportinfo20.ini")
         ModuleMain.WriteINI("部分欢迎界面", "不显示欢迎窗口的条件", "False", ini)
         ModuleMain.WriteINI("部分查询窗口", "项目名称设置代码", "False", ini)
+        Try
+            OpenCloseReopen(m, file)
+        Finally
+            IO.File.Delete(ini)
+        End Try
+    End Sub
+
+    Private Shared Sub OpenCloseReopen(ByVal m As SpcmsMain, ByVal file As String)
         Exec(file, "insert into sportinfo (c0, c1, c3) values (?, ?, ?)", "秋季运动会", "False", "田径")
         ModuleMain.OpenFileName = ""
         Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(file))))
@@ -108,7 +116,6 @@ Public Class MainWindowTests
 
         Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(recent)))
         Assert.Equal(file, ModuleMain.OpenFileName)
-        IO.File.Delete(ini)
     End Sub
 
     ' Welcome lists the meets the main window wrote to the recent list, newest first.
@@ -305,13 +312,16 @@ Public Class MainWindowTests
         ' No sex chosen: the heading alone (the results query orders by a column spcms lacks).
         m.CheckBoxMan.Checked = False : m.CheckBoxWoman.Checked = False : m.CheckBoxHw.Checked = False
         m.ComboBox2.Text = "甲组"
-        Answering(DialogResult.OK, Sub() Run(m, "Button4_Click", m.Button4, EventArgs.Empty))
+        Dim ini = Path.Combine(Application.StartupPath, "options.ini")
+        Try
+            Answering(DialogResult.OK, Sub() Run(m, "Button4_Click", m.Button4, EventArgs.Empty))
+            Assert.Equal("True", ModuleMain.GetINI("Options", "ReportVerticalPage", "", ini))
+        Finally
+            IO.File.Delete(ini)
+        End Try
         Assert.Equal("甲组（个人）", m.Grid1.Cell(1, 1).Text)
         Assert.Equal("甲组", m.Grid1.Cell(2, 2).Text)
         Assert.Equal("总名次", m.Grid1.Cell(2, 3).Text)
-        Dim ini = Path.Combine(Application.StartupPath, "options.ini")
-        Assert.Equal("True", ModuleMain.GetINI("Options", "ReportVerticalPage", "", ini))
-        IO.File.Delete(ini)
     End Sub
 
     ' Unit totals: one column per checked event, under the unit's title.
