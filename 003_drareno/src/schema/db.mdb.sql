@@ -19,6 +19,7 @@ CREATE TABLE "C单位名称表" ("ID" TEXT, "姓名" TEXT, "组别" TEXT, "项�
 CREATE TABLE "dataitem" ("instr" TEXT, "c1" TEXT);
 CREATE TABLE "Date_Ttime" ("Group_name" TEXT, "item_time" TEXT, "Date" TEXT);
 CREATE TABLE "dates" ("begindate" TEXT, "enddate" TEXT);
+CREATE TABLE "dw" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "单位名称" TEXT);
 CREATE TABLE "delsch" ("c0" TEXT, "c1" TEXT);
 CREATE TABLE "emptyfield" ("fname" TEXT, "yesno" BOOLEAN);
 CREATE TABLE "ending" ("time" TEXT);
@@ -134,7 +135,7 @@ CREATE TABLE "sysset2" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "
 CREATE TABLE "sysset3" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT, "c10" TEXT, "c11" TEXT, "LColNNY" INTEGER, "RColNNY" INTEGER);
 CREATE TABLE "sysset4" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "OK5B2" INTEGER);
 CREATE TABLE "T_GameResult" ("Score" TEXT, "GCode" TEXT, "Grp" TEXT);
-CREATE TABLE "T_Item" ("I_num" TEXT, "modified" BOOLEAN, "I_type" TEXT, "G_name" TEXT, "I_name" TEXT, "i_Timecost" TEXT);
+CREATE TABLE "T_Item" ("I_num" TEXT, "modified" BOOLEAN, "I_type" TEXT, "G_name" TEXT, "I_name" TEXT, "i_Timecost" TEXT, "ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "T_REGISTEREDPROJECT" ("Item_Class" TEXT, "GroupNAME" TEXT, "Item" TEXT);
 CREATE TABLE "T_Timecost" ("G_name" TEXT, "i_Item" TEXT, "I_name" TEXT, "I_num" TEXT, "I_type" TEXT, "I_cnt" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT);
 CREATE TABLE "tb_fenshu" ("xmvalue" TEXT, "xmtext" TEXT);
@@ -204,7 +205,7 @@ CREATE TABLE "計劃項目記錄Master" ("運動名稱" TEXT, "組別C" TEXT, "�
 CREATE TABLE "计分" ("IA组别" TEXT, "IB项目" TEXT, "IL项目类型" TEXT, "赛制" TEXT);
 CREATE TABLE "计数器" ("项目" TEXT, "组别" TEXT, "类型" TEXT, "小分组" TEXT, "分标题" TEXT);
 CREATE TABLE "订单总表" ("内容" TEXT, "组名" TEXT, "项目" TEXT, "按日期" TEXT, "到访数量" TEXT, "顾客性质" TEXT, "类型" TEXT, "具体时间" TEXT, "按具体时间" TEXT, "Item_Type" TEXT, "时间段数量" TEXT, "费用" TEXT, "ID" TEXT);
-CREATE TABLE "记录" ("记录" TEXT, "成绩" TEXT);
+CREATE TABLE "记录" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "记录" TEXT, "成绩" TEXT);
 CREATE TABLE "赛程确定" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "赛程设置" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "赛程设置明细" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
@@ -219,3 +220,4 @@ CREATE TABLE "项目成绩" ("Unitname" TEXT, "item" TEXT);
 CREATE TABLE "项目编号表" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "项目设置" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "1_hdw" ("stime" TEXT, "etime" TEXT);
+CREATE TABLE "zx" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "组名" TEXT);

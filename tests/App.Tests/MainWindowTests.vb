@@ -1,0 +1,427 @@
+Imports System.Data.OleDb
+Imports System.IO
+Imports System.Reflection
+Imports Xunit
+Imports drareno
+
+' The main window and the start (issue 15). The main window is the program's own default instance,
+' never shown (its Load runs the start gates) and never closed (its Disposed ends the process): each
+' test sets the state that the unregistered start leaves, opens a meet file made from the schema and
+' drives the window's menu items and handlers.
+Public Class MainWindowTests
+    Const Flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    Private Shared Function Main() As SpcmsMain
+        Dim my = GetType(SpcmsMain).Assembly.GetType("My.MyProject")
+        Dim forms = my.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
+        Dim m = DirectCast(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
+        ' The recent list's registry names, as Welcome reads them.
+        GetType(SpcmsMain).GetField("A_Name", Flags).SetValue(m, "morsports50")
+        GetType(SpcmsMain).GetField("S_Name", Flags).SetValue(m, "setupfile")
+        ModuleMain.MaxRFiles = 5
+        Return m
+    End Function
+
+    Private Shared Sub Run(ByVal m As SpcmsMain, ByVal handler As String, ByVal ParamArray args() As Object)
+        GetType(SpcmsMain).GetMethod(handler, Flags).Invoke(m, args)
+    End Sub
+
+    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataRowCollection
+        Dim t As New DataTable
+        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
+            da.Fill(t)
+        End Using
+        Return t.Rows
+    End Function
+
+    ' Answers a job's dialogs: a file dialog by its Save button (the name it was given), a message by OK.
+    Private Shared Sub Saving(ByVal job As Action)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                   If Not (f.Modal AndAlso f.IsHandleCreated AndAlso f.Visible) Then Continue For
+                                   Dim save = All(f).OfType(Of Button)().FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Save")
+                                   If save IsNot Nothing Then save.PerformClick() Else f.DialogResult = DialogResult.OK
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    Private Shared Function All(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(All(x)))
+    End Function
+
+    ' Mono keeps a control's own visibility apart from its (unshown) parents'.
+    Private Shared Function OwnVisible(ByVal c As Control) As Boolean
+        Return CBool(GetType(Control).GetField("is_visible", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c))
+    End Function
+
+    ' Started plainly, the program stops at its first gate (no companion program): exit code 0 and
+    ' no unhandled exception.
+    <Fact>
+    Public Sub PlainStartStopsAtTheFirstGate()
+        Dim root = New DirectoryInfo(Path.GetDirectoryName(GetType(SpcmsMain).Assembly.Location))
+        While Not Directory.Exists(Path.Combine(root.FullName, "003_drareno"))
+            root = root.Parent
+        End While
+        Dim appDir = Path.Combine(root.FullName, "003_drareno", "src", "bin", "Debug", "net48")
+        Dim psi As New ProcessStartInfo("mono", "sports.exe") With {.WorkingDirectory = appDir, .UseShellExecute = False, .RedirectStandardError = True, .RedirectStandardOutput = True}
+        Using p = Process.Start(psi)
+            Dim err = p.StandardError.ReadToEndAsync()
+            p.StandardOutput.ReadToEndAsync()
+            If Not p.WaitForExit(60000) Then
+                p.Kill()
+                Assert.Fail("sports.exe did not stop")
+            End If
+            Assert.Equal(0, p.ExitCode)
+            Assert.DoesNotContain("Exception", err.Result)
+        End Using
+    End Sub
+
+    ' Open a meet through the recent-files routine, close it, and reopen it from the recent list.
+    ' The routine reads its settings from sportinfo20.ini beside the program, two of them as Boolean.
+    <Fact>
+    Public Sub MeetOpensClosesAndReopensFromTheRecentList()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Dim ini = Path.Combine(Application.StartupPath, "sportinfo20.ini")
+        ModuleMain.WriteINI("部分欢迎界面", "不显示欢迎窗口的条件", "False", ini)
+        ModuleMain.WriteINI("部分查询窗口", "项目名称设置代码", "False", ini)
+        Try
+            OpenCloseReopen(m, file)
+        Finally
+            IO.File.Delete(ini)
+        End Try
+    End Sub
+
+    Private Shared Sub OpenCloseReopen(ByVal m As SpcmsMain, ByVal file As String)
+        Exec(file, "insert into sportinfo (c0, c1, c3) values (?, ?, ?)", "秋季运动会", "False", "田径")
+        ModuleMain.OpenFileName = ""
+        Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(file))))
+        Assert.Equal(file, ModuleMain.OpenFileName)
+        Assert.Equal("田径", ModuleMain.Sport_Type)
+        Assert.True(m.Panel1.Enabled)
+        Dim recent = m.MenuStrip1.DropDownItems(0)
+        Assert.Equal(file, recent.Text)
+
+        m.CloseDb.PerformClick()
+        Assert.Equal("", ModuleMain.OpenFileName)
+        Assert.Equal("", ModuleMain.NowTable)
+
+        Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(recent)))
+        Assert.Equal(file, ModuleMain.OpenFileName)
+    End Sub
+
+    ' Welcome lists the meets the main window wrote to the recent list, newest first.
+    <Fact>
+    Public Sub WelcomeShowsTheRecentMeets()
+        Dim m = Main()
+        Dim older = NewMeet()
+        Dim newer = NewMeet()
+        m.FilesTomenu(older)
+        m.FilesTomenu(newer)
+        Using w As New Welcome
+            w.Show()
+            Assert.Equal(newer, w.LinkLabelfilename1.Text)
+            Assert.Equal(older, w.LinkLabelfilename2.Text)
+            Assert.False(m.MenuStrip.Enabled)
+        End Using
+        Assert.True(m.MenuStrip.Enabled)
+    End Sub
+
+    ' Welcome's open link: Welcome steps aside for the main window's open dialog and comes back when
+    ' it is cancelled, with no meet open.
+    <Fact>
+    Public Sub WelcomeOpenLinkComesBackWhenCancelled()
+        Dim m = Main()
+        ModuleMain.OpenFileName = ""
+        Using w As New Welcome
+            w.Show()
+            FormDriver.Shown.Clear()
+            Answering(DialogResult.Cancel, Sub() GetType(Welcome).GetMethod("LinkLabel2_LinkClicked", Flags).Invoke(w, {w, Nothing}))
+            Assert.NotEmpty(FormDriver.Shown)
+            Assert.True(w.Visible)
+            Assert.Equal("", ModuleMain.OpenFileName)
+        End Using
+    End Sub
+
+    ' Units grid: the dw table is shown and a cell edit reaches the meet file on save.
+    <Fact>
+    Public Sub UnitGridEditsAreSaved()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into dw (单位名称) values (?)", "一中")
+        m.FormUNLock()
+        m.dwglToolStripMenuItem.PerformClick()
+        Assert.Equal("dw", ModuleMain.NowTable)
+        Assert.Equal("一中", m.Grid1.Cell(1, 2).Text)
+        m.Grid1.Cell(1, 2).Text = "实验一中"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal("实验一中", Rows(file, "select 单位名称 from dw")(0)(0))
+    End Sub
+
+    ' Groups grid: the zx table is shown with the rows the group dialog adds.
+    <Fact>
+    Public Sub GroupGridShowsTheGroups()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into zx (组名) values (?)", "甲组")
+        m.FormUNLock()
+        m.FZGLToolStripMenuItem.PerformClick()
+        Assert.Equal("zx", ModuleMain.NowTable)
+        Assert.Equal("甲组", m.Grid1.Cell(1, 2).Text)
+    End Sub
+
+    ' Events per group: with no groups set up it falls back to the groups grid. (With groups, the grid
+    ' binds to a table named by a hidden string: not reachable here.)
+    <Fact>
+    Public Sub EventsPerGroupFallsBackToGroupsWhenNoneAreSetUp()
+        Dim m = Main()
+        Dim file = NewMeet()
+        m.FormUNLock()
+        Answering(DialogResult.OK, Sub() m.fzxmglToolStripMenuItem.PerformClick())
+        Assert.Equal("zx", ModuleMain.NowTable)
+    End Sub
+
+    ' Duplicate bibs: a repeated number is marked red, the first one stays.
+    <Fact>
+    Public Sub DuplicateBibsAreMarked()
+        Dim m = Main()
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 4
+        m.Grid1.Cols = 4
+        m.Grid1.Cell(1, 3).Text = "0101"
+        m.Grid1.Cell(2, 3).Text = "0102"
+        m.Grid1.Cell(3, 3).Text = "0101"
+        m.Grid1.Cell(3, 3).ForeColor = Color.Black
+        m.Grid1.Cell(1, 3).ForeColor = Color.Black
+        Answering(DialogResult.OK, Sub() Run(m, "Button3_Click", m.Button3, EventArgs.Empty))
+        Assert.Equal(Color.Red, m.Grid1.Cell(3, 3).ForeColor)
+        Assert.Equal(Color.Black, m.Grid1.Cell(1, 3).ForeColor)
+    End Sub
+
+    ' Grid to Excel is refused when unregistered: the notice, then the purchase program is started
+    ' (absent here), and no file is written.
+    <Fact>
+    Public Sub GridToExcelIsRefusedWhenUnregistered()
+        Dim m = Main()
+        Dim file = NewMeet()
+        m.FormUNLock()
+        m.dwglToolStripMenuItem.PerformClick()
+        Dim xls = Path.ChangeExtension(file, ".xls")
+        m.LabelDQWZ.Text = xls
+        Dim err As Exception = Nothing
+        Saving(Sub()
+                                       Try
+                                           m.ToolStripButtonToExcel.PerformClick()
+                                       Catch ex As Exception
+                                           err = ex
+                                       End Try
+                                   End Sub)
+        Assert.IsType(Of FileNotFoundException)(err)
+        Assert.False(IO.File.Exists(xls))
+    End Sub
+
+    ' Entry check on leaving an edited cell: full-width digits become half-width, a quantity that is
+    ' not a number is refused and cleared.
+    <Fact>
+    Public Sub EditedCellIsChecked()
+        Dim m = Main()
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 3
+        m.Grid1.Cols = 9
+        m.LabelDQWZ.Text = "单据查询"
+        m.Grid1.Cell(1, 7).SetFocus()
+        m.Grid1.Cell(1, 7).Text = "１２"
+        Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+        m.Grid1.Cell(2, 7).SetFocus()
+        Assert.Equal("12", m.Grid1.Cell(1, 7).Text)
+        m.Grid1.Cell(2, 7).Text = "十二"
+        Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+        Answering(DialogResult.OK, Sub() m.Grid1.Cell(1, 7).SetFocus())
+        Assert.Equal("", m.Grid1.Cell(2, 7).Text)
+        m.Grid1.Cell(1, 7).Text = "x"
+        m.Grid1.Cell(2, 7).SetFocus()
+        Assert.Equal("x", m.Grid1.Cell(1, 7).Text)
+    End Sub
+
+    ' Team-event counts: per group and team event, the athletes entered, or none at all (red).
+    <Fact>
+    Public Sub TeamEventCountsAreListed()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ModuleMain.ItemName_LF = True
+        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "乙组", "True", "False", "False")
+        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x100", "男", True, "男甲组")
+        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x200", "男", True, "男乙组")
+        Exec(file, "insert into 项目分组 (iid, groupname) values (?, ?)", "1", "男甲组")
+        Exec(file, "insert into 运动员 (运动员编号, 性别, iid) values (?, ?, ?)", "0101", "男", "1")
+        Answering(DialogResult.OK, Sub() Run(m, "LinkLabelJCGL_LinkClicked", m.LinkLabelJCGL, Nothing))
+        Assert.Equal(3, m.Grid1.Rows)
+        Assert.Equal("男甲组", m.Grid1.Cell(1, 1).Text)
+        Assert.Equal("4x100", m.Grid1.Cell(1, 2).Text)
+        Assert.Equal("运动员不足1人", m.Grid1.Cell(1, 4).Text)
+        Assert.Equal("男乙组", m.Grid1.Cell(2, 1).Text)
+        Assert.Equal("未发生报名", m.Grid1.Cell(2, 4).Text)
+        Assert.Equal(Color.Red, m.Grid1.Cell(2, 4).ForeColor)
+    End Sub
+
+    ' Athletes list: the first column of its rows is offered in the unit filter. (Choosing a unit then
+    ' rebinds the grid to a table named by a hidden string: not reachable here.)
+    <Fact>
+    Public Sub AthleteListOffersItsUnits()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into 运动员一览表 (c0) values (?)", "一中")
+        m.FormUNLock()
+        Answering(DialogResult.OK, Sub() Run(m, "LinkLabel2_LinkClicked", m.LinkLabel2, Nothing))
+        Assert.Equal({"所有", "一中"}, m.ComboBoxUnit.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray())
+        Assert.Equal("所有参赛队员一览表", m.LabelDQWZ.Text)
+    End Sub
+
+    ' Records grid: a record edited in the grid reaches the meet file.
+    <Fact>
+    Public Sub RecordGridEditsAreSaved()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into 记录 (记录, 成绩) values (?, ?)", "100米", "10.9")
+        m.FormUNLock()
+        m.jlglToolStripMenuItem.PerformClick()
+        Assert.Equal("记录", ModuleMain.NowTable)
+        Assert.Equal("10.9", m.Grid1.Cell(1, 3).Text)
+        m.Grid1.Cell(1, 3).Text = "10.8"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal("10.8", Rows(file, "select 成绩 from 记录")(0)(0))
+    End Sub
+
+    ' Results per group: the group's report is headed with its name and the result columns; the page
+    ' orientation is kept in options.ini.
+    <Fact>
+    Public Sub GroupResultsReportIsHeaded()
+        Dim m = Main()
+        NewMeet()
+        ModuleMain.Sportifo = ""
+        m.table_vertical.Checked = True
+        ' No sex chosen: the heading alone (the results query orders by a column spcms lacks).
+        m.CheckBoxMan.Checked = False : m.CheckBoxWoman.Checked = False : m.CheckBoxHw.Checked = False
+        m.ComboBox2.Text = "甲组"
+        Dim ini = Path.Combine(Application.StartupPath, "options.ini")
+        Try
+            Answering(DialogResult.OK, Sub() Run(m, "Button4_Click", m.Button4, EventArgs.Empty))
+            Assert.Equal("True", ModuleMain.GetINI("Options", "ReportVerticalPage", "", ini))
+        Finally
+            IO.File.Delete(ini)
+        End Try
+        Assert.Equal("甲组（个人）", m.Grid1.Cell(1, 1).Text)
+        Assert.Equal("甲组", m.Grid1.Cell(2, 2).Text)
+        Assert.Equal("总名次", m.Grid1.Cell(2, 3).Text)
+    End Sub
+
+    ' Unit totals: one column per checked event, under the unit's title.
+    <Fact>
+    Public Sub UnitTotalsHaveAColumnPerEvent()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ModuleMain.Sportifo = ""
+        ModuleMain.ProUnitItem = False
+        For Each it In {"100米", "跳远", "铅球"}
+            Exec(file, "insert into itemck (itemname, itemorder) values (?, ?)", it, "1")
+        Next
+        ' No sex chosen: its query is not well formed (sexField and the group name without "=").
+        m.CheckBoxManJ.Checked = False : m.CheckBoxWomanJ.Checked = False : m.CheckBoxHHJ.Checked = False
+        m.ComboBox3.Text = "一中"
+        Answering(DialogResult.OK, Sub() Run(m, "Button5_Click", m.Button5, EventArgs.Empty))
+        Assert.Equal(3 + 3, m.Grid1.Cols)
+        Assert.Equal("一中体检表", m.Grid1.Cell(1, 1).Text)
+    End Sub
+
+    ' The results overview and the grade report are refused when unregistered: the notice, then the
+    ' accounts panel is started (absent here); the grid is left as it was.
+    <Fact>
+    Public Sub OverviewAndGradeReportAreRefusedWhenUnregistered()
+        Dim m = Main()
+        NewMeet()
+        For Each handler In {"Label53_Click", "Label54_Click"}
+            m.LabelDQWZ.Text = "-"
+            Dim err As Exception = Nothing
+            Answering(DialogResult.OK, Sub()
+                                           Try
+                                               Run(m, handler, m, EventArgs.Empty)
+                                           Catch ex As TargetInvocationException
+                                               err = ex.InnerException
+                                           End Try
+                                       End Sub)
+            Assert.IsType(Of FileNotFoundException)(err)
+            Assert.Equal("-", m.LabelDQWZ.Text)
+        Next
+    End Sub
+
+    ' Backup: a copy of the open meet goes to the backup folder.
+    <Fact>
+    Public Sub BackupCopiesTheMeet()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ' The meet's path as the program sees it on Windows: the backup takes the name after the last "\".
+        ModuleMain.OpenFileName = Path.GetDirectoryName(file) & "\" & Path.GetFileName(file)
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        ModuleMain.FileBackPath = folder
+        Try
+            Answering(DialogResult.OK, Sub() m.SaveAsToolStripMenuItem.PerformClick())
+        Catch ex As ComponentModel.Win32Exception
+            ' Opening the folder in a file manager: none under the test display.
+        End Try
+        Dim copies = Directory.GetFiles(folder, "*.sbf")
+        Assert.Single(copies)
+        Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(copies(0)))
+    End Sub
+
+    ' Font size: the big font scales the tagged panes by 1.5, the small one restores them.
+    <Fact>
+    Public Sub FontSizeScalesThePanes()
+        Dim m = Main()
+        Dim b = m.Button01
+        Dim size = b.Font.Size
+        Run(m, "setTag", m)
+        m.ToolStripMenuItem_FontBig.PerformClick()
+        Assert.Equal(size * 1.5F, b.Font.Size, 1)
+        Assert.True(m.ToolStripMenuItem_FontBig.Checked)
+        m.ToolStripMenuItem_FontSmall.PerformClick()
+        Assert.Equal(size, b.Font.Size, 1)
+        Assert.False(m.ToolStripMenuItem_FontBig.Checked)
+    End Sub
+
+    ' Show/hide panes: tool bar, status bar and the folder pane toggle with their menu items.
+    <Fact>
+    Public Sub PanesShowAndHide()
+        Dim m = Main()
+        Dim bar = OwnVisible(m.ToolStrip)
+        m.ToolBarToolStripMenuItem.Checked = bar
+        m.ToolBarToolStripMenuItem.PerformClick()
+        Assert.Equal(Not bar, OwnVisible(m.ToolStrip))
+        m.ToolBarToolStripMenuItem.PerformClick()
+        Assert.Equal(bar, OwnVisible(m.ToolStrip))
+        Dim status = OwnVisible(m.StatusStrip)
+        m.statusBarToolStripMenuItem.Checked = status
+        m.statusBarToolStripMenuItem.PerformClick()
+        Assert.Equal(Not status, OwnVisible(m.StatusStrip))
+        Dim folders = m.SplitContainer.Panel1Collapsed
+        m.FoldersToolStripMenuItem.PerformClick()
+        Assert.Equal(Not folders, m.SplitContainer.Panel1Collapsed)
+    End Sub
+
+    ' A form whose designer reads My.Resources (issue 6) is made without error, with its image.
+    <Fact>
+    Public Sub DesignerResourcesLoad()
+        Using f As New ItemPass
+            Assert.NotNull(f.PictureBox1.BackgroundImage)
+        End Using
+    End Sub
+End Class
