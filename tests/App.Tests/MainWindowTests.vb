@@ -16,9 +16,9 @@ Public Class MainWindowTests
         Dim forms = my.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
         Dim m = DirectCast(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
         ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
-        ' The recent list's registry names, as Welcome reads them.
-        GetType(SpcmsMain).GetField("A_Name", Flags).SetValue(m, "morsports50")
-        GetType(SpcmsMain).GetField("S_Name", Flags).SetValue(m, "setupfile")
+        ' The recent list's registry names, as Explorer1_Load leaves them (Welcome reads the same).
+        GetType(SpcmsMain).GetField("A_Name", Flags).SetValue(m, "CJSlotGameSet")
+        GetType(SpcmsMain).GetField("S_Name", Flags).SetValue(m, "CJSlotOptionInit3")
         ModuleMain.MaxRFiles = 5
         Return m
     End Function

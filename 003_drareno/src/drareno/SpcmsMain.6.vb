@@ -68,10 +68,10 @@ Partial Public Class SpcmsMain
             ' The current text is saved before Items.Clear so the same group can be reselected if
             ' it is still listed.
             MyCurGrp = ComboBoxGroup.Text
-            arrnames = vb.Split(allgroupnames, ",")
+            arrnames = vb.Split(allgroupnames, "#")
             ComboBoxGroup.Items.Clear()
             For i = 0 To UBound(arrnames)
-                ' Empty entries from doubled or trailing commas are skipped.
+                ' Empty entries from the leading "#" are skipped.
                 If arrnames(i) <> "" Then
                     ComboBoxGroup.Items.Add(arrnames(i))
                 End If
@@ -179,7 +179,7 @@ Partial Public Class SpcmsMain
         Dim arrnames() As String
         Try
 
-            arrnames = vb.Split(allgroupnames, ",")
+            arrnames = vb.Split(allgroupnames, "#")
             ' Unlike LoadList, this list gets no empty entry and the previous selection is not
             ' restored. With no names, no item is selected.
             ComboBox4.Items.Clear()

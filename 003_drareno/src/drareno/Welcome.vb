@@ -68,8 +68,8 @@ Public Class Welcome
 
         ' These are the GetSetting/SaveSetting application and section names for the recent list.
         ' They must match wherever the list is written.
-        A_Name = "morsports50"
-        S_Name = "setupfile"
+        A_Name = "CJSlotGameSet"
+        S_Name = "CJSlotOptionInit3"
 
         filelist_set()
     End Sub
