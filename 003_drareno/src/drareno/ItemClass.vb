@@ -48,17 +48,17 @@ Public Class ItemClass
                     tmpitemxc = Grid1.Cell(i, 10).Text
                 End If
                 If ItemType = "接力" Or ItemType = "普通" Or ItemType = "加权" Then
-                    mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Field],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
+                    mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
                     mycommandchecking = New OleDbCommand(mysqlchecking, myconn)
                     AddParameters(mycommandchecking, tmpitemsj, Grid1.Cell(i, 2).Text, ItemName, GroupName, tmpitemjk, tmpitemxc)
                 Else
                     tmpitemsc = NameToID(Grid1.Cell(i, 2).Text, tmpitemjk, Grid1.Cell(i, 1).Text)
                     If isAllItem Then
-                        mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Field],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
+                        mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
                         mycommandchecking = New OleDbCommand(mysqlchecking, myconn)
                         AddParameters(mycommandchecking, tmpitemsj, tmpitemsc, AllItem_Name, GroupName, tmpitemjk, tmpitemxc)
                     Else
-                        mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Field],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
+                        mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
                         mycommandchecking = New OleDbCommand(mysqlchecking, myconn)
                         AddParameters(mycommandchecking, tmpitemsj, tmpitemsc, ItemName, GroupName, tmpitemjk, tmpitemxc)
                     End If

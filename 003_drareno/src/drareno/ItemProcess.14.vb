@@ -24,7 +24,7 @@ Partial Public Class Itemprocess
 
         aconn.Open()
 
-        aSQL = "select jlgroup from group where groupname= ?"
+        aSQL = "select jlgroup from [group] where groupname= ?"
         dataadp = New OleDb.OleDbDataAdapter(aSQL, aconn)
         dataadp.SelectCommand.Parameters.AddWithValue("?", If(gname, ""))
         dataadp.Fill(aRecordset, "group")
@@ -351,7 +351,7 @@ Partial Public Class Itemprocess
         Dim aCount As Integer
         Dim command As OleDb.OleDbCommand
 
-        vsql = "select jlgroup from group where  groupname = ?"
+        vsql = "select jlgroup from [group] where  groupname = ?"
         aconn = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;" & _
                                            "Data Source=" & OpenFileName)
         aRecordset = New DataSet()

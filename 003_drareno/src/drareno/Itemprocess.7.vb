@@ -65,9 +65,9 @@ Partial Public Class Itemprocess
                 ItemType = FindDs.Tables("CJ").Rows(0).Item(0)
                 ItemPXFS = FindDs.Tables("CJ").Rows(0).Item(1)
                 ItemLQMC = FindDs.Tables("CJ").Rows(0).Item(2)
-                ItemSJGS = FindDs.Tables("CJ").Rows(0).Item(4)
-                ItemFenZ = FindDs.Tables("CJ").Rows(0).Item(5)
-                ItemTemNum = FindDs.Tables("CJ").Rows(0).Item(6)
+                ItemSJGS = FindDs.Tables("CJ").Rows(0).Item(3)
+                ItemFenZ = FindDs.Tables("CJ").Rows(0).Item(4)
+                ItemTemNum = FindDs.Tables("CJ").Rows(0).Item(5)
                 Tool_ItemSJGS.Text = ItemSJGS
                 Tool_ItemPXFS.Text = ItemPXFS
                 flag = True
@@ -88,7 +88,7 @@ Partial Public Class Itemprocess
                 ' suffix.
                 If ic > 0 Then
                     ItemLQMC = FindDs.Tables("CJ").Rows(0).Item(2)
-                    ItemFenZ = FindDs.Tables("CJ").Rows(0).Item(5)
+                    ItemFenZ = FindDs.Tables("CJ").Rows(0).Item(4)
                 Else
                     MsgBox("纤细错误，数据表里无此栏目-", MsgBoxStyle.Critical, title:=Sportifo)
                 End If
@@ -103,8 +103,8 @@ Partial Public Class Itemprocess
                 If ic > 0 Then
                     ItemType = FindDs.Tables("CJ2").Rows(0).Item(0)
                     ItemPXFS = FindDs.Tables("CJ2").Rows(0).Item(1)
-                    ItemSJGS = FindDs.Tables("CJ2").Rows(0).Item(3)
-                    ItemTemNum = FindDs.Tables("CJ2").Rows(0).Item(4)
+                    ItemSJGS = FindDs.Tables("CJ2").Rows(0).Item(2)
+                    ItemTemNum = FindDs.Tables("CJ2").Rows(0).Item(3)
                 End If
                 Tool_ItemSJGS.Text = ItemSJGS
                 Tool_ItemPXFS.Text = ItemPXFS
@@ -212,7 +212,8 @@ Partial Public Class Itemprocess
                 Promotion_typeLine.Visible = False
             End If
 
-            FindCommand = "select *  from " & Replace(ItemName, "'", "''") & "' and GroupName='" & Replace(GroupName, "'", "''") & "' and ItemSequence='" &
+            ' Each heat of the round as "t_id-s_no" from info, the table show_one_table reads.
+            FindCommand = "select t_id & '-' & s_no from info where s_item='" & Replace(ItemName, "'", "''") & "' and s_group='" & Replace(GroupName, "'", "''") & "' and seq='" &
                           Replace(ItemSequence, "'", "''") & "'"
 
             Dim ta_1 As New OleDb.OleDbDataAdapter(FindCommand, myConnect)

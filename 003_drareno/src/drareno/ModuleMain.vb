@@ -1214,7 +1214,7 @@ Module ModuleMain
                 If IsDBNull(myDataSet.Tables("au").Rows(0).Item(0)) Then
                     IdToName = ""
                 Else
-                    IdToName = myDataSet.Tables("au").Rows(0).Item(0).GetOleDbString(ControlChars.Tab, "")
+                    IdToName = Replace(CStr(myDataSet.Tables("au").Rows(0).Item(0)), ControlChars.Tab, "")
                 End If
             Else
                 IdToName = ""

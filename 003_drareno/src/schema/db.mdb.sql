@@ -44,6 +44,7 @@ CREATE TABLE "hetText" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
 CREATE TABLE "ID" ("Team" TEXT);
 CREATE TABLE "IdTable" ("BSJL" TEXT, "BS" TEXT, "c2" TEXT);
 CREATE TABLE "include_item" ("c0" TEXT);
+CREATE TABLE "groupi" ("ItemType" TEXT, "ItemPXFS" TEXT, "ItemLQMC" TEXT, "itemSJGS" TEXT, "itemFenZ" TEXT, "ItemTemNum" TEXT, "ItemName" TEXT, "GroupName" TEXT);
 CREATE TABLE "info" ("s_id" TEXT, "s_name" TEXT, "score" TEXT, "rank" TEXT, "size" TEXT, "rsaId" TEXT, "id" TEXT, "s_item" TEXT, "s_group" TEXT, "seq" TEXT, "t_id" TEXT, "s_no" TEXT);
 CREATE TABLE "Input" ("TeamN" TEXT);
 CREATE TABLE "interests" ("NNNN1" TEXT, "IID" TEXT, "SEX" TEXT, "CLA" TEXT, "xh" TEXT, "SnM" TEXT);

@@ -1,0 +1,212 @@
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports System.Threading
+Imports Xunit
+Imports drareno
+
+' Issue 9: results entry (Itemprocess) and the dialogs it opens, on a meet made from the schema.
+Public Class ResultsTests
+    Implements IDisposable
+
+    ' Files the jobs open or write beside the program (under the test host, the host's folder) are
+    ' placed fresh from the test output and removed after each test.
+    Private ReadOnly placed As New List(Of String)
+
+    Private Function Beside(ByVal name As String) As String
+        Dim source = Path.Combine(Path.GetDirectoryName(GetType(ResultsTests).Assembly.Location), name)
+        Dim folder = Path.GetDirectoryName(name)
+        Dim dirs = {Application.StartupPath}.AsEnumerable()
+        If folder <> "" Then
+            ' Other tests may leave the folder under another case: fill each one the host holds.
+            dirs = Directory.GetDirectories(Application.StartupPath).Where(Function(d) String.Equals(Path.GetFileName(d), folder, StringComparison.OrdinalIgnoreCase)).ToList()
+            If Not dirs.Any() Then dirs = {Directory.CreateDirectory(Path.Combine(Application.StartupPath, folder)).FullName}
+        End If
+        For Each d In dirs
+            Dim target = Path.Combine(d, Path.GetFileName(name))
+            ' cp, since MONO_IOMAP may send a write to the other-case folder
+            If IO.File.Exists(source) Then Process.Start("cp", """" & source & """ """ & target & """").WaitForExit() Else IO.File.Delete(target)
+            placed.Add(target)
+        Next
+        Return placed.Last()
+    End Function
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        For Each f In placed
+            IO.File.Delete(f)
+        Next
+    End Sub
+
+    ' The state that the unregistered start leaves, a meet file, and one event: 甲组 100米 决赛.
+    Private Function Meet(Optional ByVal itemType As String = "混合径赛") As String
+        ModuleMain.NT888 = False
+        ModuleMain.RegUnit = "未注册用户"
+        ModuleMain.RegUsername = "未注册"
+        ModuleMain.RegUserCode = "NO Code"
+        ModuleMain.ProessMode = True
+        ModuleMain.GroupName = "甲组"
+        ModuleMain.ItemName = "100米"
+        ModuleMain.ItemSequence = "决赛"
+        ModuleMain.ItemType = itemType
+        ModuleMain.isAllItem = False
+        ModuleMain.autocourse = False
+        Dim file = NewMeet()
+        Beside("Database/Database.mdb")
+        Beside("config.ini")
+        Beside("Course.ini")
+        Exec(file, "insert into groupi (ItemType, ItemPXFS, ItemLQMC, itemSJGS, itemFenZ, ItemTemNum, ItemName, GroupName) values (?,?,?,?,?,?,?,?)",
+             itemType, "从低到高", "8", "", "", "0", "100米", "甲组")
+        Return file
+    End Function
+
+    Private Shared Function Field(Of T)(ByVal f As Itemprocess, ByVal name As String) As T
+        Return CType(GetType(Itemprocess).GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f), T)
+    End Function
+
+    ' Waits for a job's thread, keeping the window's messages flowing (its message boxes get answered).
+    Private Shared Function Finished(ByVal t As Thread) As Boolean
+        Dim sw = Stopwatch.StartNew()
+        While t.IsAlive AndAlso sw.ElapsedMilliseconds < 10000
+            Application.DoEvents()
+            Thread.Sleep(20)
+        End While
+        Return Not t.IsAlive
+    End Function
+
+    ' Find, as the user starts a round: the group, event and round chosen, the search thread run.
+    Private Shared Sub Find(ByVal f As Itemprocess)
+        FormDriver.Shown.Clear()
+        f.ComboBoxGroup.Text = "甲组" : f.ComboBoxItem.Text = "100米" : f.ComboBoxItemType.Text = "决赛"
+        Answering(DialogResult.OK, Sub()
+                                       f.ButtonFind.PerformClick()
+                                       Assert.True(Finished(Field(Of Thread)(f, "mtt")))
+                                   End Sub)
+        Assert.True(FormDriver.Shown.Count = 0, String.Join(";", FormDriver.Shown))
+    End Sub
+
+    Private Shared Function GridText(ByVal g As FlexCell.Grid) As String
+        Dim s As New Text.StringBuilder
+        For r = 1 To g.Rows - 1
+            For c = 1 To g.Cols - 1
+                s.Append(g.Cell(r, c).Text).Append("|")
+            Next
+            s.AppendLine()
+        Next
+        Return s.ToString()
+    End Function
+
+    ' Find loads the round: each heat found in the info table goes into go_num; with 组队比赛 on,
+    ' the first heat is shown and Next moves to the second; Menu_DQ marks the chosen athlete.
+    <Fact>
+    Public Sub FindLoadsTheRoundAndNextMovesBetweenHeats()
+        Dim file = Meet()
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into au (name, id) values (?, ?)", "李二", "2")
+        Dim sql = "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)"
+        Exec(file, sql, "0101", "1", "11.2", "1", "100米", "甲组", "决赛", "2", "1")
+        Exec(file, sql, "0202", "2", "11.9", "2", "100米", "甲组", "决赛", "2", "2")
+        Dim f As New Itemprocess()
+        Try
+            f.Show()
+            f.CheckBox_team.Checked = True
+            Find(f)
+            Assert.Equal({"1", "2"}, f.go_num.Items.Cast(Of String)())
+            Assert.Equal("2", f.Labe_allteam.Text)
+            Assert.Contains("张一", GridText(f.Grid1))
+            Assert.DoesNotContain("李二", GridText(f.Grid1))
+            f.Btn_next.PerformClick()
+            Assert.Contains("李二", GridText(f.Grid1))
+            Assert.DoesNotContain("张一", GridText(f.Grid1))
+
+            f.Grid1.Cell(f.Grid1.Rows - 1, 1).SetFocus()
+            f.Menu_DQ.PerformClick()
+            Assert.Equal("DQ", f.Grid1.Cell(f.Grid1.Rows - 1, 5).Text)
+        Finally
+            f.CheckBox_team.Checked = False
+            f.Hide()
+        End Try
+    End Sub
+
+    ' Submitting a round logs it in 时间顺序 and, with NetResultTo on, posts the round's 成绩单 rows
+    ' to the NetResultURL setting (here a listener on 127.0.0.1).
+    <Fact>
+    Public Sub SubmitLogsTheRoundAndPostsItsResults()
+        Dim file = Meet()
+        Exec(file, "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)", "0101", "1", "11.2", "1", "100米", "甲组", "决赛", "1", "1")
+        Exec(file, "insert into 成绩单 (项目名称, 代表队, 组别, 小项, 金牌, 成绩, 名次) values (?,?,?,?,?,?,?)", "100米", "一中", "甲组", "决赛", "张一", "11.2", "1")
+        Dim ini = Beside("PeldaFenWin.INI")
+        Dim listener As New HttpListener()
+        Dim port = New Random().Next(20000, 40000)
+        listener.Prefixes.Add("http://127.0.0.1:" & port & "/")
+        listener.Start()
+        Dim body As String = Nothing
+        Dim serve = listener.GetContextAsync().ContinueWith(Sub(t)
+                                                                 Using r As New StreamReader(t.Result.Request.InputStream)
+                                                                     body = r.ReadToEnd()
+                                                                 End Using
+                                                                 Dim ok = Text.Encoding.UTF8.GetBytes("ok")
+                                                                 t.Result.Response.OutputStream.Write(ok, 0, ok.Length)
+                                                                 t.Result.Response.Close()
+                                                             End Sub)
+        ModuleMain.WriteINI("窗体", "NetResultTo", "True", ini)
+        ModuleMain.WriteINI("窗体", "net_id", "77", ini)
+        ModuleMain.WriteINI("窗体", "net_code", "abc", ini)
+        ModuleMain.WriteINI("窗体", "NetResultURL", "http://127.0.0.1:" & port & "/", ini)
+        Dim f As New Itemprocess()
+        Try
+            f.Show()
+            Find(f)
+            Answering(DialogResult.Cancel, Sub()
+                                               f.Button5.PerformClick()
+                                               Assert.True(Finished(Field(Of Thread)(f, "t")), String.Join(";", FormDriver.Shown))
+                                           End Sub)
+            Assert.True(serve.Wait(5000))
+        Finally
+            listener.Stop()
+            f.Hide()
+        End Try
+        Assert.True(f.Cj_Submit)
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
+            cn.Open()
+            Dim r = New OleDb.OleDbCommand("select c1, c2, c3 from 时间顺序", cn).ExecuteReader()
+            Assert.True(r.Read())
+            Assert.Equal({"甲组", "100米", "决赛"}, {r(0), r(1), r(2)})
+        End Using
+        Assert.Equal("net_id=77,abc,甲组,100米,决赛,一中|张一|||11.2|1||", body)
+    End Sub
+    ' Team points: ItemClass gives each place its points from the chosen scheme (bzfznum), tied
+    ' places sharing the average when 并列均分 (CheckBox5) is on, and OK saves them to AllItem_cj.
+    <Fact>
+    Public Sub ItemClassScoresPlacesAndSavesTeamPoints()
+        Dim file = Meet("接力")
+        Exec(file, "insert into bzfznum (fz, itemtype) values (?, ?)", "7,5,4,3,2,1", "六名制")
+        Dim f As New ItemClass()
+        Try
+            f.Show()
+            f.ComboBox1.Text = "六名制"
+            f.CheckBox5.Checked = True
+            f.Grid1.Rows = 4
+            Dim rows = {({"100米", "一中", "张一", "0101", "11.2", "1"}), ({"100米", "二中", "李二", "0202", "11.2", "1"}), ({"100米", "三中", "王三", "0303", "11.9", "3"})}
+            For r = 1 To 3
+                For c = 1 To 6
+                    f.Grid1.Cell(r, c).Text = rows(r - 1)(c - 1)
+                Next
+                f.Grid1.Cell(r, 7).Text = "*"
+            Next
+            f.Button1.PerformClick()
+            Assert.Equal({"6", "6", "4"}, {f.Grid1.Cell(1, 9).Text, f.Grid1.Cell(2, 9).Text, f.Grid1.Cell(3, 9).Text})
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Finally
+            f.Dispose()
+        End Try
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
+            cn.Open()
+            Dim r = New OleDb.OleDbCommand("select ICCJGS, RecordCJ, BJ from AllItem_cj where Name='100米' and GroupName='甲组' order by BJ", cn).ExecuteReader()
+            Dim got As New List(Of String)
+            While r.Read()
+                got.Add(r(0) & ":" & CDbl(r(1)) & ":" & r(2))
+            End While
+            Assert.Equal({"一中:6:0101", "二中:6:0202", "三中:4:0303"}, got)
+        End Using
+    End Sub
+End Class
