@@ -209,4 +209,31 @@ Public Class ResultsTests
             Assert.Equal({"一中:6:0101", "二中:6:0202", "三中:4:0303"}, got)
         End Using
     End Sub
+    ' Records: a time event (lower is better) breaks every record it is under and reports the best
+    ' level broken; a distance event (higher is better) the records it is over.
+    <Fact>
+    Public Sub RecordsFollowTheEventsDirection()
+        Assert.Equal("校", ModuleMain.PJLCX(12.3, "12.50|12.80", "校|市", True).B)
+        Assert.Equal("市", ModuleMain.PJLCX(12.6, "12.50|12.80", "校|市", True).B)
+        Assert.Equal("", ModuleMain.PJLCX(12.9, "12.50|12.80", "校|市", True).B)
+        Assert.Equal("校", ModuleMain.PJLCX(7.1, "7.00|7.20", "校|市", False).B)
+        Assert.Equal("", ModuleMain.PJLCX(6.9, "7.00|7.20", "校|市", False).B)
+    End Sub
+
+    ' Grades: the first standard met, in the order given, down to the chosen lowest grade.
+    <Fact>
+    Public Sub GradesFollowTheEventsDirection()
+        Assert.Equal("二级", ModuleMain.GoGrade(12.5, "12.0#13.0#14.0", "一级#二级#三级", "三级", True))
+        Assert.Equal("", ModuleMain.GoGrade(14.5, "12.0#13.0#14.0", "一级#二级#三级", "三级", True))
+        Assert.Equal("", ModuleMain.GoGrade(12.5, "12.0#13.0#14.0", "一级#二级#三级", "一级", True))
+        Assert.Equal("二级", ModuleMain.GoGrade(6.5, "7.0#6.0#5.0", "一级#二级#三级", "三级", False))
+    End Sub
+
+    ' Results are rounded up to the shown precision (any remainder counts), as timing rules ask.
+    <Fact>
+    Public Sub ResultsRoundUpToTheShownPrecision()
+        Assert.Equal(1.24D, ModuleKey_Convert.ExRu(1.231D, 2))
+        Assert.Equal(1.23D, ModuleKey_Convert.ExRu(1.23D, 2))
+        Assert.Equal(10.2D, ModuleKey_Convert.ExRu(10.11D, 1))
+    End Sub
 End Class
