@@ -236,4 +236,40 @@ Public Class ResultsTests
         Assert.Equal(1.23D, ModuleKey_Convert.ExRu(1.23D, 2))
         Assert.Equal(10.2D, ModuleKey_Convert.ExRu(10.11D, 1))
     End Sub
+    ' Certificates: the round's placed athletes (the event's own result table) are merged into the
+    ' Word template named in lrxm.ini, one copy per athlete, saved as jz_test.doc.
+    <Fact>
+    Public Sub CertificatesMergeThePlacesIntoTheTemplate()
+        Dim file = Meet()
+        ModuleMain.ItemLQMC = 3
+        ModuleMain.ItemName = "跳远"
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "create table [跳远_甲组] (c0 text, c1 text, c2 double, c3 integer, c4 text, c5 text, c6 text, ModSequence integer)")
+        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0101", "1", 11.2, 1, "个人", "一中", "", 4)
+        Dim template = Beside("jz_mb_test.docx")
+        Dim doc As New NPOI.XWPF.UserModel.XWPFDocument()
+        For Each name In {"项目名称", "数据类型"}
+            Dim p = doc.CreateParagraph()
+            p.CreateRun().GetCTR().AddNewFldChar().fldCharType = NPOI.OpenXmlFormats.Wordprocessing.ST_FldCharType.begin
+            p.CreateRun().GetCTR().AddNewInstrText().Value = "MERGEFIELD " & name
+            p.CreateRun().GetCTR().AddNewFldChar().fldCharType = NPOI.OpenXmlFormats.Wordprocessing.ST_FldCharType.end
+        Next
+        Using fs = IO.File.Create(template)
+            doc.Write(fs)
+        End Using
+        ModuleMain.WriteINI("jz", "filedoc", template, Beside("lrxm.ini"))
+        Dim saved = Beside("jz_test.doc")
+        Dim f As New DialogJiangZhuang()
+        Try
+            f.Show()
+            Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
+        Finally
+            f.Dispose()
+        End Try
+        Using fs = IO.File.OpenRead(saved)
+            Dim text = String.Join("|", New NPOI.XWPF.UserModel.XWPFDocument(fs).Paragraphs.Select(Function(p) p.Text))
+            Assert.Contains("张一", text)
+            Assert.Contains("第一名", text)
+        End Using
+    End Sub
 End Class
