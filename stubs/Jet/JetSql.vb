@@ -179,10 +179,20 @@ Namespace Global.System.Data.OleDb
             Return sb.ToString().Trim()
         End Function
 
-        ' Jet SQL -> SQLite SQL.
-        Friend Function ToSqlite(sql As String) As String
+        ' Jet SQL -> SQLite SQL. A table of another file ([;database=file].table) becomes one of the
+        ' schema jetdbN, N the file's place in files, which the caller attaches.
+        Friend Function ToSqlite(sql As String, Optional files As List(Of String) = Nothing) As String
             Dim t = Lex(sql)
             Dim first = NextSig(t, -1)
+            ' Jet lets an UPDATE end in ORDER BY and ignores it; SQLite rejects it.
+            If Up(t, first) = "UPDATE" Then DropOrderBy(t)
+            For Each x In t
+                If files IsNot Nothing AndAlso x.Kind = "b"c AndAlso x.Text.StartsWith("[;database=", StringComparison.OrdinalIgnoreCase) Then
+                    Dim f = x.Text.Substring(11, x.Text.Length - 12)
+                    If Not files.Contains(f) Then files.Add(f)
+                    x.Text = "jetdb" & files.IndexOf(f)
+                End If
+            Next
             Dim ddl = (Up(t, first) = "CREATE" AndAlso Up(t, NextSig(t, first)) = "TABLE") OrElse
                       (Up(t, first) = "ALTER" AndAlso Up(t, NextSig(t, first)) = "TABLE")
             If ddl Then MapDdlTypes(t)
@@ -246,6 +256,20 @@ Namespace Global.System.Data.OleDb
             Next
             Return Join(t) & tail.ToString()
         End Function
+
+        Private Sub DropOrderBy(t As List(Of Tok))
+            Dim depth = 0
+            For i = 0 To t.Count - 1
+                If t(i).Text = "(" Then depth += 1
+                If t(i).Text = ")" Then depth -= 1
+                If depth = 0 AndAlso Up(t, i) = "ORDER" AndAlso Up(t, NextSig(t, i)) = "BY" Then
+                    While i < t.Count AndAlso t(i).Text <> ";"
+                        t(i).Text = "" : i += 1
+                    End While
+                    Exit For
+                End If
+            Next
+        End Sub
 
         ' A quoted number after a comparison with int(...), cint(...), clng(...), val(...) or len(...).
         Private Function NumberComparedWithJetNumber(t As List(Of Tok), i As Integer) As Boolean

@@ -8,6 +8,7 @@ Namespace Global.System.Data.OleDb
         Inherits DbCommand
 
         Private _connection As OleDbConnection
+        Private attached As Integer   ' files attached for the statement that runs
         Private ReadOnly _parameters As New OleDbParameterCollection()
 
         Public Sub New()
@@ -75,7 +76,18 @@ Namespace Global.System.Data.OleDb
             If _connection Is Nothing OrElse _connection.Inner Is Nothing Then
                 Throw New InvalidOperationException("ExecuteReader requires an open and available Connection.")
             End If
-            Dim c As New SqliteCommand(JetSql.ToSqlite(CommandText), _connection.Inner)
+            Dim files As New List(Of String)
+            Dim c As New SqliteCommand(JetSql.ToSqlite(CommandText, files), _connection.Inner)
+            ' The other files that the statement names are attached under the names it was given.
+            For n = 0 To files.Count - 1
+                Dim path = JetFile.Find(files(n))
+                If path Is Nothing Then Throw New OleDbException("Could not find file '" & files(n) & "'.", Nothing)
+                Using a As New SqliteCommand("ATTACH DATABASE ? AS jetdb" & n, _connection.Inner)
+                    a.Parameters.Add(New SqliteParameter() With {.Value = path})
+                    a.ExecuteNonQuery()
+                End Using
+                attached += 1
+            Next
             For Each p As OleDbParameter In _parameters
                 Dim v = p.Value
                 If v Is Nothing Then v = DBNull.Value
@@ -93,14 +105,21 @@ Namespace Global.System.Data.OleDb
                 RetypeColumn(table, column, newType)
                 Return Nothing
             End If
-            Dim c = Build()
+            Dim c As SqliteCommand = Nothing
             Try
+                c = Build()
                 Return work(c)
             Catch ex As SqliteException
                 keep = False
                 Throw New OleDbException(ex.Message, ex)
             Finally
-                If Not keep Then c.Dispose()
+                If Not keep AndAlso c IsNot Nothing Then c.Dispose()
+                While attached > 0
+                    attached -= 1
+                    Using d As New SqliteCommand("DETACH DATABASE jetdb" & attached, _connection.Inner)
+                        d.ExecuteNonQuery()
+                    End Using
+                End While
             End Try
         End Function
 

@@ -5,6 +5,8 @@ Imports System.Windows.Forms
 Module FormDriver
     Public Shown As New List(Of String)
     Public Said As New List(Of String)
+    ' The file that an accepted file dialog is given (Nothing: none typed).
+    Public TypedFile As String
 
     Sub Answering(ByVal answer As DialogResult, ByVal job As Action)
         Dim t As New Timer With {.Interval = 50}
@@ -17,6 +19,8 @@ Module FormDriver
                                        If text IsNot Nothing Then Said.Add(CStr(text.GetValue(f)))
                                        ' Mono's file dialogs are forms whose result is set by their Save/Open button.
                                        If answer = DialogResult.OK AndAlso f.GetType().DeclaringType Is GetType(CommonDialog) Then
+                                           ' The file name typed first, in the box that takes one.
+                                           If TypedFile IsNot Nothing Then f.Controls.OfType(Of ComboBox)().First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = TypedFile
                                            f.AcceptButton.PerformClick()
                                        Else
                                            f.DialogResult = answer

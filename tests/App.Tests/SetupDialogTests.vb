@@ -295,7 +295,7 @@ Public Class SetupDialogTests
         Assert.Equal("七项全能", Rows(db, "select c2 from Items where c1=?", "01")(0)(0))
     End Sub
 
-    ' Heats and lanes: the heats of an event are found, merged into one run and given lanes from the middle out.
+    ' Heats and lanes: the heats of an event are found, merged into one run, given lanes from the middle out and saved.
     <Fact>
     Public Sub HeatsGetLanesFromTheMiddle()
         Dim file = NewMeet()
@@ -312,7 +312,11 @@ Public Class SetupDialogTests
             Assert.Equal(4, f.Grid1.Rows)
             f.ButtonHB.PerformClick()
             Assert.Equal({"1A01", "4", "5", "3"}, {f.Grid1.Cell(1, 4).Text, f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
+            Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
         End Using
+        ' The save writes the heat of the chosen run.
+        Dim r = Rows(file, "select itemplay, itemplaytouid from items where itemsequence=?", "1")(0)
+        Assert.Equal({"1A01", "4"}, {CStr(r(0)), CStr(r(1))})
     End Sub
 
     ' Find in the grid: the next cell of the main window's grid holding the text gets the focus.
@@ -357,6 +361,107 @@ Public Class SetupDialogTests
             Assert.Equal("Fri, 01 Jan 2010 00:00:00 GMT；Mon, 31 Dec 2012 00:00:00 GMT", f.Label8.Text)
             f.DateTimeW2.Value = New Date(2013, 12, 31)
             Assert.Equal(4, f.Label8.Text.Split("；"c).Length)
+        End Using
+    End Sub
+
+    ' Import base data from another meet file: the base and schedule tables take the other file's rows, and
+    ' its meet title and date.
+    <Fact>
+    Public Sub BaseDataAreImportedFromAnotherMeet()
+        Dim other = NewMeet()
+        Exec(other, "insert into 基础设置 (ID) values (7)")
+        Exec(other, "insert into 赛程设置 (ID) values (3)")
+        Exec(other, "insert into 标准资料配置表 values (?, ?)", "春季运动会", "2026-04-01")
+        Dim file = NewMeet()
+        Exec(file, "insert into 基础设置 (ID) values (1)")
+        Exec(file, "insert into 标准资料配置表 values (?, ?)", "旧", "")
+        Try
+            Using f As New LoadOldSteded
+                f.Show()
+                FormDriver.TypedFile = other
+                Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
+                Assert.Equal("春季运动会", f.Label4.Text)
+                f.CheckBoxTable.Checked = True
+                Answering(DialogResult.No, Sub() f.OK_Button.PerformClick())
+            End Using
+        Finally
+            FormDriver.TypedFile = Nothing
+            ModuleMain.ProUnitItem = True
+        End Try
+        Assert.Equal({7}, Rows(file, "select ID from 基础设置").Cast(Of DataRow).Select(Function(r) CInt(r(0))))
+        Assert.Equal(3, CInt(Rows(file, "select ID from 赛程设置")(0)(0)))
+        Assert.Equal("春季运动会|2026-04-01", String.Join("|", Rows(file, "select * from 标准资料配置表")(0).ItemArray))
+    End Sub
+
+    ' Grade standards: a grade's end point edited in the grid is saved to PESCOREGRAD in sports.mdb.
+    <Fact>
+    Public Sub GradeStandardsAreSaved()
+        Dim db = Beside("sports.mdb")
+        Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "女", "优秀", 5.5, 6, "优秀")
+        Using f As New Dialog_CGPF
+            f.Show()
+            Assert.Equal("6", f.Grid1.Cell(1, 4).Text)
+            f.Grid1.Cell(1, 4).Text = "6.5"
+            Answering(DialogResult.OK, Sub() f.Button4.PerformClick())
+        End Using
+        Assert.Equal(6.5, Rows(db, "select 评分止点 from PESCOREGRAD")(0)(0))
+    End Sub
+
+    ' Grade standards from Excel: the exported template, filled in, is imported: a known grade gets its end
+    ' point, a new one is added, and the student scores go to PESCOREGRAD_SCORE.
+    <Fact>
+    Public Sub GradeStandardsAreImportedFromTheExportedTemplate()
+        Dim db = Beside("sports.mdb")
+        Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "男", "良好", 4.5, 5, "良好")
+        Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
+        Try
+            Using f As New Dialog_CGPF
+                f.Show()
+                f.TabControl1.SelectedTab = f.TabPage2
+                FormDriver.TypedFile = xls
+                Answering(DialogResult.OK, Sub() f.Button3.PerformClick())
+                Dim book As NPOI.HSSF.UserModel.HSSFWorkbook
+                Using s = IO.File.OpenRead(xls)
+                    book = New NPOI.HSSF.UserModel.HSSFWorkbook(s)
+                End Using
+                Assert.Equal({"体育项目", "学生评分浏览"}, {book.GetSheetName(0), book.GetSheetName(1)})
+                For Each row In {({"跳远", "男", "良好", "4.5", "5.2"}), ({"跳高", "女", "及格", "1.1", "1.3"})}
+                    Dim r = book.GetSheetAt(0).CreateRow(book.GetSheetAt(0).LastRowNum + 1)
+                    For c = 0 To 4
+                        r.CreateCell(c).SetCellValue(row(c))
+                    Next
+                Next
+                Dim sr = book.GetSheetAt(1).CreateRow(1)
+                For c = 0 To 4
+                    sr.CreateCell(c).SetCellValue({"跳远", "男", "良好", "88", "达标"}(c))
+                Next
+                Using s = IO.File.Create(xls)
+                    book.Write(s)
+                End Using
+                Answering(DialogResult.OK, Sub() f.Button2.PerformClick())
+            End Using
+        Finally
+            FormDriver.TypedFile = Nothing
+            IO.File.Delete(xls)
+        End Try
+        Assert.Equal(5.2, Rows(db, "select 评分止点 from PESCOREGRAD where 体育项目=?", "跳远")(0)(0))
+        Assert.Equal(1.3, Rows(db, "select 评分止点 from PESCOREGRAD where 体育项目=? and 性别=? and 评分等级=?", "跳高", "女", "及格")(0)(0))
+        Assert.Equal("88|达标", String.Join("|", Rows(db, "select 评分, 标识 from PESCOREGRAD_SCORE where 体育项目=? and 性别=?", "跳远", "男")(0).ItemArray))
+    End Sub
+
+    ' Numbering ranges: each row gets the next free numbers for its count, counted apart per prefix.
+    <Fact>
+    Public Sub NumberingRangesFollowEachOtherPerPrefix()
+        NewMeet()
+        Using f As New SetNumForm
+            f.Show()
+            ' The second step's grid, as its unit list (registered users only) fills it.
+            f.Panel6.Visible = False : f.Panel7.Visible = True : f.ButtonAuto.Visible = True
+            For Each row In {"1|01|3|", "1|02|2|", "2|01|2|A", "2|02|1|A"}
+                f.Grid1.AddItem(row.Replace("|", vbTab), True)
+            Next
+            Answering(DialogResult.OK, Sub() f.ButtonAuto.PerformClick())
+            Assert.Equal({"1-3", "4-5", "1-2", "3-3"}, Enumerable.Range(1, 4).Select(Function(i) CInt(f.Grid1.Cell(i, 5).Text) & "-" & CInt(f.Grid1.Cell(i, 6).Text)))
         End Using
     End Sub
 End Class

@@ -176,7 +176,8 @@ Partial Public Class Dialog_CGPF
         End If
 
         ' The highest starting point is listed first.
-        sSelect = "SELECT 评分等级, 评分起点, 起点比较, 评分止点,线下标识, 评分, 建立日期, 建立人 FROM PESCOREGRAD where 评分等级= ? and 性别= ? and 体育项目 = ? order by 评分起点 desc"
+        ' The key column ID comes last so that Button4's command builder can make its update.
+        sSelect = "SELECT 评分等级, 评分起点, 起点比较, 评分止点,线下标识, 评分, 建立日期, 建立人, ID FROM PESCOREGRAD where 评分等级= ? and 性别= ? and 体育项目 = ? order by 评分起点 desc"
         MmyDataAdapter = New OleDbDataAdapter(sSelect, MmyConnection)
         ' These three must stay in the order of the ? marks: 评分等级, then 性别, then 体育项目.
         MmyDataAdapter.SelectCommand.Parameters.AddWithValue("@pfdj", ComboBox2.Text)
