@@ -11,6 +11,11 @@ Public Class SetupDialogTests
 
     Private ReadOnly placed As New List(Of String)
 
+    ' The state that the unregistered start leaves.
+    Public Sub New()
+        ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
+    End Sub
+
     Private Function Beside(ByVal name As String, Optional ByVal built As String = Nothing) As String
         Dim target = Path.Combine(Application.StartupPath, name)
         Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), If(built, name))
@@ -449,13 +454,16 @@ Public Class SetupDialogTests
         Assert.Equal("88|达标", String.Join("|", Rows(db, "select 评分, 标识 from PESCOREGRAD_SCORE where 体育项目=? and 性别=?", "跳远", "男")(0).ItemArray))
     End Sub
 
-    ' Numbering ranges: each row gets the next free numbers for its count, counted apart per prefix.
+    ' Numbering ranges: each row gets the next free numbers for its count, counted apart per prefix (unregistered,
+    ' the step that shows them cannot be chosen).
     <Fact>
     Public Sub NumberingRangesFollowEachOtherPerPrefix()
         NewMeet()
         Using f As New SetNumForm
             f.Show()
-            ' The second step's grid, as its unit list (registered users only) fills it.
+            ' Numbering by units (the second step) is for registered users.
+            Assert.False(f.CheckBox1.Enabled)
+            ' The second step's grid, as its unit list fills it.
             f.Panel6.Visible = False : f.Panel7.Visible = True : f.ButtonAuto.Visible = True
             For Each row In {"1|01|3|", "1|02|2|", "2|01|2|A", "2|02|1|A"}
                 f.Grid1.AddItem(row.Replace("|", vbTab), True)
