@@ -204,4 +204,27 @@ Public Class ImportExportTests
             Directory.Delete(folder, True)
         End Try
     End Sub
+
+    ' L: the options dialog saves its settings to Profile.ini and shows them when opened again.
+    <Fact>
+    Public Sub OptionsAreSavedAndShownAgain()
+        Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Try
+            Using f As New optionForm
+                f.Show()
+                f.Check_CanTest.Checked = True
+                f.Record_Type.Text = "标记A"
+                f.TextBox1.Text = folder
+                Answering(DialogResult.OK, Sub() f.Button7.PerformClick())
+            End Using
+            Using f As New optionForm
+                f.Show()
+                Assert.True(f.Check_CanTest.Checked)
+                Assert.Equal({"标记A", folder}, {f.Record_Type.Text, f.TextBox1.Text})
+            End Using
+        Finally
+            IO.File.Delete(ini)
+        End Try
+    End Sub
 End Class

@@ -13,44 +13,44 @@ Partial Public Class optionForm
         Dim fileParteINI As String = Application.StartupPath & "\Profile.ini"
 
         '@ 获取一些配置.
-        WelcomeStr = GetINI("未见那些", "迎接开始", "", fileParteINI)
-        timeJG = GetINI("未见那些", "时间间隔", 5, fileParteINI)
-        RecordWay = GetINI("未见那些", "打印成绩格式", "", fileParteINI)
-        RecordType = GetINI("未见那些", "打印标题", "标准打印头的标题", fileParteINI)
+        WelcomeStr = GetINI("系统设置", "开机欢迎", True, fileParteINI)
+        timeJG = GetINI("系统设置", "计时间隔", 5, fileParteINI)
+        RecordWay = GetINI("系统设置", "计分方式", "", fileParteINI)
+        RecordType = GetINI("系统设置", "记录标识", "标准打印头的标题", fileParteINI)
 
-        FileDBPath = GetINI("系统配置", "数据库文件", "", fileParteINI)
+        FileDBPath = GetINI("存储路径", "数据库目录", "", fileParteINI)
 
-        ProUnitItemNEW = GetINI("系统配置", "是不是单位项目", "", fileParteINI)
-        SYSItemName_LF = GetINI("系统配置", "系统项目顺序成", "", fileParteINI)
-        FileOUTEXCEL = GetINI("系统配置", "导出成绩到", "", fileParteINI)
-        FileINEXCEL = GetINI("系统配置", "系统默认导入成绩", "", fileParteINI)
-        FileBackPath = GetINI("系统配置", "备份路径", "", fileParteINI)
+        ProUnitItemNEW = GetINI("存储路径", "选择模式", "", fileParteINI) = "开"
+        SYSItemName_LF = GetINI("存储路径", "自动备份", "", fileParteINI) = "开"
+        FileOUTEXCEL = GetINI("存储路径", "输出表目录", "", fileParteINI)
+        FileINEXCEL = GetINI("存储路径", "输入文件目录", "", fileParteINI)
+        FileBackPath = GetINI("存储路径", "备份文件目录", "", fileParteINI)
         ' When the key is missing, automatic backup at start-up defaults to on. The standard-mode
         ' check and continuous hand-over below also default to on.
-        BackAuto = GetINI("系统配置", "启动时自动备份", True, fileParteINI)
+        BackAuto = GetINI("存储路径", "定时备份", "非传输", fileParteINI) = "非传输"
 
-        Can_CheckNum = GetINI("未见那些", "检查标准模式", True, fileParteINI)
-        ConJYLQ = GetINI("未见那些", "连续交与领取", True, fileParteINI)
-        Can_test = GetINI("未见那些", "检查编号能否接", False, fileParteINI)
-        setPart = GetINI("未见那些", "使用分组功能", False, fileParteINI)
+        Can_CheckNum = GetINI("系统设置", "显示号码", "开", fileParteINI) = "开"
+        ConJYLQ = GetINI("系统设置", "记录连贯", "开", fileParteINI) = "开"
+        Can_test = GetINI("系统设置", "分项测量", "", fileParteINI) = "开"
+        setPart = GetINI("系统设置", "8组分组", "", fileParteINI) = "开"
 
         CheckBoxWelcome.Checked = WelcomeStr
-        PressYSDJ = GetINI("未见那些", "不允许转入录入等级", "", fileParteINI)
-        PressYSPJL = GetINI("未见那些", "不允许转入录入破纪录", "", fileParteINI)
-        HmsSet.Checked = GetINI("未见那些", "时间设置", "HMS", fileParteINI)
-        NowRecord = GetINI("未见那些", "设置成绩时默认选中", False, fileParteINI)
+        PressYSDJ = GetINI("系统设置", "预选等级", False, fileParteINI)
+        PressYSPJL = GetINI("系统设置", "预选破纪录", False, fileParteINI)
+        HmsSet.Checked = GetINI("系统设置", "时间类型", "非传输", fileParteINI) = "非传输"
+        NowRecord = GetINI("系统设置", "当前记录", False, fileParteINI)
         js_paodao = GetINI("未见那些", "交道形式", 1, fileParteINI)
-        Promotion1.Text = GetINI("未见那些", "晋级一到达成绩", "晋级一到达成绩", fileParteINI) ' 获得默认的升级方式
+        Promotion1.Text = GetINI("系统设置", "创建升级", "晋级一到达成绩", fileParteINI) ' 获得默认的升级方式
         ' A missing second or third rule takes the first rule's default text, not its own, so all
         ' three show the same rule until saved.
-        Promotion2.Text = GetINI("未见那些", "晋级二到达成绩", "晋级一到达成绩", fileParteINI) ' 获得默认的升级方式
-        Promotion3.Text = GetINI("未见那些", "晋级三到达成绩", "晋级一到达成绩", fileParteINI) ' 获得默认的升级方式
+        Promotion2.Text = GetINI("系统设置", "选择升级", "晋级一到达成绩", fileParteINI) ' 获得默认的升级方式
+        Promotion3.Text = GetINI("系统设置", "升级条件", "晋级一到达成绩", fileParteINI) ' 获得默认的升级方式
         ' Setting Value throws if the stored number lies outside the control's Minimum and
         ' Maximum, so saved values must stay within that range.
-        Promotion_num1.Value = GetINI("未见那些", "成绩升级1", "0", fileParteINI)
-        Promotion_num2.Value = GetINI("未见那些", "成绩升级2", "0", fileParteINI)
-        Promotion_num3.Value = GetINI("未见那些", "成绩升级3", "0", fileParteINI)
-        OtherPX.Checked = GetINI("未见那些", "出线人数是按报名人数百分出来的", False, fileParteINI)
+        Promotion_num1.Value = GetINI("系统设置", "第一名", "0", fileParteINI)
+        Promotion_num2.Value = GetINI("系统设置", "第二名", "0", fileParteINI)
+        Promotion_num3.Value = GetINI("系统设置", "第三名", "0", fileParteINI)
+        OtherPX.Checked = GetINI("系统设置", "转化排序", "", fileParteINI) = "开"
 
 
         ' Mode 3 and mode 2 each set their own labels. Every other value, including the default 1
@@ -69,26 +69,26 @@ Partial Public Class optionForm
         End If
 
 
-        Dim string_Net_ResultTo As Boolean = GetINI("未见那些", "自动传输到狮王", False, fileParteINI)
+        Dim string_Net_ResultTo As Boolean = GetINI("系统设置", "网络传输", "", fileParteINI) = "非传输"
 
         Net_ResultTo.Checked = string_Net_ResultTo
 
         CheckYSDJ.Checked = PressYSDJ
         CheckYSPJL.Checked = PressYSPJL
         Nowrecordchk.Checked = NowRecord
-        MaxRFiles = GetINI("系统配置", "最大文件打开数", "0", fileParteINI)
+        MaxRFiles = GetINI("存储路径", "当前值", "0", fileParteINI)
         ' The interval is set through Text, with a default of 5 when the key is missing.
         numTimeJG.Text = timeJG
         NumericUpDown1.Value = MaxRFiles
 
-        Dim str_new_mode As Boolean = GetINI("系统配置", "新模式", True, fileParteINI)
+        Dim str_new_mode As Boolean = GetINI("存储路径", "按钮模式", "开", fileParteINI) = "开"
         Select Case str_new_mode
             Case True : new_mode.Checked = True
             Case Else : new_mode.Checked = False
         End Select
 
 
-        Dim str_EtimeChk As Boolean = GetINI("未见那些", "使用时间管理", False, fileParteINI)
+        Dim str_EtimeChk As Boolean = GetINI("系统设置", "显示时间", "", fileParteINI) = "开"
         Select Case str_EtimeChk
             Case True : Etime.Checked = True
             Case Else : Etime.Checked = False
@@ -154,7 +154,7 @@ Partial Public Class optionForm
         Back_Auto.Checked = BackAuto
 
 
-        Dim str_auto_unit_course As Boolean = GetINI("未见那些", "自动创建组别", False, fileParteINI) '自动创建项目
+        Dim str_auto_unit_course As Boolean = GetINI("系统设置", "项目联动", "", fileParteINI) = "开" '自动创建项目
         AutoUnitCourse.Checked = str_auto_unit_course
 
     End Sub
