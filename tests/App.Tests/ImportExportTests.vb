@@ -227,4 +227,27 @@ Public Class ImportExportTests
             IO.File.Delete(ini)
         End Try
     End Sub
+
+    ' B8: the unit x event statistics count each event's entrants by sex and result; Button1 counts each unit's entries per event.
+    <Fact>
+    Public Sub UnitItemStatisticsCountTheEntries()
+        Dim file = NewMeet()
+        Exec(file, "insert into item1 (ID) values (1)")
+        Exec(file, "insert into group1 (id) values (?)", "甲组")
+        Exec(file, "insert into tbl2 (PROGRAMENAME, code, programenum, item, groupname, xxcode7) values (?, ?, ?, ?, ?, ?)", "跳远", "c1", "5", "甲组", "甲组", "u1")
+        Exec(file, "insert into tbl2 (item, groupname, xxcode) values (?, ?, ?)", "甲组", "甲组", "u1")
+        For Each r In {({"男", 3.0}), ({"男", 4.0}), ({"女", 99999999.0})}
+            Exec(file, "insert into tbl1 ([GROUP], code, item, xb, Result) values (?, ?, ?, ?, ?)", "1", "c1", "1", r(0), r(1))
+        Next
+        Exec(file, "insert into tbl1 ([GROUP], id) values (?, ?)", "甲组", "1")
+        Exec(file, "insert into tbl1 (code, item, sex) values (?, ?, ?)", "u1", "甲男组", "甲男组")
+        Using f As New unit_item_report
+            f.Show()
+            Assert.Equal({"1", "1", "2", "1", "1", "0", "1"}, Enumerable.Range(1, 7).Select(Function(c) f.Grid1.Cell(2, c).Text))
+            f.ComboBOX_Group.Text = "甲组"
+            f.Button1.PerformClick()
+            Dim last = f.Grid1.Rows - 1
+            Assert.Equal({"u1", "男", "2"}, {1, 2, 3}.Select(Function(c) f.Grid1.Cell(last, c).Text))
+        End Using
+    End Sub
 End Class

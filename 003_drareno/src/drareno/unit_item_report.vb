@@ -201,35 +201,35 @@ Public Class unit_item_report
 
 				mydataset.Clear()
 
-				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" + mydataset3.Tables("tbl1").Rows(i4)(0) + "' AND tbl1.xb='男'"
+				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='男'"
 				DB = New OleDb.OleDbDataAdapter(sql, data1ledger)
 				DB.Fill(mydataset, "tbl1")
-				i2 = mydataset.Tables("tbl1").Rows.Count
+				i2 = mydataset.Tables("tbl1").Rows(0)(0)
 				mydataset.Clear()
-				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" + mydataset3.Tables("tbl1").Rows(i4)(0) + "' AND tbl1.xb='女'"
+				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='女'"
 				DB = New OleDb.OleDbDataAdapter(sql, data1ledger)
 				DB.Fill(mydataset, "tbl1")
-				i3 = mydataset.Tables("tbl1").Rows.Count
+				i3 = mydataset.Tables("tbl1").Rows(0)(0)
 
 				mydataset.Clear()
-				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" + mydataset3.Tables("tbl1").Rows(i4)(0) + "' AND tbl1.xb='女'"
+				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='女'"
 				DB = New OleDb.OleDbDataAdapter(sql, data1ledger)
 				DB.Fill(mydataset, "tbl1")
-				nn2 = mydataset.Tables("tbl1").Rows.Count
+				nn2 = mydataset.Tables("tbl1").Rows(0)(0)
 
 				mydataset.Clear()
-				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" + mydataset3.Tables("tbl1").Rows(i4)(0) + "' AND tbl1.xb='女' AND  Result<=5"
+				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='女' AND  Result<=5"
 				DB = New OleDb.OleDbDataAdapter(sql, data1ledger)
 				DB.Fill(mydataset, "tbl1")
-				i5 = mydataset.Tables("tbl1").Rows.Count
+				i5 = mydataset.Tables("tbl1").Rows(0)(0)
 
 				mydataset.Clear()
-				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" + mydataset3.Tables("tbl1").Rows(i4)(0) + "' AND tbl1.xb='女' AND  Result>=99999999"
+				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='女' AND  Result>=99999999"
 				DB = New OleDb.OleDbDataAdapter(sql, data1ledger)
 				DB.Fill(mydataset, "tbl1")
-				i6 = mydataset.Tables("tbl1").Rows.Count
+				i6 = mydataset.Tables("tbl1").Rows(0)(0)
 
-				Grid1.AddItem(mydataset2.Tables("tbl1").Rows(j)(0) + ControlChars.Tab + mydataset3.Tables("tbl1").Rows(i4)(0) + ControlChars.Tab + CStr(i2) + ControlChars.Tab + CStr(i3) + ControlChars.Tab + CStr(nn2) + ControlChars.Tab + CStr(i5) + ControlChars.Tab + CStr(i6), True)
+				Grid1.AddItem(mydataset2.Tables("tbl1").Rows(j)(0) + ControlChars.Tab & mydataset3.Tables("tbl1").Rows(i4)(0) & ControlChars.Tab + CStr(i2) + ControlChars.Tab + CStr(i3) + ControlChars.Tab + CStr(nn2) + ControlChars.Tab + CStr(i5) + ControlChars.Tab + CStr(i6), True)
 
 			Next
 		Next
@@ -322,9 +322,9 @@ Public Class unit_item_report
 		Dim wherestr, gjstr As String
 
 		wherestr = ""
-		wherestr = wherestr & "sex=" & ModuleMain.getsexgroup("男", MyGroup) & " or "
-		wherestr = wherestr & "sex=" & ModuleMain.getsexgroup("女", MyGroup) & " or "
-		wherestr = wherestr & "sex=" & ModuleMain.getsexgroup("不限", MyGroup) & " or "
+		wherestr = wherestr & "sex='" & ModuleMain.getsexgroup("男", MyGroup) & "' or "
+		wherestr = wherestr & "sex='" & ModuleMain.getsexgroup("女", MyGroup) & "' or "
+		wherestr = wherestr & "sex='" & ModuleMain.getsexgroup("不限", MyGroup) & "' or "
 		wherestr = wherestr & "#"
 		wherestr = Replace(wherestr, " or #", "", 1, -1, vbBinaryCompare)
 
@@ -356,7 +356,7 @@ Public Class unit_item_report
 			s = mydataset.Tables("table2").Rows(j)(1)
 			For k = 1 To p
 				a = "select * from tbl2 where 1=1 and (tbl2.item=?) and(tbl2.groupname=?)"
-				a = a & " and ((tbl2." & gjstr & ")=" & mydataset.Tables("table2").Rows(j)(0) & " or (tbl2.xxcode)=" & mydataset.Tables("table2").Rows(j)(0) & " or (tbl2.newxxcode)=" & mydataset.Tables("table2").Rows(j)(0) & ")"
+				a = a & " and ((tbl2." & gjstr & ")='" & mydataset.Tables("table2").Rows(j)(0) & "' or (tbl2.xxcode)='" & mydataset.Tables("table2").Rows(j)(0) & "' or (tbl2.newxxcode)='" & mydataset.Tables("table2").Rows(j)(0) & "')"
 				DB = New OleDb.OleDbDataAdapter(a, data1ledger)
 				DB.SelectCommand.Parameters.AddWithValue("?", Trim(Grid1.Cell(c + 3, k + 2).Text))
 				DB.SelectCommand.Parameters.AddWithValue("?", MyGroup)
