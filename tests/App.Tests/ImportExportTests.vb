@@ -250,4 +250,50 @@ Public Class ImportExportTests
             Assert.Equal({"u1", "男", "2"}, {1, 2, 3}.Select(Function(c) f.Grid1.Cell(last, c).Text))
         End Using
     End Sub
+
+    ' Opens the given file through the program's open dialog (Mono's file dialog keeps its name box in fileNameComboBox).
+    Private Shared Sub Opening(ByVal file As String, ByVal job As Action)
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.GetType().DeclaringType Is GetType(CommonDialog)).ToList()
+                                   Dim owner = f.GetType().GetField("owner", bf).GetValue(f)
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(owner), ComboBox).Text = file
+                                   f.AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    ' B10: an athlete-event list from Excel lands in player: name, sex, unit, group, code, the joined events, type.
+    <Fact>
+    Public Sub AthleteEventListIsImported()
+        Dim file = NewMeet()
+        Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
+        Dim sh = wb.CreateSheet("s")
+        Dim rs = {sh.CreateRow(0), sh.CreateRow(1)}
+        Dim cells = {({0, "姓名", "张三"}), ({1, "单位", "一中"}), ({2, "性别", "男"}), ({3, "项目名称", "田赛"}), ({4, "组名", "甲组"}),
+                     ({5, "", "100米"}), ({7, "", "跳远"}), ({12, "项目类型", "个人"}), ({13, "", "ID1"})}
+        For Each c In cells
+            For r = 0 To 1
+                If CStr(c(r + 1)) <> "" Then rs(r).CreateCell(CInt(c(0))).SetCellValue(CStr(c(r + 1)))
+            Next
+        Next
+        Using s = IO.File.Create(xls)
+            wb.Write(s)
+        End Using
+        Using f As New ExcelToItem
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage3
+            Opening(xls, Sub() f.Button9.PerformClick())
+        End Using
+        IO.File.Delete(xls)
+        Assert.Equal("张三|男|一中|甲组|ID1|*100米*跳远|个人|田赛", String.Join("|", Rows(file, "select * from player")(0).ItemArray))
+    End Sub
 End Class

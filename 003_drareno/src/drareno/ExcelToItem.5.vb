@@ -167,7 +167,7 @@ Partial Public Class ExcelToItem
                     ' The row has to be appended before add_auth2 runs, because add_auth2 marks
                     ' its status in the last row of Grid3.
                     Grid3.AddItem(Sname2, True)
-                    add_auth2(name2, Unit_name, itembm, Idcode, Sex, a, group, istu)
+                    add_auth2(name2, istu, itembm, Unit_name, Idcode, a, group, Sex)
 
                 End If
 
@@ -216,9 +216,9 @@ Partial Public Class ExcelToItem
                 command = New OleDbCommand(strSQLz, Objcon)
                 command.Parameters.AddWithValue("?", sname.Replace("&nbsp;", ""))
                 command.Parameters.AddWithValue("?", snumber.Replace("&nbsp;", ""))
+                command.Parameters.AddWithValue("?", Unit_name.Replace("&nbsp;", ""))
                 command.Parameters.AddWithValue("?", ssex.Replace("&nbsp;", ""))
                 command.Parameters.AddWithValue("?", gpname.Replace("&nbsp;", ""))
-                command.Parameters.AddWithValue("?", Unit_name.Replace("&nbsp;", ""))
                 command.Parameters.AddWithValue("?", item.Replace("&nbsp;", ""))
                 command.Parameters.AddWithValue("?", itype.Replace("&nbsp;", ""))
                 ' If() turns Nothing into an empty string so Replace cannot throw on a missing
