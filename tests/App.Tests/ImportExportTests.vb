@@ -296,4 +296,56 @@ Public Class ImportExportTests
         IO.File.Delete(xls)
         Assert.Equal("张三|男|一中|甲组|ID1|*100米*跳远|个人|田赛", String.Join("|", Rows(file, "select * from player")(0).ItemArray))
     End Sub
+
+    ' A Word template (docx content under the name the program looks for) with the given text and bookmarks.
+    Private Shared Sub WordTemplate(ByVal file As String, ByVal text As String, ParamArray bookmarks() As String)
+        Dim d As New NPOI.XWPF.UserModel.XWPFDocument
+        Dim p = d.CreateParagraph()
+        p.CreateRun().SetText(text)
+        Dim ct = d.Document.body.GetPArray(0)
+        For i = 0 To bookmarks.Length - 1
+            ct.Items.Add(New NPOI.OpenXmlFormats.Wordprocessing.CT_Bookmark With {.name = bookmarks(i), .id = CStr(i)})
+            ct.ItemsElementName.Add(NPOI.OpenXmlFormats.Wordprocessing.ParagraphItemsChoiceType.bookmarkStart)
+        Next
+        Using s = IO.File.Create(file)
+            d.Write(s)
+        End Using
+    End Sub
+
+    Private Shared Function WordText(ByVal file As String, ByRef pictures As Integer) As String
+        Using s = IO.File.OpenRead(file)
+            Dim d As New NPOI.XWPF.UserModel.XWPFDocument(s)
+            pictures = d.AllPictures.Count
+            Return String.Join(vbLf, d.Paragraphs.Select(Function(p) p.Text))
+        End Using
+    End Function
+
+    ' E6: athlete cards, photo mode: each athlete's card from the template, with the photo found beside the meet file.
+    <Fact>
+    Public Sub AthleteCardsCarryTheirPhotos()
+        Dim file = NewMeet()
+        Exec(file, "insert into 器材购买 (使用单位, 姓名, 性别, 身份证号, 运动项目, 证书编号, 代表单位) values (?, ?, ?, ?, ?, ?, ?)", "一中", "张三", "男", "110", "跳远", "Z1", "市队")
+        Dim photo = file.Substring(0, file.Length - 4) & "-跳远-110-男-一中.jpg"
+        Using b As New Bitmap(20, 30)
+            b.Save(photo, Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim template = Path.Combine(Application.StartupPath, "数码印章-图片.dot")
+        Dim output = Path.Combine(Application.StartupPath, "一中-证书整理.doc")
+        Try
+            WordTemplate(template, "xingming|zhuanyiname|MingCheng|Regunit|zhaopian", "zhaopianpic1", "zhaopianpic2")
+            Using f As New DialogCard
+                f.Show()
+                Assert.Equal("一中", f.ComboBoxGroup.Text)
+                f.RadioButton1.Checked = True
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+            Dim pictures As Integer
+            Assert.Equal("一中|张三|跳远|市队|", WordText(output, pictures).Trim())
+            Assert.Equal(2, pictures)
+        Finally
+            IO.File.Delete(template)
+            IO.File.Delete(output)
+            IO.File.Delete(photo)
+        End Try
+    End Sub
 End Class
