@@ -297,11 +297,15 @@ Public Class ImportExportTests
         Assert.Equal("张三|男|一中|甲组|ID1|*100米*跳远|个人|田赛", String.Join("|", Rows(file, "select * from player")(0).ItemArray))
     End Sub
 
-    ' A Word template (docx content under the name the program looks for) with the given text and bookmarks.
-    Private Shared Sub WordTemplate(ByVal file As String, ByVal text As String, ParamArray bookmarks() As String)
+    ' A Word template (docx content under the name the program looks for): the text, then one paragraph per merge field; bookmarks on the first.
+    Private Shared Sub WordTemplate(ByVal file As String, ByVal text As String, ByVal fields() As String, ParamArray bookmarks() As String)
         Dim d As New NPOI.XWPF.UserModel.XWPFDocument
-        Dim p = d.CreateParagraph()
-        p.CreateRun().SetText(text)
+        d.CreateParagraph().CreateRun().SetText(text)
+        For i = 0 To fields.Length - 1
+            d.CreateParagraph()
+            d.Document.body.GetPArray(i + 1).Items.Add(New NPOI.OpenXmlFormats.Wordprocessing.CT_SimpleField With {.instr = " MERGEFIELD " & fields(i) & " "})
+            d.Document.body.GetPArray(i + 1).ItemsElementName.Add(NPOI.OpenXmlFormats.Wordprocessing.ParagraphItemsChoiceType.fldSimple)
+        Next
         Dim ct = d.Document.body.GetPArray(0)
         For i = 0 To bookmarks.Length - 1
             ct.Items.Add(New NPOI.OpenXmlFormats.Wordprocessing.CT_Bookmark With {.name = bookmarks(i), .id = CStr(i)})
@@ -332,7 +336,7 @@ Public Class ImportExportTests
         Dim template = Path.Combine(Application.StartupPath, "数码印章-图片.dot")
         Dim output = Path.Combine(Application.StartupPath, "一中-证书整理.doc")
         Try
-            WordTemplate(template, "xingming|zhuanyiname|MingCheng|Regunit|zhaopian", "zhaopianpic1", "zhaopianpic2")
+            WordTemplate(template, "xingming|zhuanyiname|MingCheng|Regunit|zhaopian", {}, "zhaopianpic1", "zhaopianpic2")
             Using f As New DialogCard
                 f.Show()
                 Assert.Equal("一中", f.ComboBoxGroup.Text)
@@ -346,6 +350,31 @@ Public Class ImportExportTests
             IO.File.Delete(template)
             IO.File.Delete(output)
             IO.File.Delete(photo)
+        End Try
+    End Sub
+
+    ' E6: batch result sheets: the individual template is merged with every placing within the chosen rank.
+    <Fact>
+    Public Sub ResultSheetsAreMergedForThePlacings()
+        Dim file = NewMeet()
+        For Each r In {({"一中", "甲组", "跳远", "1"}), ({"二中", "甲组", "跳远", "5"})}
+            Exec(file, "insert into CJ (sl, ID, bms, xm, xlid, sj, ph, xlfz, rzzt, sex) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", r(0), "1", r(1), r(2), "决赛", "6.5", r(3), False, True, "True")
+        Next
+        Dim folder = Path.Combine(Application.StartupPath, "模板")
+        Dim output = Path.Combine(Application.StartupPath, "简页.doc")
+        Directory.CreateDirectory(folder)
+        Try
+            WordTemplate(Path.Combine(folder, "jz.doc"), "", {"NAME", "BMS", "XM", "XL", "COMEDIALS"})
+            Using f As New DialogAllJZH
+                f.Show()
+                f.NumericUpDown1.Value = 3
+                ' After saving it runs winword.exe, which Linux has not: the message tells of it.
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+            Assert.Equal("一中|甲组|跳远|决赛|第1名", String.Join("|", WordText(output, 0).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)))
+        Finally
+            Directory.Delete(folder, True)
+            IO.File.Delete(output)
         End Try
     End Sub
 End Class

@@ -9,7 +9,7 @@ CREATE TABLE "bzfznum" ("fz" TEXT, "itemtype" TEXT);
 CREATE TABLE "c_player" ("cp_name" TEXT, "cp_sex" TEXT, "cp_Unit_Name" TEXT, "cp_ISname" TEXT, "cp_auth" TEXT, "Item_id" TEXT, "cp_id_code" TEXT);
 CREATE TABLE "CAMP_Num" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "CAMP" INTEGER, "TSN" TEXT, "TIME" DATETIME, "BestTime" DATETIME, "CM1" DOUBLE, "CM2" DOUBLE, "CM3" DOUBLE, "CM4" DOUBLE, "Macth" TEXT, "Macth1" TEXT, "CampGrou" TEXT, "CampGrou1" TEXT, "Memo" TEXT);
 CREATE TABLE "carlible" ("partid" TEXT, "textencode" TEXT);
-CREATE TABLE "CJ" ("sl" TEXT, "xlfz" BOOLEAN, "rzzt" BOOLEAN, "bms" TEXT, "sj" TEXT, "ID" TEXT, "ph" TEXT, "xm" TEXT, "xlid" TEXT, "sex" TEXT);
+CREATE TABLE "CJ" ("sl" TEXT, "ID" TEXT, "bms" TEXT, "xm" TEXT, "xlid" TEXT, "sj" TEXT, "ph" TEXT, "xlfz" BOOLEAN, "rzzt" BOOLEAN, "sex" TEXT);
 CREATE TABLE "class" ("ProjectName" TEXT, "GroupAllName" TEXT, "SportsType" TEXT, "BJ_ID" TEXT, "BJ_JBID" TEXT, "cj" TEXT, "cjfs" TEXT, "sfjljl" TEXT, "sfbjjl" TEXT, "jlfs" TEXT, "jlid" TEXT, "lrsj" TEXT, "gsf" TEXT, "BSXZ" TEXT, "mysql" TEXT, "ItemSeq" TEXT, "unit" TEXT);
 CREATE TABLE "CLoadNewGroup" ("sile" TEXT, "Gname" TEXT, "ItemName" TEXT, "sname" TEXT, "ID" TEXT);
 CREATE TABLE "COMPBUY" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "TNU" TEXT, "ITXX" TEXT, "MSXX" TEXT, "MSDX" TEXT, "ITDXX" TEXT, "MSLC" TEXT, "FCXX" TEXT, "MSDX1" TEXT);
