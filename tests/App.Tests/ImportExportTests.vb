@@ -270,16 +270,12 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ' B10: an athlete-event list from Excel lands in player: name, sex, unit, group, code, the joined events, type.
-    <Fact>
-    Public Sub AthleteEventListIsImported()
-        Dim file = NewMeet()
+    ' An .xls workbook whose first sheet has, for each {column, heading, value}, the heading in row 0 and the value in row 1.
+    Private Shared Function Workbook(ParamArray cells()() As Object) As String
         Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
         Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
         Dim sh = wb.CreateSheet("s")
         Dim rs = {sh.CreateRow(0), sh.CreateRow(1)}
-        Dim cells = {({0, "姓名", "张三"}), ({1, "单位", "一中"}), ({2, "性别", "男"}), ({3, "项目名称", "田赛"}), ({4, "组名", "甲组"}),
-                     ({5, "", "100米"}), ({7, "", "跳远"}), ({12, "项目类型", "个人"}), ({13, "", "ID1"})}
         For Each c In cells
             For r = 0 To 1
                 If CStr(c(r + 1)) <> "" Then rs(r).CreateCell(CInt(c(0))).SetCellValue(CStr(c(r + 1)))
@@ -288,6 +284,34 @@ Public Class ImportExportTests
         Using s = IO.File.Create(xls)
             wb.Write(s)
         End Using
+        Return xls
+    End Function
+
+    ' B10: athletes from Excel land in c_player with their group's events; importing them again updates the same row.
+    <Fact>
+    Public Sub AthletesAreImportedOnce()
+        Dim file = NewMeet()
+        Exec(file, "insert into item (name, [group], sequence) values (?, ?, ?)", "跳远", "甲男子组", "1")
+        ' The sheet is read as: name, code, sex, group, unit (under the headings the form checks).
+        Dim xls = Workbook({0, "姓名", "张三"}, {1, "性别", "c1"}, {2, "单位名称", "男子"}, {3, "身份证号码", "甲组"}, {4, "报名组别", "一中"})
+        Using f As New ExcelToItem
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage2
+            Opening(xls, Sub() f.Button7.PerformClick())
+            Assert.Equal("新增加", f.Grid2.Cell(1, 7).Text)
+            Opening(xls, Sub() f.Button7.PerformClick())
+            Assert.Equal("更新", f.Grid2.Cell(1, 7).Text)
+        End Using
+        IO.File.Delete(xls)
+        Assert.Equal("张三|男子|一中|甲组|#跳远|Chinese|c1", String.Join("|", Rows(file, "select * from c_player").Cast(Of DataRow).Single().ItemArray))
+    End Sub
+
+    ' B10: an athlete-event list from Excel lands in player: name, sex, unit, group, code, the joined events, type.
+    <Fact>
+    Public Sub AthleteEventListIsImported()
+        Dim file = NewMeet()
+        Dim xls = Workbook({0, "姓名", "张三"}, {1, "单位", "一中"}, {2, "性别", "男"}, {3, "项目名称", "田赛"}, {4, "组名", "甲组"},
+                           {5, "", "100米"}, {7, "", "跳远"}, {12, "项目类型", "个人"}, {13, "", "ID1"})
         Using f As New ExcelToItem
             f.Show()
             f.TabControl1.SelectedTab = f.TabPage3
