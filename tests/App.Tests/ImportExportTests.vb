@@ -204,4 +204,201 @@ Public Class ImportExportTests
             Directory.Delete(folder, True)
         End Try
     End Sub
+
+    ' L: the options dialog saves its settings to Profile.ini and shows them when opened again.
+    <Fact>
+    Public Sub OptionsAreSavedAndShownAgain()
+        Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Try
+            Using f As New optionForm
+                f.Show()
+                f.Check_CanTest.Checked = True
+                f.Record_Type.Text = "标记A"
+                f.TextBox1.Text = folder
+                Answering(DialogResult.OK, Sub() f.Button7.PerformClick())
+            End Using
+            Using f As New optionForm
+                f.Show()
+                Assert.True(f.Check_CanTest.Checked)
+                Assert.Equal({"标记A", folder}, {f.Record_Type.Text, f.TextBox1.Text})
+            End Using
+        Finally
+            IO.File.Delete(ini)
+        End Try
+    End Sub
+
+    ' B8: the unit x event statistics count each event's entrants by sex and result; Button1 counts each unit's entries per event.
+    <Fact>
+    Public Sub UnitItemStatisticsCountTheEntries()
+        Dim file = NewMeet()
+        Exec(file, "insert into item1 (ID) values (1)")
+        Exec(file, "insert into group1 (id) values (?)", "甲组")
+        Exec(file, "insert into tbl2 (PROGRAMENAME, code, programenum, item, groupname, xxcode7) values (?, ?, ?, ?, ?, ?)", "跳远", "c1", "5", "甲组", "甲组", "u1")
+        Exec(file, "insert into tbl2 (item, groupname, xxcode) values (?, ?, ?)", "甲组", "甲组", "u1")
+        For Each r In {({"男", 3.0}), ({"男", 4.0}), ({"女", 99999999.0})}
+            Exec(file, "insert into tbl1 ([GROUP], code, item, xb, Result) values (?, ?, ?, ?, ?)", "1", "c1", "1", r(0), r(1))
+        Next
+        Exec(file, "insert into tbl1 ([GROUP], id) values (?, ?)", "甲组", "1")
+        Exec(file, "insert into tbl1 (code, item, sex) values (?, ?, ?)", "u1", "甲男组", "甲男组")
+        Using f As New unit_item_report
+            f.Show()
+            Assert.Equal({"1", "1", "2", "1", "1", "0", "1"}, Enumerable.Range(1, 7).Select(Function(c) f.Grid1.Cell(2, c).Text))
+            f.ComboBOX_Group.Text = "甲组"
+            f.Button1.PerformClick()
+            Dim last = f.Grid1.Rows - 1
+            Assert.Equal({"u1", "男", "2"}, {1, 2, 3}.Select(Function(c) f.Grid1.Cell(last, c).Text))
+        End Using
+    End Sub
+
+    ' Opens the given file through the program's open dialog (Mono's file dialog keeps its name box in fileNameComboBox).
+    Private Shared Sub Opening(ByVal file As String, ByVal job As Action)
+        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.GetType().DeclaringType Is GetType(CommonDialog)).ToList()
+                                   Dim owner = f.GetType().GetField("owner", bf).GetValue(f)
+                                   CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(owner), ComboBox).Text = file
+                                   f.AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    ' An .xls workbook whose first sheet has, for each {column, heading, value}, the heading in row 0 and the value in row 1.
+    Private Shared Function Workbook(ParamArray cells()() As Object) As String
+        Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
+        Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
+        Dim sh = wb.CreateSheet("s")
+        Dim rs = {sh.CreateRow(0), sh.CreateRow(1)}
+        For Each c In cells
+            For r = 0 To 1
+                If CStr(c(r + 1)) <> "" Then rs(r).CreateCell(CInt(c(0))).SetCellValue(CStr(c(r + 1)))
+            Next
+        Next
+        Using s = IO.File.Create(xls)
+            wb.Write(s)
+        End Using
+        Return xls
+    End Function
+
+    ' B10: athletes from Excel land in c_player with their group's events; importing them again updates the same row.
+    <Fact>
+    Public Sub AthletesAreImportedOnce()
+        Dim file = NewMeet()
+        Exec(file, "insert into item (name, [group], sequence) values (?, ?, ?)", "跳远", "甲男子组", "1")
+        ' The sheet is read as: name, code, sex, group, unit (under the headings the form checks).
+        Dim xls = Workbook({0, "姓名", "张三"}, {1, "性别", "c1"}, {2, "单位名称", "男子"}, {3, "身份证号码", "甲组"}, {4, "报名组别", "一中"})
+        Using f As New ExcelToItem
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage2
+            Opening(xls, Sub() f.Button7.PerformClick())
+            Assert.Equal("新增加", f.Grid2.Cell(1, 7).Text)
+            Opening(xls, Sub() f.Button7.PerformClick())
+            Assert.Equal("更新", f.Grid2.Cell(1, 7).Text)
+        End Using
+        IO.File.Delete(xls)
+        Assert.Equal("张三|男子|一中|甲组|#跳远|Chinese|c1", String.Join("|", Rows(file, "select * from c_player").Cast(Of DataRow).Single().ItemArray))
+    End Sub
+
+    ' B10: an athlete-event list from Excel lands in player: name, sex, unit, group, code, the joined events, type.
+    <Fact>
+    Public Sub AthleteEventListIsImported()
+        Dim file = NewMeet()
+        Dim xls = Workbook({0, "姓名", "张三"}, {1, "单位", "一中"}, {2, "性别", "男"}, {3, "项目名称", "田赛"}, {4, "组名", "甲组"},
+                           {5, "", "100米"}, {7, "", "跳远"}, {12, "项目类型", "个人"}, {13, "", "ID1"})
+        Using f As New ExcelToItem
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage3
+            Opening(xls, Sub() f.Button9.PerformClick())
+        End Using
+        IO.File.Delete(xls)
+        Assert.Equal("张三|男|一中|甲组|ID1|*100米*跳远|个人|田赛", String.Join("|", Rows(file, "select * from player")(0).ItemArray))
+    End Sub
+
+    ' A Word template (docx content under the name the program looks for): the text, then one paragraph per merge field; bookmarks on the first.
+    Private Shared Sub WordTemplate(ByVal file As String, ByVal text As String, ByVal fields() As String, ParamArray bookmarks() As String)
+        Dim d As New NPOI.XWPF.UserModel.XWPFDocument
+        d.CreateParagraph().CreateRun().SetText(text)
+        For i = 0 To fields.Length - 1
+            d.CreateParagraph()
+            d.Document.body.GetPArray(i + 1).Items.Add(New NPOI.OpenXmlFormats.Wordprocessing.CT_SimpleField With {.instr = " MERGEFIELD " & fields(i) & " "})
+            d.Document.body.GetPArray(i + 1).ItemsElementName.Add(NPOI.OpenXmlFormats.Wordprocessing.ParagraphItemsChoiceType.fldSimple)
+        Next
+        Dim ct = d.Document.body.GetPArray(0)
+        For i = 0 To bookmarks.Length - 1
+            ct.Items.Add(New NPOI.OpenXmlFormats.Wordprocessing.CT_Bookmark With {.name = bookmarks(i), .id = CStr(i)})
+            ct.ItemsElementName.Add(NPOI.OpenXmlFormats.Wordprocessing.ParagraphItemsChoiceType.bookmarkStart)
+        Next
+        Using s = IO.File.Create(file)
+            d.Write(s)
+        End Using
+    End Sub
+
+    Private Shared Function WordText(ByVal file As String, ByRef pictures As Integer) As String
+        Using s = IO.File.OpenRead(file)
+            Dim d As New NPOI.XWPF.UserModel.XWPFDocument(s)
+            pictures = d.AllPictures.Count
+            Return String.Join(vbLf, d.Paragraphs.Select(Function(p) p.Text))
+        End Using
+    End Function
+
+    ' E6: athlete cards, photo mode: each athlete's card from the template, with the photo found beside the meet file.
+    <Fact>
+    Public Sub AthleteCardsCarryTheirPhotos()
+        Dim file = NewMeet()
+        Exec(file, "insert into 器材购买 (使用单位, 姓名, 性别, 身份证号, 运动项目, 证书编号, 代表单位) values (?, ?, ?, ?, ?, ?, ?)", "一中", "张三", "男", "110", "跳远", "Z1", "市队")
+        Dim photo = file.Substring(0, file.Length - 4) & "-跳远-110-男-一中.jpg"
+        Using b As New Bitmap(20, 30)
+            b.Save(photo, Imaging.ImageFormat.Jpeg)
+        End Using
+        Dim template = Path.Combine(Application.StartupPath, "数码印章-图片.dot")
+        Dim output = Path.Combine(Application.StartupPath, "一中-证书整理.doc")
+        Try
+            WordTemplate(template, "xingming|zhuanyiname|MingCheng|Regunit|zhaopian", {}, "zhaopianpic1", "zhaopianpic2")
+            Using f As New DialogCard
+                f.Show()
+                Assert.Equal("一中", f.ComboBoxGroup.Text)
+                f.RadioButton1.Checked = True
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+            Dim pictures As Integer
+            Assert.Equal("一中|张三|跳远|市队|", WordText(output, pictures).Trim())
+            Assert.Equal(2, pictures)
+        Finally
+            IO.File.Delete(template)
+            IO.File.Delete(output)
+            IO.File.Delete(photo)
+        End Try
+    End Sub
+
+    ' E6: batch result sheets: the individual template is merged with every placing within the chosen rank.
+    <Fact>
+    Public Sub ResultSheetsAreMergedForThePlacings()
+        Dim file = NewMeet()
+        For Each r In {({"一中", "甲组", "跳远", "1"}), ({"二中", "甲组", "跳远", "5"})}
+            Exec(file, "insert into CJ (sl, ID, bms, xm, xlid, sj, ph, xlfz, rzzt, sex) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", r(0), "1", r(1), r(2), "决赛", "6.5", r(3), False, True, "True")
+        Next
+        Dim folder = Path.Combine(Application.StartupPath, "模板")
+        Dim output = Path.Combine(Application.StartupPath, "简页.doc")
+        Directory.CreateDirectory(folder)
+        Try
+            WordTemplate(Path.Combine(folder, "jz.doc"), "", {"NAME", "BMS", "XM", "XL", "COMEDIALS"})
+            Using f As New DialogAllJZH
+                f.Show()
+                f.NumericUpDown1.Value = 3
+                ' After saving it runs winword.exe, which Linux has not: the message tells of it.
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+            Assert.Equal("一中|甲组|跳远|决赛|第1名", String.Join("|", WordText(output, 0).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)))
+        Finally
+            Directory.Delete(folder, True)
+            IO.File.Delete(output)
+        End Try
+    End Sub
 End Class
