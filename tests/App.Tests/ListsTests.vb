@@ -1,0 +1,169 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports Xunit
+Imports drareno
+
+' Check-in and start lists (ItemCheck), the program book (ItemProgamList) and the series overview
+' (SpcmsMain.ItemList), on a meet file made from the schema, in the unregistered state.
+Public Class ListsTests
+    Implements IDisposable
+    Private Const Layout As String = "一,宋体,12,False,False,False,False,4,1,1,1,1,0,0,False"
+
+    Sub New()
+        ModuleMain.NT888 = False
+        ModuleMain.RegUnit = "未注册用户"
+        ModuleMain.RegUsername = "未注册"
+        ModuleMain.RegUserCode = "NO Code"
+    End Sub
+
+    ' 赛会管理.mdb is read beside the program (under the test host, the host's folder): placed fresh, removed after.
+    Private Shared ReadOnly Manage As String = Path.Combine(Application.StartupPath, "赛会管理.mdb")
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.File.Delete(Manage)
+    End Sub
+
+    Private Shared Function Run(ByVal target As Object, ByVal name As String) As Object
+        Dim m = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
+        Return m.Invoke(target, If(m.GetParameters().Length = 2, New Object() {Nothing, EventArgs.Empty}, Nothing))
+    End Function
+
+    ' Answers a job's modal windows (OK); a file dialog gets the given name typed in and its Save button.
+    Private Shared Sub SavingAs(ByVal file As String, ByVal job As Action)
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).ToList()
+                                   If f.GetType().DeclaringType Is GetType(CommonDialog) Then
+                                       For Each c In f.Controls.OfType(Of ComboBox)().Where(Function(x) x.DropDownStyle = ComboBoxStyle.DropDown)
+                                           c.Text = file
+                                       Next
+                                       f.AcceptButton.PerformClick()
+                                   Else
+                                       f.DialogResult = DialogResult.OK
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            job()
+        Finally
+            t.Dispose()
+        End Try
+    End Sub
+
+    ' A start list for 100米 甲组 预赛: the layout of 赛会管理.mdb and the meet's entries, one block.
+    Private Shared Function StartList() As ItemCheck
+        Dim meet = NewMeet()
+        Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "1", "", "张三", "100米-09:00", "0101", "甲组", "预赛")
+        Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "2", "", "李四", "100米-09:00", "0102", "甲组", "预赛")
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), "赛会管理.mdb"), Manage, True)
+        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米", "", "", "80，80", "30",
+             Layout.Replace("一", "{组别名称}{项目名称}{项目顺序}") & "?" & Layout.Replace("一", "{不定}"), "", "20",
+             Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "")
+        Dim f As New ItemCheck
+        f.ComboBoxGroup.Text = "甲组"
+        f.ComboBoxItem.Text = "100米"
+        f.ComboBoxItemType.Text = "预赛"
+        ' Find runs gridshow1 on a thread of its own (which ends itself with Abort).
+        Answering(DialogResult.OK, Sub()
+                                       Run(f, "ButtonFind_Click")
+                                       Dim t = CType(GetType(ItemCheck).GetField("t", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Threading.Thread)
+                                       Dim until = Now.AddSeconds(20)
+                                       While t.IsAlive AndAlso Now < until
+                                           Application.DoEvents()
+                                           Threading.Thread.Sleep(10)
+                                       End While
+                                   End Sub)
+        Return f
+    End Function
+
+    ' The check-in/start list (gridshow1, run by Find) stops at its first query: it names 入场表 outside
+    ' its FROM, with columns 入场表 lacks, so it ends in "操作失败" with only the fixed row (original SQL).
+    <Fact>
+    Public Sub StartListStopsAtItsFirstQuery()
+        Using f = StartList()
+            Assert.Equal(1, f.Grid1.Rows)
+        End Using
+    End Sub
+
+    ' A list on the sheet (as typed or drawn) is exported to HTML and PDF from the menu.
+    <Fact>
+    Public Sub ListExportsToHtmlAndPdf()
+        Using f As New ItemCheck
+            f.Grid1.Rows = 3
+            f.Grid1.Cols = 3
+            f.Grid1.Cell(1, 1).Text = "张三"
+            f.Grid1.Cell(2, 2).Text = "0102"
+            Dim html = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".htm")
+            SavingAs(html, Sub() Run(f, "mnuExportToHTML_Click"))
+            Dim text = Net.WebUtility.HtmlDecode(IO.File.ReadAllText(html))
+            Assert.Contains(">张三<", text)
+            Assert.Contains(">0102<", text)
+            Dim pdf = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".pdf")
+            SavingAs(pdf, Sub() Run(f, "mnuExportToPDF_Click"))
+            Assert.StartsWith("%PDF", IO.File.ReadAllText(pdf))
+        End Using
+    End Sub
+
+    ' Unregistered, the Excel export refuses: a message, no save dialog, no file.
+    <Fact>
+    Public Sub ExcelExportRefusesUnregistered()
+        Using f As New ItemCheck
+            FormDriver.Shown.Clear()
+            Dim before = Directory.GetFiles(Path.GetTempPath(), "*.xls").Length
+            Answering(DialogResult.OK, Sub() Run(f, "mnuExportToExcel_Click"))
+            Assert.Equal({"Thong bao|OK"}, FormDriver.Shown)
+            Assert.Equal(before, Directory.GetFiles(Path.GetTempPath(), "*.xls").Length)
+        End Using
+    End Sub
+
+    ' Print preview opens the preview window on the list.
+    <Fact>
+    Public Sub PrintPreviewShowsTheList()
+        Using f As New ItemCheck
+            f.Grid1.Rows = 2
+            f.Grid1.Cell(1, 1).Text = "张三"
+            FormDriver.Shown.Clear()
+            Answering(DialogResult.OK, Sub() Run(f, "mnuPrintPreview_Click"))
+            ' The preview window only: a failure would add its message box.
+            Assert.Equal({"||"}, FormDriver.Shown)
+        End Using
+    End Sub
+
+    ' The program book in Word: unregistered, the entry list stops once 120 lines are written, with the
+    ' trial note in place of the group's entries.
+    <Fact>
+    Public Sub ProgramBookInWordStopsAfter120Lines()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        ' The list splits the group names on "$" (allgroupnames joins them with "#"): one group is the whole string.
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "man", ModuleMain.allgroupnames(), 1)
+        Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = False
+            f.CheckBox7.Checked = True
+            f.RadioButton3.Checked = True
+            f.CheckBox8.Checked = False
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file)
+            GetType(ItemProgamList).GetField("Now_line", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, 120)
+            Answering(DialogResult.No, Sub() Run(f, "makeword"))
+        End Using
+        Using s = IO.File.OpenRead(file)
+            Dim text = String.Join("|", New NPOI.XWPF.UserModel.XWPFDocument(s).Paragraphs.Select(Function(x) x.Text)).Replace(vbTab, "")
+            Assert.EndsWith("田径项目组和成员名单试用软件，打印名单数有限...", text)
+        End Using
+    End Sub
+
+    ' The series overview (SpcmsMain.ItemList, on the default instance, not shown) lists the ItemList rows.
+    <Fact>
+    Public Sub SeriesOverviewListsTheSeries()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into ItemList (itemgroup, itemorder, sex, item, c4, c5, c6, c7) values (?, ?, ?, ?, ?, ?, ?, ?)", "田径", "一中", "男", "2026", "甲队", "张教练", "男", "2027")
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim main = CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        Answering(DialogResult.OK, Sub() Run(main, "ItemList"))
+        Assert.Equal(2, main.Grid1.Rows)
+        Assert.Equal({"甲队", "男", "张教练", "田径", "一中", "男", "2026", "2027"}, Enumerable.Range(1, 8).Select(Function(c) main.Grid1.Cell(1, c).Text))
+    End Sub
+End Class
