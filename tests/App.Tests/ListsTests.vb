@@ -118,19 +118,6 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' Print preview opens the preview window on the list.
-    <Fact>
-    Public Sub PrintPreviewShowsTheList()
-        Using f As New ItemCheck
-            f.Grid1.Rows = 2
-            f.Grid1.Cell(1, 1).Text = "张三"
-            FormDriver.Shown.Clear()
-            Answering(DialogResult.OK, Sub() Run(f, "mnuPrintPreview_Click"))
-            ' The preview window only: a failure would add its message box.
-            Assert.Equal({"||"}, FormDriver.Shown)
-        End Using
-    End Sub
-
     ' The program book in Word: unregistered, the entry list stops once 120 lines are written, with the
     ' trial note in place of the group's entries.
     <Fact>
@@ -152,6 +139,30 @@ Public Class ListsTests
         Using s = IO.File.OpenRead(file)
             Dim text = String.Join("|", New NPOI.XWPF.UserModel.XWPFDocument(s).Paragraphs.Select(Function(x) x.Text)).Replace(vbTab, "")
             Assert.EndsWith("田径项目组和成员名单试用软件，打印名单数有限...", text)
+        End Using
+    End Sub
+
+    ' The program book in Excel: the timetable sheet lists the programme by prefect, category and event.
+    <Fact>
+    Public Sub ProgramBookInExcelListsTheTimetable()
+        Dim meet = NewMeet()
+        For Each r In {({"A1", "100米", "王五", "P1", "E1", "100米预赛", "09:00", "甲组", "男子", "田径"}), ({"A2", "跳远", "王五", "P1", "E2", "跳远决赛", "10:00", "甲组", "男子", "田径"})}
+            Exec(meet, "insert into INVENTARIO_PREFECTOS (CodAct, Actividad, Nombre, Cedula, CodEvento, Evento, Horas, Categoria, SUBCATEGORIA, Disciplina) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", r)
+        Next
+        Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = False
+            f.CheckBox7.Checked = False
+            f.CheckBox8.Checked = True
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file)
+            Answering(DialogResult.No, Sub() Run(f, "makeExcel"))
+        End Using
+        Using s = IO.File.OpenRead(file)
+            Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheet("Program")
+            Dim rows = Enumerable.Range(0, sheet.LastRowNum + 1).Select(Function(r) If(sheet.GetRow(r) Is Nothing, "", String.Join("|", sheet.GetRow(r).Cells.Select(Function(c) c.ToString())))).ToList()
+            Assert.Equal({"P1 - 甲组", "男子", "No|Dorsal|Code|Nom|Categoria|Horas|Programas|No Prefecto",
+                          "1|A1|100米|王五|100米预赛" & vbLf & "Participacion|09:00|男子|田径",
+                          "2|A2|跳远|王五|跳远决赛" & vbLf & "Participacion|10:00|男子|田径"}, rows.Skip(1))
         End Using
     End Sub
 

@@ -48,7 +48,7 @@ CREATE TABLE "include_item" ("c0" TEXT);
 CREATE TABLE "info" ("s_id" TEXT, "s_name" TEXT, "score" TEXT, "rank" TEXT, "size" TEXT, "rsaId" TEXT, "id" TEXT, "s_item" TEXT, "s_group" TEXT, "seq" TEXT, "t_id" TEXT, "s_no" TEXT);
 CREATE TABLE "Input" ("TeamN" TEXT);
 CREATE TABLE "interests" ("NNNN1" TEXT, "IID" TEXT, "SEX" TEXT, "CLA" TEXT, "xh" TEXT, "SnM" TEXT);
-CREATE TABLE "INVENTARIO_PREFECTOS" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
+CREATE TABLE "INVENTARIO_PREFECTOS" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "CodAct" TEXT, "Actividad" TEXT, "Nombre" TEXT, "Cedula" TEXT, "CodEvento" TEXT, "Evento" TEXT, "Horas" TEXT, "Categoria" TEXT, "SUBCATEGORIA" TEXT, "Disciplina" TEXT, "Orden" TEXT);
 CREATE TABLE "INVENTARIO_PREFECTOS_TEMP" ("CodAct" TEXT, "Actividad" TEXT, "Nombre" TEXT, "Cedula" TEXT, "CodEvento" TEXT, "Evento" TEXT, "Horas" TEXT, "Categoria" TEXT, "SUBCATEGORIA" TEXT, "Disciplina" TEXT, "Orden" TEXT);
 CREATE TABLE "item" ("sc" TEXT, "item" TEXT, "itemgroup" TEXT, "Columnwidth" TEXT, "rowid" INTEGER, "itemdefault" TEXT, "name" TEXT, "item_id" TEXT, "fieldtype" INTEGER, "Itemname" TEXT, "groups" TEXT, "free" TEXT, "group" TEXT, "sequence" TEXT, "lqmc" TEXT, "aunum" TEXT, "itemtype" TEXT, "id" INTEGER PRIMARY KEY AUTOINCREMENT, "modelnum" TEXT, "groupname" TEXT, "num" TEXT, "type" TEXT);
 CREATE TABLE "item1" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
