@@ -52,18 +52,18 @@ Public Class ListsTests
         End Try
     End Sub
 
-    ' A start list for 100米 甲组 预赛: the layout of 赛会管理.mdb and the meet's entries, one block.
+    ' A start list for 100米-09:00 甲组 预赛: the layout of 赛会管理.mdb and the meet's entries, one block.
     Private Shared Function StartList() As ItemCheck
         Dim meet = NewMeet()
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "1", "", "张三", "100米-09:00", "0101", "甲组", "预赛")
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "2", "", "李四", "100米-09:00", "0102", "甲组", "预赛")
         IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), "赛会管理.mdb"), Manage, True)
-        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米", "", "", "80，80", "30",
+        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米-09:00", "", "", "80，80", "30",
              Layout.Replace("一", "{组别名称}{项目名称}{项目顺序}") & "?" & Layout.Replace("一", "{不定}"), "", "20",
              Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "")
         Dim f As New ItemCheck
         f.ComboBoxGroup.Text = "甲组"
-        f.ComboBoxItem.Text = "100米"
+        f.ComboBoxItem.Text = "100米-09:00"
         f.ComboBoxItemType.Text = "预赛"
         ' Find runs gridshow1 on a thread of its own (which ends itself with Abort).
         Answering(DialogResult.OK, Sub()
