@@ -28,6 +28,7 @@ CREATE TABLE "exam_Atable_big" ("class" TEXT, "item" TEXT);
 CREATE TABLE "fengsai" ("r_id" TEXT, "id" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "folder_qx" ("items_date" TEXT, "value_name" TEXT, "value_time" TEXT, "tname" TEXT, "tel" TEXT, "bz" TEXT);
 CREATE TABLE "fz" ("FZ" TEXT);
+CREATE TABLE "gamelist" ("id" TEXT, "var" TEXT, "min" TEXT, "bet" DOUBLE);
 CREATE TABLE "gameTable" ("playID" TEXT, "teamaName" TEXT, "teambName" TEXT, "playtime" TEXT, "sportsname" TEXT, "match" TEXT, "playtype" TEXT, "playtm" TEXT);
 CREATE TABLE "gameTime" ("datemonth" TEXT, "dateweek" TEXT, "dateday" TEXT, "playTime" TEXT);
 CREATE TABLE "grade" ("athlerno" TEXT);
