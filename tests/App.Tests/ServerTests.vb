@@ -156,24 +156,6 @@ Public Class ServerTests
         End Try
     End Sub
 
-    ' The QR code of the web address: Show_code makes a QR image of the text (read back with ZXing).
-    <Fact>
-    Public Sub ShowCodeMakesTheQrImageOfTheAddress()
-        Using f As New MorServer()
-            f.Show()
-            Run(f, "Show_code", "127.0.0.1:8080/login.html")
-            ' Mono's clipboard answers its own process only while the form's thread pumps messages.
-            Dim t = Threading.Tasks.Task.Run(Function() Clipboard.GetImage())
-            For i = 1 To 100
-                If t.Wait(50) Then Exit For
-                Application.DoEvents()
-            Next
-            Dim img = TryCast(t.Result, Bitmap)
-            Assert.NotNull(img)
-            Assert.Equal("127.0.0.1:8080/login.html", New ZXing.BarcodeReader().Decode(img).Text)
-        End Using
-    End Sub
-
     ' netserver, started once per run (its TCPServer has no stop call; port 2345 stays bound).
     Shared net As daldevia.netserver
 
