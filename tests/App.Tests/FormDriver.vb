@@ -9,9 +9,10 @@ Module FormDriver
     Public TypedFile As String
 
     Sub Answering(ByVal answer As DialogResult, ByVal job As Action)
-        Dim t As New Timer With {.Interval = 50}
+        Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                               ' Only the newest modal window is answered: one that another opened waits for its child.
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).Reverse().Take(1).ToList()
                                    If f.Modal Then
                                        Shown.Add(f.Text & "|" & String.Join("|", f.Controls.Cast(Of Control)().Select(Function(c) c.Text)))
                                        ' Mono's message box draws its text: it is kept in Said.

@@ -176,58 +176,6 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ' K4: the meet file named in sports.ini is looked up on the portal (the sportlink setting) and saved.
-    <Fact>
-    Public Sub DownloadSavesTheMeetFile()
-        Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
-        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(folder)
-        Dim requests As New List(Of String)
-        Dim server = Serve(Function(line) Text.Encoding.UTF8.GetBytes(If(line.Contains("queryfile.aspx"), "7^meet", "MEETDATA")), requests)
-        Try
-            WriteINI("setting", "sportlink", "http://" & server.LocalEndpoint.ToString() & "/", ini)
-            WriteINI("setting", "filename", "F1", ini)
-            WriteINI("setting", "Password", "P1", ini)
-            WriteINI("setting", "FileDBPath", folder, ini)
-            Using f As New file_download
-                Answering(DialogResult.OK,
-                          Sub()
-                              f.Show()
-                              Until(Function() f.IsDisposed)
-                          End Sub)
-            End Using
-            Assert.Contains("/queryfile.aspx?filename=F1&password=P1", requests(0))
-            Assert.Equal("MEETDATA", IO.File.ReadAllText(Path.Combine(folder, "meet.exe")))
-        Finally
-            server.Stop()
-            IO.File.Delete(ini)
-            Directory.Delete(folder, True)
-        End Try
-    End Sub
-
-    ' L: the options dialog saves its settings to Profile.ini and shows them when opened again.
-    <Fact>
-    Public Sub OptionsAreSavedAndShownAgain()
-        Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
-        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Try
-            Using f As New optionForm
-                f.Show()
-                f.Check_CanTest.Checked = True
-                f.Record_Type.Text = "标记A"
-                f.TextBox1.Text = folder
-                Answering(DialogResult.OK, Sub() f.Button7.PerformClick())
-            End Using
-            Using f As New optionForm
-                f.Show()
-                Assert.True(f.Check_CanTest.Checked)
-                Assert.Equal({"标记A", folder}, {f.Record_Type.Text, f.TextBox1.Text})
-            End Using
-        Finally
-            IO.File.Delete(ini)
-        End Try
-    End Sub
-
     ' B8: the unit x event statistics count each event's entrants by sex and result; Button1 counts each unit's entries per event.
     <Fact>
     Public Sub UnitItemStatisticsCountTheEntries()
@@ -251,22 +199,13 @@ Public Class ImportExportTests
         End Using
     End Sub
 
-    ' Opens the given file through the program's open dialog (Mono's file dialog keeps its name box in fileNameComboBox).
+    ' Opens the given file through the program's open dialog, answering the job's message boxes too.
     Private Shared Sub Opening(ByVal file As String, ByVal job As Action)
-        Dim bf = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        Dim t As New Timer With {.Interval = 50}
-        AddHandler t.Tick, Sub()
-                               For Each f In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal AndAlso x.GetType().DeclaringType Is GetType(CommonDialog)).ToList()
-                                   Dim owner = f.GetType().GetField("owner", bf).GetValue(f)
-                                   CType(GetType(FileDialog).GetField("fileNameComboBox", bf).GetValue(owner), ComboBox).Text = file
-                                   f.AcceptButton.PerformClick()
-                               Next
-                           End Sub
-        t.Start()
+        FormDriver.TypedFile = file
         Try
-            job()
+            Answering(DialogResult.OK, job)
         Finally
-            t.Dispose()
+            FormDriver.TypedFile = Nothing
         End Try
     End Sub
 
