@@ -26,7 +26,7 @@ Public Class ImportExportTests
         Return t.Rows
     End Function
 
-    Private Shared Sub Until(ByVal done As Func(Of Boolean))
+    Friend Shared Sub Until(ByVal done As Func(Of Boolean))
         Dim limit = Now.AddSeconds(20)
         While Not done() AndAlso Now < limit
             Application.DoEvents()
@@ -35,7 +35,7 @@ Public Class ImportExportTests
     End Sub
 
     ' A web server on 127.0.0.1 (also usable as the proxy): each request line is kept and answered with reply(line).
-    Private Shared Function Serve(ByVal reply As Func(Of String, Byte()), ByVal requests As List(Of String)) As TcpListener
+    Friend Shared Function Serve(ByVal reply As Func(Of String, Byte()), ByVal requests As List(Of String)) As TcpListener
         Dim l As New TcpListener(IPAddress.Loopback, 0)
         l.Start()
         Dim t As New Threading.Thread(
@@ -338,6 +338,64 @@ Public Class ImportExportTests
         Finally
             Directory.Delete(folder, True)
             IO.File.Delete(output)
+        End Try
+    End Sub
+End Class
+
+' The download and the options dialog leave modal state behind them under Mono, so each runs in a class
+' (and so a test host, in .ci/run) of its own.
+Public Class PortalDownloadTests
+    ' K4: the meet file named in sports.ini is looked up on the portal (the sportlink setting) and saved.
+    <Fact>
+    Public Sub DownloadSavesTheMeetFile()
+        Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(folder)
+        Dim requests As New List(Of String)
+        Dim server = ImportExportTests.Serve(Function(line) Text.Encoding.UTF8.GetBytes(If(line.Contains("queryfile.aspx"), "7^meet", "MEETDATA")), requests)
+        Try
+            WriteINI("setting", "sportlink", "http://" & server.LocalEndpoint.ToString() & "/", ini)
+            WriteINI("setting", "filename", "F1", ini)
+            WriteINI("setting", "Password", "P1", ini)
+            WriteINI("setting", "FileDBPath", folder, ini)
+            Using f As New file_download
+                Answering(DialogResult.OK,
+                          Sub()
+                              f.Show()
+                              ImportExportTests.Until(Function() f.IsDisposed)
+                          End Sub)
+            End Using
+            Assert.Contains("/queryfile.aspx?filename=F1&password=P1", requests(0))
+            Assert.Equal("MEETDATA", IO.File.ReadAllText(Path.Combine(folder, "meet.exe")))
+        Finally
+            server.Stop()
+            IO.File.Delete(ini)
+            Directory.Delete(folder, True)
+        End Try
+    End Sub
+End Class
+
+Public Class OptionsDialogTests
+    ' L: the options dialog saves its settings to Profile.ini and shows them when opened again.
+    <Fact>
+    Public Sub OptionsAreSavedAndShownAgain()
+        Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
+        Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Try
+            Using f As New optionForm
+                Answering(DialogResult.OK, Sub() f.Show())
+                f.Check_CanTest.Checked = True
+                f.Record_Type.Text = "标记A"
+                f.TextBox1.Text = folder
+                Answering(DialogResult.OK, Sub() f.Button7.PerformClick())
+            End Using
+            Using f As New optionForm
+                Answering(DialogResult.OK, Sub() f.Show())
+                Assert.True(f.Check_CanTest.Checked)
+                Assert.Equal({"标记A", folder}, {f.Record_Type.Text, f.TextBox1.Text})
+            End Using
+        Finally
+            IO.File.Delete(ini)
         End Try
     End Sub
 End Class
