@@ -370,7 +370,8 @@ Public Class PortalDownloadTests
         Finally
             server.Stop()
             IO.File.Delete(ini)
-            Directory.Delete(folder, True)
+            ' The folder stays: Mono's file dialogs remember it as the last folder, and a deleted one stalls them.
+            IO.File.Delete(Path.Combine(folder, "meet.exe"))
         End Try
     End Sub
 End Class
