@@ -1,6 +1,6 @@
 Namespace drareno
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
-Partial Class Form_proess
+Partial Class ProgressForm
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.
@@ -35,7 +35,7 @@ Partial Class Form_proess
         Me.Label1.Size = New System.Drawing.Size(360, 18)
         Me.Label1.TabIndex = 1
         '
-        'Form_proess
+        'ProgressForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
@@ -43,7 +43,7 @@ Partial Class Form_proess
         Me.Controls.Add(Me.Label1)
         Me.Controls.Add(Me.ProgressBar1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedToolWindow
-        Me.Name = "Form_proess"
+        Me.Name = "ProgressForm"
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
         Me.ResumeLayout(False)
