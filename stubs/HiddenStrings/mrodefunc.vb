@@ -4,7 +4,7 @@
 ' Numeric ids give "S" & id, as every numeric hidden-string helper does, so one id is one token.
 ' dbprovider is no hidden string: it is the Jet prefix that the callers put before a file name.
 Friend Module mrodefunc
-    Public Const dbprovider As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Public Const dbprovider As String = drareno.ConnStr1
 
     Public Function lcs(ByVal id As Integer) As String
         Return "S" & id

@@ -14,7 +14,7 @@ Partial Public Class netserver
 
     '比赛文件的连接串前缀 (DB.OpenGame & OpenFileName)
     Private NotInheritable Class DB
-        Public Const OpenGame As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+        Public Const OpenGame As String = ConnStr1
     End Class
 
 #Region "获取键值"

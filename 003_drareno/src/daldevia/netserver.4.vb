@@ -17,7 +17,7 @@ Partial Public Class netserver
     Private Address() As IPAddress
 
     '比赛文件的连接串前缀
-    Private Const connstring As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const connstring As String = ConnStr1
 
     ''' <summary>
     ''' Returns one string with every field prefixed by vbCr, nine fields per row, so it starts with

@@ -13,7 +13,7 @@ Public Class DialigFZGL
         TableLayoutPanelFields.Controls.Clear()
         TableLayoutPanelFields.RowStyles.Clear()
         TableLayoutPanelFields.RowCount = 0
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter("SELECT * FROM " & TableName & " WHERE 1=0", cnn)
         Try
@@ -65,7 +65,7 @@ Public Class DialigFZGL
             MsgBox("请至少填写一项！", MsgBoxStyle.Information, "提示")
             Exit Sub
         End If
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim cmd As New OleDbCommand("INSERT INTO " & TableName & " (" & names.Substring(1) & ") VALUES (" & marks.Substring(1) & ")", cnn)
         For Each v As Object In values
             cmd.Parameters.AddWithValue("?", v)

@@ -13,7 +13,7 @@ Public Class Dialog_cj_toExcel
     Dim OutPut_Files As String
     Dim Groups As String
     ' 数据库连接串前缀，后接 OpenFileName
-    Private Const ConnStr_Max As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const ConnStr_Max As String = ConnStr1
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' Reset so a second click does not append to the names from the first.

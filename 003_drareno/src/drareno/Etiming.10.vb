@@ -9,7 +9,7 @@ Partial Public Class Etiming
     Inherits System.Windows.Forms.Form
 
     '名单导出读比赛文件的连接串前缀
-    Private Const connstr As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const connstr As String = ConnStr1
 
     ''' <summary>
     ''' Exports the entries for grid row Ri. Cells 4, 5 and 6 of that row supply the unit, gender

@@ -159,12 +159,12 @@ Partial Public Class Etiming
         Labelmsg.Text = "正在写入参赛单位...."
         Panel2.Refresh()
 
-        Dim conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & OpenFileName)
+        Dim conn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim oledbdata As New DataSet
         Dim odapter1 As New OleDbDataAdapter("SELECT DISTINCT UnitCode, UnitName FROM Unit", conn)
         odapter1.Fill(oledbdata, "Unit")
         If oledbdata.Tables("Unit").Rows.Count > 0 Then
-            Dim conn1ac As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;data source=" & dbname)
+            Dim conn1ac As New OleDbConnection(ConnStr1 & dbname)
             Dim oledbdata1ac As New DataSet
             Dim cmd As OleDbCommand
             conn1ac.Open()

@@ -6,7 +6,7 @@ Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
-    Private Const DBstr As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const DBstr As String = ConnStr1
 
     '================================
     '    WRITTEN ON:     5/19/09

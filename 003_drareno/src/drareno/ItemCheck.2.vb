@@ -12,7 +12,7 @@ Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
     ' 组别/项目/类型列表的查询（本场比赛库 item 表，sports.mdb 的 item 表）
-    Private Const strcn As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const strcn As String = ConnStr1
     Private Const tb As String = "item"
     Private Const tb1 As String = "item"
     Private Const strsql As String = "select Itemname, itemtype from item where itemgroup in ('"

@@ -5,7 +5,7 @@ Namespace drareno
 Partial Public Class ItemCheck
     Inherits System.Windows.Forms.Form
 
-    Private Const OLEDBC As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const OLEDBC As String = ConnStr1
 
 #Region "affiche les infos a partir de la combobox (exercice et nomindividu)"
     Private Sub gridshow2()

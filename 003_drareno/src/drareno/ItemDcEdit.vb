@@ -1,7 +1,7 @@
 Namespace drareno
 Public Class ItemDcEdit
     'Access (Jet 4.0) 连接串前缀; model_g.mdb 序列表按 itemsequence 排列
-    Private Const ADOConnectionSTRB As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const ADOConnectionSTRB As String = ConnStr1
     Private Const DataBaseAlbum As String = " order by itemsequence"
     ''' <summary>
     ''' Set C1 and C2 before the form loads; LoadListGroup and LoadListItem read them once to

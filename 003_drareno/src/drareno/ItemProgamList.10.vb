@@ -14,7 +14,7 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
-    Private Const 数据文件提供程序 As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const 数据文件提供程序 As String = ConnStr1
     Private Const hqzgrs As String = "参赛人员名单"
     ' DataSet 中的表名
     Private Const usTableName As String = "UserInfo"

@@ -5,7 +5,7 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
-    Private Const ConnectionForAccess As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const ConnectionForAccess As String = ConnStr1
 
     Private Sub MakeWord_ItemList2()
         '-----以下是生成项目称分类成绩WORD文件-----

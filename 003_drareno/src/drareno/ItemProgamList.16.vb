@@ -17,7 +17,7 @@ Partial Public Class ItemProgamList
     Private Const Notitle As String = "提示"
     Private Const Message_Nulldatetime As String = "比赛日程中有项目没有日期或时间，不能按日程顺序导出！"
     Private NotInheritable Class cosrt
-        Public Const DBtype As String = "provider=microsoft.jet.oledb.4.0;data source="
+        Public Const DBtype As String = ConnStr1
     End Class
 
     ''' <summary>

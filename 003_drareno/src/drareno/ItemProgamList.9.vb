@@ -375,7 +375,7 @@ End Namespace
 ' My.Settings: the two settings that ItemProgamList reads (the project has no settings file).
 Namespace My
     Friend NotInheritable Class MySettings
-        Public ReadOnly Property MicrosoftJetOLEDB As String = "provider=microsoft.jet.oledb.4.0;data source="
+        Public ReadOnly Property MicrosoftJetOLEDB As String = drareno.ConnStr1
         Public ReadOnly Property ProhramList As String = "竞赛日程表"
     End Class
     <Global.Microsoft.VisualBasic.HideModuleName()> Friend Module MySettingsProperty

@@ -7,7 +7,7 @@ Namespace drareno
 ''' template; the second writes column 6 back to T_Item.I_num.
 ''' </summary>
 Public Class ItemTimecost
-    Private Const provider As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const provider As String = ConnStr1
     Dim load_ok As Boolean
     Dim cellchanged As Boolean
 

@@ -9,7 +9,7 @@ Public Class ItemToexcel
     Const AllGroups As String = "全部"
 
     Private Sub ItemToexcel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter("SELECT DISTINCT [组名] FROM player WHERE [组名] IS NOT NULL ORDER BY [组名]", cnn)
         cnn.Open()
@@ -60,7 +60,7 @@ Public Class ItemToexcel
         Dim sql As String = "SELECT [姓名],[单位名称],[性别],[项目],[组名],[项目类型],[识别码] FROM player"
         If group <> AllGroups Then sql = sql & " WHERE [组名]=?"
         sql = sql & " ORDER BY [单位名称],[姓名]"
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter(sql, cnn)
         If group <> AllGroups Then da.SelectCommand.Parameters.AddWithValue("?", group)

@@ -43,7 +43,7 @@ Public Class Item_AuNum_set
             MsgBox("请先选择组别和项目！", MsgBoxStyle.Information, "提示")
             Exit Sub
         End If
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim cmd As New OleDbCommand("UPDATE item SET aunum=? WHERE name=? AND groups=?", cnn)
         cmd.Parameters.AddWithValue("?", CInt(NumericUpDown1.Value))
         cmd.Parameters.AddWithValue("?", ComboBoxItem.Text)
@@ -61,7 +61,7 @@ Public Class Item_AuNum_set
     End Sub
 
     Private Function Query(ByVal sql As String, ByVal ParamArray values() As String) As DataTable
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter(sql, cnn)
         For Each v As String In values

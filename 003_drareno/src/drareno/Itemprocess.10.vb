@@ -5,7 +5,7 @@ Imports Aspose.BarCode.Generation
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
-    Private Const CONN As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const CONN As String = ConnStr1
 
 
 

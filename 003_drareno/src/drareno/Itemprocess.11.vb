@@ -31,7 +31,7 @@ Namespace drareno
 
             sSQLCmd = ""
             sqlstr2 = ""
-            OleDbConnection1 = New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+            OleDbConnection1 = New OleDb.OleDbConnection(ConnStr1 & OpenFileName)
             myDataSet = New DataSet
             vs = ""
             vx = ""

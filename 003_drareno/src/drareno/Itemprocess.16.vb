@@ -1,7 +1,7 @@
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
-    Private Const ConnPrefix As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const ConnPrefix As String = ConnStr1
     ' 上传成绩的设置与 result_toNet 读的是同一个文件、同一节
     Private Const SettingsIniFile As String = "\PeldaFenWin.INI"
     Private Const NetSection As String = HeadSection

@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 Namespace drareno
 Partial Public Class Itemprocess
 	Inherits System.Windows.Forms.Form
-	Private Const PROVIDER As String = "provider=microsoft.jet.oledb.4.0;data source="
+	Private Const PROVIDER As String = ConnStr1
 
 	Private Sub LoadListItem()
 		Dim i As Integer

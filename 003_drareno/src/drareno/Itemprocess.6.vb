@@ -19,7 +19,7 @@ Partial Public Class Itemprocess
         ' The team name shown on the label is the value matched against t_id.
         Dim team_Name As String = Labe_allteam.Text
         '选择从固定表中选择，只能读取不能更新
-        Dim mycnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim mycnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim dr, j As Integer
         Dim drow As Integer
         Dim ProcessNow As String

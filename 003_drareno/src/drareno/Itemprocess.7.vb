@@ -8,7 +8,7 @@ Imports Aspose.Words
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
-    Private Const cn_str As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const cn_str As String = ConnStr1
 
     ''' <summary>
     ''' Loads the chosen group's event settings, sets the print header and footer, enables the tools

@@ -6,7 +6,7 @@ Imports System.IO
 Namespace drareno
 Public Class LoadOldSteded
     'Access (Jet 4.0) 连接串前缀: strOLEDB & 数据库文件
-    Private Const strOLEDB As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const strOLEDB As String = ConnStr1
 
     ''' <summary>
     ''' Errors are reported inside LoadOtherDB and never reach here, so the dialog closes with OK

@@ -76,13 +76,13 @@ Module ModuleMain
     Public All_CJGS As String = "1"
     ' 评分库（评分等级表 PESCOREGRAD 所在的库）：Dialog_CGPF 与 Dialog_ADD_GRADE 共用。
     Public Const DatabaseLocal As String = "\sports.mdb"
-    Public Const DBdriver As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
-    ' Jet 连接串前缀（Dialog_check 以 ModuleMain.ConnStr1 引用，后接数据库文件路径）。
+    ' Jet 连接串前缀（Dialog_check 以 ModuleMain.ConnStr1 引用，后接数据库文件路径）；DBdriver、Provider 及各窗体的同类常量都指向它。
     Public Const ConnStr1 As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Public Const DBdriver As String = ConnStr1
     ' 项目用时表（checkTimecost 补填项目用时所用的表）。
     Public Const FzglTable As String = "T_Item"
     ' Jet 连接串前缀（itemcheck.10、ItemTimecost 以 Provider 引用，后接数据库文件路径）。
-    Public Const Provider As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Public Const Provider As String = ConnStr1
     ' 平台地址：sports.ini [setting] sportlink，以 "/" 结尾，调用处直接接上页面名（file_download 与 Login51YDH 共用）
     Public ReadOnly Property sportlink As String
         Get

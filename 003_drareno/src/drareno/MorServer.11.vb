@@ -6,7 +6,7 @@ Partial Public Class MorServer
     Inherits System.Windows.Forms.Form
 
     '比赛文件的连接串前缀
-    Private Const conn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const conn As String = ConnStr1
 
     Friend Shared Function getcj(ByVal Gname As String, ByVal Iname As String, ByVal Itype As String) As String
         Dim itemcj As String

@@ -7,7 +7,7 @@ Partial Public Class MorServer
     Inherits System.Windows.Forms.Form
 
     '比赛文件和用户库 (dat\mormsg.mdb) 的连接串前缀
-    Private Const lstr_DBConn1 As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const lstr_DBConn1 As String = ConnStr1
 
 #Region "load game DB"
     Private Function loadGametable(ByVal msg As String)

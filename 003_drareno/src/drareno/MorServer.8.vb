@@ -17,8 +17,8 @@ Partial Public Class MorServer
     Inherits System.Windows.Forms.Form
 
     '比赛文件和项目库 (system\保存项目信息.mdb) 的连接串前缀
-    Private Const con_str As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
-    Private Const con_provider_4 As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const con_str As String = ConnStr1
+    Private Const con_provider_4 As String = ConnStr1
 
     '查询单位项目的报名人数
     Private Function LoadUnitFs(ByVal ns_untiname As String, _

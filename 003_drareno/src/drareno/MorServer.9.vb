@@ -5,7 +5,7 @@ Partial Public Class MorServer
     Inherits System.Windows.Forms.Form
 
     Private Function LoadListItemtype(ByVal Gname As String, ByVal Iname As String) As String
-        Dim Conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
+        Dim Conn As New OleDbConnection(ConnStr1 & ModuleMain.OpenFileName)
         Dim ds As New DataSet
         Dim i As Integer
         Dim da As OleDbDataAdapter
@@ -37,7 +37,7 @@ Partial Public Class MorServer
     End Function
 
     Private Function LoadAllTeam(ByVal Gname As String, ByVal Iname As String, ByVal Itype As String) As String
-        Dim Conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
+        Dim Conn As New OleDbConnection(ConnStr1 & ModuleMain.OpenFileName)
         Dim ds As New DataSet
         Dim i As Integer
         Dim sTemp As String
@@ -81,7 +81,7 @@ Partial Public Class MorServer
         Dim L9 As String
 
         Dim CjGs As String
-        Dim Conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
+        Dim Conn As New OleDbConnection(ConnStr1 & ModuleMain.OpenFileName)
 
         Conn.Open()
         L9 = "" & Iname & "" & Gname & "" & Itype & ""
@@ -153,7 +153,7 @@ Partial Public Class MorServer
 
     Private Function show_webMatchPro(ByVal utype As String, ByVal gname As String, ByVal iname As String, ByVal itype As String) As String
         Dim Cni As Integer
-        Dim Conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
+        Dim Conn As New OleDbConnection(ConnStr1 & ModuleMain.OpenFileName)
         Dim ds As New DataSet
         Dim L9, Gtime, CjStr, TempTeam, IdName, ShowStr, IdText As String
         Dim pdfst As String

@@ -49,7 +49,7 @@ Public Class PEdititem_Dialog
     End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim cmd As New OleDbCommand("UPDATE T_Item SET I_num=? WHERE I_name=? AND G_name=?", cnn)
         cmd.Parameters.AddWithValue("?", CStr(NumericUpDownNum.Value))
         cmd.Parameters.AddWithValue("?", ComboBoxItem.Text)
@@ -67,7 +67,7 @@ Public Class PEdititem_Dialog
     End Sub
 
     Private Function Query(ByVal sql As String, ByVal ParamArray values() As String) As DataTable
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter(sql, cnn)
         For Each v As String In values

@@ -2,7 +2,7 @@ Namespace drareno
 Public Class ProRecordIn
     '消息框标题; Access (Jet 4.0) 连接串前缀: strconn & 数据库文件
     Private Const Title As String = "提示"
-    Private Const strconn As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const strconn As String = ConnStr1
 
     ''' <summary>
     ''' Both grids start with the heading row only. The headings use columns 1 to 9, and column 0

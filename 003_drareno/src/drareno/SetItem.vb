@@ -11,7 +11,7 @@ Public Class SetItem
   Dim myDataAdapter As System.Data.OleDb.OleDbDataAdapter
   Dim myDataSet As DataSet
 
-  Private Const OleDBHead As String = "provider=microsoft.jet.oledb.4.0;data source="
+  Private Const OleDBHead As String = ConnStr1
   ' 分组的列表: 第1列(隐藏)是组别与项目连成的编号, 第2~4列是组别、项目、比赛规则。
   Private Const gSql_selectGrades As String = "SELECT [IA组别] & '-' & [IB项目] AS 编号, [IA组别], [IB项目], [成绩] FROM 分组"
   ' 按组别筛选: gSql_selectGrades1 & 组别 & gSql_selectGrades2

@@ -10,7 +10,7 @@ Public Class SetItemAL
     Dim OldLock As Object
 
     Private Sub SetItemAL_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter("SELECT Sportifo,flock,Password,SportType,sportcd,sportpd,sportwd,SportJFFS FROM sportifo", cnn)
         cnn.Open()
@@ -87,7 +87,7 @@ Public Class SetItemAL
         ' flock 在打开文件时按布尔值读取，不能为 Null。
         Dim flock As Object = OldLock
         If IsDBNull(flock) Then flock = False
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim cmd As New OleDbCommand(sql, cnn)
         cmd.Parameters.AddWithValue("?", Trim(TextBoxName.Text))
         cmd.Parameters.AddWithValue("?", flock)

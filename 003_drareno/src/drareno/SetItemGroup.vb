@@ -74,7 +74,7 @@ Public Class SetItemGroup
         Else
             seqWhere = " AND itemsequence=?"
         End If
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         cnn.Open()
         Try
@@ -118,7 +118,7 @@ Public Class SetItemGroup
     ''' <summary>查询第一列的值（空值记为 ""）。</summary>
     Private Function ReadList(ByVal sql As String, ByVal ParamArray values() As String) As List(Of String)
         Dim list As New List(Of String)
-        Dim cnn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
         Dim ds As New DataSet
         Dim da As New OleDbDataAdapter(sql, cnn)
         For Each v As String In values

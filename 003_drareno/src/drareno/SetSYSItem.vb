@@ -5,7 +5,7 @@ Public Class SetSYSItem
     '消息框标题; 系统项目库: 程序目录下的 sports.mdb (表 setsysitem); Jet 连接串前缀
     Private Const APP_NAME As String = "提示"
     Private Const TABLE_NAME As String = "\sports.mdb"
-    Private Const P_STR_CONN As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Private Const P_STR_CONN As String = ConnStr1
     Dim myDataAdapter As OleDbDataAdapter
     Dim myDataSet As DataSet
 

@@ -9,7 +9,7 @@ Partial Public Class SpcmsMain
     Private Const SpSetFilesRECJ2Y As String = "成绩格式"
     Private Const NReportListNameExtn As String = "（个人）"
     Private Const Nogroupname As String = "组别"
-    Private Const constr As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const constr As String = ConnStr1
     Private Const manstring As String = "男子"
     Private Const womanstring As String = "女子"
     Private Const hwString As String = "混合"

@@ -3,7 +3,7 @@ Imports FlexCell
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits Form
-    Private Const strConn As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const strConn As String = ConnStr1
     Private Const getmingcheng As String = "男子"
     Private Const Getnvmingcheng As String = "女子"
 

@@ -3,7 +3,7 @@ Namespace drareno
 Partial Public Class SpcmsMain
 	Inherits System.Windows.Forms.Form
 	Private Const Msg_sTitle As String = "提示"
-	Private Const StrmyConnection As String = "provider=microsoft.jet.oledb.4.0;data source="
+	Private Const StrmyConnection As String = ConnStr1
 	Private Const nametitle As String = "I_name"
 	Private Const typesTitle As String = "I_type"
 	Private Const groupstitle As String = "G_name"

@@ -1,7 +1,7 @@
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
-    Private Const 设置数据库连接 As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const 设置数据库连接 As String = ConnStr1
 
     ''' <summary>
     ''' Returns "" when id is empty, when no measure row has that Iid, or when its Iname is null;

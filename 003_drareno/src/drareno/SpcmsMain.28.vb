@@ -4,7 +4,7 @@ Imports System.Diagnostics
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
-    Private Const DycnshOleDb As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const DycnshOleDb As String = ConnStr1
 
     '---------
     ' allbiggroupnames 得到大组组名列表

@@ -9,7 +9,7 @@ Imports Microsoft.VisualBasic
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
-    Private Const DBC_for As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const DBC_for As String = ConnStr1
 
     Private Sub ItemREport4()
         Try

@@ -4,7 +4,7 @@ Imports Aspose.Cells
 Namespace drareno
 Partial Public Class SpcmsMain
     Inherits System.Windows.Forms.Form
-    Private Const mystr As String = "provider=microsoft.jet.oledb.4.0;data source="
+    Private Const mystr As String = ConnStr1
     Private Const dalistN1 As String = "全部单位"
     Private Const dalistN3 As String = ""
 

@@ -7,7 +7,7 @@ Partial Module ModuleMain
     ''' Jet connection string up to the database path: callers append the file name
     ''' (pConnectionString &amp; OpenFileName).
     ''' </summary>
-    Public Const pConnectionString As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Public Const pConnectionString As String = ConnStr1
 End Module
 
 Partial Public Class time_view

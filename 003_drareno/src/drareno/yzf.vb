@@ -4,7 +4,7 @@ Namespace drareno
 Public Class yzf
 
     'Access (Jet 4.0) 连接串前缀: OLEDB & 数据库文件
-    Public Const OLEDB As String = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source="
+    Public Const OLEDB As String = ConnStr1
 
 End Class
 End Namespace
