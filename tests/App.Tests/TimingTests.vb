@@ -306,6 +306,27 @@ Public Class TimingTests
         Assert.Equal("游泳", back.Cell(1, 2).Text)
     End Sub
 
+    ' 导出Excel: the grid, headers included, goes to the file named in the save dialog.
+    <Fact>
+    Public Sub TimetableIsExportedToTheNamedExcelFile()
+        Dim tv = Timetable(NewMeet())
+        Book(tv, Booking, 5, 6)
+        Dim xls = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".xls")
+        FormDriver.TypedFile = xls
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Button2_Click", Nothing, EventArgs.Empty))
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Using s = IO.File.OpenRead(xls)
+            Dim sh = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0)
+            Dim text = Function(r As Integer, c As Integer) sh.GetRow(r).GetCell(c).StringCellValue
+            Assert.Equal({"项目", "日期", "08:00"}, {text(0, 2), text(0, 4), text(0, 5)})
+            Assert.Equal({"游泳", "2026-05-01", Booking}, {text(1, 2), text(1, 4), text(1, 5)})
+        End Using
+        IO.File.Delete(xls)
+    End Sub
+
     ' --- timing database and results file ---
 
     ' The timing window opens from the main window only with a dongle and its licence: without one,
@@ -319,6 +340,42 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() Run(main, "Label46_Click", Nothing, EventArgs.Empty))
         Assert.Equal(1, FormDriver.Shown.Count)
         Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
+    End Sub
+
+    ' A results file for 男子组 100米 决赛 of unit 3 (A01_003), results from line 7 (the default).
+    Private Shared Function ResultsFile(ParamArray rows() As String) As String
+        Dim txt = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".txt")
+        IO.File.WriteAllLines(txt, {"男子组100米决赛3", "-", "-", "-", "-", "-"}.Concat(rows), New Text.UTF8Encoding(True))
+        Return txt
+    End Function
+
+    ' ETimingSet opens the file on Load; OK puts each row's result (column 起跳) on the entrant that
+    ' rep<group> lists under the file's unit and the row's 单位 column, in rep.
+    <Fact>
+    Public Sub ImportedResultsAreWrittenToTheMatchingEntrants()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO C单位名称表 (ID, 姓名, 组别, 项目名称) VALUES ('A01','男子组','决赛','100米')")
+        Exec(meet, "CREATE TABLE rep男子组 (报名名称 TEXT, 项目名称 TEXT, 组别 TEXT, 种类 TEXT, 单位 TEXT, 删除标记 INTEGER)")
+        Exec(meet, "INSERT INTO rep男子组 VALUES ('E1','100米','决赛','一中','A01_003',0)")
+        Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E1')")
+        Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E2')")
+        Beside("config.ini")
+        ' as opening the meet leaves it (GetINI's default): Mono's Declare marshalling throws on Nothing
+        ModuleMain.FileDBPath = ""
+        Dim f As New ETimingSet With {.G_name = "男子组", .I_name = "100米", .I_type = "决赛"}
+        FormDriver.TypedFile = ResultsFile("1 一中 张三 110 甲 12.50", "2 二中 李四 111 乙 13.00")
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() f.Show())
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Assert.Equal("A01_003", f.Label4.Text)
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal(1, f.save_ok)
+        Assert.Equal(DialogResult.OK, f.DialogResult)
+        Dim r = Rows(meet, "SELECT 报名名称, 性别 FROM rep ORDER BY 报名名称")
+        Assert.Equal("12.5", r.Rows(0)(1))
+        Assert.True(IsDBNull(r.Rows(1)(1)))
     End Sub
 
     ' Etiming's write of the meet into the timing database: the units (WriteFP_DB_Click runs this
