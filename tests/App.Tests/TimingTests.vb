@@ -92,8 +92,9 @@ Public Class TimingTests
 
     ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
     ' 60 days in order is taken (OK); a longer or reversed range is refused with a warning.
-    ' (Under Mono a DateTimePicker's Text is empty once ShowDialog has closed its window, so the
-    ' callers' reads of SetHDW.Date1.Text after the dialog cannot be run here.)
+    ' (Under Mono a DateTimePicker's Text is empty while it has no window handle, and ShowDialog
+    ' destroys the handle on closing: the callers' reads of SetHDW.Date1.Text after the dialog get ""
+    ' (time_view/time_process throw on it, LinkLabel1 stores "" in gxsj), so they cannot be run here.)
     <Fact>
     Public Sub SetHDWTakesUpToSixtyDaysAndRefusesLongerOrReversedRanges()
         NewMeet()
@@ -342,11 +343,26 @@ Public Class TimingTests
         Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
     End Sub
 
-    ' A results file for 男子组 100米 决赛 of unit 3 (A01_003), results from line 7 (the default).
-    Private Shared Function ResultsFile(ParamArray rows() As String) As String
+    ' A results file: its header (男子组100米决赛3: unit 3 of that event), results from line 7 (the default).
+    Private Shared Function ResultsFile(ByVal header As String, ParamArray rows() As String) As String
         Dim txt = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".txt")
-        IO.File.WriteAllLines(txt, {"男子组100米决赛3", "-", "-", "-", "-", "-"}.Concat(rows), New Text.UTF8Encoding(True))
+        IO.File.WriteAllLines(txt, {header, "-", "-", "-", "-", "-"}.Concat(rows), New Text.UTF8Encoding(True))
         Return txt
+    End Function
+
+    ' ETimingSet for 男子组 100米 决赛 shown as Etiming opens it, its Load reading the given file.
+    Private Function ResultsDialog(ByVal file As String) As ETimingSet
+        Beside("config.ini")
+        ' as opening the meet leaves it (GetINI's default): Mono's Declare marshalling throws on Nothing
+        ModuleMain.FileDBPath = ""
+        Dim f As New ETimingSet With {.G_name = "男子组", .I_name = "100米", .I_type = "决赛"}
+        FormDriver.TypedFile = file
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() f.Show())
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Return f
     End Function
 
     ' ETimingSet opens the file on Load; OK puts each row's result (column 起跳) on the entrant that
@@ -359,16 +375,7 @@ Public Class TimingTests
         Exec(meet, "INSERT INTO rep男子组 VALUES ('E1','100米','决赛','一中','A01_003',0)")
         Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E1')")
         Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E2')")
-        Beside("config.ini")
-        ' as opening the meet leaves it (GetINI's default): Mono's Declare marshalling throws on Nothing
-        ModuleMain.FileDBPath = ""
-        Dim f As New ETimingSet With {.G_name = "男子组", .I_name = "100米", .I_type = "决赛"}
-        FormDriver.TypedFile = ResultsFile("1 一中 张三 110 甲 12.50", "2 二中 李四 111 乙 13.00")
-        Try
-            FormDriver.Answering(DialogResult.OK, Sub() f.Show())
-        Finally
-            FormDriver.TypedFile = Nothing
-        End Try
+        Dim f = ResultsDialog(ResultsFile("男子组100米决赛3", "1 一中 张三 110 甲 12.50", "2 二中 李四 111 乙 13.00"))
         Assert.Equal("A01_003", f.Label4.Text)
         FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         Assert.Equal(1, f.save_ok)
@@ -376,6 +383,33 @@ Public Class TimingTests
         Dim r = Rows(meet, "SELECT 报名名称, 性别 FROM rep ORDER BY 报名名称")
         Assert.Equal("12.5", r.Rows(0)(1))
         Assert.True(IsDBNull(r.Rows(1)(1)))
+    End Sub
+
+    ' Refusals: a results file whose header names no unit of the event is not taken (OK asks for one,
+    ' writes nothing, stays open); the timing database gets no units without a game number.
+    <Fact>
+    Public Sub ResultsWithoutUnitAndUnitsWithoutGameAreRefused()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E1')")
+        Dim f = ResultsDialog(ResultsFile("成绩表", "1 一中 张三 110 甲 12.50"))
+        Assert.Equal("无法确定单位", f.Label4.Text)
+        FormDriver.Said.Clear()
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal({"请选择或录入一个参赛队组！"}, FormDriver.Said)
+        Assert.Equal(DialogResult.None, f.DialogResult)
+        Assert.True(IsDBNull(Rows(meet, "SELECT 性别 FROM rep").Rows(0)(0)))
+        f.Dispose()
+
+        Exec(meet, "INSERT INTO unit (UnitCode, unitname) VALUES ('U1','一中')")
+        Dim timing = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".mdb")
+        IO.File.WriteAllBytes(timing, {})
+        Exec(timing, "CREATE TABLE unit (figurecode INTEGER, unitcode TEXT, unitname TEXT)")
+        Dim e As New Etiming
+        FormDriver.Said.Clear()
+        FormDriver.Answering(DialogResult.OK, Sub() Run(e, "fpdb_writeunit", timing, -1))
+        Assert.Equal({"没有组别，不合并！"}, FormDriver.Said)
+        Assert.Equal(0, Rows(timing, "SELECT * FROM unit").Rows.Count)
+        e.Dispose()
     End Sub
 
     ' Etiming's write of the meet into the timing database: the units (WriteFP_DB_Click runs this
