@@ -92,8 +92,9 @@ Public Class TimingTests
 
     ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
     ' 60 days in order is taken (OK); a longer or reversed range is refused with a warning.
-    ' (Under Mono a DateTimePicker's Text is empty once ShowDialog has closed its window, so the
-    ' callers' reads of SetHDW.Date1.Text after the dialog cannot be run here.)
+    ' (Under Mono a DateTimePicker's Text is empty while it has no window handle, and ShowDialog
+    ' destroys the handle on closing: the callers' reads of SetHDW.Date1.Text after the dialog get ""
+    ' (time_view/time_process throw on it, LinkLabel1 stores "" in gxsj), so they cannot be run here.)
     <Fact>
     Public Sub SetHDWTakesUpToSixtyDaysAndRefusesLongerOrReversedRanges()
         NewMeet()
@@ -306,6 +307,27 @@ Public Class TimingTests
         Assert.Equal("游泳", back.Cell(1, 2).Text)
     End Sub
 
+    ' 导出Excel: the grid, headers included, goes to the file named in the save dialog.
+    <Fact>
+    Public Sub TimetableIsExportedToTheNamedExcelFile()
+        Dim tv = Timetable(NewMeet())
+        Book(tv, Booking, 5, 6)
+        Dim xls = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".xls")
+        FormDriver.TypedFile = xls
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Button2_Click", Nothing, EventArgs.Empty))
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Using s = IO.File.OpenRead(xls)
+            Dim sh = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0)
+            Dim text = Function(r As Integer, c As Integer) sh.GetRow(r).GetCell(c).StringCellValue
+            Assert.Equal({"项目", "日期", "08:00"}, {text(0, 2), text(0, 4), text(0, 5)})
+            Assert.Equal({"游泳", "2026-05-01", Booking}, {text(1, 2), text(1, 4), text(1, 5)})
+        End Using
+        IO.File.Delete(xls)
+    End Sub
+
     ' --- timing database and results file ---
 
     ' The timing window opens from the main window only with a dongle and its licence: without one,
@@ -319,6 +341,75 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() Run(main, "Label46_Click", Nothing, EventArgs.Empty))
         Assert.Equal(1, FormDriver.Shown.Count)
         Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
+    End Sub
+
+    ' A results file: its header (男子组100米决赛3: unit 3 of that event), results from line 7 (the default).
+    Private Shared Function ResultsFile(ByVal header As String, ParamArray rows() As String) As String
+        Dim txt = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".txt")
+        IO.File.WriteAllLines(txt, {header, "-", "-", "-", "-", "-"}.Concat(rows), New Text.UTF8Encoding(True))
+        Return txt
+    End Function
+
+    ' ETimingSet for 男子组 100米 决赛 shown as Etiming opens it, its Load reading the given file.
+    Private Function ResultsDialog(ByVal file As String) As ETimingSet
+        Beside("config.ini")
+        ' as opening the meet leaves it (GetINI's default): Mono's Declare marshalling throws on Nothing
+        ModuleMain.FileDBPath = ""
+        Dim f As New ETimingSet With {.G_name = "男子组", .I_name = "100米", .I_type = "决赛"}
+        FormDriver.TypedFile = file
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() f.Show())
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Return f
+    End Function
+
+    ' ETimingSet opens the file on Load; OK puts each row's result (column 起跳) on the entrant that
+    ' rep<group> lists under the file's unit and the row's 单位 column, in rep.
+    <Fact>
+    Public Sub ImportedResultsAreWrittenToTheMatchingEntrants()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO C单位名称表 (ID, 姓名, 组别, 项目名称) VALUES ('A01','男子组','决赛','100米')")
+        Exec(meet, "CREATE TABLE rep男子组 (报名名称 TEXT, 项目名称 TEXT, 组别 TEXT, 种类 TEXT, 单位 TEXT, 删除标记 INTEGER)")
+        Exec(meet, "INSERT INTO rep男子组 VALUES ('E1','100米','决赛','一中','A01_003',0)")
+        Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E1')")
+        Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E2')")
+        Dim f = ResultsDialog(ResultsFile("男子组100米决赛3", "1 一中 张三 110 甲 12.50", "2 二中 李四 111 乙 13.00"))
+        Assert.Equal("A01_003", f.Label4.Text)
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal(1, f.save_ok)
+        Assert.Equal(DialogResult.OK, f.DialogResult)
+        Dim r = Rows(meet, "SELECT 报名名称, 性别 FROM rep ORDER BY 报名名称")
+        Assert.Equal("12.5", r.Rows(0)(1))
+        Assert.True(IsDBNull(r.Rows(1)(1)))
+    End Sub
+
+    ' Refusals: a results file whose header names no unit of the event is not taken (OK asks for one,
+    ' writes nothing, stays open); the timing database gets no units without a game number.
+    <Fact>
+    Public Sub ResultsWithoutUnitAndUnitsWithoutGameAreRefused()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO rep (报名名称) VALUES ('E1')")
+        Dim f = ResultsDialog(ResultsFile("成绩表", "1 一中 张三 110 甲 12.50"))
+        Assert.Equal("无法确定单位", f.Label4.Text)
+        FormDriver.Said.Clear()
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal({"请选择或录入一个参赛队组！"}, FormDriver.Said)
+        Assert.Equal(DialogResult.None, f.DialogResult)
+        Assert.True(IsDBNull(Rows(meet, "SELECT 性别 FROM rep").Rows(0)(0)))
+        f.Dispose()
+
+        Exec(meet, "INSERT INTO unit (UnitCode, unitname) VALUES ('U1','一中')")
+        Dim timing = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".mdb")
+        IO.File.WriteAllBytes(timing, {})
+        Exec(timing, "CREATE TABLE unit (figurecode INTEGER, unitcode TEXT, unitname TEXT)")
+        Dim e As New Etiming
+        FormDriver.Said.Clear()
+        FormDriver.Answering(DialogResult.OK, Sub() Run(e, "fpdb_writeunit", timing, -1))
+        Assert.Equal({"没有组别，不合并！"}, FormDriver.Said)
+        Assert.Equal(0, Rows(timing, "SELECT * FROM unit").Rows.Count)
+        e.Dispose()
     End Sub
 
     ' Etiming's write of the meet into the timing database: the units (WriteFP_DB_Click runs this
