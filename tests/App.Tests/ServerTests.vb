@@ -96,6 +96,22 @@ Public Class ServerTests
         End Try
     End Sub
 
+    ' The QR code of the address: for each server address the start lists, show_Server_Info puts a QR
+    ' image of "ip:port/login.html" on the clipboard and pastes it into the log. Mono's X11 clipboard
+    ' serves no image to a reader (its selection handler leaves image requests unanswered, so
+    ' Clipboard.GetImage gives Nothing and the paste adds nothing): the image is read where Mono holds it.
+    <Fact>
+    Public Sub StartLogShowsTheLoginAddressAsAQRCode()
+        Clipboard.Clear()
+        Using f As New MorServer()
+            f.ServerPort.Text = "8086"
+            Run(f, "show_Server_Info", ";127.0.0.1")
+        End Using
+        Dim held = GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUIX11").GetField("Clipboard", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim img = CType(held.GetType().GetMethod("GetImage").Invoke(held, Nothing), Bitmap)
+        Assert.Equal("你的WEB端的账号密码是: 127.0.0.1:8086/login.html", New ZXing.BarcodeReader().Decode(img).Text)
+    End Sub
+
     ' Log in: CheckUser("name@password") looks the user up in dat\mormsg.mdb and answers "user"+id,
     ' or "0000" for a wrong password.
     <Fact>
