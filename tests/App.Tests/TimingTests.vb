@@ -92,9 +92,6 @@ Public Class TimingTests
 
     ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
     ' 60 days in order is taken (OK); a longer or reversed range is refused with a warning.
-    ' (Under Mono a DateTimePicker's Text is empty while it has no window handle, and ShowDialog
-    ' destroys the handle on closing: the callers' reads of SetHDW.Date1.Text after the dialog get ""
-    ' (time_view/time_process throw on it, LinkLabel1 stores "" in gxsj), so they cannot be run here.)
     <Fact>
     Public Sub SetHDWTakesUpToSixtyDaysAndRefusesLongerOrReversedRanges()
         NewMeet()
@@ -108,6 +105,22 @@ Public Class TimingTests
             Assert.Equal(range(2) = DialogResult.None, FormDriver.Shown.Any(Function(s) s.StartsWith("警告")))
             d.Dispose()
         Next
+    End Sub
+
+    ' time_process's date link opens SetHDW and stores the range it shows (Mono's dialogs lose the
+    ' pickers' text on closing unless SetHDW makes their handles again).
+    <Fact>
+    Public Sub DateLinkStoresTheRangeSetHDWShows()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO gxsj VALUES ('2026-05-01','2026-05-03')")
+        Exec(meet, "INSERT INTO 1_hdw VALUES ('2026-05-01','2026-05-03')")
+        Dim tp As New time_process
+        tp.Show()
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tp, "LinkLabel1_LinkClicked", tp.LinkLabel1, New LinkLabelLinkClickedEventArgs(Nothing)))
+        Dim stored = Rows(meet, "SELECT stime, etime FROM gxsj").Rows
+        Assert.Equal(2, stored.Count)
+        Assert.Equal(#2026-05-03#, CDate(stored(1)(1)))
+        tp.Dispose()
     End Sub
 
     ' --- event durations, referees, scoring rule, weekly slots ---

@@ -2,6 +2,12 @@ Imports System.Data.OleDb
 Namespace drareno
 Public Class SetHDW
     Public olddatenum As Integer = 0
+    ' The callers read Date1.Text and Date2.Text once ShowDialog returns; Mono destroys the dialog's
+    ' window handles then, and its DateTimePicker reads as empty text without one: they are made again.
+    Public Shadows Function ShowDialog() As DialogResult
+        ShowDialog = MyBase.ShowDialog()
+        Dim pickers() As IntPtr = {Date1.Handle, Date2.Handle}
+    End Function
     Private Sub OK_Button_Click(sender As System.Object, e As System.EventArgs) Handles OK_Button.Click
         Dim start As Date = CType(Date1.Text, Date)
         Dim over As Date = CType(Date2.Text, Date)
