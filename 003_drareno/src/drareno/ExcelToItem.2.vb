@@ -146,14 +146,14 @@ Partial Public Class ExcelToItem
                         If (ssql6 <> "") Then
                             ssql = "INSERT INTO item_data(fsortno,fmaterialno,frunseqno,fproperty,fit_remark,fitemno" & _
                             ",funitno,fruntime,frunnumber,frunmate,frunarea,frunrate,frungoodsno,fconsumme,fper100,fsno) VALUES(" & _
-                            "?,?,?,?,?,?,?,'','','','','',''" & ")"
+                            "?,?,?,?,?,?,?,'','','','','','','','',''" & ")"
                             ' When column 1 has a value, fmaterialno is stored as column 1, a
                             ' quote and the property, e.g. "X12" and "M" give "X12'M".
                             prm = {ssql7, ssql9 & "'" & ssql8, sitem, sunit, ssql11, ssql10, ssql6}
                         Else
                             ssql = "INSERT INTO item_data(fsortno,fmaterialno,frunseqno,fproperty,fitemno" & _
                             ",funitno,fruntime,frunnumber,frunmate,frunarea,frunrate,frungoodsno,fconsumme,fper100,fsno) VALUES(" & _
-                            "?,?,?,?,?,?,'','','','','',''" & ")"
+                            "?,?,?,?,?,?,'','','','','','','','',''" & ")"
                             prm = {ssql7, ssql9 & "'" & ssql8, sitem, sunit, ssql11, ssql10}
 
                         End If
@@ -162,14 +162,14 @@ Partial Public Class ExcelToItem
                             ssql = "INSERT INTO item_data(fsortno,fmaterialno,frunseqno,fproperty" & _
                             ",fitemno" & _
                             ",funitno,fruntime,frunnumber,frunmate,frunarea,frunrate,frungoodsno,fconsumme,fper100,fsno) VALUES(" & _
-                            "?,?,?,?,?,?,?,'','','','','',''" & ")"
+                            "?,?,?,?,?,?,?,'','','','','','','','',''" & ")"
                             prm = {ssql7, ssql8, sitem, sunit, ssql11, ssql10, ssql6}
 
                         Else
                             ssql = "INSERT INTO item_data(fsortno,fmaterialno,frunseqno,fproperty" & _
                             ",fitemno" & _
                             ",funitno,fruntime,frunnumber,frunmate,frunarea,frunrate,frungoodsno,fconsumme,fper100,fsno) VALUES(" & _
-                            "?,?,?,?,?,?,'','','','','',''" & ")"
+                            "?,?,?,?,?,?,'','','','','','','','',''" & ")"
                             prm = {ssql7, ssql8, sitem, sunit, ssql11, ssql10}
 
                         End If
@@ -184,12 +184,12 @@ Partial Public Class ExcelToItem
                 Else
                     If (ssql9 <> "") Then
                         If (ssql6 <> "") Then
-                            ssql = "update  item_data set fsortno=? ,fmaterialno=?" & "frunseqno=? ,fitemno=? ,fit_remark=?" _
+                            ssql = "update  item_data set fsortno=? ,fmaterialno=? ," & "frunseqno=? ,fitemno=? ,fit_remark=?" _
                                 & " where  fmaterialno=? and fproperty=? and funitno=? and fitemno=?"
                             prm = {ssql11, ssql9, ssql10, sitem, ssql6, ssql7, ssql8, sunit, sitem}
 
                         Else
-                            ssql = "update  item_data set fsortno=? ,fmaterialno=?" & "frunseqno=? ,fitemno=?" _
+                            ssql = "update  item_data set fsortno=? ,fmaterialno=? ," & "frunseqno=? ,fitemno=?" _
                                 & " where  fmaterialno=? and fproperty=? and funitno=? and fitemno=?"
                             prm = {ssql11, ssql9, ssql10, sitem, ssql7, ssql8, sunit, sitem}
 
