@@ -412,7 +412,7 @@ Public Class PortalDownloadTests
 End Class
 
 Public Class OptionsDialogTests
-    ' L: the options dialog saves its settings to Profile.ini and shows them when opened again.
+    ' L: the options dialog saves its settings to Profile.ini, takes them up, and shows them when opened again.
     <Fact>
     Public Sub OptionsAreSavedAndShownAgain()
         Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
@@ -423,8 +423,12 @@ Public Class OptionsDialogTests
                 f.Check_CanTest.Checked = True
                 f.Record_Type.Text = "标记A"
                 f.TextBox1.Text = folder
+                Said.Clear()
                 Answering(DialogResult.OK, Sub() f.Button7.PerformClick())
             End Using
+            ' Saved as 开/关, the switches are read back into the settings the program uses, with no error message.
+            Assert.DoesNotContain("请检查接口设置对话框选择！", Said)
+            Assert.True(ModuleMain.Can_test)
             Using f As New optionForm
                 Answering(DialogResult.OK, Sub() f.Show())
                 Assert.True(f.Check_CanTest.Checked)

@@ -146,18 +146,18 @@ Partial Public Class optionForm
             WelcomeStr = GetINI("系统设置", "开机欢迎", "", iniFile)
             RecordWay = GetINI("系统设置", "计分方式", "", iniFile)
             RecordType = GetINI("系统设置", "记录标识", "毫秒", iniFile)
-            SYSItemName_LF = GetINI("存储路径", "自动备份", "", iniFile)
+            SYSItemName_LF = GetINI("存储路径", "自动备份", "", iniFile) = "开"
             FileDBPath = GetINI("存储路径", "数据库目录", "", iniFile)
             FileOUTEXCEL = GetINI("存储路径", "输出表目录", "", iniFile)
             FileINEXCEL = GetINI("存储路径", "输入文件目录", "", iniFile)
             PressYSDJ = GetINI("系统设置", "预选等级", "", iniFile)
             PressYSPJL = GetINI("系统设置", "预选破纪录", "", iniFile)
-            ConJYLQ = GetINI("系统设置", "记录连贯", True, iniFile)
+            ConJYLQ = GetINI("系统设置", "记录连贯", "开", iniFile) = "开"
             NowRecord = GetINI("系统设置", "当前记录", False, iniFile)
-            Can_CheckNum = GetINI("系统设置", "显示号码", True, iniFile)
-            Can_test = GetINI("系统设置", "分项测量", False, iniFile)
-            setPart = GetINI("系统设置", "8组分组", False, iniFile)
-            HmsSeting = GetINI("系统设置", "时间类型", False, iniFile)
+            Can_CheckNum = GetINI("系统设置", "显示号码", "开", iniFile) = "开"
+            Can_test = GetINI("系统设置", "分项测量", "", iniFile) = "开"
+            setPart = GetINI("系统设置", "8组分组", "", iniFile) = "开"
+            HmsSeting = GetINI("系统设置", "时间类型", "非传输", iniFile) = "非传输"
             ' Only the exact value 开 turns this on; a missing key reads as empty and turns it off.
             If GetINI("存储路径", "选择模式", "", iniFile) = "开" Then
                 ProUnitItemNEW = True
