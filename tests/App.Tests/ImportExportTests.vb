@@ -231,8 +231,8 @@ Public Class ImportExportTests
     Public Sub AthletesAreImportedOnce()
         Dim file = NewMeet()
         Exec(file, "insert into item (name, [group], sequence) values (?, ?, ?)", "跳远", "甲男子组", "1")
-        ' The sheet is read as: name, code, sex, group, unit (under the headings the form checks).
-        Dim xls = Workbook({0, "姓名", "张三"}, {1, "性别", "c1"}, {2, "单位名称", "男子"}, {3, "身份证号码", "甲组"}, {4, "报名组别", "一中"})
+        ' Filled in under the headings that the form checks (and that its template and grid carry).
+        Dim xls = Workbook({0, "姓名", "张三"}, {1, "性别", "男子"}, {2, "单位名称", "一中"}, {3, "身份证号码", "c1"}, {4, "报名组别", "甲组"})
         Using f As New ExcelToItem
             f.Show()
             f.TabControl1.SelectedTab = f.TabPage2

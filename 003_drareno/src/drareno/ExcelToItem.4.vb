@@ -133,12 +133,12 @@ Partial Public Class ExcelToItem
                 dlg.ProgressBar1.Maximum = sloops
                 dlg.Label1.Text = "正在进行导入，共需导入"
                 For i = 1 To sloops
-                    ' The group is matched against the third column (index 2). "男子" is tested
+                    ' The sex is matched against the second column (index 1). "男子" is tested
                     ' before "女子", and any other text, including an empty cell, becomes "男女混合".
-                    If InStr(CStr(ws.Cells(i, 2).Value), "男子") > 0 Then
+                    If InStr(CStr(ws.Cells(i, 1).Value), "男子") > 0 Then
                         R = "男子"
                         sex = "男子"
-                    ElseIf InStr(CStr(ws.Cells(i, 2).Value), "女子") > 0 Then
+                    ElseIf InStr(CStr(ws.Cells(i, 1).Value), "女子") > 0 Then
                         R = "女子"
                         sex = "女子"
                     Else
@@ -146,11 +146,11 @@ Partial Public Class ExcelToItem
                         sex = "男女混合"
 
                     End If
-                    sproids = getsexgroup(sex, ws.Cells(i, 3).Value)
+                    sproids = getsexgroup(sex, ws.Cells(i, 4).Value)
                     salllist = get_all_item(sproids)
                     dlg.ProgressBar1.Value = i
 
-                    ' The tab-separated fields fill the grid columns in order: name, group,
+                    ' The tab-separated fields fill the grid columns in order: name, sex,
                     ' columns 2, 3 and 4, then the event list. Keep this order in step with the
                     ' row 0 headers set above.
                     litem = ws.Cells(i, 0).Value & Chr(9) & R & Chr(9)
@@ -159,9 +159,9 @@ Partial Public Class ExcelToItem
 
                     Grid2.AddItem(litem, True)
                     ' This must follow AddItem, because add_auth writes its status into the last
-                    ' grid row. Arguments are positional: sheet columns 0, 2, 4, 3 and 1 go to
+                    ' grid row. Arguments are positional: sheet columns 0, 1, 2, 4 and 3 go to
                     ' sname, ssex, Unit_name, ISname and Idcode.
-                    add_auth(ws.Cells(i, 0).Value, ws.Cells(i, 2).Value, ws.Cells(i, 4).Value, ws.Cells(i, 3).Value, ws.Cells(i, 1).Value, salllist)
+                    add_auth(ws.Cells(i, 0).Value, ws.Cells(i, 1).Value, ws.Cells(i, 2).Value, ws.Cells(i, 4).Value, ws.Cells(i, 3).Value, salllist)
                 Next
                 dlg.Close()
             End If
