@@ -20,9 +20,34 @@ Public Class ListsTests
     ' 赛会管理.mdb is read beside the program (under the test host, the host's folder): placed fresh, removed after.
     Private Shared ReadOnly Manage As String = Path.Combine(Application.StartupPath, "赛会管理.mdb")
 
+    Private ReadOnly placed As New List(Of String)
+
     Public Sub Dispose() Implements IDisposable.Dispose
         IO.File.Delete(Manage)
+        For Each f In placed
+            IO.File.Delete(f)
+        Next
     End Sub
+
+    ' A database file read beside the program, placed there fresh from the test output (removed after).
+    Private Function Beside(ByVal name As String) As String
+        Dim target = Path.Combine(Application.StartupPath, name)
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), name), target, True)
+        placed.Add(target)
+        Return target
+    End Function
+
+    ' Opens a tab of the sheet as a click on it does (the form is not shown, so the change is raised here).
+    Private Shared Sub OpenTab(ByVal f As ItemCheck, ByVal index As Integer)
+        f.TabControl1.SelectedIndex = index
+        Run(f, "TabControl1_TabStopChanged")
+    End Sub
+
+    ' A form's default instance (My.Forms), as the program's dialogs reach it.
+    Private Shared Function DefaultForm(ByVal name As String) As Form
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name).GetValue(forms), Form)
+    End Function
 
     Private Shared Function Run(ByVal target As Object, ByVal name As String) As Object
         Dim m = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
@@ -176,5 +201,78 @@ Public Class ListsTests
         Answering(DialogResult.OK, Sub() Run(main, "ItemList"))
         Assert.Equal(2, main.Grid1.Rows)
         Assert.Equal({"甲队", "男", "张教练", "田径", "一中", "男", "2026", "2027"}, Enumerable.Range(1, 8).Select(Function(c) main.Grid1.Cell(1, c).Text))
+    End Sub
+    ' A stored template (Tables.mdb) is laid out on the sheet when its tab is opened and data.mdb holds rows
+    ' for it: widths, heights, cell styles and merges of the three sections.
+    <Fact>
+    Public Sub StoredTemplateIsLaidOutFromTablesMdb()
+        Exec(Beside("data.mdb"), "insert into 石子 (ID) values (1)")
+        Dim style = String.Join("仿宋", {"检验单", "宋体", "14", "True", "False", "False", "False", "4", "1", "1", "1", "1", "0", "0", "False"})
+        Exec(Beside("Tables.mdb"), "insert into Tables values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "石子", "", "80#160#80#160#80", "40#25#25", style, "1,1,1,5",
+             "30#", "|" & style.Replace("检验单", "签字"), "", "20", "", "4,2,4,5")
+        Using f As New ItemCheck
+            OpenTab(f, 2)
+            Assert.Equal({6, 6}, {f.Grid2.Cols, f.Grid2.Rows})
+            Assert.Equal({80, 160, 80, 160, 80}, Enumerable.Range(1, 5).Select(Function(c) CInt(f.Grid2.Column(c).Width)))
+            Assert.Equal({40, 25, 25, 30, 20}, Enumerable.Range(1, 5).Select(Function(r) CInt(f.Grid2.Row(r).Height)))
+            Assert.Equal({"检验单", "签字"}, {f.Grid2.Cell(1, 1).Text, f.Grid2.Cell(4, 2).Text})
+            Assert.True(f.Grid2.Cell(1, 1).FontBold AndAlso f.Grid2.Cell(1, 1).FontSize = 14)
+            Assert.True(f.Grid2.Cell(1, 5).MergeCell AndAlso f.Grid2.Cell(4, 5).MergeCell AndAlso Not f.Grid2.Cell(4, 1).MergeCell)
+        End Using
+    End Sub
+
+    ' With no stored template the tab shows the built-in one; the field buttons that a click on the sheet
+    ' enables write their field into the active cell, and Save keeps the template in sports.mdb.
+    <Fact>
+    Public Sub TemplateButtonsFillTheSheetAndSaveKeepsIt()
+        Beside("data.mdb")
+        Dim db = Beside("sports.mdb")
+        Using f As New ItemCheck
+            OpenTab(f, 2)
+            Assert.Equal("实验结果反馈单", f.Grid3.Cell(1, 1).Text)
+            f.Grid3.Cell(3, 2).SetFocus()
+            Run(f, "Grid3_Click")
+            Dim written As New List(Of String)
+            For Each b In {f.Tool01, f.Tool02, f.Tool03, f.Tool04, f.Tool05, f.Tool06, f.Tool07, f.Tool08, f.Tool09, f.Tool10, f.Tool11, f.Tool15}
+                b.PerformClick()
+                written.Add(f.Grid3.ActiveCell.Text)
+            Next
+            Assert.Equal({"编号", "名称", "单位", "简称", "生产厂商", "产地国家", "生产地址", "联系人", "电话", "备注", "规格", "状态"}, written)
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() f.Toolsave.PerformClick())
+            Assert.Equal({"项目核实核准和认定保存成功！"}, FormDriver.Said)
+        End Using
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & db), da As New OleDb.OleDbDataAdapter("select name, s_colume, s_height from form_model", cn)
+            Dim t As New DataTable
+            da.Fill(t)
+            Assert.Equal(1, t.Rows.Count)
+            Assert.Equal({"项目核实核准和认定", """""80""160""80""160"}, {t.Rows(0)(0), t.Rows(0)(1)})
+            Assert.Contains("状态,,", CStr(t.Rows(0)(2)))
+        End Using
+    End Sub
+    ' The counter binding (DialogJLBS, for the event picked on the check-in window): its Load lists the
+    ' event's 计数器 rows; OK writes the edited subtitles back to the rows of that event, type and group.
+    <Fact>
+    Public Sub CounterBindingWritesTheSubtitlesBack()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into au (name, id) values (?, ?)", "张三", "7")
+        Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "甲@乙", "7", "预赛", "一ΦΨ*&跑", "B-接力", "甲组")
+        Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "丁", "7", "预赛", "一ΦΨ*&跑", "B-接力", "乙组")
+        Dim check = CType(DefaultForm("ItemCheck"), ItemCheck)
+        check.ComboBoxGroup.Text = "甲组"
+        check.ComboBoxItem.Text = "B-接力"
+        check.ComboBoxItemType.Text = "预赛"
+        Using f As New DialogJLBS
+            f.Show()
+            Assert.Equal({"1", "张三", "跑", "甲", "乙", "", "", "7"}, Enumerable.Range(0, 8).Select(Function(c) f.Grid1.Cell(1, c).Text))
+            f.Grid1.Cell(1, 5).Text = "丙"
+            f.OK_Button.PerformClick()
+        End Using
+        check.Dispose()
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & meet), da As New OleDb.OleDbDataAdapter("select 小分组, 分标题 from 计数器 order by 小分组", cn)
+            Dim t As New DataTable
+            da.Fill(t)
+            Assert.Equal({"乙组=丁", "甲组=甲@乙@丙@"}, t.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1)))
+        End Using
     End Sub
 End Class

@@ -206,7 +206,7 @@ CREATE TABLE "综合项目样品" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "考生名单" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "計劃項目記錄Master" ("運動名稱" TEXT, "組別C" TEXT, "組別I" TEXT, "組別G" TEXT, "項目名稱" TEXT, "運動場地" TEXT, "開始時間" TEXT, "運動時間" TEXT, "起跑數目" TEXT);
 CREATE TABLE "计分" ("IA组别" TEXT, "IB项目" TEXT, "IL项目类型" TEXT, "赛制" TEXT);
-CREATE TABLE "计数器" ("项目" TEXT, "组别" TEXT, "类型" TEXT, "小分组" TEXT, "分标题" TEXT);
+CREATE TABLE "计数器" ("分标题" TEXT, "项目" TEXT, "类型" TEXT, "c3" TEXT, "组别" TEXT, "小分组" TEXT);
 CREATE TABLE "订单总表" ("内容" TEXT, "组名" TEXT, "项目" TEXT, "按日期" TEXT, "到访数量" TEXT, "顾客性质" TEXT, "类型" TEXT, "具体时间" TEXT, "按具体时间" TEXT, "Item_Type" TEXT, "时间段数量" TEXT, "费用" TEXT, "ID" TEXT);
 CREATE TABLE "记录" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "记录" TEXT, "成绩" TEXT);
 CREATE TABLE "赛程确定" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
