@@ -275,4 +275,39 @@ Public Class ListsTests
             Assert.Equal({"乙组=丁", "甲组=甲@乙@丙@"}, t.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1)))
         End Using
     End Sub
+    ' Printing a list, and its preview: Mono prints only to an installed printer and this machine has none,
+    ' so each answers with Mono's message (the preview is then closed) instead of hanging.
+    <Fact>
+    Public Sub ListPrintAndPreviewAnswerThatNoPrinterIsInstalled()
+        Using f As New ItemCheck
+            f.Grid1.Rows = 3
+            f.Grid1.Cols = 3
+            f.Grid1.Cell(1, 1).Text = "张三"
+            FormDriver.Said.Clear()
+            FormDriver.Shown.Clear()
+            Answering(DialogResult.OK, Sub() Run(f, "mnuPrint_Click"))
+            Assert.Equal({"No printers are installed."}, FormDriver.Said)
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() Run(f, "mnuPrintPreview_Click"))
+            Assert.Equal({"No printers are installed."}, FormDriver.Said.Distinct())
+            Assert.Contains(FormDriver.Shown, Function(x) x.StartsWith(New PrintPreviewDialog().Text & "|"))
+        End Using
+    End Sub
+
+    ' Page setup (with CheckBox1 ticked) starts from sports.ini, shows the dialog and keeps the paper and margins there.
+    <Fact>
+    Public Sub PageSetupIsKeptInSportsIni()
+        Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
+        placed.Add(ini)
+        IO.File.WriteAllText(ini, "[printSetting]" & vbCrLf & "paper_height=1000" & vbCrLf & "marginTop=1.5" & vbCrLf)
+        Using f As New ItemCheck
+            f.CheckBox1.Checked = True
+            Answering(DialogResult.OK, Sub() Run(f, "Button6_Click"))
+        End Using
+        Dim text = IO.File.ReadAllText(ini)
+        Assert.Contains("[printSetting]", text)
+        Assert.Contains("paper_height=1000", text)
+        Assert.Contains("marginTop=1.5", text)
+        Assert.Contains("marginBottom=3", text)
+    End Sub
 End Class
