@@ -149,8 +149,7 @@ Public Class ListsTests
     Public Sub ProgramBookInWordStopsAfter120Lines()
         Dim meet = NewMeet()
         Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
-        ' The list splits the group names on "$" (allgroupnames joins them with "#"): one group is the whole string.
-        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "man", ModuleMain.allgroupnames(), 1)
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "man", "甲男组", 1)
         Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
         Using f As New ItemProgamList
             f.CheckBox6.Checked = False
@@ -309,5 +308,40 @@ Public Class ListsTests
         Assert.Contains("paper_height=1000", text)
         Assert.Contains("marginTop=1.5", text)
         Assert.Contains("marginBottom=3", text)
+    End Sub
+    ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults), then
+    ' stops at hasNullDateTime's query, which is a placeholder in the original ("<SQL_NULL_DATETIME>"), before
+    ' its licence check and before it touches the main window's help text.
+    <Fact>
+    Public Sub ProgramBookLoadStopsAtItsPlaceholderQuery()
+        NewMeet()
+        Using f As New ItemProgamList
+            Dim e = Assert.Throws(Of TargetInvocationException)(Sub() Run(f, "ItemProgamList_Load"))
+            Assert.Equal("OleDbException", e.InnerException.GetType().Name)
+            Assert.Equal({18D, 12D, 14D, 9D, 9D}, {f.NumericUpDown1.Value, f.NumericUpDown2.Value, f.NumericUpDown5.Value, f.NumericUpDown3.Value, f.NumericUpDown4.Value})
+            Assert.Equal({"20", "Order from Group"}, {f.ComboBox1.Text, f.BSort.Text})
+            Assert.False(f.ProgressBar1.Visible)
+        End Using
+    End Sub
+
+    ' The entry list takes each group of allgroupnames (joined with "#") in turn: a group's entrants with no
+    ' event are logged by group, in both of its passes.
+    <Fact>
+    Public Sub ProgramBookEntryListTakesEachGroup()
+        Dim meet = NewMeet()
+        For Each g In {"甲组", "乙组"}
+            Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", g, "True", "False", "False")
+        Next
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "woman", "甲男组", 1)
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "二中", "woman", "乙男组", 1)
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = False
+            f.CheckBox7.Checked = True
+            f.RadioButton3.Checked = True
+            f.CheckBox8.Checked = False
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx"))
+            Answering(DialogResult.No, Sub() Run(f, "makeword"))
+            Assert.Equal({"甲男组一中未报名", "乙男组二中未报名", "甲男组一中未报名", "乙男组二中未报名", ""}, f.RichTextBox1.Lines)
+        End Using
     End Sub
 End Class

@@ -46,9 +46,9 @@ Partial Public Class ItemProgamList
         ' This counter feeds the 120-line limit checked in both passes.
         Now_line += 1
 
-        ' allgroupnames() is "$"-separated. Empty pieces, such as a trailing "$", are skipped
+        ' allgroupnames() is "#"-separated. Empty pieces, such as a trailing "#", are skipped
         ' inside the loop.
-        sArray2 = Split(allgroupnames(), "$")
+        sArray2 = Split(allgroupnames(), "#")
         If sArray2.Length > 0 Then
             ' Value runs from 0 to Length-1, so it never exceeds Maximum.
             ProgressBar1.Maximum = sArray2.Length
