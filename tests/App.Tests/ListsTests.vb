@@ -91,8 +91,14 @@ Public Class ListsTests
         f.ComboBoxItem.Text = "100米-09:00"
         f.ComboBoxItemType.Text = "预赛"
         ' Find runs gridshow1 on a thread of its own (which ends itself with Abort).
+        OnItsThread(f, "ButtonFind_Click")
+        Return f
+    End Function
+
+    ' Clicks a button whose list is made on a thread of its own, and waits for that thread.
+    Private Shared Sub OnItsThread(ByVal f As ItemCheck, ByVal handler As String)
         Answering(DialogResult.OK, Sub()
-                                       Run(f, "ButtonFind_Click")
+                                       Run(f, handler)
                                        Dim t = CType(GetType(ItemCheck).GetField("t", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Threading.Thread)
                                        Dim until = Now.AddSeconds(20)
                                        While t.IsAlive AndAlso Now < until
@@ -100,8 +106,7 @@ Public Class ListsTests
                                            Threading.Thread.Sleep(10)
                                        End While
                                    End Sub)
-        Return f
-    End Function
+    End Sub
 
     ' The check-in/start list (gridshow1, run by Find) stops at its first query: it names 入场表 outside
     ' its FROM, with columns 入场表 lacks, so it ends in "操作失败" with only the fixed row (original SQL).
@@ -342,6 +347,44 @@ Public Class ListsTests
             GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx"))
             Answering(DialogResult.No, Sub() Run(f, "makeword"))
             Assert.Equal({"甲男组一中未报名", "乙男组二中未报名", "甲男组一中未报名", "乙男组二中未报名", ""}, f.RichTextBox1.Lines)
+        End Using
+    End Sub
+    ' The list of Button4 (gridshow2) reads the event's own table ([100米]: status first, then Item1..Item5, des);
+    ' for an entrant whose status is "Exempted" it lays out the entrant's block on the sheet.
+    <Fact>
+    Public Sub ParticipationListLaysOutEachEntrant()
+        Dim meet = NewMeet()
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "sports"))
+        Beside(Path.Combine("sports", "allMatche.mdb"))
+        Exec(meet, "create table [100米] (Item0 TEXT, Item1 TEXT, Item2 TEXT, Item3 TEXT, Item4 TEXT, Item5 TEXT, des TEXT)")
+        Exec(meet, "insert into [100米] values (?, ?, ?, ?, ?, ?, ?)", "Exempted", "甲组", "", "一中_2026", "12", "预赛", "1")
+        Using f As New ItemCheck
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            f.ComboBoxItemType.Text = "预赛"
+            OnItsThread(f, "Button4_Click")
+            Assert.Equal(10, f.Grid1.Rows)
+            Assert.Equal({ModuleMain.Sportifo & "甲组100米预赛", "甲组100米预赛一中2026", "   Exempted   القسم:12"}, Enumerable.Range(1, 3).Select(Function(r) f.Grid1.Cell(r, 1).Text))
+        End Using
+    End Sub
+
+    ' The heat sheet of Button5 (gridshow3), for an event whose cover ([100米_cover]) asks for A4: one block
+    ' per entrant of out1 (name, number, unit, "heat,lane", place).
+    <Fact>
+    Public Sub HeatSheetLaysOutEachEntrant()
+        Dim meet = NewMeet()
+        Beside("other.mdb")
+        Exec(meet, "create table [100米_cover] (groupname TEXT, blanknum TEXT)")
+        Exec(meet, "insert into [100米_cover] values (?, ?)", "甲组", "A4")
+        Exec(meet, "insert into out1 (outname, outnum, outclass, sex, distnum, item, groupname, itemtype) values (?, ?, ?, ?, ?, ?, ?, ?)", "张三", "5", "一中", "3,12", "1", "100米", "甲组", "预赛")
+        Using f As New ItemCheck
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            f.ComboBoxItemType.Text = "预赛"
+            OnItsThread(f, "Button5_Click")
+            Assert.Equal(8, f.Grid1.Rows)
+            Assert.Equal({ModuleMain.Sportifo & "甲组100米预赛竞赛分组表", "甲组组100米预赛竞赛分组表(312)", "第张三赛道成绩公告表(第1", "姓名", "", "名次/成绩/积分"},
+                         Enumerable.Range(1, 6).Select(Function(r) f.Grid1.Cell(r, 1).Text))
         End Using
     End Sub
 End Class

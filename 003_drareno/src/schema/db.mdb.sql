@@ -94,6 +94,7 @@ CREATE TABLE "oending" ("time" TEXT);
 CREATE TABLE "orderlist" ("ID" TEXT, "Large_Class" TEXT, "Group_Sex" TEXT, "Item_name" TEXT, "Group_name" TEXT);
 CREATE TABLE "Orders" ("ItemName" TEXT, "GroupName" TEXT, "Matchindex" TEXT);
 CREATE TABLE "ostart" ("time" TEXT);
+CREATE TABLE "out1" ("outname" TEXT, "outnum" TEXT, "outclass" TEXT, "sex" TEXT, "distnum" TEXT, "item" TEXT, "groupname" TEXT, "itemtype" TEXT);
 CREATE TABLE "part" ("unit" TEXT, "part" TEXT);
 CREATE TABLE "peldafenitemmc" ("itemname" TEXT, "zblx" TEXT, "scbz" TEXT, "bz" TEXT, "id" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "peldafenitemtem" ("bz" TEXT, "lymc1" TEXT, "lymc2" TEXT, "lymc3" TEXT, "orgcode" TEXT, "lqmc" TEXT, "scbz" TEXT, "zblx" TEXT, "bzs" TEXT, "itemname" TEXT);
