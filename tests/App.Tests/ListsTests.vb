@@ -262,17 +262,17 @@ Public Class ListsTests
         Exec(meet, "insert into au (name, id) values (?, ?)", "张三", "7")
         Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "甲@乙", "7", "预赛", "一ΦΨ*&跑", "B-接力", "甲组")
         Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "丁", "7", "预赛", "一ΦΨ*&跑", "B-接力", "乙组")
-        Dim check = CType(DefaultForm("ItemCheck"), ItemCheck)
-        check.ComboBoxGroup.Text = "甲组"
-        check.ComboBoxItem.Text = "B-接力"
-        check.ComboBoxItemType.Text = "预赛"
-        Using f As New DialogJLBS
-            f.Show()
-            Assert.Equal({"1", "张三", "跑", "甲", "乙", "", "", "7"}, Enumerable.Range(0, 8).Select(Function(c) f.Grid1.Cell(1, c).Text))
-            f.Grid1.Cell(1, 5).Text = "丙"
-            f.OK_Button.PerformClick()
+        Using check = CType(DefaultForm("ItemCheck"), ItemCheck)
+            check.ComboBoxGroup.Text = "甲组"
+            check.ComboBoxItem.Text = "B-接力"
+            check.ComboBoxItemType.Text = "预赛"
+            Using f As New DialogJLBS
+                f.Show()
+                Assert.Equal({"1", "张三", "跑", "甲", "乙", "", "", "7"}, Enumerable.Range(0, 8).Select(Function(c) f.Grid1.Cell(1, c).Text))
+                f.Grid1.Cell(1, 5).Text = "丙"
+                f.OK_Button.PerformClick()
+            End Using
         End Using
-        check.Dispose()
         Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & meet), da As New OleDb.OleDbDataAdapter("select 小分组, 分标题 from 计数器 order by 小分组", cn)
             Dim t As New DataTable
             da.Fill(t)
@@ -386,5 +386,31 @@ Public Class ListsTests
             Assert.Equal({ModuleMain.Sportifo & "甲组100米预赛竞赛分组表", "甲组组100米预赛竞赛分组表(312)", "第张三赛道成绩公告表(第1", "姓名", "", "名次/成绩/积分"},
                          Enumerable.Range(1, 6).Select(Function(r) f.Grid1.Cell(r, 1).Text))
         End Using
+    End Sub
+    ' The refusals the lists rest on: page setup without CheckBox1, a heat sheet whose cover is not A4, a
+    ' participation list for a status other than exempted, and the counter binding for an event not of class B.
+    <Fact>
+    Public Sub ListsRefuseAsWritten()
+        Dim meet = NewMeet()
+        Exec(meet, "create table [100米_cover] (groupname TEXT, blanknum TEXT)")
+        Exec(meet, "insert into [100米_cover] values (?, ?)", "甲组", "A3")
+        Exec(meet, "create table [100米] (Item0 TEXT, Item1 TEXT)")
+        Exec(meet, "insert into [100米] values (?, ?)", "Entered", "甲组")
+        FormDriver.Said.Clear()
+        Using f As New ItemCheck
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            Dim rows = f.Grid1.Rows
+            Answering(DialogResult.OK, Sub() Run(f, "Button6_Click"))
+            OnItsThread(f, "Button5_Click")
+            OnItsThread(f, "Button4_Click")
+            Assert.Equal(rows, f.Grid1.Rows)
+        End Using
+        Using check = CType(DefaultForm("ItemCheck"), ItemCheck), f As New DialogJLBS
+            check.ComboBoxItem.Text = "100米"
+            Answering(DialogResult.OK, Sub() f.Show())
+            Assert.True(f.IsDisposed)
+        End Using
+        Assert.Equal({"请先设置打印程序！", "用这个打印模板必须是A4纸！", "عذرا: ليست لديه مشاركة ", "计数器剩余内容输入，仅适用B类计数器，请重新确定！"}, FormDriver.Said)
     End Sub
 End Class
