@@ -413,4 +413,19 @@ Public Class ListsTests
         End Using
         Assert.Equal({"请先设置打印程序！", "用这个打印模板必须是A4纸！", "عذرا: ليست لديه مشاركة ", "计数器剩余内容输入，仅适用B类计数器，请重新确定！"}, FormDriver.Said)
     End Sub
+    ' The check-in window's pickers (its Load): one entry a group of allgroupnames, then the group's events
+    ' and the event's types from the meet's item table.
+    <Fact>
+    Public Sub CheckInPickersListEachGroup()
+        Dim meet = NewMeet()
+        For Each g In {"甲组", "乙组"}
+            Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", g, "True", "False", "False")
+        Next
+        Exec(meet, "insert into item (itemgroup, Itemname, itemtype) values (?, ?, ?)", "甲男组", "100米", "预赛")
+        Using f As New ItemCheck
+            Answering(DialogResult.OK, Sub() Run(f, "ItemCheck_Load"))
+            Assert.Equal({"甲男组", "乙男组"}, f.ComboBoxGroup.Items.Cast(Of String)())
+            Assert.Equal({"甲男组", "100米", "预赛"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
+        End Using
+    End Sub
 End Class

@@ -47,7 +47,7 @@ Partial Public Class ItemCheck
         Dim allGroup() As String
         Dim i As Integer
         ComboBoxGroup.Items.Clear()
-        allGroup = Split(ModuleMain.allgroupnames, vbCrLf)
+        allGroup = Split(ModuleMain.allgroupnames, "#")
         For i = 0 To UBound(allGroup)
             If allGroup(i) <> "" Then ComboBoxGroup.Items.Add(allGroup(i))
         Next
