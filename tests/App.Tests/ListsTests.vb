@@ -206,6 +206,7 @@ Public Class ListsTests
         Assert.Equal(2, main.Grid1.Rows)
         Assert.Equal({"甲队", "男", "张教练", "田径", "一中", "男", "2026", "2027"}, Enumerable.Range(1, 8).Select(Function(c) main.Grid1.Cell(1, c).Text))
     End Sub
+
     ' A stored template (Tables.mdb) is laid out on the sheet when its tab is opened and data.mdb holds rows
     ' for it: widths, heights, cell styles and merges of the three sections.
     <Fact>
@@ -254,6 +255,7 @@ Public Class ListsTests
             Assert.Contains("状态,,", CStr(t.Rows(0)(2)))
         End Using
     End Sub
+
     ' The counter binding (DialogJLBS, for the event picked on the check-in window): its Load lists the
     ' event's 计数器 rows; OK writes the edited subtitles back to the rows of that event, type and group.
     <Fact>
@@ -279,6 +281,7 @@ Public Class ListsTests
             Assert.Equal({"乙组=丁", "甲组=甲@乙@丙@"}, t.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1)))
         End Using
     End Sub
+
     ' Printing a list, and its preview: Mono prints only to an installed printer and this machine has none,
     ' so each answers with Mono's message (the preview is then closed) instead of hanging.
     <Fact>
@@ -314,6 +317,7 @@ Public Class ListsTests
         Assert.Contains("marginTop=1.5", text)
         Assert.Contains("marginBottom=3", text)
     End Sub
+
     ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults), then
     ' stops at hasNullDateTime's query, which is a placeholder in the original ("<SQL_NULL_DATETIME>"), before
     ' its licence check and before it touches the main window's help text.
@@ -349,6 +353,7 @@ Public Class ListsTests
             Assert.Equal({"甲男组一中未报名", "乙男组二中未报名", "甲男组一中未报名", "乙男组二中未报名", ""}, f.RichTextBox1.Lines)
         End Using
     End Sub
+
     ' The list of Button4 (gridshow2) reads the event's own table ([100米]: status first, then Item1..Item5, des);
     ' for an entrant whose status is "Exempted" it lays out the entrant's block on the sheet.
     <Fact>
@@ -387,6 +392,7 @@ Public Class ListsTests
                          Enumerable.Range(1, 6).Select(Function(r) f.Grid1.Cell(r, 1).Text))
         End Using
     End Sub
+
     ' The refusals the lists rest on: page setup without CheckBox1, a heat sheet whose cover is not A4, a
     ' participation list for a status other than exempted, and the counter binding for an event not of class B.
     <Fact>
@@ -413,6 +419,7 @@ Public Class ListsTests
         End Using
         Assert.Equal({"请先设置打印程序！", "用这个打印模板必须是A4纸！", "عذرا: ليست لديه مشاركة ", "计数器剩余内容输入，仅适用B类计数器，请重新确定！"}, FormDriver.Said)
     End Sub
+
     ' The check-in window's pickers (its Load): one entry a group of allgroupnames, then the group's events
     ' and the event's types from the meet's item table.
     <Fact>
