@@ -20,9 +20,34 @@ Public Class ListsTests
     ' 赛会管理.mdb is read beside the program (under the test host, the host's folder): placed fresh, removed after.
     Private Shared ReadOnly Manage As String = Path.Combine(Application.StartupPath, "赛会管理.mdb")
 
+    Private ReadOnly placed As New List(Of String)
+
     Public Sub Dispose() Implements IDisposable.Dispose
         IO.File.Delete(Manage)
+        For Each f In placed
+            IO.File.Delete(f)
+        Next
     End Sub
+
+    ' A database file read beside the program, placed there fresh from the test output (removed after).
+    Private Function Beside(ByVal name As String) As String
+        Dim target = Path.Combine(Application.StartupPath, name)
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), name), target, True)
+        placed.Add(target)
+        Return target
+    End Function
+
+    ' Opens a tab of the sheet as a click on it does (the form is not shown, so the change is raised here).
+    Private Shared Sub OpenTab(ByVal f As ItemCheck, ByVal index As Integer)
+        f.TabControl1.SelectedIndex = index
+        Run(f, "TabControl1_TabStopChanged")
+    End Sub
+
+    ' A form's default instance (My.Forms), as the program's dialogs reach it.
+    Private Shared Function DefaultForm(ByVal name As String) As Form
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(name).GetValue(forms), Form)
+    End Function
 
     Private Shared Function Run(ByVal target As Object, ByVal name As String) As Object
         Dim m = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
@@ -66,8 +91,14 @@ Public Class ListsTests
         f.ComboBoxItem.Text = "100米-09:00"
         f.ComboBoxItemType.Text = "预赛"
         ' Find runs gridshow1 on a thread of its own (which ends itself with Abort).
+        OnItsThread(f, "ButtonFind_Click")
+        Return f
+    End Function
+
+    ' Clicks a button whose list is made on a thread of its own, and waits for that thread.
+    Private Shared Sub OnItsThread(ByVal f As ItemCheck, ByVal handler As String)
         Answering(DialogResult.OK, Sub()
-                                       Run(f, "ButtonFind_Click")
+                                       Run(f, handler)
                                        Dim t = CType(GetType(ItemCheck).GetField("t", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), Threading.Thread)
                                        Dim until = Now.AddSeconds(20)
                                        While t.IsAlive AndAlso Now < until
@@ -75,8 +106,7 @@ Public Class ListsTests
                                            Threading.Thread.Sleep(10)
                                        End While
                                    End Sub)
-        Return f
-    End Function
+    End Sub
 
     ' The check-in/start list (gridshow1, run by Find) stops at its first query: it names 入场表 outside
     ' its FROM, with columns 入场表 lacks, so it ends in "操作失败" with only the fixed row (original SQL).
@@ -124,8 +154,7 @@ Public Class ListsTests
     Public Sub ProgramBookInWordStopsAfter120Lines()
         Dim meet = NewMeet()
         Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
-        ' The list splits the group names on "$" (allgroupnames joins them with "#"): one group is the whole string.
-        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "man", ModuleMain.allgroupnames(), 1)
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "man", "甲男组", 1)
         Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
         Using f As New ItemProgamList
             f.CheckBox6.Checked = False
@@ -176,5 +205,234 @@ Public Class ListsTests
         Answering(DialogResult.OK, Sub() Run(main, "ItemList"))
         Assert.Equal(2, main.Grid1.Rows)
         Assert.Equal({"甲队", "男", "张教练", "田径", "一中", "男", "2026", "2027"}, Enumerable.Range(1, 8).Select(Function(c) main.Grid1.Cell(1, c).Text))
+    End Sub
+
+    ' A stored template (Tables.mdb) is laid out on the sheet when its tab is opened and data.mdb holds rows
+    ' for it: widths, heights, cell styles and merges of the three sections.
+    <Fact>
+    Public Sub StoredTemplateIsLaidOutFromTablesMdb()
+        Exec(Beside("data.mdb"), "insert into 石子 (ID) values (1)")
+        Dim style = String.Join("仿宋", {"检验单", "宋体", "14", "True", "False", "False", "False", "4", "1", "1", "1", "1", "0", "0", "False"})
+        Exec(Beside("Tables.mdb"), "insert into Tables values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "石子", "", "80#160#80#160#80", "40#25#25", style, "1,1,1,5",
+             "30#", "|" & style.Replace("检验单", "签字"), "", "20", "", "4,2,4,5")
+        Using f As New ItemCheck
+            OpenTab(f, 2)
+            Assert.Equal({6, 6}, {f.Grid2.Cols, f.Grid2.Rows})
+            Assert.Equal({80, 160, 80, 160, 80}, Enumerable.Range(1, 5).Select(Function(c) CInt(f.Grid2.Column(c).Width)))
+            Assert.Equal({40, 25, 25, 30, 20}, Enumerable.Range(1, 5).Select(Function(r) CInt(f.Grid2.Row(r).Height)))
+            Assert.Equal({"检验单", "签字"}, {f.Grid2.Cell(1, 1).Text, f.Grid2.Cell(4, 2).Text})
+            Assert.True(f.Grid2.Cell(1, 1).FontBold AndAlso f.Grid2.Cell(1, 1).FontSize = 14)
+            Assert.True(f.Grid2.Cell(1, 5).MergeCell AndAlso f.Grid2.Cell(4, 5).MergeCell AndAlso Not f.Grid2.Cell(4, 1).MergeCell)
+        End Using
+    End Sub
+
+    ' With no stored template the tab shows the built-in one; the field buttons that a click on the sheet
+    ' enables write their field into the active cell, and Save keeps the template in sports.mdb.
+    <Fact>
+    Public Sub TemplateButtonsFillTheSheetAndSaveKeepsIt()
+        Beside("data.mdb")
+        Dim db = Beside("sports.mdb")
+        Using f As New ItemCheck
+            OpenTab(f, 2)
+            Assert.Equal("实验结果反馈单", f.Grid3.Cell(1, 1).Text)
+            f.Grid3.Cell(3, 2).SetFocus()
+            Run(f, "Grid3_Click")
+            Dim written As New List(Of String)
+            For Each b In {f.Tool01, f.Tool02, f.Tool03, f.Tool04, f.Tool05, f.Tool06, f.Tool07, f.Tool08, f.Tool09, f.Tool10, f.Tool11, f.Tool15}
+                b.PerformClick()
+                written.Add(f.Grid3.ActiveCell.Text)
+            Next
+            Assert.Equal({"编号", "名称", "单位", "简称", "生产厂商", "产地国家", "生产地址", "联系人", "电话", "备注", "规格", "状态"}, written)
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() f.Toolsave.PerformClick())
+            Assert.Equal({"项目核实核准和认定保存成功！"}, FormDriver.Said)
+        End Using
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & db), da As New OleDb.OleDbDataAdapter("select name, s_colume, s_height from form_model", cn)
+            Dim t As New DataTable
+            da.Fill(t)
+            Assert.Equal(1, t.Rows.Count)
+            Assert.Equal({"项目核实核准和认定", """""80""160""80""160"}, {t.Rows(0)(0), t.Rows(0)(1)})
+            Assert.Contains("状态,,", CStr(t.Rows(0)(2)))
+        End Using
+    End Sub
+
+    ' The counter binding (DialogJLBS, for the event picked on the check-in window): its Load lists the
+    ' event's 计数器 rows; OK writes the edited subtitles back to the rows of that event, type and group.
+    <Fact>
+    Public Sub CounterBindingWritesTheSubtitlesBack()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into au (name, id) values (?, ?)", "张三", "7")
+        Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "甲@乙", "7", "预赛", "一ΦΨ*&跑", "B-接力", "甲组")
+        Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "丁", "7", "预赛", "一ΦΨ*&跑", "B-接力", "乙组")
+        Using check = CType(DefaultForm("ItemCheck"), ItemCheck)
+            check.ComboBoxGroup.Text = "甲组"
+            check.ComboBoxItem.Text = "B-接力"
+            check.ComboBoxItemType.Text = "预赛"
+            Using f As New DialogJLBS
+                f.Show()
+                Assert.Equal({"1", "张三", "跑", "甲", "乙", "", "", "7"}, Enumerable.Range(0, 8).Select(Function(c) f.Grid1.Cell(1, c).Text))
+                f.Grid1.Cell(1, 5).Text = "丙"
+                f.OK_Button.PerformClick()
+            End Using
+        End Using
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & meet), da As New OleDb.OleDbDataAdapter("select 小分组, 分标题 from 计数器 order by 小分组", cn)
+            Dim t As New DataTable
+            da.Fill(t)
+            Assert.Equal({"乙组=丁", "甲组=甲@乙@丙@"}, t.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1)))
+        End Using
+    End Sub
+
+    ' Printing a list, and its preview: Mono prints only to an installed printer and this machine has none,
+    ' so each answers with Mono's message (the preview is then closed) instead of hanging.
+    <Fact>
+    Public Sub ListPrintAndPreviewAnswerThatNoPrinterIsInstalled()
+        Using f As New ItemCheck
+            f.Grid1.Rows = 3
+            f.Grid1.Cols = 3
+            f.Grid1.Cell(1, 1).Text = "张三"
+            FormDriver.Said.Clear()
+            FormDriver.Shown.Clear()
+            Answering(DialogResult.OK, Sub() Run(f, "mnuPrint_Click"))
+            Assert.Equal({"No printers are installed."}, FormDriver.Said)
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() Run(f, "mnuPrintPreview_Click"))
+            Assert.Equal({"No printers are installed."}, FormDriver.Said.Distinct())
+            Assert.Contains(FormDriver.Shown, Function(x) x.StartsWith(New PrintPreviewDialog().Text & "|"))
+        End Using
+    End Sub
+
+    ' Page setup (with CheckBox1 ticked) starts from sports.ini, shows the dialog and keeps the paper and margins there.
+    <Fact>
+    Public Sub PageSetupIsKeptInSportsIni()
+        Dim ini = Path.Combine(Application.StartupPath, "sports.ini")
+        placed.Add(ini)
+        IO.File.WriteAllText(ini, "[printSetting]" & vbCrLf & "paper_height=1000" & vbCrLf & "marginTop=1.5" & vbCrLf)
+        Using f As New ItemCheck
+            f.CheckBox1.Checked = True
+            Answering(DialogResult.OK, Sub() Run(f, "Button6_Click"))
+        End Using
+        Dim text = IO.File.ReadAllText(ini)
+        Assert.Contains("[printSetting]", text)
+        Assert.Contains("paper_height=1000", text)
+        Assert.Contains("marginTop=1.5", text)
+        Assert.Contains("marginBottom=3", text)
+    End Sub
+
+    ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults), then
+    ' stops at hasNullDateTime's query, which is a placeholder in the original ("<SQL_NULL_DATETIME>"), before
+    ' its licence check and before it touches the main window's help text.
+    <Fact>
+    Public Sub ProgramBookLoadStopsAtItsPlaceholderQuery()
+        NewMeet()
+        Using f As New ItemProgamList
+            Dim e = Assert.Throws(Of TargetInvocationException)(Sub() Run(f, "ItemProgamList_Load"))
+            Assert.Equal("OleDbException", e.InnerException.GetType().Name)
+            Assert.Equal({18D, 12D, 14D, 9D, 9D}, {f.NumericUpDown1.Value, f.NumericUpDown2.Value, f.NumericUpDown5.Value, f.NumericUpDown3.Value, f.NumericUpDown4.Value})
+            Assert.Equal({"20", "Order from Group"}, {f.ComboBox1.Text, f.BSort.Text})
+            Assert.False(f.ProgressBar1.Visible)
+        End Using
+    End Sub
+
+    ' The entry list takes each group of allgroupnames (joined with "#") in turn: a group's entrants with no
+    ' event are logged by group, in both of its passes.
+    <Fact>
+    Public Sub ProgramBookEntryListTakesEachGroup()
+        Dim meet = NewMeet()
+        For Each g In {"甲组", "乙组"}
+            Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", g, "True", "False", "False")
+        Next
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "woman", "甲男组", 1)
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "二中", "woman", "乙男组", 1)
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = False
+            f.CheckBox7.Checked = True
+            f.RadioButton3.Checked = True
+            f.CheckBox8.Checked = False
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx"))
+            Answering(DialogResult.No, Sub() Run(f, "makeword"))
+            Assert.Equal({"甲男组一中未报名", "乙男组二中未报名", "甲男组一中未报名", "乙男组二中未报名", ""}, f.RichTextBox1.Lines)
+        End Using
+    End Sub
+
+    ' The list of Button4 (gridshow2) reads the event's own table ([100米]: status first, then Item1..Item5, des);
+    ' for an entrant whose status is "Exempted" it lays out the entrant's block on the sheet.
+    <Fact>
+    Public Sub ParticipationListLaysOutEachEntrant()
+        Dim meet = NewMeet()
+        Directory.CreateDirectory(Path.Combine(Application.StartupPath, "sports"))
+        Beside(Path.Combine("sports", "allMatche.mdb"))
+        Exec(meet, "create table [100米] (Item0 TEXT, Item1 TEXT, Item2 TEXT, Item3 TEXT, Item4 TEXT, Item5 TEXT, des TEXT)")
+        Exec(meet, "insert into [100米] values (?, ?, ?, ?, ?, ?, ?)", "Exempted", "甲组", "", "一中_2026", "12", "预赛", "1")
+        Using f As New ItemCheck
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            f.ComboBoxItemType.Text = "预赛"
+            OnItsThread(f, "Button4_Click")
+            Assert.Equal(10, f.Grid1.Rows)
+            Assert.Equal({ModuleMain.Sportifo & "甲组100米预赛", "甲组100米预赛一中2026", "   Exempted   القسم:12"}, Enumerable.Range(1, 3).Select(Function(r) f.Grid1.Cell(r, 1).Text))
+        End Using
+    End Sub
+
+    ' The heat sheet of Button5 (gridshow3), for an event whose cover ([100米_cover]) asks for A4: one block
+    ' per entrant of out1 (name, number, unit, "heat,lane", place).
+    <Fact>
+    Public Sub HeatSheetLaysOutEachEntrant()
+        Dim meet = NewMeet()
+        Beside("other.mdb")
+        Exec(meet, "create table [100米_cover] (groupname TEXT, blanknum TEXT)")
+        Exec(meet, "insert into [100米_cover] values (?, ?)", "甲组", "A4")
+        Exec(meet, "insert into out1 (outname, outnum, outclass, sex, distnum, item, groupname, itemtype) values (?, ?, ?, ?, ?, ?, ?, ?)", "张三", "5", "一中", "3,12", "1", "100米", "甲组", "预赛")
+        Using f As New ItemCheck
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            f.ComboBoxItemType.Text = "预赛"
+            OnItsThread(f, "Button5_Click")
+            Assert.Equal(8, f.Grid1.Rows)
+            Assert.Equal({ModuleMain.Sportifo & "甲组100米预赛竞赛分组表", "甲组组100米预赛竞赛分组表(312)", "第张三赛道成绩公告表(第1", "姓名", "", "名次/成绩/积分"},
+                         Enumerable.Range(1, 6).Select(Function(r) f.Grid1.Cell(r, 1).Text))
+        End Using
+    End Sub
+
+    ' The refusals the lists rest on: page setup without CheckBox1, a heat sheet whose cover is not A4, a
+    ' participation list for a status other than exempted, and the counter binding for an event not of class B.
+    <Fact>
+    Public Sub ListsRefuseAsWritten()
+        Dim meet = NewMeet()
+        Exec(meet, "create table [100米_cover] (groupname TEXT, blanknum TEXT)")
+        Exec(meet, "insert into [100米_cover] values (?, ?)", "甲组", "A3")
+        Exec(meet, "create table [100米] (Item0 TEXT, Item1 TEXT)")
+        Exec(meet, "insert into [100米] values (?, ?)", "Entered", "甲组")
+        FormDriver.Said.Clear()
+        Using f As New ItemCheck
+            f.ComboBoxGroup.Text = "甲组"
+            f.ComboBoxItem.Text = "100米"
+            Dim rows = f.Grid1.Rows
+            Answering(DialogResult.OK, Sub() Run(f, "Button6_Click"))
+            OnItsThread(f, "Button5_Click")
+            OnItsThread(f, "Button4_Click")
+            Assert.Equal(rows, f.Grid1.Rows)
+        End Using
+        Using check = CType(DefaultForm("ItemCheck"), ItemCheck), f As New DialogJLBS
+            check.ComboBoxItem.Text = "100米"
+            Answering(DialogResult.OK, Sub() f.Show())
+            Assert.True(f.IsDisposed)
+        End Using
+        Assert.Equal({"请先设置打印程序！", "用这个打印模板必须是A4纸！", "عذرا: ليست لديه مشاركة ", "计数器剩余内容输入，仅适用B类计数器，请重新确定！"}, FormDriver.Said)
+    End Sub
+
+    ' The check-in window's pickers (its Load): one entry a group of allgroupnames, then the group's events
+    ' and the event's types from the meet's item table.
+    <Fact>
+    Public Sub CheckInPickersListEachGroup()
+        Dim meet = NewMeet()
+        For Each g In {"甲组", "乙组"}
+            Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", g, "True", "False", "False")
+        Next
+        Exec(meet, "insert into item (itemgroup, Itemname, itemtype) values (?, ?, ?)", "甲男组", "100米", "预赛")
+        Using f As New ItemCheck
+            Answering(DialogResult.OK, Sub() Run(f, "ItemCheck_Load"))
+            Assert.Equal({"甲男组", "乙男组"}, f.ComboBoxGroup.Items.Cast(Of String)())
+            Assert.Equal({"甲男组", "100米", "预赛"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
+        End Using
     End Sub
 End Class
