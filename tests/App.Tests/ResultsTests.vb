@@ -75,14 +75,19 @@ Public Class ResultsTests
 
     ' Find, as the user starts a round: the group, event and round chosen, the search thread run.
     Private Shared Sub Find(ByVal f As Itemprocess)
-        FormDriver.Shown.Clear()
+        FormDriver.Shown.Clear() : FormDriver.Said.Clear()
         f.ComboBoxGroup.Text = "甲组" : f.ComboBoxItem.Text = "100米" : f.ComboBoxItemType.Text = "决赛"
         Answering(DialogResult.OK, Sub()
                                        f.ButtonFind.PerformClick()
                                        Assert.True(Finished(Field(Of Thread)(f, "mtt")))
                                    End Sub)
-        Assert.True(FormDriver.Shown.Count = 0, String.Join(";", FormDriver.Shown))
+        Assert.True(FormDriver.Shown.Count = 0, String.Join(";", FormDriver.Shown) & String.Join(";", FormDriver.Said))
     End Sub
+
+    ' A grid row's cells joined by ",", as the code writes a row's fields (AddItem).
+    Private Shared Function RowTexts(ByVal g As FlexCell.Grid) As List(Of String)
+        Return Enumerable.Range(1, g.Rows - 1).Select(Function(r) String.Join(",", Enumerable.Range(1, g.Cols - 1).Select(Function(c) g.Cell(r, c).Text)).TrimEnd(","c)).ToList()
+    End Function
 
     Private Shared Function GridText(ByVal g As FlexCell.Grid) As String
         Dim s As New Text.StringBuilder
@@ -271,5 +276,139 @@ Public Class ResultsTests
             Assert.Contains("张一", text)
             Assert.Contains("第一名", text)
         End Using
+    End Sub
+
+    ' Combined events: the form's Load stops at its first query (Sys32.mdb has no schema, and the
+    ' query is not SQL as given), so the window never opens; its save (保存) still runs: the points
+    ' typed into the entry grid (column 8) go into tmcPoint, each with the athlete's id.
+    <Fact>
+    Public Sub CombinedEventSavesTheTypedPoints()
+        Dim file = Meet()
+        ModuleMain.ItemName = "五项全能"
+        Exec(file, "insert into au (name, id, aunumber, unitname) values (?,?,?,?)", "张一", "7", "0101", "一中")
+        Exec(file, "insert into tmcPoint (itemMCJ, GroupName, beizhu) values (?,?,?)", "五项全能", "甲组", "一中")
+        Dim f As New AllItemFS()
+        Try
+            f.Grid1.Rows = 2 : f.Grid1.Cols = 9
+            f.Grid1.Cell(1, 1).Text = "0101" : f.Grid1.Cell(1, 2).Text = "张一" : f.Grid1.Cell(1, 4).Text = "一中"
+            f.Grid1.Cell(1, 8).Text = "12.5"
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() GetType(AllItemFS).GetMethod("Buttonsave_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.Button_save, EventArgs.Empty}))
+            Assert.Contains("成績數據保存成功。", FormDriver.Said)
+        Finally
+            f.Dispose()
+        End Try
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
+            cn.Open()
+            Dim r = New OleDb.OleDbCommand("select xm100, xm109 from tmcPoint", cn).ExecuteReader()
+            Assert.True(r.Read())
+            Assert.Equal({"12.5", "7"}, {CStr(r(0)), CStr(r(1))})
+        End Using
+    End Sub
+
+    ' Officials' score sheet: 记分表 (Button4) opens Dialog_check on the chosen round, laid out by
+    ' the rule that 运动会道次分布表 names, listing the round's Committee rows. Its preview (Button3)
+    ' needs an installed printer, which Mono here has not: the code's own message answers.
+    <Fact>
+    Public Sub ScoreSheetListsTheRoundsCommittee()
+        Dim file = Meet()
+        ModuleMain.ItemName = "5000米"
+        Beside("build/运动会道次分布表.mdb")
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into 运动会道次分布表 values (?,?,?)", "男子长距离赛跑团体2", "5000米", "甲组")
+        Exec(file, "insert into Committee values (?,?,?,?,?,?,?,?,?)", "3", "1", "跳远", "一$委员统计$二", "2", "5000米", "甲组", "决赛", 1)
+        Dim f As New Itemprocess()
+        Dim d As Dialog_check = Nothing
+        Dim t As New Windows.Forms.Timer With {.Interval = 10}
+        AddHandler t.Tick, Sub() d = If(d, Application.OpenForms.OfType(Of Dialog_check)().FirstOrDefault())
+        Try
+            f.Show()
+            f.ComboBoxGroup.Text = "甲组" : f.ComboBoxItem.Text = "5000米" : f.ComboBoxItemType.Text = "决赛"
+            t.Start()
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() f.Button4.PerformClick())
+            t.Stop()
+            Assert.Equal("甲组5000米决赛纪录", d.Text)
+            Dim rows = RowTexts(d.Grid1)
+            Assert.Contains("编号,裁判员,运动员,记分表数", rows)
+            Assert.Contains("3,张一,跳远,2", rows)
+            FormDriver.Said.Clear()
+            FormDriver.Shown.Clear()
+            ' The dialog has closed: its preview handler is raised on it as the button would.
+            Answering(DialogResult.OK, Sub() GetType(Dialog_check).GetMethod("Button3_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Button3, EventArgs.Empty}))
+            Assert.Equal(PreviewWithoutPrinter, FormDriver.Said)
+        Finally
+            t.Dispose()
+            If d IsNot Nothing Then d.Dispose()
+            f.Hide()
+        End Try
+    End Sub
+
+    ' A print preview opens, and Mono, finding no printer installed here, cannot draw its pages
+    ' (its error, raised while the preview paints, is answered).
+    Private Shared ReadOnly PreviewWithoutPrinter As String() = {"No printers are installed.", "No printers are installed."}
+
+    ' Printed results: 打印 (Button6) opens ItemProPrint for the round, whose build thread lays out
+    ' the round's 单品明细表 rows; OK previews the grid, which needs a printer (none here).
+    <Fact>
+    Public Sub PrintedResultsLayOutTheRound()
+        Dim file = Meet()
+        ModuleMain.ItemSequence = "主推单品J1"
+        ModuleMain.ItemLQMC = 8
+        ModuleMain.WriteINI("print", "是否定制纸", "False", Beside("设置/系统配置.ini"))
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?)",
+             "0101", "1", "一中", "11.2", "100米", "甲组", "8", "主推单品J1")
+        Dim f As New Itemprocess()
+        ' The dialog is the program's default instance (My.Forms).
+        Dim forms = GetType(ItemProPrint).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim p = CType(forms.GetType().GetProperty("ItemProPrint").GetValue(forms), ItemProPrint)
+        Try
+            f.Show()
+            Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())
+            Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
+            Assert.Contains("0101,张一,一中,11.2,,否", RowTexts(p.Grid1))
+            FormDriver.Said.Clear()
+            FormDriver.Shown.Clear()
+            ' The dialog has closed: its OK handler is raised on it as the button would.
+            Answering(DialogResult.OK, Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
+            Assert.Equal(PreviewWithoutPrinter, FormDriver.Said)
+        Finally
+            p.Dispose()
+            f.Hide()
+        End Try
+    End Sub
+
+    ' Submitting a scored round ranks the Result rows by score (higher first for 从高到低, else
+    ' lower first); tied scores share a place, and the next place is 3 (DB\shanchu.txt [off]
+    ' DeleteNum off) or 2 (on); a row marked "--" gets no place.
+    <Theory>
+    <InlineData("从高到低", False, "甲组,张一,张一,一中,10,1|甲组,李二,李二,一中,10,1|甲组,王三,王三,二中,9,3|甲组,赵四,赵四,二中,8")>
+    <InlineData("从高到低", True, "甲组,张一,张一,一中,10,1|甲组,李二,李二,一中,10,1|甲组,王三,王三,二中,9,2|甲组,赵四,赵四,二中,8")>
+    <InlineData("从低到高", False, "甲组,赵四,赵四,二中,8|甲组,王三,王三,二中,9,1|甲组,张一,张一,一中,10,2|甲组,李二,李二,一中,10,2")>
+    Public Sub SubmitRanksTheRound(ByVal order As String, ByVal deleteNum As Boolean, ByVal expected As String)
+        Dim file = Meet("成绩录入")
+        Exec(file, "update groupi set ItemPXFS=?", order)
+        ModuleMain.WriteINI("off", "DeleteNum", deleteNum.ToString(), Beside("DB/shanchu.txt"))
+        Dim id = 0
+        For Each a In {({"张一", "一中", "10", Nothing}), ({"李二", "一中", "10", Nothing}), ({"王三", "二中", "9", Nothing}), ({"赵四", "二中", "8", "--"})}
+            id += 1
+            Exec(file, "insert into au (name, id) values (?, ?)", a(0), CStr(id))
+            Exec(file, "insert into info (s_id, s_name, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?)", "010" & id, CStr(id), CStr(id), "100米", "甲组", "决赛", "1", CStr(id))
+            Exec(file, "insert into result (GroupName, cjvalue, pai, itemdefault, PBGZAfrom, result, itemname, ItemSequence, Pm) values (?,?,?,?,?,?,?,?,?)",
+                 "甲组", CStr(id), a(0), a(1), CDbl(a(2)), If(a(3), DBNull.Value), "100米", "决赛", CStr(id))
+        Next
+        Dim f As New Itemprocess()
+        Try
+            f.Show()
+            Find(f)
+            FormDriver.Said.Clear()
+            Answering(DialogResult.Cancel, Sub() f.Button5.PerformClick())
+            ' The round's rows follow the title, name and status rows (the code then lists them once
+            ' more, in the Pm order: see the report).
+            Assert.Equal(expected, String.Join("|", RowTexts(f.Grid1).Skip(3).Take(4)))
+        Finally
+            f.Hide()
+        End Try
     End Sub
 End Class
