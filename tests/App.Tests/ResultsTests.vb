@@ -241,6 +241,17 @@ Public Class ResultsTests
         Assert.Equal(1.23D, ModuleKey_Convert.ExRu(1.23D, 2))
         Assert.Equal(10.2D, ModuleKey_Convert.ExRu(10.11D, 1))
     End Sub
+    ' Result conversions, as far as they run without the hidden format markers: typed text is read
+    ' as a number (unreadable text gives ""), a mark is kept as typed, and a stored number is shown
+    ' and read back as it is.
+    <Fact>
+    Public Sub ResultsConvertBetweenTypedTextAndNumbers()
+        Assert.Equal("11.2", ModuleKey_Convert.keyGridpress("11.20", ""))
+        Assert.Equal("", ModuleKey_Convert.keyGridpress("1l.2", ""))
+        Assert.Equal("√", ModuleKey_Convert.keyGridpress("√", ""))
+        Assert.Equal("9.5", ModuleKey_Convert.dec_cj_num("", 9.5))
+        Assert.Equal("12.5", ModuleKey_Convert.get_cj_num("12.5"))
+    End Sub
     ' Certificates: the round's placed athletes (the event's own result table) are merged into the
     ' Word template named in lrxm.ini, one copy per athlete, saved as jz_test.doc.
     <Fact>
