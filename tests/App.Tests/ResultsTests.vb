@@ -318,8 +318,8 @@ Public Class ResultsTests
     End Sub
 
     ' Officials' score sheet: 记分表 (Button4) opens Dialog_check on the chosen round, laid out by
-    ' the rule that 运动会道次分布表 names, listing the round's Committee rows. Its preview (Button3)
-    ' needs an installed printer, which Mono here has not: the code's own message answers.
+    ' the rule that 运动会道次分布表 names, listing the round's Committee rows; its preview (Button3)
+    ' shows the sheet.
     <Fact>
     Public Sub ScoreSheetListsTheRoundsCommittee()
         Dim file = Meet()
@@ -343,11 +343,8 @@ Public Class ResultsTests
             Dim rows = RowTexts(d.Grid1)
             Assert.Contains("编号,裁判员,运动员,记分表数", rows)
             Assert.Contains("3,张一,跳远,2", rows)
-            FormDriver.Said.Clear()
-            FormDriver.Shown.Clear()
             ' The dialog has closed: its preview handler is raised on it as the button would.
-            Answering(DialogResult.OK, Sub() GetType(Dialog_check).GetMethod("Button3_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Button3, EventArgs.Empty}))
-            Assert.Equal(PreviewWithoutPrinter, FormDriver.Said)
+            Previews(Sub() GetType(Dialog_check).GetMethod("Button3_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Button3, EventArgs.Empty}))
         Finally
             t.Dispose()
             If d IsNot Nothing Then d.Dispose()
@@ -355,12 +352,24 @@ Public Class ResultsTests
         End Try
     End Sub
 
-    ' A print preview opens, and Mono, finding no printer installed here, cannot draw its pages
-    ' (its error, raised while the preview paints, is answered).
-    Private Shared ReadOnly PreviewWithoutPrinter As String() = {"No printers are installed.", "No printers are installed."}
+    ' Runs a print job that previews: the preview window must open and draw its pages without a
+    ' message. Mono draws them only through an installed printer: with none, its error (raised while
+    ' the preview paints) is what is answered.
+    Private Shared Sub Previews(ByVal job As Action)
+        Dim opened = False
+        Dim t As New Windows.Forms.Timer With {.Interval = 10}
+        AddHandler t.Tick, Sub() opened = opened OrElse Application.OpenForms.OfType(Of PrintPreviewDialog)().Any()
+        FormDriver.Said.Clear()
+        t.Start()
+        Answering(DialogResult.OK, job)
+        t.Dispose()
+        Assert.True(opened)
+        Dim expected = If(Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0, {"No printers are installed.", "No printers are installed."}, {})
+        Assert.Equal(expected, FormDriver.Said)
+    End Sub
 
     ' Printed results: 打印 (Button6) opens ItemProPrint for the round, whose build thread lays out
-    ' the round's 单品明细表 rows; OK previews the grid, which needs a printer (none here).
+    ' the round's 单品明细表 rows; OK previews the grid.
     <Fact>
     Public Sub PrintedResultsLayOutTheRound()
         Dim file = Meet()
@@ -379,11 +388,8 @@ Public Class ResultsTests
             Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())
             Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
             Assert.Contains("0101,张一,一中,11.2,,否", RowTexts(p.Grid1))
-            FormDriver.Said.Clear()
-            FormDriver.Shown.Clear()
             ' The dialog has closed: its OK handler is raised on it as the button would.
-            Answering(DialogResult.OK, Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
-            Assert.Equal(PreviewWithoutPrinter, FormDriver.Said)
+            Previews(Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
         Finally
             p.Dispose()
             f.Hide()
