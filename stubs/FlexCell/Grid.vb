@@ -331,13 +331,13 @@ Namespace FlexCell
             End Set
         End Property
 
-        ''' <summary>Adds a row; the text's fields (split at tabs and "|") fill the cells from column 1 on.</summary>
+        ''' <summary>Adds a row; the text's fields (split at tabs, "|" and ",", as the callers write them) fill the cells from column 1 on.</summary>
         Public Sub AddItem(text As String, Optional redraw As Boolean = True)
             Dim r As Integer = Rows
             Dim saved As Boolean = mAutoRedraw
             mAutoRedraw = False
             Rows = r + 1
-            Dim fields() As String = If(text, "").Split(New Char() {ControlChars.Tab, "|"c})
+            Dim fields() As String = If(text, "").Split(New Char() {ControlChars.Tab, "|"c, ","c})
             For i As Integer = 0 To fields.Length - 1
                 If 1 + i >= Cols Then Exit For
                 SetText(r, 1 + i, fields(i), False)

@@ -84,9 +84,9 @@ Public Class ResultsTests
         Assert.True(FormDriver.Shown.Count = 0, String.Join(";", FormDriver.Shown) & String.Join(";", FormDriver.Said))
     End Sub
 
-    ' A grid row's cells joined by ",", as the code writes a row's fields (AddItem).
+    ' Each grid row's cells, joined by "|".
     Private Shared Function RowTexts(ByVal g As FlexCell.Grid) As List(Of String)
-        Return Enumerable.Range(1, g.Rows - 1).Select(Function(r) String.Join(",", Enumerable.Range(1, g.Cols - 1).Select(Function(c) g.Cell(r, c).Text)).TrimEnd(","c)).ToList()
+        Return Enumerable.Range(1, g.Rows - 1).Select(Function(r) String.Join("|", Enumerable.Range(1, g.Cols - 1).Select(Function(c) g.Cell(r, c).Text)).TrimEnd("|"c)).ToList()
     End Function
 
     Private Shared Function GridText(ByVal g As FlexCell.Grid) As String
@@ -318,13 +318,14 @@ Public Class ResultsTests
     End Sub
 
     ' Officials' score sheet: 记分表 (Button4) opens Dialog_check on the chosen round, laid out by
-    ' the rule that 运动会道次分布表 names, listing the round's Committee rows; its preview (Button3)
-    ' shows the sheet.
+    ' the rule that 运动会道次分布表 names, listing the round's Committee rows under the header set in
+    ' build\print.ini; its preview (Button3) shows the sheet.
     <Fact>
     Public Sub ScoreSheetListsTheRoundsCommittee()
         Dim file = Meet()
         ModuleMain.ItemName = "5000米"
         Beside("build/运动会道次分布表.mdb")
+        ModuleMain.WriteINI("print", "场次统计页眉", "$团体名称$$项目名称$$报名时序$记分", Beside("build/print.ini"))
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "insert into 运动会道次分布表 values (?,?,?)", "男子长距离赛跑团体2", "5000米", "甲组")
         Exec(file, "insert into Committee values (?,?,?,?,?,?,?,?,?)", "3", "1", "跳远", "一$委员统计$二", "2", "5000米", "甲组", "决赛", 1)
@@ -340,9 +341,10 @@ Public Class ResultsTests
             Answering(DialogResult.OK, Sub() f.Button4.PerformClick())
             t.Stop()
             Assert.Equal("甲组5000米决赛纪录", d.Text)
+            Assert.Equal("甲组5000米决赛记分", d.Grid1.PageSetup.CenterHeader)
             Dim rows = RowTexts(d.Grid1)
-            Assert.Contains("编号,裁判员,运动员,记分表数", rows)
-            Assert.Contains("3,张一,跳远,2", rows)
+            Assert.Contains("编号|裁判员|运动员|记分表数", rows)
+            Assert.Contains("3|张一|跳远|2", rows)
             ' The dialog has closed: its preview handler is raised on it as the button would.
             Previews(Sub() GetType(Dialog_check).GetMethod("Button3_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(d, {d.Button3, EventArgs.Empty}))
         Finally
@@ -387,7 +389,7 @@ Public Class ResultsTests
             f.Show()
             Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())
             Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
-            Assert.Contains("0101,张一,一中,11.2,,否", RowTexts(p.Grid1))
+            Assert.Contains("0101|张一|一中|11.2||否", RowTexts(p.Grid1))
             ' The dialog has closed: its OK handler is raised on it as the button would.
             Previews(Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
         Finally
@@ -400,9 +402,9 @@ Public Class ResultsTests
     ' lower first); tied scores share a place, and the next place is 3 (DB\shanchu.txt [off]
     ' DeleteNum off) or 2 (on); a row marked "--" gets no place.
     <Theory>
-    <InlineData("从高到低", False, "甲组,张一,张一,一中,10,1|甲组,李二,李二,一中,10,1|甲组,王三,王三,二中,9,3|甲组,赵四,赵四,二中,8")>
-    <InlineData("从高到低", True, "甲组,张一,张一,一中,10,1|甲组,李二,李二,一中,10,1|甲组,王三,王三,二中,9,2|甲组,赵四,赵四,二中,8")>
-    <InlineData("从低到高", False, "甲组,赵四,赵四,二中,8|甲组,王三,王三,二中,9,1|甲组,张一,张一,一中,10,2|甲组,李二,李二,一中,10,2")>
+    <InlineData("从高到低", False, "甲组|张一|张一|一中|10|1;甲组|李二|李二|一中|10|1;甲组|王三|王三|二中|9|3;甲组|赵四|赵四|二中|8")>
+    <InlineData("从高到低", True, "甲组|张一|张一|一中|10|1;甲组|李二|李二|一中|10|1;甲组|王三|王三|二中|9|2;甲组|赵四|赵四|二中|8")>
+    <InlineData("从低到高", False, "甲组|赵四|赵四|二中|8;甲组|王三|王三|二中|9|1;甲组|张一|张一|一中|10|2;甲组|李二|李二|一中|10|2")>
     Public Sub SubmitRanksTheRound(ByVal order As String, ByVal deleteNum As Boolean, ByVal expected As String)
         Dim file = Meet("成绩录入")
         Exec(file, "update groupi set ItemPXFS=?", order)
@@ -423,7 +425,7 @@ Public Class ResultsTests
             Answering(DialogResult.Cancel, Sub() f.Button5.PerformClick())
             ' The round's rows follow the title, name and status rows (the code then lists them once
             ' more, in the Pm order: see the report).
-            Assert.Equal(expected, String.Join("|", RowTexts(f.Grid1).Skip(3).Take(4)))
+            Assert.Equal(expected, String.Join(";", RowTexts(f.Grid1).Skip(3).Take(4)))
         Finally
             f.Hide()
         End Try
