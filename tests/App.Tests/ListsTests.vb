@@ -282,10 +282,12 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' Printing a list, and its preview: Mono prints only to an installed printer and this machine has none,
-    ' so each answers with Mono's message (the preview is then closed) instead of hanging.
+    ' Printing a list goes to the default printer (.ci/run installs CUPS with a PDF printer, which writes
+    ' ~/PDF/*.pdf); the preview shows the list without a message.
     <Fact>
-    Public Sub ListPrintAndPreviewAnswerThatNoPrinterIsInstalled()
+    Public Sub ListIsPrintedAndPreviewed()
+        Dim pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
+        Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf").Length, 0)
         Using f As New ItemCheck
             f.Grid1.Rows = 3
             f.Grid1.Cols = 3
@@ -293,12 +295,15 @@ Public Class ListsTests
             FormDriver.Said.Clear()
             FormDriver.Shown.Clear()
             Answering(DialogResult.OK, Sub() Run(f, "mnuPrint_Click"))
-            Assert.Equal({"No printers are installed."}, FormDriver.Said)
-            FormDriver.Said.Clear()
             Answering(DialogResult.OK, Sub() Run(f, "mnuPrintPreview_Click"))
-            Assert.Equal({"No printers are installed."}, FormDriver.Said.Distinct())
+            Assert.Empty(FormDriver.Said)
             Assert.Contains(FormDriver.Shown, Function(x) x.StartsWith(New PrintPreviewDialog().Text & "|"))
         End Using
+        Dim sw = Stopwatch.StartNew()
+        While sw.ElapsedMilliseconds < 20000 AndAlso (Not Directory.Exists(pdfs) OrElse Directory.GetFiles(pdfs, "*.pdf").Length = before)
+            Threading.Thread.Sleep(200)
+        End While
+        Assert.Equal(before + 1, Directory.GetFiles(pdfs, "*.pdf").Length)
     End Sub
 
     ' Page setup (with CheckBox1 ticked) starts from sports.ini, shows the dialog and keeps the paper and margins there.
