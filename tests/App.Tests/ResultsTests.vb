@@ -355,8 +355,7 @@ Public Class ResultsTests
     End Sub
 
     ' Runs a print job that previews: the preview window must open and draw its pages without a
-    ' message. Mono draws them only through an installed printer: with none, its error (raised while
-    ' the preview paints) is what is answered.
+    ' message (Mono draws them through the installed printer that .ci/run sets up).
     Private Shared Sub Previews(ByVal job As Action)
         Dim opened = False
         Dim t As New Windows.Forms.Timer With {.Interval = 10}
@@ -366,8 +365,7 @@ Public Class ResultsTests
         Answering(DialogResult.OK, job)
         t.Dispose()
         Assert.True(opened)
-        Dim expected = If(Drawing.Printing.PrinterSettings.InstalledPrinters.Count = 0, {"No printers are installed.", "No printers are installed."}, {})
-        Assert.Equal(expected, FormDriver.Said)
+        Assert.Empty(FormDriver.Said)
     End Sub
 
     ' Printed results: 打印 (Button6) opens ItemProPrint for the round, whose build thread lays out
