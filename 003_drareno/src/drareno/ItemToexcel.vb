@@ -1,4 +1,3 @@
-Imports System.Data.OleDb
 Namespace drareno
 ''' <summary>
 ''' 导出到报名库：把 player 表（运动员报名：姓名、单位名称、性别、组名、项目、项目类型、识别码）
@@ -9,15 +8,9 @@ Public Class ItemToexcel
     Const AllGroups As String = "全部"
 
     Private Sub ItemToexcel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
-        Dim ds As New DataSet
-        Dim da As New OleDbDataAdapter("SELECT DISTINCT [组名] FROM player WHERE [组名] IS NOT NULL ORDER BY [组名]", cnn)
-        cnn.Open()
-        da.Fill(ds, "player")
-        cnn.Close()
         ComboBoxGroup.Items.Clear()
         ComboBoxGroup.Items.Add(AllGroups)
-        For Each r As DataRow In ds.Tables("player").Rows
+        For Each r As DataRow In MeetTable("SELECT DISTINCT [组名] FROM player WHERE [组名] IS NOT NULL ORDER BY [组名]").Rows
             ComboBoxGroup.Items.Add(CStr(r.Item(0)))
         Next
         ComboBoxGroup.SelectedIndex = 0
@@ -60,13 +53,7 @@ Public Class ItemToexcel
         Dim sql As String = "SELECT [姓名],[单位名称],[性别],[项目],[组名],[项目类型],[识别码] FROM player"
         If group <> AllGroups Then sql = sql & " WHERE [组名]=?"
         sql = sql & " ORDER BY [单位名称],[姓名]"
-        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
-        Dim ds As New DataSet
-        Dim da As New OleDbDataAdapter(sql, cnn)
-        If group <> AllGroups Then da.SelectCommand.Parameters.AddWithValue("?", group)
-        cnn.Open()
-        da.Fill(ds, "player")
-        cnn.Close()
+        Dim t As DataTable = If(group <> AllGroups, MeetTable(sql, group), MeetTable(sql))
 
         Dim MyExcel As New Aspose.Cells.Workbook
         Dim ws As Aspose.Cells.Worksheet = MyExcel.Worksheets(0)
@@ -75,7 +62,7 @@ Public Class ItemToexcel
         For c As Integer = 0 To cols.Length - 1
             ws.Cells(0, cols(c)).PutValue(heads(c))
         Next
-        Dim rows As DataRowCollection = ds.Tables("player").Rows
+        Dim rows As DataRowCollection = t.Rows
         For r As Integer = 0 To rows.Count - 1
             For c As Integer = 0 To cols.Length - 1
                 If Not IsDBNull(rows(r).Item(c)) Then ws.Cells(r + 1, cols(c)).PutValue(CStr(rows(r).Item(c)))

@@ -8,7 +8,7 @@ Public Class Item_AuNum_set
 
     Private Sub Item_AuNum_set_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ComboBoxGroup.Items.Clear()
-        For Each r As DataRow In Query("SELECT DISTINCT groups FROM item WHERE groups IS NOT NULL ORDER BY groups").Rows
+        For Each r As DataRow In MeetTable("SELECT DISTINCT groups FROM item WHERE groups IS NOT NULL ORDER BY groups").Rows
             ComboBoxGroup.Items.Add(CStr(r.Item(0)))
         Next
         ' 先选中主窗口当前的组别，没有就选第一个。
@@ -21,7 +21,7 @@ Public Class Item_AuNum_set
 
     Private Sub ComboBoxGroup_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxGroup.SelectedIndexChanged
         ComboBoxItem.Items.Clear()
-        For Each r As DataRow In Query("SELECT DISTINCT name FROM item WHERE groups=? AND name IS NOT NULL ORDER BY name", ComboBoxGroup.Text).Rows
+        For Each r As DataRow In MeetTable("SELECT DISTINCT name FROM item WHERE groups=? AND name IS NOT NULL ORDER BY name", ComboBoxGroup.Text).Rows
             ComboBoxItem.Items.Add(CStr(r.Item(0)))
         Next
         If ComboBoxItem.Items.Contains(ItemName) Then
@@ -32,7 +32,7 @@ Public Class Item_AuNum_set
     End Sub
 
     Private Sub ComboBoxItem_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxItem.SelectedIndexChanged
-        Dim t As DataTable = Query("SELECT aunum FROM item WHERE name=? AND groups=?", ComboBoxItem.Text, ComboBoxGroup.Text)
+        Dim t As DataTable = MeetTable("SELECT aunum FROM item WHERE name=? AND groups=?", ComboBoxItem.Text, ComboBoxGroup.Text)
         Dim n As Decimal = 1
         If t.Rows.Count > 0 AndAlso IsNumeric(t.Rows(0).Item(0)) Then n = CDec(t.Rows(0).Item(0))
         NumericUpDown1.Value = Math.Min(Math.Max(n, NumericUpDown1.Minimum), NumericUpDown1.Maximum)
@@ -59,18 +59,5 @@ Public Class Item_AuNum_set
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
-
-    Private Function Query(ByVal sql As String, ByVal ParamArray values() As String) As DataTable
-        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
-        Dim ds As New DataSet
-        Dim da As New OleDbDataAdapter(sql, cnn)
-        For Each v As String In values
-            da.SelectCommand.Parameters.AddWithValue("?", v)
-        Next
-        cnn.Open()
-        da.Fill(ds, "item")
-        cnn.Close()
-        Return ds.Tables("item")
-    End Function
 End Class
 End Namespace

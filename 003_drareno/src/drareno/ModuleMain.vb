@@ -443,6 +443,20 @@ Module ModuleMain
         Return agroup
     End Function
 
+    ' 在当前比赛库（OpenFileName）上执行带 ? 参数的查询，返回结果表（新写的窗体共用）。
+    Friend Function MeetTable(ByVal sql As String, ByVal ParamArray values() As String) As DataTable
+        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
+        Dim ds As New DataSet
+        Dim da As New OleDbDataAdapter(sql, cnn)
+        For Each v As String In values
+            da.SelectCommand.Parameters.AddWithValue("?", v)
+        Next
+        cnn.Open()
+        da.Fill(ds, "table")
+        cnn.Close()
+        Return ds.Tables("table")
+    End Function
+
     Public Function allgroupnames() As String
         Dim allnames As String
         Dim mycont As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName)

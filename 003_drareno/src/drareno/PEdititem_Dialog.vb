@@ -12,7 +12,7 @@ Public Class PEdititem_Dialog
         Dim g As String = ComboBoxGroup.Text
         Dim it As String = ComboBoxItem.Text
         ComboBoxGroup.Items.Clear()
-        For Each r As DataRow In Query("SELECT DISTINCT G_name FROM T_Item WHERE G_name IS NOT NULL ORDER BY G_name").Rows
+        For Each r As DataRow In MeetTable("SELECT DISTINCT G_name FROM T_Item WHERE G_name IS NOT NULL ORDER BY G_name").Rows
             ComboBoxGroup.Items.Add(CStr(r.Item(0)))
         Next
         ComboBoxGroup.Text = g
@@ -36,13 +36,13 @@ Public Class PEdititem_Dialog
 
     Private Sub LoadItems()
         ComboBoxItem.Items.Clear()
-        For Each r As DataRow In Query("SELECT DISTINCT I_name FROM T_Item WHERE G_name=? AND I_name IS NOT NULL ORDER BY I_name", ComboBoxGroup.Text).Rows
+        For Each r As DataRow In MeetTable("SELECT DISTINCT I_name FROM T_Item WHERE G_name=? AND I_name IS NOT NULL ORDER BY I_name", ComboBoxGroup.Text).Rows
             ComboBoxItem.Items.Add(CStr(r.Item(0)))
         Next
     End Sub
 
     Private Sub LoadNum()
-        Dim t As DataTable = Query("SELECT I_num FROM T_Item WHERE I_name=? AND G_name=?", ComboBoxItem.Text, ComboBoxGroup.Text)
+        Dim t As DataTable = MeetTable("SELECT I_num FROM T_Item WHERE I_name=? AND G_name=?", ComboBoxItem.Text, ComboBoxGroup.Text)
         Dim n As Decimal = NumericUpDownNum.Minimum
         If t.Rows.Count > 0 AndAlso IsNumeric(t.Rows(0).Item(0)) Then n = CDec(t.Rows(0).Item(0))
         NumericUpDownNum.Value = Math.Min(Math.Max(n, NumericUpDownNum.Minimum), NumericUpDownNum.Maximum)
@@ -65,18 +65,5 @@ Public Class PEdititem_Dialog
         Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.Close()
     End Sub
-
-    Private Function Query(ByVal sql As String, ByVal ParamArray values() As String) As DataTable
-        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
-        Dim ds As New DataSet
-        Dim da As New OleDbDataAdapter(sql, cnn)
-        For Each v As String In values
-            da.SelectCommand.Parameters.AddWithValue("?", v)
-        Next
-        cnn.Open()
-        da.Fill(ds, "T_Item")
-        cnn.Close()
-        Return ds.Tables("T_Item")
-    End Function
 End Class
 End Namespace

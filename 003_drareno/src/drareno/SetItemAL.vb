@@ -10,15 +10,10 @@ Public Class SetItemAL
     Dim OldLock As Object
 
     Private Sub SetItemAL_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
-        Dim ds As New DataSet
-        Dim da As New OleDbDataAdapter("SELECT Sportifo,flock,Password,SportType,sportcd,sportpd,sportwd,SportJFFS FROM sportifo", cnn)
-        cnn.Open()
-        da.Fill(ds, "sportifo")
-        cnn.Close()
-        HasRow = ds.Tables("sportifo").Rows.Count > 0
+        Dim t As DataTable = MeetTable("SELECT Sportifo,flock,Password,SportType,sportcd,sportpd,sportwd,SportJFFS FROM sportifo")
+        HasRow = t.Rows.Count > 0
         If HasRow Then
-            Dim r As DataRow = ds.Tables("sportifo").Rows(0)
+            Dim r As DataRow = t.Rows(0)
             TextBoxName.Text = Text0(r.Item(0))
             OldLock = r.Item(1)
             CheckBoxPass.Checked = Not IsDBNull(r.Item(2))

@@ -118,16 +118,7 @@ Public Class SetItemGroup
     ''' <summary>查询第一列的值（空值记为 ""）。</summary>
     Private Function ReadList(ByVal sql As String, ByVal ParamArray values() As String) As List(Of String)
         Dim list As New List(Of String)
-        Dim cnn As New OleDbConnection(ConnStr1 & OpenFileName)
-        Dim ds As New DataSet
-        Dim da As New OleDbDataAdapter(sql, cnn)
-        For Each v As String In values
-            da.SelectCommand.Parameters.AddWithValue("?", v)
-        Next
-        cnn.Open()
-        da.Fill(ds, "list")
-        cnn.Close()
-        For Each r As DataRow In ds.Tables("list").Rows
+        For Each r As DataRow In MeetTable(sql, values).Rows
             If IsDBNull(r.Item(0)) Then list.Add("") Else list.Add(CStr(r.Item(0)))
         Next
         Return list
