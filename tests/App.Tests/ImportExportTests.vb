@@ -18,13 +18,6 @@ Public Class ImportExportTests
         Said.Clear()
     End Sub
 
-    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataRowCollection
-        Dim t As New DataTable
-        Using cn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
-            Call New OleDbDataAdapter(sql, cn).Fill(t)
-        End Using
-        Return t.Rows
-    End Function
 
     Friend Shared Sub Until(ByVal done As Func(Of Boolean))
         Dim limit = Now.AddSeconds(20)

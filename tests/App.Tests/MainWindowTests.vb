@@ -27,13 +27,6 @@ Public Class MainWindowTests
         GetType(SpcmsMain).GetMethod(handler, Flags).Invoke(m, args)
     End Sub
 
-    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataRowCollection
-        Dim t As New DataTable
-        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
-            da.Fill(t)
-        End Using
-        Return t.Rows
-    End Function
 
     ' Answers a job's dialogs: a file dialog by its Save button (the name it was given), a message by OK.
     Private Shared Sub Saving(ByVal job As Action)

@@ -23,4 +23,15 @@ Module MeetFile
             End Using
         End Using
     End Sub
+
+    Function Rows(ByVal file As String, ByVal sql As String, ParamArray values() As Object) As DataRowCollection
+        Dim t As New DataTable
+        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
+            For Each v In values
+                da.SelectCommand.Parameters.AddWithValue("?", v)
+            Next
+            da.Fill(t)
+        End Using
+        Return t.Rows
+    End Function
 End Module

@@ -8,16 +8,6 @@ Imports drareno
 ' controls on a meet file made from the schema.
 Public Class MissingFormsTests
 
-    Private Shared Function Rows(ByVal file As String, ByVal sql As String, ParamArray values() As Object) As DataRowCollection
-        Dim t As New DataTable
-        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
-            For Each v In values
-                da.SelectCommand.Parameters.AddWithValue("?", v)
-            Next
-            da.Fill(t)
-        End Using
-        Return t.Rows
-    End Function
 
     ' Heat draw: every athlete of the event gets exactly one heat and one lane; lanes are unique
     ' within a heat and within the event's lane count; heats are filled evenly.

@@ -37,16 +37,6 @@ Public Class SetupDialogTests
         Return CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
     End Function
 
-    Private Shared Function Rows(ByVal file As String, ByVal sql As String, ParamArray values() As Object) As DataRowCollection
-        Dim t As New DataTable
-        Using da As New OleDbDataAdapter(sql, "provider=microsoft.jet.oledb.4.0;data source=" & file)
-            For Each v In values
-                da.SelectCommand.Parameters.AddWithValue("?", v)
-            Next
-            da.Fill(t)
-        End Using
-        Return t.Rows
-    End Function
 
     ' Input mode: the dialog shows the saved mode and OK writes the chosen one to setting.ini.
     <Fact>

@@ -61,16 +61,6 @@ Public Class TimingTests
         End Try
     End Sub
 
-    Private Shared Function Rows(ByVal file As String, ByVal sql As String) As DataTable
-        Dim dt As New DataTable
-        Using cn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
-            cn.Open()
-            Using da As New OleDbDataAdapter(sql, cn)
-                da.Fill(dt)
-            End Using
-        End Using
-        Return dt
-    End Function
 
     ' --- meet dates and session times ---
 
@@ -85,9 +75,9 @@ Public Class TimingTests
         tp.Mendtime.Text = "11:45"
         Run(tp, "endtime_TextChanged", tp.starttime, EventArgs.Empty)
         FormDriver.Answering(DialogResult.OK, Sub() tp.OK_Button.PerformClick())
-        Assert.Equal("09:30", Rows(meet, "SELECT time FROM start").Rows(0)(0))
-        Assert.Equal("11:45", Rows(meet, "SELECT time FROM mending").Rows(0)(0))
-        Assert.Equal(1, Rows(meet, "SELECT time FROM oending").Rows.Count)
+        Assert.Equal("09:30", Rows(meet, "SELECT time FROM start")(0)(0))
+        Assert.Equal("11:45", Rows(meet, "SELECT time FROM mending")(0)(0))
+        Assert.Equal(1, Rows(meet, "SELECT time FROM oending").Count)
     End Sub
 
     ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
@@ -117,7 +107,7 @@ Public Class TimingTests
         Dim tp As New time_process
         tp.Show()
         FormDriver.Answering(DialogResult.OK, Sub() Run(tp, "LinkLabel1_LinkClicked", tp.LinkLabel1, New LinkLabelLinkClickedEventArgs(Nothing)))
-        Dim stored = Rows(meet, "SELECT stime, etime FROM gxsj").Rows
+        Dim stored = Rows(meet, "SELECT stime, etime FROM gxsj")
         Assert.Equal(2, stored.Count)
         Assert.Equal(#2026-05-03#, CDate(stored(1)(1)))
         tp.Dispose()
@@ -138,7 +128,7 @@ Public Class TimingTests
         Assert.Equal("A组", f.Grid1.Cell(1, 1).Text)
         f.OK_Button.PerformClick()
         Assert.Equal("7", f.Grid1.Cell(1, 6).Text)
-        Assert.Equal("7", Rows(meet, "SELECT i_Timecost FROM T_Item").Rows(0)(0))
+        Assert.Equal("7", Rows(meet, "SELECT i_Timecost FROM T_Item")(0)(0))
         f.OK_Button.PerformClick()
         Assert.Equal(DialogResult.OK, f.DialogResult)
         f.Dispose()
@@ -149,15 +139,15 @@ Public Class TimingTests
         Dim meet = NewMeet()
         Dim f As New referee_Dialog
         f.Show()
-        Assert.Equal(4, Rows(meet, "SELECT * FROM 【裁判名称】").Rows.Count)
+        Assert.Equal(4, Rows(meet, "SELECT * FROM 【裁判名称】").Count)
         Assert.Equal("男子组", f.Grid1.Cell(1, 2).Text)
         Assert.Equal("皮卡", f.ComboBox_name.Text)
         f.Grid1.Cell(1, 1).Text = "True"
         Run(f, "Grid1_LostFocus", f.Grid1, EventArgs.Empty)
         Dim r = Rows(meet, "SELECT 【裁判名称】, 【裁判身份】 FROM 【参赛裁判】")
-        Assert.Equal(1, r.Rows.Count)
-        Assert.Equal("皮卡", r.Rows(0)(0))
-        Assert.Equal("男子组", r.Rows(0)(1))
+        Assert.Equal(1, r.Count)
+        Assert.Equal("皮卡", r(0)(0))
+        Assert.Equal("男子组", r(0)(1))
         f.Dispose()
     End Sub
 
@@ -175,11 +165,11 @@ Public Class TimingTests
         f.Grid1.Cell(1, 4).Text = "原始得分"
         Dim changing = Activator.CreateInstance(GetType(FlexCell.Grid.CellChangingEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {1, 4}, Nothing)
         Run(f, "Grid1_CellChanging", f.Grid1, changing)
-        Assert.Equal("原始得分", Rows(meet, "SELECT 成绩 FROM 分组").Rows(0)(0))
-        Assert.Equal("原始得分", Rows(meet, "SELECT 得分 FROM 报名").Rows(0)(0))
+        Assert.Equal("原始得分", Rows(meet, "SELECT 成绩 FROM 分组")(0)(0))
+        Assert.Equal("原始得分", Rows(meet, "SELECT 得分 FROM 报名")(0)(0))
         FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
-        Assert.Equal("淘汰赛", Rows(meet, "SELECT 成绩 FROM 分组").Rows(0)(0))
-        Dim r = Rows(meet, "SELECT 个人成绩, 得分 FROM 报名").Rows(0)
+        Assert.Equal("淘汰赛", Rows(meet, "SELECT 成绩 FROM 分组")(0)(0))
+        Dim r = Rows(meet, "SELECT 个人成绩, 得分 FROM 报名")(0)
         Assert.Equal("", r(0))
         Assert.Equal("", r(1))
     End Sub
@@ -248,14 +238,14 @@ Public Class TimingTests
         Book(tv, Booking, 5, 6)
         Run(tv, "Tool_Edit_A_Click", Nothing, EventArgs.Empty)
         Assert.True(tv.Grid1.Cell(1, 7).MergeCell)
-        Dim r = Rows(meet, "SELECT items_date, value_time, tname, tel, bz FROM folder_qx").Rows(0)
+        Dim r = Rows(meet, "SELECT items_date, value_time, tname, tel, bz FROM folder_qx")(0)
         Assert.Equal({"2026-05-01", "08:00-14:00", "张三", "138", "备注"}, r.ItemArray.Select(Function(x) CStr(x)).ToArray())
 
         tv.Grid1.Range(1, 5, 1, 7).SelectCells()
         Run(tv, "Tool_Edit_S_Click", Nothing, EventArgs.Empty)
         Assert.False(tv.Grid1.Cell(1, 7).MergeCell)
         Assert.True(tv.Grid1.Cell(1, 6).MergeCell)
-        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx").Rows(0)(0))
+        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>
@@ -272,7 +262,7 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Grid1_MouseClick", tv.Grid1, New MouseEventArgs(MouseButtons.Left, 1, rc.X + 2, rc.Y + 2, 0)))
         Assert.Equal(Booking, tv.Grid1.Cell(1, 9).Text)
         Assert.True(tv.Grid1.Cell(1, 10).MergeCell)
-        Assert.Equal("15:00-16:00", Rows(meet, "SELECT value_time FROM folder_qx").Rows(0)(0))
+        Assert.Equal("15:00-16:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>
@@ -284,7 +274,7 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "MoveFMenuItem_Click", Nothing, EventArgs.Empty))
         Assert.Equal(Booking, tv.Grid1.Cell(1, 5).Text)
         Assert.Equal("", tv.Grid1.Cell(1, 8).Text)
-        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx").Rows(0)(0))
+        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>
@@ -296,7 +286,7 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.Yes, Sub() Run(tv, "Button3_Click", Nothing, EventArgs.Empty))
         Assert.Equal("", tv.Grid1.Cell(1, 5).Text)
         Assert.False(tv.Grid1.Cell(1, 6).MergeCell)
-        Dim r = Rows(meet, "SELECT 按日期, 具体时间 FROM 订单总表").Rows(0)
+        Dim r = Rows(meet, "SELECT 按日期, 具体时间 FROM 订单总表")(0)
         Assert.True(IsDBNull(r(0)) And IsDBNull(r(1)))
         ' the default Item_list form that the program's own code fills
         Dim forms = GetType(time_view).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
@@ -310,7 +300,7 @@ Public Class TimingTests
         Exec(meet, "INSERT INTO time_itable DEFAULT VALUES")
         Dim tv = Timetable(meet)
         FormDriver.Answering(DialogResult.Yes, Sub() Run(tv, "ButtonAuto_Click", Nothing, EventArgs.Empty))
-        Assert.Equal(0, Rows(meet, "SELECT * FROM time_itable").Rows.Count)
+        Assert.Equal(0, Rows(meet, "SELECT * FROM time_itable").Count)
 
         Dim saved = Exe & "\excel\" & MD5.MD5CODE(meet, 16) & "\run_time.xls"
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Button1_Click", Nothing, EventArgs.Empty))
@@ -394,8 +384,8 @@ Public Class TimingTests
         Assert.Equal(1, f.save_ok)
         Assert.Equal(DialogResult.OK, f.DialogResult)
         Dim r = Rows(meet, "SELECT 报名名称, 性别 FROM rep ORDER BY 报名名称")
-        Assert.Equal("12.5", r.Rows(0)(1))
-        Assert.True(IsDBNull(r.Rows(1)(1)))
+        Assert.Equal("12.5", r(0)(1))
+        Assert.True(IsDBNull(r(1)(1)))
     End Sub
 
     ' Refusals: a results file whose header names no unit of the event is not taken (OK asks for one,
@@ -410,7 +400,7 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         Assert.Equal({"请选择或录入一个参赛队组！"}, FormDriver.Said)
         Assert.Equal(DialogResult.None, f.DialogResult)
-        Assert.True(IsDBNull(Rows(meet, "SELECT 性别 FROM rep").Rows(0)(0)))
+        Assert.True(IsDBNull(Rows(meet, "SELECT 性别 FROM rep")(0)(0)))
         f.Dispose()
 
         Exec(meet, "INSERT INTO unit (UnitCode, unitname) VALUES ('U1','一中')")
@@ -421,7 +411,7 @@ Public Class TimingTests
         FormDriver.Said.Clear()
         FormDriver.Answering(DialogResult.OK, Sub() Run(e, "fpdb_writeunit", timing, -1))
         Assert.Equal({"没有组别，不合并！"}, FormDriver.Said)
-        Assert.Equal(0, Rows(timing, "SELECT * FROM unit").Rows.Count)
+        Assert.Equal(0, Rows(timing, "SELECT * FROM unit").Count)
         e.Dispose()
     End Sub
 
@@ -438,8 +428,8 @@ Public Class TimingTests
         Run(f, "fpdb_writeunit", timing, 5)
         Run(f, "fpdb_writeunit", timing, 5)
         Dim r = Rows(timing, "SELECT figurecode, unitcode, unitname FROM unit")
-        Assert.Equal(1, r.Rows.Count)
-        Assert.Equal({"5", "U1", "一中"}, r.Rows(0).ItemArray.Select(Function(x) CStr(x)).ToArray())
+        Assert.Equal(1, r.Count)
+        Assert.Equal({"5", "U1", "一中"}, r(0).ItemArray.Select(Function(x) CStr(x)).ToArray())
         f.Dispose()
     End Sub
 
