@@ -405,10 +405,11 @@ Public Class PortalDownloadTests
 End Class
 
 Public Class OptionsDialogTests
-    ' L: the options dialog saves its settings to Profile.ini, takes them up, and shows them when opened again.
+    ' L: the options dialog, opened on the shipped Profile.ini, saves its settings there, takes them up, and shows them when opened again.
     <Fact>
     Public Sub OptionsAreSavedAndShownAgain()
         Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(OptionsDialogTests).Assembly.Location), "Profile.ini"), ini, True)
         Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Try
             Using f As New optionForm
@@ -417,7 +418,8 @@ Public Class OptionsDialogTests
                 f.Record_Type.Text = "标记A"
                 f.TextBox1.Text = folder
                 Said.Clear()
-                Answering(DialogResult.OK, Sub() f.Button7.PerformClick())
+                ' The OK of the tab shown first (the three tabs' OK buttons share one handler).
+                Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
             End Using
             ' Saved as 开/关, the switches are read back into the settings the program uses, with no error message.
             Assert.DoesNotContain("请检查接口设置对话框选择！", Said)

@@ -77,15 +77,20 @@ Public Class MainWindowTests
         End Using
     End Sub
 
+    ' A settings file that ships beside the program, placed fresh beside the test host (removed after).
+    Private Shared Function Shipped(ByVal name As String) As String
+        Dim target = Path.Combine(Application.StartupPath, name)
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), name), target, True)
+        Return target
+    End Function
+
     ' Open a meet through the recent-files routine, close it, and reopen it from the recent list.
-    ' The routine reads its settings from sportinfo20.ini beside the program, two of them as Boolean.
+    ' The routine reads its settings from the shipped sportinfo20.ini, two of them as Boolean.
     <Fact>
     Public Sub MeetOpensClosesAndReopensFromTheRecentList()
         Dim m = Main()
         Dim file = NewMeet()
-        Dim ini = Path.Combine(Application.StartupPath, "sportinfo20.ini")
-        ModuleMain.WriteINI("部分欢迎界面", "不显示欢迎窗口的条件", "False", ini)
-        ModuleMain.WriteINI("部分查询窗口", "项目名称设置代码", "False", ini)
+        Dim ini = Shipped("sportinfo20.ini")
         Try
             OpenCloseReopen(m, file)
         Finally
@@ -109,6 +114,45 @@ Public Class MainWindowTests
 
         Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(recent)))
         Assert.Equal(file, ModuleMain.OpenFileName)
+    End Sub
+
+    ' File>Open: the chosen meet opens, with the settings of the shipped Project.ini (two go into Booleans).
+    <Fact>
+    Public Sub FileOpenOpensTheChosenMeet()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ModuleMain.OpenFileName = ""
+        Dim ini = Shipped("Project.ini")
+        FormDriver.TypedFile = file
+        Try
+            Answering(DialogResult.OK, Sub() m.OpenToolStripMenuItem.PerformClick())
+        Finally
+            FormDriver.TypedFile = Nothing
+            IO.File.Delete(ini)
+        End Try
+        Assert.Equal(file, ModuleMain.OpenFileName)
+        Assert.True(m.Panel1.Enabled)
+    End Sub
+
+    ' The start past its gates (which no test passes) reads the shipped XPData.INI as Explorer1_Load
+    ' does, its Booleans included, and Can_Welcome shows Welcome.
+    <Fact>
+    Public Sub StartSettingsShowWelcome()
+        Dim m = Main()
+        Dim ini = Shipped("XPData.INI")
+        Try
+            ModuleMain.WelcomeStr = GetINI("SysSetting", "Can_Welcome", "", ini)
+            ModuleMain.PressYSDJ = GetINI("SysSetting", "PressYSDJ", "", ini)
+            ModuleMain.PressYSPJL = GetINI("SysSetting", "PressYSPJL", "", ini)
+            ModuleMain.SYSItemName_LF = GetINI("Notice", "SYSItemName_LF", "", ini)
+        Finally
+            IO.File.Delete(ini)
+        End Try
+        Using w As New Welcome
+            If ModuleMain.WelcomeStr = True Then w.Show(m)
+            Assert.True(w.Visible)
+            Assert.False(m.MenuStrip.Enabled)
+        End Using
     End Sub
 
     ' Welcome lists the meets the main window wrote to the recent list, newest first.
@@ -142,6 +186,20 @@ Public Class MainWindowTests
             Assert.True(w.Visible)
             Assert.Equal("", ModuleMain.OpenFileName)
         End Using
+    End Sub
+
+    ' Tools>Options opens on the shipped Profile.ini: its spinners take the stored counts (5 recent files).
+    <Fact>
+    Public Sub ToolsOptionsOpens()
+        Dim m = Main()
+        ModuleMain.MaxRFiles = 0
+        Dim ini = Shipped("Profile.ini")
+        Try
+            Answering(DialogResult.Cancel, Sub() m.OptionsToolStripMenuItem.PerformClick())
+        Finally
+            IO.File.Delete(ini)
+        End Try
+        Assert.Equal(5, ModuleMain.MaxRFiles)
     End Sub
 
     ' Units grid: the dw table is shown and a cell edit reaches the meet file on save.

@@ -38,11 +38,23 @@ Public Class SetupDialogTests
     End Function
 
 
-    ' Input mode: the dialog shows the saved mode and OK writes the chosen one to setting.ini.
+    ' File>New first asks for the input mode, read from the shipped setting.ini; cancelled, no meet is made.
+    <Fact>
+    Public Sub NewMeetAsksForTheInputMode()
+        Beside("setting.ini")
+        ModuleMain.OpenFileName = ""
+        ModuleMain.ProUnitItemNEW = True
+        FormDriver.Shown.Clear()
+        Answering(DialogResult.Cancel, Sub() MainWindow().NewToolStripMenuItem.PerformClick())
+        Assert.StartsWith("选择输入模式|", FormDriver.Shown.Single())
+        Assert.False(ModuleMain.ProUnitItemNEW)
+        Assert.Equal("", ModuleMain.OpenFileName)
+    End Sub
+
+    ' Input mode: the dialog shows the saved mode (the shipped setting.ini's) and OK writes the chosen one.
     <Fact>
     Public Sub InputModeIsWrittenToSettingIni()
         Dim ini = Beside("setting.ini")
-        ModuleMain.WriteINI("Setting", "ProUnitItemNEW", "False", ini)
         Using f As New Dialog_sportmode
             f.Show()
             Assert.True(f.RadioButtonNT.Checked)
