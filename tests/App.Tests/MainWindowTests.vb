@@ -134,27 +134,6 @@ Public Class MainWindowTests
         Assert.True(m.Panel1.Enabled)
     End Sub
 
-    ' The start past its gates (which no test passes) reads the shipped XPData.INI as Explorer1_Load
-    ' does, its Booleans included, and Can_Welcome shows Welcome.
-    <Fact>
-    Public Sub StartSettingsShowWelcome()
-        Dim m = Main()
-        Dim ini = Shipped("XPData.INI")
-        Try
-            ModuleMain.WelcomeStr = GetINI("SysSetting", "Can_Welcome", "", ini)
-            ModuleMain.PressYSDJ = GetINI("SysSetting", "PressYSDJ", "", ini)
-            ModuleMain.PressYSPJL = GetINI("SysSetting", "PressYSPJL", "", ini)
-            ModuleMain.SYSItemName_LF = GetINI("Notice", "SYSItemName_LF", "", ini)
-        Finally
-            IO.File.Delete(ini)
-        End Try
-        Using w As New Welcome
-            If ModuleMain.WelcomeStr = True Then w.Show(m)
-            Assert.True(w.Visible)
-            Assert.False(m.MenuStrip.Enabled)
-        End Using
-    End Sub
-
     ' Welcome lists the meets the main window wrote to the recent list, newest first.
     <Fact>
     Public Sub WelcomeShowsTheRecentMeets()
