@@ -254,18 +254,22 @@ Public Class ImportExportTests
     End Sub
 
     ' B9 (a): one unit's entry form: rows 0-3 its header fields (unit in column 1), row 4 the headings (count, registration,
-    ' then the events), a row per team below; the item on the second sheet. Rows marked for import update the stored
-    ' row that the check finds and insert the others, each value in the place its SQL binds it.
+    ' then the events), a row per team below; the item on the second sheet. The check marks the rows whose events the
+    ' meet holds; OK updates the stored row that it finds and inserts the others (a team without a count too), each
+    ' value in the place its SQL binds it.
     <Fact>
     Public Sub UnitEntryFormIsImported()
         Dim file = NewMeet()
         Exec(file, "insert into item_data (fmaterialno, fproperty, funitno, fitemno) values (?, ?, ?, ?)", "甲队", "ช", "一中", "田径")
+        For Each u In {({"一中", "田径"}), ({"100m", getsexgroup("ชาย", "田径")}), ({"LJ", getsexgroup("หญิง", "田径")})}
+            Exec(file, "insert into unit (unitname, groupname) values (?, ?)", u(0), u(1))
+        Next
         Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
         Dim wb As New NPOI.HSSF.UserModel.HSSFWorkbook
         Dim sh = {wb.CreateSheet("s"), wb.CreateSheet("i")}
         For Each c In {({0, 0, 1, "一中"}), ({0, 4, 1, "จำนวนนักกีฬา"}), ({0, 4, 3, "ลงทะเบียน"}), ({0, 4, 4, "100m"}), ({0, 4, 5, "LJ"}),
                        ({0, 5, 0, "ชาย"}), ({0, 5, 1, "12"}), ({0, 5, 2, "甲队"}), ({0, 5, 3, "R1"}), ({0, 5, 4, "1"}),
-                       ({0, 6, 0, "หญิง"}), ({0, 6, 1, "7"}), ({0, 6, 2, "乙队"}), ({0, 6, 3, "R2"}), ({0, 6, 5, "1"}), ({1, 1, 1, "田径"})}
+                       ({0, 6, 0, "หญิง"}), ({0, 6, 2, "乙队"}), ({0, 6, 3, "R2"}), ({0, 6, 5, "1"}), ({1, 1, 1, "田径"})}
             Dim r = If(sh(CInt(c(0))).GetRow(CInt(c(1))), sh(CInt(c(0))).CreateRow(CInt(c(1))))
             r.CreateCell(CInt(c(2))).SetCellValue(CStr(c(3)))
         Next
@@ -276,14 +280,12 @@ Public Class ImportExportTests
             f.Show()
             Opening(xls, Sub() f.Button1.PerformClick())
             Assert.Equal({"一中", "田径"}, {f.TextBoxUnit.Text, f.TextBoxItem.Text})
-            ' Nothing in the form writes "insert": the user types it into the check column to pick the rows.
-            f.Grid1.Cell(1, 7).Text = "insert"
-            f.Grid1.Cell(2, 7).Text = "insert"
+            f.Button2.PerformClick()
             f.OK_Button.PerformClick()
             Assert.Equal({"更新成功！", "插入成功！"}, {f.Grid1.Cell(1, 8).Text, f.Grid1.Cell(2, 8).Text})
         End Using
         IO.File.Delete(xls)
-        Assert.Equal({"|100m|12|30|ช|R1|田径|一中|", "乙队|7'ห|田径|一中||LJ|30|R2|"},
+        Assert.Equal({"|100m|12|30|ช|R1|田径|一中|", "乙队|ห|田径|一中|R2||LJ|30|"},
                      Rows(file, "select fsortno, fmaterialno, frunseqno, fproperty, fit_remark, fitemno, funitno, fsno from item_data order by fsortno").
                          Cast(Of DataRow).Select(Function(r) String.Join("|", r.ItemArray).Replace(vbTab, "|")))
     End Sub

@@ -161,7 +161,7 @@ Partial Public Class ExcelToItem
                         If (ssql6 <> "") Then
                             ssql = "INSERT INTO item_data(fsortno,fmaterialno,frunseqno,fproperty" & _
                             ",fitemno" & _
-                            ",funitno,fruntime,frunnumber,frunmate,frunarea,frunrate,frungoodsno,fconsumme,fper100,fsno) VALUES(" & _
+                            ",funitno,fit_remark,fruntime,frunnumber,frunmate,frunarea,frunrate,frungoodsno,fconsumme,fper100,fsno) VALUES(" & _
                             "?,?,?,?,?,?,?,'','','','','','','','',''" & ")"
                             prm = {ssql7, ssql8, sitem, sunit, ssql11, ssql10, ssql6}
 

@@ -280,7 +280,7 @@ Partial Public Class ExcelToItem
             ' With ProUnitItem set, the unit must exist for this sport. Otherwise the unit name
             ' alone must exist.
             If ProUnitItem Then
-                da2 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ? and spname  = ? ", cnn2)
+                da2 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ? and groupname  = ? ", cnn2)
                 da2.SelectCommand.Parameters.AddWithValue("@unitname", unit)
                 da2.SelectCommand.Parameters.AddWithValue("@spname", sport)
             Else
@@ -312,9 +312,9 @@ Partial Public Class ExcelToItem
                         Grid1.Cell(xi, 7).Text = "ช่องหน่วยว่าง"
                     Else
 
-                        ' Tabs become commas, so the leading tab of the list becomes a leading
-                        ' comma.
-                        Dim s As String = Replace(Grid1.Cell(xi, 6).Text, vbTab, ",")
+                        ' Tabs become commas; the list's leading tab is dropped, or the loop
+                        ' below would stop at its first pass.
+                        Dim s As String = Mid(Replace(Grid1.Cell(xi, 6).Text, vbTab, ","), 2)
                         Grid1.Cell(xi, 7).Text = ""
 
 
@@ -335,7 +335,7 @@ Partial Public Class ExcelToItem
                             commaPos = InStr(s, ",")
 
 
-                            namefind = Microsoft.VisualBasic.Left(s, commaPos)
+                            namefind = Microsoft.VisualBasic.Left(s, commaPos - 1)
 
 
                             If Trim(namefind) <> "" Then
@@ -349,7 +349,7 @@ Partial Public Class ExcelToItem
                                 Dim find As String = Replace(sex, "หญิง", "เสมอภาค")
                                 find = Replace(find, "ชาย", "เสมอภาค")
 
-                                da21 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ?  and spname  = ? ", cnn2)
+                                da21 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ?  and groupname  = ? ", cnn2)
                                 da21.SelectCommand.Parameters.AddWithValue("@unitname", Trim(namefind))
                                 ' Passes an empty string when getsexgroup returns Nothing.
                                 da21.SelectCommand.Parameters.AddWithValue("@spname", If(sex, ""))
@@ -375,9 +375,9 @@ Partial Public Class ExcelToItem
 
                         End While
 
-                        ' A row with nothing flagged is given "ไม่มี ค.น/ท".
+                        ' A row with nothing flagged is marked "insert", the mark OK_Button imports.
                         If Grid1.Cell(xi, 7).Text = "" Then
-                            Grid1.Cell(xi, 7).Text = "ไม่มี ค.น/ท"
+                            Grid1.Cell(xi, 7).Text = "insert"
                         End If
 
                     End If
