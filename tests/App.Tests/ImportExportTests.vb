@@ -193,7 +193,7 @@ Public Class ImportExportTests
     End Sub
 
     ' Opens the given file through the program's open dialog, answering the job's message boxes too.
-    Private Shared Sub Opening(ByVal file As String, ByVal job As Action)
+    Friend Shared Sub Opening(ByVal file As String, ByVal job As Action)
         FormDriver.TypedFile = file
         Try
             Answering(DialogResult.OK, job)

@@ -73,11 +73,12 @@ Public Class MissingFormsTests
         Assert.True(IsDBNull(r(0)(2)))
     End Sub
 
-    ' Entry export: one group's entries go to an .xls file under the heads the import reads.
+    ' Entry export: one group's entries go to an .xls file in the columns that the athlete-event import reads;
+    ' imported into another meet, they come back as they were.
     <Fact>
     Public Sub EntriesAreExportedToExcel()
         Dim file = NewMeet()
-        Exec(file, "insert into player (姓名, 性别, 单位名称, 组名, 项目) values (?, ?, ?, ?, ?)", "张三", "男", "一中", "甲组", "100米")
+        Exec(file, "insert into player values (?, ?, ?, ?, ?, ?, ?, ?)", "张三", "男", "一中", "甲组", "ID1", "*100米*跳远", "个人", "田赛")
         Exec(file, "insert into player (姓名, 性别, 单位名称, 组名, 项目) values (?, ?, ?, ?, ?)", "李四", "女", "二中", "乙组", "跳远")
         Dim xls = Path.ChangeExtension(file, ".xls")
         Using f As New ItemToexcel
@@ -86,14 +87,13 @@ Public Class MissingFormsTests
             f.TextBoxFile.Text = xls
             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         End Using
-        Using s = IO.File.OpenRead(xls)
-            Dim sheet = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0)
-            Assert.Equal("姓名", sheet.GetRow(0).GetCell(0).StringCellValue)
-            Assert.Equal("张三", sheet.GetRow(1).GetCell(0).StringCellValue)
-            Assert.Equal("一中", sheet.GetRow(1).GetCell(1).StringCellValue)
-            Assert.Equal("100米", sheet.GetRow(1).GetCell(3).StringCellValue)
-            Assert.Null(sheet.GetRow(2))
+        Dim other = NewMeet()
+        Using f As New ExcelToItem
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage3
+            ImportExportTests.Opening(xls, Sub() f.Button9.PerformClick())
         End Using
+        Assert.Equal(Rows(file, "select * from player where 组名 = ?", "甲组")(0).ItemArray, Rows(other, "select * from player").Cast(Of DataRow).Single().ItemArray)
     End Sub
 
     ' Adding a group: the dialog lists zx's columns and OK inserts the typed row.

@@ -1,8 +1,7 @@
 Namespace drareno
 ''' <summary>
-''' 导出到报名库：把 player 表（运动员报名：姓名、单位名称、性别、组名、项目、项目类型、识别码）
-''' 导出成 .xls，表头和列位置与 ExcelToItem 导入运动员名单时检查的一样
-''' （第 0-4 列 姓名/单位/性别/项目名称/组名，第 12 列 项目类型，第 13 列 识别码）。
+''' 导出到报名库：把 player 表（运动员报名）导出成 .xls，表头和列位置与 ExcelToItem 导入运动员项目名单时读的一样
+''' （第 0-4 列 姓名/单位/性别/项目名称（导入存入导入人）/组名，第 5-11 列每格一个项目，第 12 列 项目类型，第 13 列 识别码）。
 ''' </summary>
 Public Class ItemToexcel
     Const AllGroups As String = "全部"
@@ -50,7 +49,7 @@ Public Class ItemToexcel
 
     ''' <summary>导出报名记录（group 为“全部”时导出所有组），返回导出的行数。</summary>
     Friend Function ExportEntries(ByVal fileName As String, ByVal group As String) As Integer
-        Dim sql As String = "SELECT [姓名],[单位名称],[性别],[项目],[组名],[项目类型],[识别码] FROM player"
+        Dim sql As String = "SELECT [姓名],[单位名称],[性别],[导入人],[组名],[项目类型],[识别码],[项目] FROM player"
         If group <> AllGroups Then sql = sql & " WHERE [组名]=?"
         sql = sql & " ORDER BY [单位名称],[姓名]"
         Dim t As DataTable = If(group <> AllGroups, MeetTable(sql, group), MeetTable(sql))
@@ -67,6 +66,13 @@ Public Class ItemToexcel
             For c As Integer = 0 To cols.Length - 1
                 If Not IsDBNull(rows(r).Item(c)) Then ws.Cells(r + 1, cols(c)).PutValue(CStr(rows(r).Item(c)))
             Next
+            ' 项目（导入时以“*”连接）拆开，每格一个，放在第 5-11 列
+            If Not IsDBNull(rows(r).Item(7)) Then
+                Dim events() As String = Split(CStr(rows(r).Item(7)), "*").Where(Function(x) x <> "").Take(7).ToArray()
+                For k As Integer = 0 To events.Length - 1
+                    ws.Cells(r + 1, 5 + k).PutValue(events(k))
+                Next
+            End If
         Next
         MyExcel.Save(fileName, Aspose.Cells.SaveFormat.Excel97To2003)
         Return rows.Count
