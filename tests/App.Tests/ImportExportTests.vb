@@ -87,11 +87,11 @@ Public Class ImportExportTests
     Public Sub ResultsToExcelWritesTheGroupsSheet()
         Dim file = NewMeet()
         Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "1", "0", "0")
+        ' Nothing in the program makes the group's own tables (README, "Jobs that stop short"); max ships in the template.
         Exec(file, "create table max甲男组 (名次号 TEXT)")
         Exec(file, "insert into max甲男组 (名次号) values (?)", "A")
         Exec(file, "create table max甲男组总分 (单位名称 TEXT, 分组号 TEXT, 原名次号 TEXT, 原成绩 TEXT, 原得分 TEXT, 项目 TEXT, allsex TEXT)")
         Exec(file, "insert into max甲男组总分 values (?, ?, ?, ?, ?, ?, ?)", "3", "1", "2", "12.5", "7", "甲男组", "男女")
-        Exec(file, "create table max (UnitLongname TEXT, Stud_GroupID TEXT, EventResult DOUBLE, cj TEXT, EventSource TEXT, 单位号数 TEXT, 单位名称 TEXT, 项目 TEXT)")
         Exec(file, "insert into max values (?, ?, ?, ?, ?, ?, ?, ?)", "5", "张三", 85, "", "", "3", "A", "甲男组")
         Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
         Using f As New Dialog_cj_toExcel
