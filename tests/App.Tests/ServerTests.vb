@@ -64,8 +64,8 @@ Public Class ServerTests
         End Using
     End Function
 
-    ' Start and stop: the port typed in the form is saved to system.xml and served; Exit (answered
-    ' Yes) stops the listener.
+    ' Start and stop: the shipped system.xml's port shows; the port typed in the form is saved to
+    ' system.xml and served; Exit (answered Yes) stops the listener.
     <Fact>
     Public Sub StartServesThePortAndExitStopsIt()
         Assert.Equal("", ModuleMain.GetINI("SystemSetup", "Passcode", "", Dir & "\Registry.dat"))
@@ -74,10 +74,10 @@ Public Class ServerTests
         Dim saved = Environment.CurrentDirectory
         Environment.CurrentDirectory = work
         Try
-            File.WriteAllText("system.xml", "<system><server><port>80</port></server><ServerName>t</ServerName></system>")
+            File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ServerTests).Assembly.Location), "system.xml"), "system.xml")
             Dim f As New MorServer()
             f.Show()
-            Assert.Equal("80", f.ServerPort.Text)
+            Assert.Equal("246", f.ServerPort.Text)
             Dim port = FreePort()
             f.ServerPort.Text = CStr(port)
             f.StartButton.PerformClick()
@@ -94,6 +94,18 @@ Public Class ServerTests
             Environment.CurrentDirectory = saved
             Directory.Delete(work, True)
         End Try
+    End Sub
+
+    ' The tray's "show window": the window shows again and FindWindow (a Nothing class name) finds
+    ' no other.
+    <Fact>
+    Public Sub TrayShowWindowShowsTheServer()
+        Using f As New MorServer()
+            f.Show()
+            f.Hide()
+            f.showoolStripMenuItem.PerformClick()
+            Assert.True(f.Visible)
+        End Using
     End Sub
 
     ' The QR code of the address: for each server address the start lists, show_Server_Info puts a QR
@@ -172,11 +184,11 @@ Public Class ServerTests
         End Try
     End Sub
 
-    ' netserver, started once per run (its TCPServer has no stop call; port 2345 stays bound).
+    ' netserver, started once and again after a test has closed it.
     Shared net As daldevia.netserver
 
     Private Shared Function StartedNetserver() As daldevia.netserver
-        If net Is Nothing Then
+        If net Is Nothing OrElse net.IsDisposed Then
             net = New daldevia.netserver()
             net.Show()
             Run(net, "Button1_Click", net, EventArgs.Empty)
@@ -189,6 +201,18 @@ Public Class ServerTests
             Dim b = Encoding.Unicode.GetBytes(msg)
             c.GetStream().Write(b, 0, b.Length)
         End Using
+    End Sub
+
+    ' netserver's tray: "show window" shows it again; Exit (answered Yes) closes it and its port.
+    <Fact>
+    Public Sub NetserverTrayShowsAndExitStopsThePort()
+        Dim f = StartedNetserver()
+        f.Hide()
+        f.showoolStripMenuItem.PerformClick()
+        Assert.True(f.Visible)
+        FormDriver.Answering(DialogResult.Yes, Sub() f.ExitToolStripMenuItem.PerformClick())
+        Assert.True(f.IsDisposed)
+        Assert.Throws(Of SocketException)(Sub() SendTo2345("r1"))
     End Sub
 
     ' netserver answers a "10JRC" request with the itemcj rows its request function reads,

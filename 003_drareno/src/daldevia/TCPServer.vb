@@ -42,12 +42,25 @@ Public Class TCPServer
         mListener = listener
         Dim t As New Thread(AddressOf AcceptClients)
         t.IsBackground = True
-        t.Start()
+        t.Start(listener)
     End Sub
 
-    Private Sub AcceptClients()
+    '停止服务: the port is closed; connections already open are read to their end.
+    Public Sub StopServer()
+        If mListener Is Nothing Then Exit Sub
+        mListener.Stop()
+        mListener = Nothing
+    End Sub
+
+    Private Sub AcceptClients(ByVal state As Object)
+        Dim listener As TcpListener = CType(state, TcpListener)
         Do
-            Dim client As System.Net.Sockets.TcpClient = mListener.AcceptTcpClient()
+            Dim client As System.Net.Sockets.TcpClient
+            Try
+                client = listener.AcceptTcpClient()
+            Catch ex As Exception When TypeOf ex Is SocketException OrElse TypeOf ex Is ObjectDisposedException
+                Exit Sub '服务已停止
+            End Try
             If Interlocked.Increment(mClients) > mMaxClients Then
                 Interlocked.Decrement(mClients)
                 client.Close()

@@ -351,8 +351,7 @@ Partial Public Class netserver
 
     Private Sub ExitToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ExitToolStripMenuItem.Click
         If MsgBox("确定关闭集成服务吗?", vbQuestion + vbYesNo, "提示") = vbYes Then
-            ' TCPServer has no stop call: dropping MyClient unhooks DataArrival; the listener ends with the program.
-            MyClient = Nothing
+            MyClient.StopServer()
             NotifyIcon1.Dispose()
             Me.Dispose()
         End If

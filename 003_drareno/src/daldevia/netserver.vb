@@ -45,7 +45,7 @@ Partial Public Class netserver
     Private Declare Function OpenIcon Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
     Private Declare Function IsIconic Lib "user32.dll" (ByVal hWnd As IntPtr) As Boolean
     Private Declare Function SetForegroundWindow Lib "user32.dll" (ByVal hWnd As IntPtr) As Integer
-    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
+    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (<MarshalAs(UnmanagedType.LPStr)> ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
 
     Sub New()
         InitializeComponent()

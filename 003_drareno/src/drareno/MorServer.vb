@@ -28,7 +28,7 @@ Partial Public Class MorServer
     ''' The "A" entry point marshals both names as ANSI strings; passing Nothing for the class name
     ''' matches a window of any class.
     ''' </summary>
-    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
+    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
 
 #End Region
 

@@ -90,7 +90,7 @@ Partial Public Class SpcmsMain
     ''' Passing Nothing for either argument matches any class or any title. When no top-level window
     ''' matches, the result is IntPtr.Zero, which the other three functions must not be handed.
     ''' </summary>
-    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
+    Private Declare Function FindWindow Lib "user32.dll" Alias "FindWindowA" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal strclassName As String, ByVal strWindowName As String) As IntPtr
 
 
 End Class
