@@ -376,6 +376,55 @@ Public Class MainWindowTests
         Assert.Equal(IO.File.ReadAllBytes(file), IO.File.ReadAllBytes(copies(0)))
     End Sub
 
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Shared Function dup2(ByVal fd As Integer, ByVal fd2 As Integer) As Integer
+    End Function
+    <Runtime.InteropServices.DllImport("libc")>
+    Private Shared Function dup(ByVal fd As Integer) As Integer
+    End Function
+
+    ' The online login: rundll32's URL handler hands the page on to the desktop's opener (stubs/Desktop
+    ' on PATH), which writes it to the standard output that the program leaves it.
+    <Fact>
+    Public Sub OnlineLoginOpensThePage()
+        Dim m = Main()
+        Dim out = Path.GetTempFileName()
+        Dim stdout = dup(1)
+        Using f = IO.File.OpenWrite(out)
+            dup2(f.SafeFileHandle.DangerousGetHandle().ToInt32(), 1)
+            Try
+                m.ToolStripMenuItemOL.PerformClick()
+            Finally
+                dup2(stdout, 1)
+            End Try
+        End Using
+        For i = 1 To 100
+            If IO.File.ReadAllText(out) <> "" Then Exit For
+            Threading.Thread.Sleep(50)
+        Next
+        Assert.Equal("http://219.159.81.17/login.htm" & vbLf, IO.File.ReadAllText(out))
+        IO.File.Delete(out)
+    End Sub
+
+    ' The Word template and the referee-number document open by name beside the program (copied there
+    ' from the shipped ones). Mono 6.8 hands no document to the desktop's opener (mono/mono#17204): it
+    ' refuses a document that is there as not runnable (5), where a missing one would be not found (2).
+    <Theory>
+    <InlineData("FileWordMenuItem_Click", "word/模板.doc")>
+    <InlineData("Label35_Click", "除名单裁判号外项目登入制谱/裁判号获取流程.docx")>
+    Public Sub DocumentOpensTheShippedFile(ByVal handler As String, ByVal name As String)
+        Dim m = Main()
+        Dim target = Path.Combine(Application.StartupPath, name)
+        Directory.CreateDirectory(Path.GetDirectoryName(target))
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(SpcmsMain).Assembly.Location), name), target, True)
+        Try
+            Dim e = Assert.Throws(Of TargetInvocationException)(Sub() Run(m, handler, m, EventArgs.Empty))
+            Assert.Equal(5, DirectCast(e.InnerException, ComponentModel.Win32Exception).NativeErrorCode)
+        Finally
+            Directory.Delete(Path.GetDirectoryName(target), True)
+        End Try
+    End Sub
+
     ' Font size: the big font scales the tagged panes by 1.5, the small one restores them.
     <Fact>
     Public Sub FontSizeScalesThePanes()
