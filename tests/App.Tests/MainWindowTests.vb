@@ -369,7 +369,7 @@ Public Class MainWindowTests
         Try
             Answering(DialogResult.OK, Sub() m.SaveAsToolStripMenuItem.PerformClick())
         Catch ex As ComponentModel.Win32Exception
-            ' Opening the folder in a file manager: none under the test display.
+            ' Opening the folder: Mono 6.8 runs no desktop opener for it (README, Jobs that stop short).
         End Try
         Dim copies = Directory.GetFiles(folder, "*.sbf")
         Assert.Single(copies)
