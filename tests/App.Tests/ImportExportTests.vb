@@ -86,7 +86,7 @@ Public Class ImportExportTests
     <Fact>
     Public Sub ResultsToExcelWritesTheGroupsSheet()
         Dim file = NewMeet()
-        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "1", "0", "0")
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         Exec(file, "create table max甲男组 (名次号 TEXT)")
         Exec(file, "insert into max甲男组 (名次号) values (?)", "A")
         Exec(file, "create table max甲男组总分 (单位名称 TEXT, 分组号 TEXT, 原名次号 TEXT, 原成绩 TEXT, 原得分 TEXT, 项目 TEXT, allsex TEXT)")

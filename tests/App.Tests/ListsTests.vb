@@ -153,7 +153,7 @@ Public Class ListsTests
     <Fact>
     Public Sub ProgramBookInWordStopsAfter120Lines()
         Dim meet = NewMeet()
-        Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        Exec(meet, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "man", "甲男组", 1)
         Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
         Using f As New ItemProgamList
@@ -343,11 +343,11 @@ Public Class ListsTests
     <Fact>
     Public Sub ProgramBookEntryListTakesEachGroup()
         Dim meet = NewMeet()
-        For Each g In {"甲组", "乙组"}
-            Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", g, "True", "False", "False")
+        For Each g In {"丙组", "甲组"}
+            Exec(meet, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", g, True, False, False)
         Next
-        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "woman", "甲男组", 1)
-        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "二中", "woman", "乙男组", 1)
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "一中", "woman", "丙男组", 1)
+        Exec(meet, "insert into groupdb (name, gender, [group], r_id) values (?, ?, ?, ?)", "二中", "woman", "甲男组", 1)
         Using f As New ItemProgamList
             f.CheckBox6.Checked = False
             f.CheckBox7.Checked = True
@@ -355,7 +355,7 @@ Public Class ListsTests
             f.CheckBox8.Checked = False
             GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx"))
             Answering(DialogResult.No, Sub() Run(f, "makeword"))
-            Assert.Equal({"甲男组一中未报名", "乙男组二中未报名", "甲男组一中未报名", "乙男组二中未报名", ""}, f.RichTextBox1.Lines)
+            Assert.Equal({"丙男组一中未报名", "甲男组二中未报名", "丙男组一中未报名", "甲男组二中未报名", ""}, f.RichTextBox1.Lines)
         End Using
     End Sub
 
@@ -430,14 +430,14 @@ Public Class ListsTests
     <Fact>
     Public Sub CheckInPickersListEachGroup()
         Dim meet = NewMeet()
-        For Each g In {"甲组", "乙组"}
-            Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", g, "True", "False", "False")
+        For Each g In {"丙组", "甲组"}
+            Exec(meet, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", g, True, False, False)
         Next
-        Exec(meet, "insert into item (itemgroup, Itemname, itemtype) values (?, ?, ?)", "甲男组", "100米", "预赛")
+        Exec(meet, "insert into item (itemgroup, Itemname, itemtype) values (?, ?, ?)", "丙男组", "100米", "预赛")
         Using f As New ItemCheck
             Answering(DialogResult.OK, Sub() Run(f, "ItemCheck_Load"))
-            Assert.Equal({"甲男组", "乙男组"}, f.ComboBoxGroup.Items.Cast(Of String)())
-            Assert.Equal({"甲男组", "100米", "预赛"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
+            Assert.Equal({"丙男组", "甲男组"}, f.ComboBoxGroup.Items.Cast(Of String)())
+            Assert.Equal({"丙男组", "100米", "预赛"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
         End Using
     End Sub
 End Class

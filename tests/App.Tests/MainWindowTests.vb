@@ -250,18 +250,18 @@ Public Class MainWindowTests
         Dim m = Main()
         Dim file = NewMeet()
         ModuleMain.ItemName_LF = True
-        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
-        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "乙组", "True", "False", "False")
-        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x100", "男", True, "男甲组")
-        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x200", "男", True, "男乙组")
-        Exec(file, "insert into 项目分组 (iid, groupname) values (?, ?)", "1", "男甲组")
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "丙组", True, False, False)
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
+        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x100", "男", True, "男丙组")
+        Exec(file, "insert into 比赛项目 (项目编码, Iname, ISGroup, GroupName) values (?, ?, ?, ?)", "4x200", "男", True, "男甲组")
+        Exec(file, "insert into 项目分组 (iid, groupname) values (?, ?)", "1", "男丙组")
         Exec(file, "insert into 运动员 (运动员编号, 性别, iid) values (?, ?, ?)", "0101", "男", "1")
         Answering(DialogResult.OK, Sub() Run(m, "LinkLabelJCGL_LinkClicked", m.LinkLabelJCGL, Nothing))
         Assert.Equal(3, m.Grid1.Rows)
-        Assert.Equal("男甲组", m.Grid1.Cell(1, 1).Text)
+        Assert.Equal("男丙组", m.Grid1.Cell(1, 1).Text)
         Assert.Equal("4x100", m.Grid1.Cell(1, 2).Text)
         Assert.Equal("运动员不足1人", m.Grid1.Cell(1, 4).Text)
-        Assert.Equal("男乙组", m.Grid1.Cell(2, 1).Text)
+        Assert.Equal("男甲组", m.Grid1.Cell(2, 1).Text)
         Assert.Equal("未发生报名", m.Grid1.Cell(2, 4).Text)
         Assert.Equal(Color.Red, m.Grid1.Cell(2, 4).ForeColor)
     End Sub
@@ -294,17 +294,19 @@ Public Class MainWindowTests
         Assert.Equal("10.8", Rows(file, "select 成绩 from 记录")(0)(0))
     End Sub
 
-    ' Results per group: the group's report is headed with its name and the result columns; the page
+    ' Results per group: the menu lists the meet's groups in the picker and reports the first, headed
+    ' with its name and the result columns, over the men's events of spcms (none here); the page
     ' orientation is kept in options.ini.
     <Fact>
     Public Sub GroupResultsReportIsHeaded()
         Dim m = Main()
-        NewMeet()
+        Dim file = NewMeet()
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         ModuleMain.Sportifo = ""
         m.table_vertical.Checked = True
-        ' No sex chosen: the heading alone (the results query orders by a column spcms lacks).
-        m.CheckBoxMan.Checked = False : m.CheckBoxWoman.Checked = False : m.CheckBoxHw.Checked = False
-        m.ComboBox2.Text = "甲组"
+        m.CheckBoxMan.Enabled = True : m.CheckBoxMan.Checked = True : m.CheckBoxWoman.Checked = False : m.CheckBoxHw.Checked = False
+        Answering(DialogResult.OK, Sub() Run(m, "FZCJToolStripMenuItem_Click", m.FZCJToolStripMenuItem, EventArgs.Empty))
+        Assert.Equal({"甲组", ""}, m.ComboBox2.Items.Cast(Of String)())
         Dim ini = Path.Combine(Application.StartupPath, "options.ini")
         Try
             Answering(DialogResult.OK, Sub() Run(m, "Button4_Click", m.Button4, EventArgs.Empty))

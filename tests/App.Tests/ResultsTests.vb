@@ -74,9 +74,9 @@ Public Class ResultsTests
     End Function
 
     ' Find, as the user starts a round: the group, event and round chosen, the search thread run.
-    Private Shared Sub Find(ByVal f As Itemprocess)
+    Private Shared Sub Find(ByVal f As Itemprocess, Optional ByVal item As String = "100米")
         FormDriver.Shown.Clear() : FormDriver.Said.Clear()
-        f.ComboBoxGroup.Text = "甲组" : f.ComboBoxItem.Text = "100米" : f.ComboBoxItemType.Text = "决赛"
+        f.ComboBoxGroup.Text = "甲组" : f.ComboBoxItem.Text = item : f.ComboBoxItemType.Text = "决赛"
         Answering(DialogResult.OK, Sub()
                                        f.ButtonFind.PerformClick()
                                        Assert.True(Finished(Field(Of Thread)(f, "mtt")))
@@ -100,11 +100,14 @@ Public Class ResultsTests
         Return s.ToString()
     End Function
 
-    ' Find loads the round: each heat found in the info table goes into go_num; with 组队比赛 on,
-    ' the first heat is shown and Next moves to the second; Menu_DQ marks the chosen athlete.
+    ' Opening results entry lists the meet's groups (allgroupnames); Find loads the round: each heat
+    ' found in the info table goes into go_num; with 组队比赛 on, the first heat is shown and Next
+    ' moves to the second; Menu_DQ marks the chosen athlete.
     <Fact>
     Public Sub FindLoadsTheRoundAndNextMovesBetweenHeats()
         Dim file = Meet()
+        ModuleMain.ItemName_LF = False
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, True, False)
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "insert into au (name, id) values (?, ?)", "李二", "2")
         Dim sql = "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)"
@@ -113,6 +116,7 @@ Public Class ResultsTests
         Dim f As New Itemprocess()
         Try
             f.Show()
+            Assert.Equal({"甲男组", "甲女组"}, f.ComboBoxGroup.Items.Cast(Of String)())
             f.CheckBox_team.Checked = True
             Find(f)
             Assert.Equal({"1", "2"}, f.go_num.Items.Cast(Of String)())
@@ -130,6 +134,47 @@ Public Class ResultsTests
             f.CheckBox_team.Checked = False
             f.Hide()
         End Try
+    End Sub
+
+    ' A combined event's round, named "event(part)", is found through its event's row in groupi and
+    ' the parts' settings in config\ESP.mdb (PublicGroupI): the round is entered as a combined event.
+    <Fact>
+    Public Sub FindTakesACombinedEventsRound()
+        Dim file = Meet()
+        Beside("config/ESP.mdb")
+        Exec(file, "insert into groupi (ItemType, ItemPXFS, ItemLQMC, itemSJGS, itemFenZ, ItemTemNum, ItemName, GroupName) values (?,?,?,?,?,?,?,?)",
+             "混合径赛", "从低到高", "8", "", "", "0", "五项全能", "甲组")
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)", "0101", "1", "11.2", "1", "五项全能(100米)", "甲组", "决赛", "1", "1")
+        Dim f As New Itemprocess()
+        Try
+            f.Show()
+            Find(f, "五项全能(100米)")
+            Assert.True(ModuleMain.isAllItem)
+            Assert.Equal("五项全能", ModuleMain.AllItem_Name)
+            Assert.Contains("张一", GridText(f.Grid1))
+        Finally
+            f.Hide()
+        End Try
+    End Sub
+
+    ' Changing the sort order from the status bar keeps it for the round and writes it to the event's
+    ' pubitem row.
+    <Fact>
+    Public Sub SortOrderChangeIsSaved()
+        Dim file = Meet()
+        Exec(file, "insert into pubitem (itemen, groupen, ItemPXFS) values (?, ?, ?)", "100米", "甲组", "从低到高")
+        Exec(file, "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)", "0101", "1", "11.2", "1", "100米", "甲组", "决赛", "1", "1")
+        Dim f As New Itemprocess()
+        Try
+            f.Show()
+            Find(f)
+            Answering(DialogResult.OK, Sub() f.Tool_ItemPXFS.DropDownItems(1).PerformClick())
+            Assert.Equal("升序", ModuleMain.ItemPXFS)
+        Finally
+            f.Hide()
+        End Try
+        Assert.Equal("升序", Rows(file, "select ItemPXFS from pubitem").Item(0)(0))
     End Sub
 
     ' Submitting a round logs it in 时间顺序 and, with NetResultTo on, posts the round's 成绩单 rows
@@ -179,15 +224,23 @@ Public Class ResultsTests
         End Using
         Assert.Equal("net_id=77,abc,甲组,100米,决赛,一中|张一|||11.2|1||", body)
     End Sub
-    ' Team points: ItemClass gives each place its points from the chosen scheme (bzfznum), tied
-    ' places sharing the average when 并列均分 (CheckBox5) is on, and OK saves them to AllItem_cj.
+    ' Team points: ItemClass offers the meet's scoring schemes (fz), gives each place its points from
+    ' the chosen scheme (bzfznum), tied places sharing the average when 并列均分 (CheckBox5) is on, and
+    ' OK saves them to AllItem_cj under each athlete's id, found by name, unit and bib.
     <Fact>
     Public Sub ItemClassScoresPlacesAndSavesTeamPoints()
-        Dim file = Meet("接力")
+        Dim file = Meet()
         Exec(file, "insert into bzfznum (fz, itemtype) values (?, ?)", "7,5,4,3,2,1", "六名制")
+        For Each s In {"六名制", "八名制"}
+            Exec(file, "insert into fz (FZ) values (?)", s)
+        Next
+        For Each a In {({"张一", "1", "一中", "0101"}), ({"李二", "2", "二中", "0202"}), ({"王三", "3", "三中", "0303"})}
+            Exec(file, "insert into au (name, id, unitname, aunumber) values (?,?,?,?)", a)
+        Next
         Dim f As New ItemClass()
         Try
             f.Show()
+            Assert.Equal({"六名制", "八名制"}, f.ComboBox1.Items.Cast(Of String)())
             f.ComboBox1.Text = "六名制"
             f.CheckBox5.Checked = True
             f.Grid1.Rows = 4
@@ -200,7 +253,9 @@ Public Class ResultsTests
             Next
             f.Button1.PerformClick()
             Assert.Equal({"6", "6", "4"}, {f.Grid1.Cell(1, 9).Text, f.Grid1.Cell(2, 9).Text, f.Grid1.Cell(3, 9).Text})
+            FormDriver.Said.Clear()
             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            Assert.Equal({"成绩添加成功."}, FormDriver.Said)
         Finally
             f.Dispose()
         End Try
@@ -211,7 +266,7 @@ Public Class ResultsTests
             While r.Read()
                 got.Add(r(0) & ":" & CDbl(r(1)) & ":" & r(2))
             End While
-            Assert.Equal({"一中:6:0101", "二中:6:0202", "三中:4:0303"}, got)
+            Assert.Equal({"1:6:0101", "2:6:0202", "3:4:0303"}, got)
         End Using
     End Sub
     ' Records: a time event (lower is better) breaks every record it is under and reports the best
@@ -421,9 +476,8 @@ Public Class ResultsTests
             Find(f)
             FormDriver.Said.Clear()
             Answering(DialogResult.Cancel, Sub() f.Button5.PerformClick())
-            ' The round's rows follow the title, name and status rows (the code then lists them once
-            ' more, in the Pm order: see the report).
-            Assert.Equal(expected, String.Join(";", RowTexts(f.Grid1).Skip(3).Take(4)))
+            ' The round's rows follow the title, name and status rows, each athlete once.
+            Assert.Equal(expected, String.Join(";", RowTexts(f.Grid1).Skip(3)))
         Finally
             f.Hide()
         End Try

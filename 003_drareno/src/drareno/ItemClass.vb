@@ -52,7 +52,7 @@ Public Class ItemClass
                     mycommandchecking = New OleDbCommand(mysqlchecking, myconn)
                     AddParameters(mycommandchecking, tmpitemsj, Grid1.Cell(i, 2).Text, ItemName, GroupName, tmpitemjk, tmpitemxc)
                 Else
-                    tmpitemsc = NameToID(Grid1.Cell(i, 2).Text, tmpitemjk, Grid1.Cell(i, 1).Text)
+                    tmpitemsc = NameToID(tmpStrName, Grid1.Cell(i, 2).Text, tmpitemjk)
                     If isAllItem Then
                         mysqlchecking = "INSERT INTO [AllItem_cj] ([RecordCJ],[ICCJGS],[Name],[GroupName],[BJ],[XJ]) VALUES (?,?,?,?,?,?)"
                         mycommandchecking = New OleDbCommand(mysqlchecking, myconn)
@@ -110,7 +110,7 @@ Public Class ItemClass
         End If
         ComboBox1.Items.Clear()
         tmptext = load_fengzhi()
-        arrtext = Split(tmptext, ",")
+        arrtext = Split(tmptext, "#")
         i = 0
         With ComboBox1.Items
             For i = 0 To UBound(arrtext)

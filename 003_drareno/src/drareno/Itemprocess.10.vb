@@ -93,14 +93,6 @@ Partial Public Class Itemprocess
         ' This is the last row index, not the row count: -1 for an empty result. The guard further
         ' down relies on that.
         jz_num = objds.Tables("Result").Rows.Count - 1
-
-        tmpstrs3 = "select * from Result where itemname=? and GroupName=? and ItemSequence=? order by Pm "
-        da = New OleDb.OleDbDataAdapter(tmpstrs3, TempConn)
-        da.SelectCommand.Parameters.AddWithValue("@itemname", If(ItemName, ""))
-        da.SelectCommand.Parameters.AddWithValue("@GroupName", If(GroupName, ""))
-        da.SelectCommand.Parameters.AddWithValue("@ItemSequence", If(ItemSequence, ""))
-        da.Fill(objds, "Result")
-        jz_num = objds.Tables("Result").Rows.Count - 1
         ' ItemRSNumber starts as the last row index. The marked and "--" rows are subtracted from
         ' it after the score loop.
         ItemRSNumber = jz_num
@@ -128,7 +120,7 @@ Partial Public Class Itemprocess
                 item_id = objds.Tables("Result").Rows(o).Item(3)
 
 
-                ' The withdrawn rows are deleted only after both fills, so they are still in objds
+                ' The withdrawn rows are deleted only after the fill, so they are still in objds
                 ' and are still listed by the loops below.
                 tmps = "Delete from Result where itemname=? and GroupName=? and ItemSequence=? and pai='" & "放弃" & "' "
 

@@ -233,13 +233,13 @@ Partial Public Class Itemprocess
         ds.Clear()
     End Sub
     ''' <summary>
-    ''' Fills the group list from allgroupnames, split on "|" with empty pieces skipped, and selects
+    ''' Fills the group list from allgroupnames, split on "#" with empty pieces skipped, and selects
     ''' the first group if there is one.
     ''' </summary>
     Private Sub LoadListGroup()
         ComboBoxGroup.Items.Clear()
         Dim i As Integer
-        Dim str() As String = Split(allgroupnames, "|")
+        Dim str() As String = Split(allgroupnames, "#")
         For i = 0 To UBound(str)
             If str(i) <> "" Then
                 ComboBoxGroup.Items.Add(str(i))

@@ -115,16 +115,17 @@ Partial Public Class SpcmsMain
         Dim i As Integer
         Dim ds As DataSet
         Try
-            conn = New System.Data.OleDb.OleDbConnection("" & OpenFileName)
+            conn = New System.Data.OleDb.OleDbConnection(ConnStr1 & OpenFileName)
             ds = New DataSet
             conn.Open()
-            oda = New System.Data.OleDb.OleDbDataAdapter("", conn)
-            oda.Fill(ds, "")
+            ' The groups: the item column of [group], which allgroupnames reads.
+            oda = New System.Data.OleDb.OleDbDataAdapter("select item from [group] order by item", conn)
+            oda.Fill(ds, "group")
             ' The old items are cleared only after Fill succeeds, so a failed open or query leaves
             ' the previous list in place.
             ComboBox2.Items.Clear()
-            For i = 0 To ds.Tables("").Rows.Count - 1
-                ComboBox2.Items.Add(ds.Tables("").Rows(i)(0))
+            For i = 0 To ds.Tables("group").Rows.Count - 1
+                ComboBox2.Items.Add(ds.Tables("group").Rows(i)(0))
             Next
             ComboBox2.Items.Add("")
             conn.Close()
