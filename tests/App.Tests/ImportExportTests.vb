@@ -86,7 +86,7 @@ Public Class ImportExportTests
     <Fact>
     Public Sub ResultsToExcelWritesTheGroupsSheet()
         Dim file = NewMeet()
-        Exec(file, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "1", "0", "0")
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         ' Nothing in the program makes the group's own tables (README, "Jobs that stop short"); max ships in the template.
         Exec(file, "create table max甲男组 (名次号 TEXT)")
         Exec(file, "insert into max甲男组 (名次号) values (?)", "A")
