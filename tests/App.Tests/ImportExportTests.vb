@@ -169,7 +169,7 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ' B8: the unit x event statistics count each event's entrants by sex and result; Button1 counts each unit's entries per event.
+    ' B8: the unit x event statistics count each event's entrants by sex (男, 女, 不限 under "标准") and result; Button1 counts each unit's entries per event.
     <Fact>
     Public Sub UnitItemStatisticsCountTheEntries()
         Dim file = NewMeet()
@@ -177,14 +177,14 @@ Public Class ImportExportTests
         Exec(file, "insert into group1 (id) values (?)", "甲组")
         Exec(file, "insert into tbl2 (PROGRAMENAME, code, programenum, item, groupname, xxcode7) values (?, ?, ?, ?, ?, ?)", "跳远", "c1", "5", "甲组", "甲组", "u1")
         Exec(file, "insert into tbl2 (item, groupname, xxcode) values (?, ?, ?)", "甲组", "甲组", "u1")
-        For Each r In {({"男", 3.0}), ({"男", 4.0}), ({"女", 99999999.0})}
+        For Each r In {({"男", 3.0}), ({"男", 4.0}), ({"女", 99999999.0}), ({"不限", 6.0}), ({"不限", 7.0})}
             Exec(file, "insert into tbl1 ([GROUP], code, item, xb, Result) values (?, ?, ?, ?, ?)", "1", "c1", "1", r(0), r(1))
         Next
         Exec(file, "insert into tbl1 ([GROUP], id) values (?, ?)", "甲组", "1")
         Exec(file, "insert into tbl1 (code, item, sex) values (?, ?, ?)", "u1", "甲男组", "甲男组")
         Using f As New unit_item_report
             f.Show()
-            Assert.Equal({"1", "1", "2", "1", "1", "0", "1"}, Enumerable.Range(1, 7).Select(Function(c) f.Grid1.Cell(2, c).Text))
+            Assert.Equal({"1", "1", "2", "1", "2", "0", "1"}, Enumerable.Range(1, 7).Select(Function(c) f.Grid1.Cell(2, c).Text))
             f.ComboBOX_Group.Text = "甲组"
             f.Button1.PerformClick()
             Dim last = f.Grid1.Rows - 1
@@ -341,6 +341,26 @@ Public Class ImportExportTests
             IO.File.Delete(template)
             IO.File.Delete(output)
             IO.File.Delete(photo)
+        End Try
+    End Sub
+
+    ' B12: certificates, merge mode: each merge field of the template gets its own column of the athlete.
+    <Fact>
+    Public Sub CertificatesAreMergedFromTheirColumns()
+        Dim file = NewMeet()
+        Exec(file, "insert into 器材购买 (使用单位, 姓名, 性别, 身份证号, 运动项目, 证书编号, 代表单位, 运动员编号) values (?, ?, ?, ?, ?, ?, ?, ?)", "一中", "张三", "男", "110", "跳远", "Z1", "市队", "0101")
+        Dim template = Path.Combine(Application.StartupPath, "数码印章.dot")
+        Dim output = Path.Combine(Application.StartupPath, "一中-证书整理.doc")
+        Try
+            WordTemplate(template, "", {"XingMing", "XingBie", "ZhengJianHaoMa", "YunDongXiangMu", "DaiBiaoDanWei", "YunDongYuanBianHao"})
+            Using f As New DialogCard
+                f.Show()
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+            Assert.Equal("张三|男|110|跳远|市队|0101", String.Join("|", WordText(output, 0).Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)))
+        Finally
+            IO.File.Delete(template)
+            IO.File.Delete(output)
         End Try
     End Sub
 

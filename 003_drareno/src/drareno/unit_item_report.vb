@@ -212,7 +212,7 @@ Public Class unit_item_report
 				i3 = mydataset.Tables("tbl1").Rows(0)(0)
 
 				mydataset.Clear()
-				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='女'"
+				sql = "SELECT Count(*) AS 个数 FROM tbl1 WHERE tbl1.item ='" + mydataset2.Tables("tbl1").Rows(j)(0) + "' AND tbl1.group='" & mydataset3.Tables("tbl1").Rows(i4)(0) & "' AND tbl1.xb='不限'"
 				DB = New OleDb.OleDbDataAdapter(sql, data1ledger)
 				DB.Fill(mydataset, "tbl1")
 				nn2 = mydataset.Tables("tbl1").Rows(0)(0)
