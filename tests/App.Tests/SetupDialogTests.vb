@@ -444,6 +444,28 @@ Public Class SetupDialogTests
         Assert.Equal("88|达标", String.Join("|", Rows(db, "select 评分, 标识 from PESCOREGRAD_SCORE where 体育项目=? and 性别=?", "跳远", "男")(0).ItemArray))
     End Sub
 
+    ' D1: bib numbers, first step: each entry of the event gets the next number, padded to the length
+    ' chosen (4 digits).
+    <Fact>
+    Public Sub BibNumbersAreGivenInOrder()
+        Dim file = NewMeet()
+        ModuleMain.ProUnitItem = False
+        Exec(file, "insert into 单位项目编号表 (项目编号) values (1)")
+        Exec(file, "insert into 单位报名表 (性别) values (?)", "男")
+        For Each n In {1, 2}
+            Exec(file, "insert into 报名表 (报名编号, 项目编号) values (?, ?)", n, "1")
+        Next
+        Try
+            Using f As New SetNumForm
+                f.Show()
+                Answering(DialogResult.OK, Sub() f.ButtonStep1.PerformClick())
+            End Using
+        Finally
+            ModuleMain.ProUnitItem = True
+        End Try
+        Assert.Equal({"0001", "0002"}, Rows(file, "select 参赛号码 from 报名表 order by 报名编号").Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+    End Sub
+
     ' Numbering ranges: each row gets the next free numbers for its count, counted apart per prefix (unregistered,
     ' the step that shows them cannot be chosen).
     <Fact>

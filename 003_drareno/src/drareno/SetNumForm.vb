@@ -332,7 +332,7 @@ Public Class SetNumForm
                         GoTo err10
                     End If
                     For j = 0 To EM
-                        str1 = "Select 单位ID编号 from 单位项目编号表 WHERE 项目编号=? ORDER BY CInt(单位ID编号) " + UnitImage
+                        str1 = "Select 单位ID编号 from 单位项目编号表 WHERE 项目编号=? ORDER BY CInt(单位ID编号)"
                         da = NewAdapter(str1, conA, CStr(ds2.Tables("ds").Rows(j)(0)))
                         ds3.Clear()
                         da.Fill(ds3, "ds")
@@ -347,7 +347,7 @@ Public Class SetNumForm
                 Else
                     '-----从结构库中1
 
-                    str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号); " + UnitImage
+                    str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号);"
                     da = New OleDbDataAdapter(str1, conA)
                     ds3.Clear()
                     da.Fill(ds3, "ds")
@@ -394,7 +394,7 @@ Public Class SetNumForm
                 End If
 
             Else        '''不按项目单位号码的安排
-                str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号);" + UnitImage
+                str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号);"
                 da = New OleDbDataAdapter(str1, conA)
                 ds3.Clear()
                 da.Fill(ds3, "ds")
