@@ -46,8 +46,8 @@ Public Class DialogCard
             Connect.Close()
 
             ' MailMerge fills template fields by these column names, and rows are added by
-            ' position. For example, select column 0 goes into XingMing and column 6 into
-            ' ZhengJianHaoMa, so the two lists must stay aligned.
+            ' position. For example, select column 1 (姓名) goes into XingMing and column 3
+            ' (身份证号) into ZhengJianHaoMa, so the two lists must stay aligned.
             Dim dt As New DataTable
             dt.Columns.Add("XingMing")
             dt.Columns.Add("ZhengJianHaoMa")
@@ -69,13 +69,13 @@ Public Class DialogCard
             For i As Integer = 0 To record_no
                 Form_goon.ProgressBar1.Value = i
                 Application.DoEvents()
-                dt.Rows.Add(Ds.Tables("器材购买").Rows(i)(0), _
-                        Ds.Tables("器材购买").Rows(i)(6), _
-                        Ds.Tables("器材购买").Rows(i)(1), _
-                        Ds.Tables("器材购买").Rows(i)(2), _
+                dt.Rows.Add(Ds.Tables("器材购买").Rows(i)(1), _
                         Ds.Tables("器材购买").Rows(i)(3), _
+                        Ds.Tables("器材购买").Rows(i)(2), _
                         Ds.Tables("器材购买").Rows(i)(4), _
+                        Ds.Tables("器材购买").Rows(i)(6), _
                         Ds.Tables("器材购买").Rows(i)(5), _
+                        Ds.Tables("器材购买").Rows(i)(7), _
                         Sportifo, _
                         RegUnit)
             Next
