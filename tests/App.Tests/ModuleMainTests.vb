@@ -21,6 +21,18 @@ Public Class ModuleMainTests
         Assert.Equal("米", ModuleMain.Get_ItemCJGS("跳远#乙组#", "乙组"))
         Assert.Equal("", ModuleMain.Get_ItemCJGS("100米", "乙组"))
     End Sub
+
+    ' Automatic backup on opening a meet: a copy named after the meet file goes to the backup folder
+    ' (none set: the user's application data folder).
+    <Fact>
+    Public Sub BackFCopiesTheOpenMeet()
+        Dim file = NewMeet()
+        Dim folder = Windows.Forms.Application.LocalUserAppDataPath
+        Answering(DialogResult.OK, Sub() ModuleMain.Back_F(file))
+        Dim copies = IO.Directory.GetFiles(folder, IO.Path.GetFileName(file) & "*.back")
+        Assert.Single(copies)
+        IO.File.Delete(copies(0))
+    End Sub
 End Class
 
 Public Class RoundOrderTests

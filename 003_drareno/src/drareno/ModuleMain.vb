@@ -215,7 +215,7 @@ Module ModuleMain
                 makedir(FileBackPath)
                 If filenames <> "" Then
 
-                    Dim YesFilename As String = Mid(OpenFileName, InStrRev(filenames, "\") + 1)
+                    Dim YesFilename As String = Mid(OpenFileName, Math.Max(InStrRev(filenames, "\"), InStrRev(filenames, "/")) + 1)
                     Dim FileBack As String = path & "\" & YesFilename & Now.Month & "#" & Now.Day & "#" & Now.Hour & "#" & Now.Minute & "#" & Now.Second & ".back"
                     If System.IO.File.Exists(FileBack) Then
                         Kill(FileBack)

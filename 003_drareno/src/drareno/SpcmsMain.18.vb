@@ -108,9 +108,9 @@ Partial Public Class SpcmsMain
         End If
         ' With no open file, nothing is copied and no message is shown.
         If OpenFileName <> "" Then
-            ' Keeps only the part after the last backslash; InStrRev returns 0 when there is none,
+            ' Keeps only the part after the last "\" or "/"; InStrRev returns 0 when there is none,
             ' so the whole name is kept.
-            filename2 = Mid(OpenFileName, InStrRev(OpenFileName, "\") + 1)
+            filename2 = Mid(OpenFileName, Math.Max(InStrRev(OpenFileName, "\"), InStrRev(OpenFileName, "/")) + 1)
             ' The stamp has no year and no zero padding, e.g. data.mdb3-7-9-5-2.sbf. Two backups
             ' in the same second, or on the same date and time a year apart, give the same name.
             Tmpath = InPath & "\" & filename2 & Now.Month & "-" & Now.Day & "-" & Now.Hour & "-" & Now.Minute & "-" & Now.Second & ".sbf"
