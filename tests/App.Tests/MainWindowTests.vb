@@ -128,6 +128,24 @@ Public Class MainWindowTests
         Assert.True(m.MenuStrip.Enabled)
     End Sub
 
+    ' The recent list: a meet listed again moves to the top; one whose file is gone leaves the list
+    ' when the user agrees.
+    <Fact>
+    Public Sub RecentListMovesReopenedMeetsUpAndDropsMissingOnes()
+        Dim m = Main()
+        Dim older = NewMeet()
+        Dim newer = NewMeet()
+        m.FilesTomenu(older)
+        m.FilesTomenu(newer)
+        m.FilesTomenu(older)
+        Assert.Equal({older, newer}, {m.MenuStrip1.DropDownItems(0).Text, m.MenuStrip1.DropDownItems(1).Text})
+        IO.File.Delete(newer)
+        ModuleMain.OpenFileName = ""
+        Answering(DialogResult.Yes, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(m.MenuStrip1.DropDownItems(1))))
+        Assert.DoesNotContain(newer, m.MenuStrip1.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text))
+        Assert.Equal(older, m.MenuStrip1.DropDownItems(0).Text)
+    End Sub
+
     ' Welcome's open link: Welcome steps aside for the main window's open dialog and comes back when
     ' it is cancelled, with no meet open.
     <Fact>
@@ -144,19 +162,52 @@ Public Class MainWindowTests
         End Using
     End Sub
 
-    ' Units grid: the dw table is shown and a cell edit reaches the meet file on save.
+    ' Units grid: the dw table is shown (code, then name) and a cell edit reaches the meet file on save.
     <Fact>
     Public Sub UnitGridEditsAreSaved()
         Dim m = Main()
         Dim file = NewMeet()
-        Exec(file, "insert into dw (单位名称) values (?)", "一中")
+        Exec(file, "insert into dw (单位编号, 单位名称) values (?, ?)", "01", "一中")
         m.FormUNLock()
         m.dwglToolStripMenuItem.PerformClick()
         Assert.Equal("dw", ModuleMain.NowTable)
-        Assert.Equal("一中", m.Grid1.Cell(1, 2).Text)
-        m.Grid1.Cell(1, 2).Text = "实验一中"
+        Assert.Equal("01", m.Grid1.Cell(1, 2).Text)
+        Assert.Equal("一中", m.Grid1.Cell(1, 3).Text)
+        m.Grid1.Cell(1, 3).Text = "实验一中"
         Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
         Assert.Equal("实验一中", Rows(file, "select 单位名称 from dw")(0)(0))
+    End Sub
+
+    ' Add button on the units view: the unit dialog follows the last code shown, and the unit it adds
+    ' shows in the view.
+    <Fact>
+    Public Sub UnitAddedFromTheUnitsViewShowsInIt()
+        Dim m = Main()
+        Dim file = NewMeet()
+        ModuleMain.ProUnitItem = False
+        For Each u In {({"01", "一中"}), ({"02", "二中"})}
+            Exec(file, "insert into unit (id, unitname) values (?, ?)", u(0), u(1))
+        Next
+        m.FormUNLock()
+        m.dwglToolStripMenuItem.PerformClick()
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               Dim d = Application.OpenForms.OfType(Of Dialog_Unit_Add)().FirstOrDefault(Function(f) f.Visible)
+                               If d Is Nothing Then Return
+                               t.Stop()
+                               d.TextBoxNum.Text = "03"
+                               d.TextBoxName.Text = "三中"
+                               d.OK_Button.PerformClick()
+                           End Sub
+        t.Start()
+        Try
+            Run(m, "Button12_Click", m.Button_ADD, EventArgs.Empty)
+        Finally
+            t.Dispose()
+            ModuleMain.ProUnitItem = True
+        End Try
+        Assert.Equal("dw", ModuleMain.NowTable)
+        Assert.Contains("三中", Enumerable.Range(1, m.Grid1.Rows - 1).Select(Function(r) m.Grid1.Cell(r, 3).Text))
     End Sub
 
     ' Groups grid: the zx table is shown with the rows the group dialog adds.
@@ -169,6 +220,37 @@ Public Class MainWindowTests
         m.FZGLToolStripMenuItem.PerformClick()
         Assert.Equal("zx", ModuleMain.NowTable)
         Assert.Equal("甲组", m.Grid1.Cell(1, 2).Text)
+    End Sub
+
+    ' Deleting rows on the groups view: the selected group goes from zx, the other stays.
+    <Fact>
+    Public Sub SelectedGroupIsDeleted()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into zx (组名) values (?)", "甲组")
+        Exec(file, "insert into zx (组名) values (?)", "乙组")
+        m.FormUNLock()
+        m.FZGLToolStripMenuItem.PerformClick()
+        m.Grid1.Range(1, 2, 1, 2).SelectCells()
+        Answering(DialogResult.Yes, Sub() m.ToolStripButtonDel.PerformClick())
+        Assert.Equal({"乙组"}, Rows(file, "select 组名 from zx").Cast(Of DataRow)().Select(Function(r) CStr(r(0))))
+        Assert.Equal("乙组", m.Grid1.Cell(1, 2).Text)
+    End Sub
+
+    ' Rounds of a group (C2): the button in column 7 of the groups view opens the rounds dialog, and
+    ' its 15 numbers go into the cell.
+    <Fact>
+    Public Sub GroupRoundsAreSetFromTheGroupsView()
+        Dim m = Main()
+        NewMeet()
+        m.FormUNLock()
+        m.FZGLToolStripMenuItem.PerformClick()
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 2
+        m.Grid1.Cols = 9
+        m.Grid1.Cell(1, 7).SetFocus()
+        Answering(DialogResult.OK, Sub() Run(m, "Grid1_ButtonClick", m.Grid1, Nothing))
+        Assert.Equal(15, m.Grid1.Cell(1, 7).Text.Split(","c).Length)
     End Sub
 
     ' Events per group: with no groups set up it falls back to the groups grid. (With groups, the grid
@@ -221,15 +303,17 @@ Public Class MainWindowTests
         Assert.False(IO.File.Exists(xls))
     End Sub
 
-    ' Entry check on leaving an edited cell: full-width digits become half-width, a quantity that is
+    ' Entry check on leaving an edited cell of the groups view: full-width digits become half-width, a quantity that is
     ' not a number is refused and cleared.
     <Fact>
     Public Sub EditedCellIsChecked()
         Dim m = Main()
+        NewMeet()
+        m.FormUNLock()
+        m.FZGLToolStripMenuItem.PerformClick()
         m.Grid1.DataSource = Nothing
         m.Grid1.Rows = 3
         m.Grid1.Cols = 9
-        m.LabelDQWZ.Text = "单据查询"
         m.Grid1.Cell(1, 7).SetFocus()
         m.Grid1.Cell(1, 7).Text = "１２"
         Run(m, "Grid1_CellChange", m.Grid1, Nothing)
@@ -277,6 +361,30 @@ Public Class MainWindowTests
         Answering(DialogResult.OK, Sub() Run(m, "LinkLabel2_LinkClicked", m.LinkLabel2, Nothing))
         Assert.Equal({"所有", "一中"}, m.ComboBoxUnit.Items.Cast(Of Object)().Select(Function(o) CStr(o)).ToArray())
         Assert.Equal("所有参赛队员一览表", m.LabelDQWZ.Text)
+    End Sub
+
+    ' Entry check of an athletes row (B6): each unit in the list is looked up by its name; a unit
+    ' with no athletes in the group is reported, and no other.
+    <Fact>
+    Public Sub AthleteUnitsAreChecked()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into Schedule (Gname, Gid, SCID) values (?, ?, ?)", "三中", "团体", "1")
+        Exec(file, "insert into 项目分组 (iid, groupname) values (?, ?)", "1", ModuleMain.getsexgroup("男", "甲组"))
+        Exec(file, "insert into 运动员 (单位名称, iid) values (?, ?)", "一中", "1")
+        m.FormUNLock()
+        Answering(DialogResult.OK, Sub() Run(m, "LinkLabel2_LinkClicked", m.LinkLabel2, Nothing))
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 3
+        m.Grid1.Cols = 9
+        m.Grid1.Cell(1, 4).Text = "男"
+        m.Grid1.Cell(1, 5).Text = "甲组"
+        m.Grid1.Cell(1, 7).SetFocus()
+        m.Grid1.Cell(1, 7).Text = "一中,二中"
+        Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+        FormDriver.Said.Clear()
+        Answering(DialogResult.OK, Sub() m.Grid1.Cell(2, 7).SetFocus())
+        Assert.Equal({"单位  二中  的代表队项目与运动员不匹配！"}, FormDriver.Said)
     End Sub
 
     ' Records grid: a record edited in the grid reaches the meet file.
@@ -361,8 +469,6 @@ Public Class MainWindowTests
     Public Sub BackupCopiesTheMeet()
         Dim m = Main()
         Dim file = NewMeet()
-        ' The meet's path as the program sees it on Windows: the backup takes the name after the last "\".
-        ModuleMain.OpenFileName = Path.GetDirectoryName(file) & "\" & Path.GetFileName(file)
         Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Directory.CreateDirectory(folder)
         ModuleMain.FileBackPath = folder

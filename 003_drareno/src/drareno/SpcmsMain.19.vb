@@ -479,13 +479,13 @@ Partial Public Class SpcmsMain
 
     Private Sub Button12_Click(sender As Object, e As EventArgs) Handles Button_ADD.Click
 
-        ' LabelDQWZ.Text names the current section. Only "1", "2" and "4" add a row, and any other
-        ' value does nothing.
+        ' LabelDQWZ.Text names the current section, as the views set it. Only the groups, events and
+        ' units views add a row, and any other value does nothing.
         Select Case LabelDQWZ.Text
-            Case "1"
+            Case "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Í¨ÓÃÏî¹ÜÀí¡£"
                 DialigFZGL.ShowDialog()
                 SUBFZGL()
-            Case "2"
+            Case "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Ä¿Â¼·ÖÀà¡£"
                 ' Items belong to a group, so adding is refused while no group is selected.
                 If ComboBoxGroup.Text = "" Then
                     MsgBox("未设置组的情况下，如何添加项目？请先设置分组！", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, msgboxstart)
@@ -499,7 +499,7 @@ Partial Public Class SpcmsMain
                     Grid1.Refresh()
                 End If
 
-            Case "4"
+            Case "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®³ÌÐò¶¨ÒåµÄ¡°×Ô´ø¡±¶ÔÏó¡£"
                 Dialog_Unit_Add.ShowDialog()
                 SUBDWGL()
                 ' Focus moves only when the add dialog returned OK. The list is reloaded either

@@ -38,7 +38,7 @@ Partial Public Class SpcmsMain
                 ' full-width (for example "１２" becomes "12") passes the numeric checks and the
                 ' ">", "/", "|" tests below.
                 Grid1.Cell(rows, cols).Text = (StrConv(Grid1.Cell(rows, cols).Text, VbStrConv.Narrow))
-                If LabelDQWZ.Text = "单据查询" Then
+                If LabelDQWZ.Text = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Í¨ÓÃÏî¹ÜÀí¡£" Then
                     If cols = 7 Then
                         Dim a() As String
                         Dim str As String = Grid1.Cell(rows, cols).Text
@@ -149,7 +149,7 @@ Partial Public Class SpcmsMain
                         End If
 
                     End If
-                ElseIf LabelDQWZ.Text = "项目查询" Then
+                ElseIf LabelDQWZ.Text = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Ä¿Â¼·ÖÀà¡£" Then
                     Dim uigname As String
                     Dim uiname As String
                     uigname = Grid1.Cell(rows, 1).Text
@@ -272,7 +272,7 @@ Partial Public Class SpcmsMain
                         End If
                     End If
 
-                ElseIf LabelDQWZ.Text = "成员表" Then
+                ElseIf LabelDQWZ.Text = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®³ÌÐò¶¨ÒåµÄ¡°×Ô´ø¡±¶ÔÏó¡£" Then
                     If cols = 3 And rows < Grid1.Rows - 1 Then
 
                         If InStr(Grid1.Cell(rows, cols).Text, ">") > 0 Then
@@ -351,7 +351,7 @@ Partial Public Class SpcmsMain
 
                     End If
 
-                ElseIf LabelDQWZ.Text = "测试结果集" And Not ischeckall Then
+                ElseIf LabelDQWZ.Text = "所有参赛队员一览表" And Not ischeckall Then
                     If cols = 7 Then
                         ' Full-width commas become "/" before checkitem sees the value. The check
                         ' is made against the column 4 and column 5 texts.

@@ -100,7 +100,7 @@ Partial Public Class SpcmsMain
                     Dim odataset4 As New DataSet
                     Dim odataset3 As New DataSet
                     Dim mySelect2 As String
-                    mySelect2 = "select Gname from Schedule order by SCID "
+                    mySelect2 = "select Gname, Gid from Schedule order by SCID "
                     repeatitem = ""
                     da = New System.Data.OleDb.OleDbDataAdapter(mySelect2, conn)
                     odataset3 = New DataSet
@@ -111,14 +111,13 @@ Partial Public Class SpcmsMain
                         repeatitem = repeatitem & "," & odataset3.Tables("tmp").Rows(j).Item(1) & "," & odataset3.Tables("tmp").Rows(j).Item(0)
                     Next
                     odataset3.Clear()
-                    ' Each pass takes the text up to and including the first comma, then keeps the
-                    ' rest. The loop ends once the remaining text starts with a comma (position
-                    ' 1).
+                    ' Each pass takes the text before the first comma, then keeps the rest. The loop
+                    ' ends once the remaining text starts with a comma (position 1).
                     While (position > 1 And endpos > 1) '一条记录没有处理完继续
                         myai = Trim(myai) & ","
                         endpos = myai.Length
                         position = InStr(myai, ",")
-                        infatest = Microsoft.VisualBasic.Left(myai, position)
+                        infatest = Microsoft.VisualBasic.Left(myai, position - 1)
                         If Trim(infatest) <> "" Then
                             strpos = strpos + 1
                             ' xb is overwritten here, so only the first pass maps the symbol.

@@ -16,8 +16,9 @@ Partial Public Class SpcmsMain
 
 #Region "Delete from registry"
     ''' <summary>
-    ''' Removes an entry from the recent-file ring kept in File0 to File(MaxRFiles-1), where FileTop
-    ''' marks the newest slot. Later entries are copied down one slot to close the gap.
+    ''' Removes an entry from the recent-file ring, kept under the same keys as WriteRecentFiles:
+    ''' slots 0 to MaxRFiles-1 and a top key (FileTop below) that marks the newest slot. Later
+    ''' entries are copied down one slot to close the gap.
     ''' </summary>
     Private Sub DelSetting(ByVal strFiles As String)
         Dim CurrTop, I As Integer
@@ -28,36 +29,36 @@ Partial Public Class SpcmsMain
 
         CurrTop = InRegFiles(strFiles)
         ' Val gives 0 when FileTop is missing or not numeric.
-        RecentTop = Val(GetSetting(A_Name, S_Name, "FileTop", "0"))
+        RecentTop = Val(GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), "0"))
         TempNo = 0
         ' Removing the newest entry only advances FileTop past it and clears its slot. With
         ' MaxRFiles 10 and FileTop 9, the new top is 0.
         If CurrTop = RecentTop Then
             I = IIf(RecentTop + 1 < MaxRFiles, RecentTop + 1, 0)
-            SaveSetting(A_Name, S_Name, "FileTop", (I & ""))
-            SaveSetting(A_Name, S_Name, "File" & CurrTop, "")
+            SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), (I & ""))
+            SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & CurrTop, "")
         Else
             I = IIf(RecentTop + 1 < MaxRFiles, CurrTop + 1, 0)
             If I = RecentTop Then 'if all files where deleted then move up
-                SaveSetting(A_Name, S_Name, "File" & CurrTop, "")
+                SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & CurrTop, "")
             Else
-                Address = GetSetting(A_Name, S_Name, "File" & I, "")
+                Address = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & I, "")
                 If Address = "" Then
-                    SaveSetting(A_Name, S_Name, "File" & CurrTop, "")
+                    SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & CurrTop, "")
                 Else
                     J = CurrTop
                     ' Temp limits the shift to MaxRFiles passes, so the loop ends even if no empty
                     ' slot or FileTop is met.
                     Do While Temp < MaxRFiles
-                        SaveSetting(A_Name, S_Name, "File" & J, Address)
+                        SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & J, Address)
                         TempNo = IIf(RecentTop + 1 < MaxRFiles, I + 1, 0)
                         If TempNo = RecentTop Then
-                            SaveSetting(A_Name, S_Name, "File" & I, "")
+                            SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & I, "")
                             Exit Sub
                         Else
-                            Address = GetSetting(A_Name, S_Name, "File" & TempNo, "")
+                            Address = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & TempNo, "")
                             If Address = "" Then
-                                SaveSetting(A_Name, S_Name, "File" & I, "")
+                                SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & I, "")
                                 Exit Sub
                             Else
                                 I = IIf(RecentTop + 1 < MaxRFiles, I + 1, 0)
@@ -98,13 +99,13 @@ Partial Public Class SpcmsMain
 
         ' Position 0 is already the newest entry.
         If fIndex = 0 Then Exit Sub
-        RecentTop = Val(GetSetting(A_Name, S_Name, "FileTop", "0"))
+        RecentTop = Val(GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), "0"))
 
         ' The last menu position is the slot just before FileTop, so stepping FileTop back one
         ' makes that entry the newest without copying anything.
         If fIndex = MaxRFiles - 1 Then
             RecentTop = IIf(RecentTop - 1 >= 0, RecentTop - 1, MaxRFiles - 1)
-            SaveSetting(A_Name, S_Name, "FileTop", CStr(RecentTop))
+            SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), CStr(RecentTop))
             ReadRecentFiles()
         Else
             ' Menu positions count from FileTop and wrap around. With MaxRFiles 10, FileTop 8 and
@@ -112,19 +113,19 @@ Partial Public Class SpcmsMain
             tempNum = fIndex + RecentTop
             If tempNum >= MaxRFiles Then tempNum -= MaxRFiles
             ' Read the chosen entry now, because the shift below overwrites this slot.
-            Address = GetSetting(A_Name, S_Name, "File" & tempNum, "")
+            Address = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & tempNum, "")
             curIndex = IIf(tempNum - 1 >= 0, tempNum - 1, MaxRFiles - 1)
-            Address1 = GetSetting(A_Name, S_Name, "File" & curIndex, "")
+            Address1 = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & curIndex, "")
 
             ' The shift stops at FileTop or at an empty slot, so a ring that is not yet full never
             ' copies blanks upward.
             Do While RecentTop <> tempNum And Len(Address1) > 0
-                SaveSetting(A_Name, S_Name, "File" & tempNum, Address1)
+                SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & tempNum, Address1)
                 tempNum = curIndex
                 curIndex = IIf(tempNum - 1 >= 0, tempNum - 1, MaxRFiles - 1)
-                Address1 = GetSetting(A_Name, S_Name, "File" & curIndex, "")
+                Address1 = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & curIndex, "")
             Loop
-            SaveSetting(A_Name, S_Name, "File" & RecentTop, Address)
+            SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & RecentTop, Address)
             ReadRecentFiles()
         End If
     End Sub
@@ -142,7 +143,7 @@ Partial Public Class SpcmsMain
     Private Sub SpcmsMain_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         Dim hwnd As IntPtr
         Dim str As String = "morserverwindowsxp"
-        hwnd = FindWindow("", str)
+        hwnd = FindWindow(vbNullString, str)
         ' The prompt appears only when a window titled morserverwindowsxp exists. Answering No
         ' cancels the close.
         If Not hwnd.Equals(IntPtr.Zero) Then

@@ -75,9 +75,9 @@ Partial Public Class SpcmsMain
         xmdm = Grid1.Cell(rowclick, 1).Text
         xmmc = Grid1.Cell(rowclick, 2).Text
         xmxh = Grid1.Cell(rowclick, 3).Text
-        ' On the "总成绩" page no button in the grid does anything, so the handler returns before any
+        ' On the unit totals page no button in the grid does anything, so the handler returns before any
         ' dialog opens or any query runs.
-        If LabelDQWZ.Text = "总成绩" Then
+        If LabelDQWZ.Text = "往来客户分类列表" Then
             Return
         End If
         '----------------------------------------------------------------
@@ -186,9 +186,9 @@ Partial Public Class SpcmsMain
             '------------------------------------------------------------------
             '过程录入项目
         ElseIf coloumclick = 4 Then
-            ' On the "单项成绩" page column 4 opens Item_AuNum_set. On other pages it opens
+            ' On the group results page column 4 opens Item_AuNum_set. On other pages it opens
             ' Itemprocess with ProessMode 0 and the clicked row's values.
-            If LabelDQWZ.Text = "单项成绩" Then
+            If LabelDQWZ.Text = "君志所向，一往无前；我为祖国，打印成果～" Then
                 Item_AuNum_set.ShowDialog()
             Else
                 ProessMode = 0
@@ -197,8 +197,8 @@ Partial Public Class SpcmsMain
                 ItemSequence = xmxh
                 Itemprocess.ShowDialog()
             End If
-        ElseIf coloumclick = 7 And LabelDQWZ.Text = "组别设置" Then
-            ' Column 7 on "组别设置" stores 15 numbers joined by commas with no trailing comma: J1 to
+        ElseIf coloumclick = 7 And LabelDQWZ.Text = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Í¨ÓÃÏî¹ÜÀí¡£" Then
+            ' Column 7 on the groups view stores 15 numbers joined by commas with no trailing comma: J1 to
             ' J12, then QN1 to QN3. The existing text goes to num_str only when it is not empty,
             ' so an empty cell keeps whatever setItem_Num already holds.
             Dim item_nums As String
@@ -226,7 +226,7 @@ Partial Public Class SpcmsMain
                 End With
                 Grid1.Cell(rowclick, coloumclick).Text = item_nums
             End If
-        ElseIf coloumclick = 8 And LabelDQWZ.Text = "组别设置" Then
+        ElseIf coloumclick = 8 And LabelDQWZ.Text = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Í¨ÓÃÏî¹ÜÀí¡£" Then
             ' The column 8 text picks the ageset tab. If field 1 is a date, the cell holds date
             ' limits: four dates fill M1, M2, W1 and W2, and two dates fill both pairs. Otherwise
             ' fields 1 and 2 hold "min加max" age ranges. For example, "x,10加16,12加18" sets Num1 to
@@ -328,10 +328,10 @@ Partial Public Class SpcmsMain
             ' its new text.
             If age_form.DialogResult = DialogResult.OK Then Grid1.Cell(rowclick, coloumclick).Text = age_form.Label8.Text
         End If
-        ' This If is separate from the chain above, so on the "数据录入" page a click in column 4 or 5
+        ' This If is separate from the chain above, so on the events view a click in column 4 or 5
         ' first opens that column's dialog and then refreshes the counts. For example, tmp1 = 4
         ' and tmp2 = 2 show "团体项目4人" and "( 计分方式：接力2组 )".
-        If (coloumclick = 4 Or coloumclick = 5) And LabelDQWZ.Text = "数据录入" Then
+        If (coloumclick = 4 Or coloumclick = 5) And LabelDQWZ.Text = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Ä¿Â¼·ÖÀà¡£" Then
             Dim tmp1 As Integer
             Dim tmp2 As Integer
             tmp1 = get_CJ_TJ(xmdm, xmmc, xmxh)

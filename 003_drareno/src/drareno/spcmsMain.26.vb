@@ -417,16 +417,16 @@ Partial Public Class SpcmsMain
 
             LabelText = Me.LabelDQWZ.Text
 
-            ' The key column depends on the current view. An unrecognized view deletes nothing and
-            ' leaves the grid as it is.
-            If LabelText = "ааећаа" Then
-                columns1 = "ZRZHH"
-            ElseIf LabelText = "ОЏЮёЭЈзЪ" Then
-                columns1 = "ZRZID"
-            ElseIf LabelText = "ЗўЮёЭЈзЪ" Then
-                columns1 = "FWTSSID"
-            ElseIf LabelText = "бЇЛсЛ§гЗ" Then
-                columns1 = "JJZHH"
+            ' The key column (the grid's column 1) depends on the current view: units, groups,
+            ' events or athletes. An unrecognized view deletes nothing and leaves the grid as it is.
+            If LabelText = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®³ÌÐò¶¨ÒåµÄ¡°×Ô´ø¡±¶ÔÏó¡£" Then
+                columns1 = "ID"
+            ElseIf LabelText = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Í¨ÓÃÏî¹ÜÀí¡£" Then
+                columns1 = "ID"
+            ElseIf LabelText = "µ±Ç°Î»ÖÃ£º¸±³ÌÐòÖ´ÐÐ¸¡¶¯Òµ£®Ä¿Â¼·ÖÀà¡£" Then
+                columns1 = "itemplay"
+            ElseIf LabelText = "所有参赛队员一览表" Then
+                columns1 = "c0"
             Else
                 columns1 = ""
             End If
@@ -443,13 +443,13 @@ Partial Public Class SpcmsMain
                         values1.Add(Grid1.Cell(j, 1).Text)
                     Next j
                     cg2 = cg2.Replace(",,", "")
-                    cg = "delete from JKZL where " & columns1 & " in (" & cg2 & ")"
+                    cg = "delete from " & NowTable & " where " & columns1 & " in (" & cg2 & ")"
                 Else
                     ' A single row with an empty key deletes nothing, but the grid is still
                     ' rebound.
                     cg2 = Grid1.Cell(begr, 1).Text
                     If Not (cg2 = "") Then
-                        cg = "delete from JKZL where " & columns1 & " = ?"
+                        cg = "delete from " & NowTable & " where " & columns1 & " = ?"
                         values1.Add(cg2)
                     Else
                         cg = ""

@@ -20,7 +20,7 @@ CREATE TABLE "C单位名称表" ("ID" TEXT, "姓名" TEXT, "组别" TEXT, "项�
 CREATE TABLE "dataitem" ("instr" TEXT, "c1" TEXT);
 CREATE TABLE "Date_Ttime" ("Group_name" TEXT, "item_time" TEXT, "Date" TEXT);
 CREATE TABLE "dates" ("begindate" TEXT, "enddate" TEXT);
-CREATE TABLE "dw" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "单位名称" TEXT);
+CREATE TABLE "dw" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "单位编号" TEXT, "单位名称" TEXT);
 CREATE TABLE "delsch" ("c0" TEXT, "c1" TEXT);
 CREATE TABLE "emptyfield" ("fname" TEXT, "yesno" BOOLEAN);
 CREATE TABLE "ending" ("time" TEXT);
@@ -158,6 +158,7 @@ CREATE TABLE "tmcPoint" ("xm100" TEXT, "xm109" TEXT, "itemMCJ" TEXT, "GroupName"
 CREATE TABLE "toplevel" ("Level" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
 CREATE TABLE "triathlon" ("NNNN1" TEXT, "LID" TEXT, "NID" TEXT, "TID" TEXT, "TTL" DOUBLE, "TT1" DOUBLE, "TT2" DOUBLE, "TT3" DOUBLE, "TT4" DOUBLE, "TTR" INTEGER, "R4TT" DOUBLE);
 CREATE TABLE "unit" ("id" TEXT, "unitname" TEXT, "UnitNum1" TEXT, "UnitNum2" TEXT, "UnitCode" TEXT, "name" TEXT, "groupname" TEXT, "password" TEXT);
+CREATE TRIGGER "unit_dw" AFTER INSERT ON "unit" BEGIN INSERT INTO "dw" ("单位编号", "单位名称") VALUES (NEW."id", NEW."unitname"); END;
 CREATE TABLE "UnitData" ("ucode" TEXT, "UnitName" TEXT, "gname" TEXT, "PermanentArea" TEXT);
 CREATE TABLE "unititemck" ("itemname" TEXT, "unitname" TEXT);
 CREATE TABLE "unitName" ("itemName" TEXT, "ID" TEXT);
