@@ -280,7 +280,7 @@ Partial Public Class ExcelToItem
             ' With ProUnitItem set, the unit must exist for this sport. Otherwise the unit name
             ' alone must exist.
             If ProUnitItem Then
-                da2 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ? and groupname  = ? ", cnn2)
+                da2 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ? and spname  = ? ", cnn2)
                 da2.SelectCommand.Parameters.AddWithValue("@unitname", unit)
                 da2.SelectCommand.Parameters.AddWithValue("@spname", sport)
             Else
@@ -349,7 +349,7 @@ Partial Public Class ExcelToItem
                                 Dim find As String = Replace(sex, "หญิง", "เสมอภาค")
                                 find = Replace(find, "ชาย", "เสมอภาค")
 
-                                da21 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ?  and groupname  = ? ", cnn2)
+                                da21 = New OleDbDataAdapter("SELECT  *  FROM  unit  where unitname  = ?  and spname  = ? ", cnn2)
                                 da21.SelectCommand.Parameters.AddWithValue("@unitname", Trim(namefind))
                                 ' Passes an empty string when getsexgroup returns Nothing.
                                 da21.SelectCommand.Parameters.AddWithValue("@spname", If(sex, ""))

@@ -158,7 +158,7 @@ CREATE TABLE "times" ("begintime" TEXT, "endtime" TEXT, "mbegintime" TEXT, "mend
 CREATE TABLE "tmcPoint" ("xm100" TEXT, "xm109" TEXT, "itemMCJ" TEXT, "GroupName" TEXT, "beizhu" TEXT);
 CREATE TABLE "toplevel" ("Level" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
 CREATE TABLE "triathlon" ("NNNN1" TEXT, "LID" TEXT, "NID" TEXT, "TID" TEXT, "TTL" DOUBLE, "TT1" DOUBLE, "TT2" DOUBLE, "TT3" DOUBLE, "TT4" DOUBLE, "TTR" INTEGER, "R4TT" DOUBLE);
-CREATE TABLE "unit" ("id" TEXT, "unitname" TEXT, "UnitNum1" TEXT, "UnitNum2" TEXT, "UnitCode" TEXT, "name" TEXT, "groupname" TEXT, "password" TEXT);
+CREATE TABLE "unit" ("id" TEXT, "unitname" TEXT, "UnitNum1" TEXT, "UnitNum2" TEXT, "UnitCode" TEXT, "name" TEXT, "groupname" TEXT, "password" TEXT, "spname" TEXT GENERATED ALWAYS AS ("groupname"));
 CREATE TRIGGER "unit_dw" AFTER INSERT ON "unit" BEGIN INSERT INTO "dw" ("单位编号", "单位名称") VALUES (NEW."id", NEW."unitname"); END;
 CREATE TABLE "UnitData" ("ucode" TEXT, "UnitName" TEXT, "gname" TEXT, "PermanentArea" TEXT);
 CREATE TABLE "unititemck" ("itemname" TEXT, "unitname" TEXT);
