@@ -42,15 +42,13 @@ Public Class TimingTests
         Return target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
     End Function
 
-    ' Like FormDriver.Answering, but presses the named button of a modal dialog that has one.
-    Private Shared Sub Pressing(ByVal button As String, ByVal job As Action)
+    ' Like FormDriver.Answering (OK), but a window is answered only once it shows: time_view hides
+    ' itself while its Load opens its dialogs and builds the grid.
+    Private Shared Sub AnsweringShown(ByVal job As Action)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not f.Modal Then Continue For
-                                   Dim b = f.Controls.Find(button, True)
-                                   FormDriver.Shown.Add(f.Text)
-                                   If b.Length > 0 Then CType(b(0), Button).PerformClick() Else f.DialogResult = DialogResult.OK
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).Reverse().Take(1).ToList()
+                                   If f.Visible Then f.DialogResult = DialogResult.OK
                                Next
                            End Sub
         t.Start()
@@ -192,7 +190,7 @@ Public Class TimingTests
 
     ' Two days, sessions 08:00-10:00 and 14:00-16:00 in 60-minute slots, one event with id 1.
     Private Shared Function Timetable(ByVal meet As String) As time_view
-        Exec(meet, "INSERT INTO dates (begindate, enddate) VALUES ('2026-05-01','2026-05-02')")
+        Exec(meet, "UPDATE dates SET begindate='2026-05-01', enddate='2026-05-02'")
         Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
         Exec(meet, "INSERT INTO folder_qx (items_date) VALUES ('')")
@@ -200,14 +198,40 @@ Public Class TimingTests
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next
-        ' time_view is not shown (its Shown runs gettimes, whose SQL is empty in the given code): the
-        ' routines that Load, the buttons and the menu run are called as they call them.
+        ' time_view is not shown here (TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid shows it):
+        ' the routines that Load, the buttons and the menu run are called as they call them.
         Dim tv As New time_view
         Run(tv, "Grid1_Load", tv.Grid1, EventArgs.Empty)
         Run(tv, "load_time")
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "grid_start"))
         Return tv
     End Function
+
+    ' The main window's nav label opens the timetable on a new meet with one event: referee_Dialog
+    ' (no itembasic yet) and SetHDW (the template's empty dates row) are answered OK, and the window
+    ' builds its grid from the picked days (SetHDW's default: today to today + 3), the sessions and
+    ' the events.
+    <Fact>
+    Public Sub TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
+        Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
+        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
+        ModuleMain.timeJG = 60
+        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
+            IO.File.Delete(f)
+        Next
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim main = forms.GetType().GetProperty("SpcmsMain").GetValue(forms)
+        Dim tv = CType(forms.GetType().GetProperty("time_view").GetValue(forms), time_view)
+        Dim built As String() = Nothing
+        AddHandler tv.FormClosing, Sub() built = Enumerable.Range(0, tv.Grid1.Cols).Select(Function(c) tv.Grid1.Cell(1, c).Text & "/" & tv.Grid1.Cell(0, c).Text).ToArray()
+        AnsweringShown(Sub() Run(main, "Label33_Click", Nothing, EventArgs.Empty))
+        Dim days = Rows(meet, "SELECT begindate, enddate FROM dates")
+        Assert.Equal(1, days.Count)
+        Assert.Equal(Today.AddDays(3), CDate(days(0)(1)))
+        Assert.Equal({"游泳/项目", "一号馆/场地", Format(Today, "yyyy-MM-dd") & "/日期", "/08:00"}, built.Skip(2).Take(4).ToArray())
+    End Sub
 
     Private Shared Sub Book(ByVal tv As time_view, ByVal text As String, ByVal c1 As Integer, ByVal c2 As Integer)
         tv.Grid1.Locked = False

@@ -282,7 +282,7 @@ Partial Public Class time_view
 
 #Region "初始化窗体"
 
-    Private Sub time_view_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+    Private Sub time_view_Shown(ByVal sender As Object, ByVal e As System.EventArgs)
 
 
         Dim tt As Integer

@@ -20,6 +20,7 @@ CREATE TABLE "C单位名称表" ("ID" TEXT, "姓名" TEXT, "组别" TEXT, "项�
 CREATE TABLE "dataitem" ("instr" TEXT, "c1" TEXT);
 CREATE TABLE "Date_Ttime" ("Group_name" TEXT, "item_time" TEXT, "Date" TEXT);
 CREATE TABLE "dates" ("begindate" TEXT, "enddate" TEXT);
+INSERT INTO "dates" VALUES (NULL, NULL);
 CREATE TABLE "dw" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "单位名称" TEXT);
 CREATE TABLE "delsch" ("c0" TEXT, "c1" TEXT);
 CREATE TABLE "emptyfield" ("fname" TEXT, "yesno" BOOLEAN);
