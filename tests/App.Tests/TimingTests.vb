@@ -149,6 +149,18 @@ Public Class TimingTests
         f.Dispose()
     End Sub
 
+    ' The venue list that referee_Dialog's 设置场地名称 link opens: a renamed venue is saved.
+    <Fact>
+    Public Sub VenueRenamedInTheListIsSaved()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO 【场地名称】 (【场地名称】) VALUES ('一号馆')")
+        Dim f As New data_Dialog With {.table_name = "【场地名称】"}
+        f.Show()
+        f.Grid_referee.Cell(1, 2).Text = "二号馆"
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal("二号馆", Rows(meet, "SELECT 【场地名称】 FROM 【场地名称】")(0)(0))
+    End Sub
+
     ' SetItem: a rule picked for an event is saved at once (分组.成绩 and the entrants' 得分); OK then
     ' rewrites 积分/原始得分/预赛 events as 淘汰赛 and empties their entrants' scores.
     <Fact>

@@ -172,7 +172,7 @@ CREATE TABLE "wwwwwww" ("NUM" INTEGER PRIMARY KEY AUTOINCREMENT, "CHN" TEXT, "CH
 CREATE TABLE "xmlb" ("LB" TEXT, "Xm" TEXT, "xmje" TEXT, "BXLX" TEXT, "JBDWMC" TEXT, "ch" TEXT);
 CREATE TABLE "zctrack" ("zcnum" TEXT, "zctrack1" TEXT, "zctrack2" TEXT, "zctrack3" TEXT, "memo" TEXT);
 CREATE TABLE "【参赛裁判】" ("【裁判名称】" TEXT, "【裁判身份】" TEXT);
-CREATE TABLE "【场地名称】" ("id" TEXT, "【场地名称】" TEXT);
+CREATE TABLE "【场地名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "【场地名称】" TEXT);
 CREATE TABLE "【比赛通知】" ("item_01id" TEXT, "EnableArrangeReferee" BOOLEAN, "referee" TEXT, "表" TEXT);
 CREATE TABLE "【裁判名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "name" TEXT, "场地名称" TEXT);
 CREATE TABLE "【裁判设置】" ("id" INTEGER, "name" TEXT, "description" TEXT, "name_index" INTEGER, "description_index" INTEGER, "bl_havengotgroups" BOOLEAN);
