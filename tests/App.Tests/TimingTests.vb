@@ -186,7 +186,7 @@ Public Class TimingTests
 
     <Fact>
     Public Sub WeeklySlotsAreListedAndClassTimesSavedToSzIni()
-        Exec(Beside("career.mdb"), "INSERT INTO time (jh, wek, c2, 星期一上課時間) VALUES ('1','星','第一節','08:10')")
+        Exec(Beside("career.mdb"), "INSERT INTO time (jh, wek, c2, 星期一上課時間) VALUES ('1','一','第一節','08:10')")
         Dim ini = Beside("sz.ini")
         Dim f As New SetGrade
         f.Show()
@@ -196,6 +196,34 @@ Public Class TimingTests
         f.CloseButton.PerformClick()
         Assert.NotEqual("", typed)
         Assert.Equal(typed, ModuleMain.GetINI("設定", "星期一上課時間", "", ini))
+    End Sub
+
+    ' A double-click on a time cell of the 星期二 tab asks for the new time and writes it to that
+    ' row's column in career.mdb.
+    <Fact>
+    Public Sub WeeklySlotEditedByDoubleClickIsSavedToCareer()
+        Dim career = Beside("career.mdb")
+        Exec(career, "INSERT INTO time (jh, wek, c2, 星期三上課時間) VALUES ('1','一','第一節','08:10')")
+        Exec(career, "INSERT INTO time (jh, wek, c2, 星期三上課時間) VALUES ('1','二','第一節','09:10')")
+        Dim f As New SetGrade
+        f.Show()
+        f.TabControl1.SelectedIndex = 1
+        Run(f, "TabControl1_Click", f.TabControl1, EventArgs.Empty)
+        Assert.Equal("09:10", f.Grid1.Cell(1, 6).Text)
+        f.Grid1.Cell(1, 6).SetFocus()
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).SelectMany(Function(x) x.Controls.OfType(Of TextBox)()).ToList()
+                                   box.Text = "09:30"
+                                   box.FindForm().AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Run(f, "Grid1_MouseDoubleClick", f.Grid1, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        t.Dispose()
+        Assert.Equal("09:30", f.Grid1.Cell(1, 6).Text)
+        Assert.Equal({"08:10", "09:30"}, Rows(career, "SELECT 星期三上課時間 FROM time ORDER BY wek").Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+        f.Dispose()
     End Sub
 
     ' --- the timetable ---

@@ -65,7 +65,7 @@ Public Class SetGrade
         Dim DS As DataSet
         Dim fs As String
         Dim sql As String
-        fs = Microsoft.VisualBasic.Left(TabControl1.SelectedTab.Text, 1)
+        fs = Microsoft.VisualBasic.Right(TabControl1.SelectedTab.Text, 1)
         Dim MDBname As String = Application.StartupPath & "\career.mdb"
         MyConn = New OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0;Data Source= " & MDBname)
         DS = New DataSet()
@@ -155,7 +155,7 @@ Public Class SetGrade
         Dim j As Integer = Grid1.ActiveCell.Col
         Dim jh, nj, gs, Im As String
         jh = Grid1.Cell(i, 1).Text
-        nj = Microsoft.VisualBasic.Left(TabControl1.SelectedTab.Text, 1)
+        nj = Microsoft.VisualBasic.Right(TabControl1.SelectedTab.Text, 1)
         gs = Grid1.Cell(i, 2).Text
         Im = Grid1.Cell(0, j).Text
 
@@ -169,9 +169,9 @@ Public Class SetGrade
                 '空值和原來值均不需要更新，如果對Access使用零長度字符串，可能導致錯誤
                 Dim str() As String = {"星期一上課時間", "星期二上課時間", "星期一上課時間", "星期二上課時間", "星期三上課時間", "星期四上課時間"}
                 Dim fs As String
-                ' Grid column 3 maps to str(0). For example, column 5 gives str(2). str has six
-                ' entries, which covers columns 3 to 8.
-                fs = str(j - 3)
+                ' Grid column j shows field j - 1 of the row, so column 4 (星期一上課時間) maps
+                ' to str(2) and columns 4 to 7 to the four time fields.
+                fs = str(j - 2)
                 ' The column name cannot be a parameter, so it comes from the fixed str array. Jet
                 ' parameters are positional, so the three AddWithValue calls must stay in the same
                 ' order as the ? markers.
@@ -182,9 +182,8 @@ Public Class SetGrade
                 Dim updateCMD As New OleDbCommand(updateSQL, dbConnection)
                 updateCMD.Parameters.AddWithValue("?", s)
                 updateCMD.Parameters.AddWithValue("?", jh)
-                ' The wek value is the first character of the tab caption followed by the period
-                ' cell's text.
-                updateCMD.Parameters.AddWithValue("?", nj & gs)
+                ' The wek value is the last character of the tab caption, as DataList selects it.
+                updateCMD.Parameters.AddWithValue("?", nj)
                 updateCMD.ExecuteNonQuery()
                 dbConnection.Close()
                 updateCMD.Dispose()
