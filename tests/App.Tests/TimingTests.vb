@@ -410,6 +410,31 @@ Public Class TimingTests
         Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
     End Sub
 
+    ' Etiming's Button3 (to_excel): each listed heat's timing records (SPORT_REC, by event, heat number and group)
+    ' go to the named Excel file.
+    <Fact>
+    Public Sub TimingRecordsOfTheListedHeatsAreExported()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO time_record VALUES ('男子组100米','3','12','','男子组','决赛','100米','','')")
+        Exec(meet, "INSERT INTO SPORT_REC (SPORT_ITEMID, sport_nom, id_no, SPORT_REL) VALUES ('男子组100米', 3, '12', '12.50')")
+        ModuleMain.FileDBPath = ""
+        Dim f As New Etiming
+        Run(f, "ItemList")
+        Dim xls = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".xls")
+        FormDriver.TypedFile = xls
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() Run(f, "Button3_Click", Nothing, EventArgs.Empty))
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Using s = IO.File.OpenRead(xls)
+            Dim row = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0).GetRow(1)
+            Assert.Equal({"男子组100米", "12.50", "3"}, {1, 5, 6}.Select(Function(c) row.GetCell(c).StringCellValue).ToArray())
+        End Using
+        IO.File.Delete(xls)
+        f.Dispose()
+    End Sub
+
     ' A results file: its header (男子组100米决赛3: unit 3 of that event), results from line 7 (the default).
     Private Shared Function ResultsFile(ByVal header As String, ParamArray rows() As String) As String
         Dim txt = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".txt")
