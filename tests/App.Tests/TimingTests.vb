@@ -410,8 +410,8 @@ Public Class TimingTests
         Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
     End Sub
 
-    ' Etiming's Button3 (to_excel): each listed heat's timing records (SPORT_REC, by event, heat number and group)
-    ' go to the named Excel file.
+    ' Etiming's Button3 (to_excel): each listed heat's timing records (SPORT_REC, by event, heat
+    ' number and group) go to the named Excel file.
     <Fact>
     Public Sub TimingRecordsOfTheListedHeatsAreExported()
         Dim meet = NewMeet()
