@@ -42,15 +42,13 @@ Public Class TimingTests
         Return target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).Invoke(target, args)
     End Function
 
-    ' Like FormDriver.Answering, but presses the named button of a modal dialog that has one.
-    Private Shared Sub Pressing(ByVal button As String, ByVal job As Action)
+    ' Like FormDriver.Answering (OK), but a window is answered only once it shows: time_view hides
+    ' itself while its Load opens its dialogs and builds the grid.
+    Private Shared Sub AnsweringShown(ByVal job As Action)
         Dim t As New Timer With {.Interval = 50}
         AddHandler t.Tick, Sub()
-                               For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
-                                   If Not f.Modal Then Continue For
-                                   Dim b = f.Controls.Find(button, True)
-                                   FormDriver.Shown.Add(f.Text)
-                                   If b.Length > 0 Then CType(b(0), Button).PerformClick() Else f.DialogResult = DialogResult.OK
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).Reverse().Take(1).ToList()
+                                   If f.Visible Then f.DialogResult = DialogResult.OK
                                Next
                            End Sub
         t.Start()
@@ -151,6 +149,18 @@ Public Class TimingTests
         f.Dispose()
     End Sub
 
+    ' The venue list that referee_Dialog's 设置场地名称 link opens: a renamed venue is saved.
+    <Fact>
+    Public Sub VenueRenamedInTheListIsSaved()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO 【场地名称】 (【场地名称】) VALUES ('一号馆')")
+        Dim f As New data_Dialog With {.table_name = "【场地名称】"}
+        f.Show()
+        f.Grid_referee.Cell(1, 2).Text = "二号馆"
+        FormDriver.Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        Assert.Equal("二号馆", Rows(meet, "SELECT 【场地名称】 FROM 【场地名称】")(0)(0))
+    End Sub
+
     ' SetItem: a rule picked for an event is saved at once (分组.成绩 and the entrants' 得分); OK then
     ' rewrites 积分/原始得分/预赛 events as 淘汰赛 and empties their entrants' scores.
     <Fact>
@@ -176,7 +186,7 @@ Public Class TimingTests
 
     <Fact>
     Public Sub WeeklySlotsAreListedAndClassTimesSavedToSzIni()
-        Exec(Beside("career.mdb"), "INSERT INTO time (jh, wek, c2, 星期一上課時間) VALUES ('1','星','第一節','08:10')")
+        Exec(Beside("career.mdb"), "INSERT INTO time (jh, wek, c2, 星期一上課時間) VALUES ('1','一','第一節','08:10')")
         Dim ini = Beside("sz.ini")
         Dim f As New SetGrade
         f.Show()
@@ -188,11 +198,39 @@ Public Class TimingTests
         Assert.Equal(typed, ModuleMain.GetINI("設定", "星期一上課時間", "", ini))
     End Sub
 
+    ' A double-click on a time cell of the 星期二 tab asks for the new time and writes it to that
+    ' row's column in career.mdb.
+    <Fact>
+    Public Sub WeeklySlotEditedByDoubleClickIsSavedToCareer()
+        Dim career = Beside("career.mdb")
+        Exec(career, "INSERT INTO time (jh, wek, c2, 星期三上課時間) VALUES ('1','一','第一節','08:10')")
+        Exec(career, "INSERT INTO time (jh, wek, c2, 星期三上課時間) VALUES ('1','二','第一節','09:10')")
+        Dim f As New SetGrade
+        f.Show()
+        f.TabControl1.SelectedIndex = 1
+        Run(f, "TabControl1_Click", f.TabControl1, EventArgs.Empty)
+        Assert.Equal("09:10", f.Grid1.Cell(1, 6).Text)
+        f.Grid1.Cell(1, 6).SetFocus()
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).SelectMany(Function(x) x.Controls.OfType(Of TextBox)()).ToList()
+                                   box.Text = "09:30"
+                                   box.FindForm().AcceptButton.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Run(f, "Grid1_MouseDoubleClick", f.Grid1, New MouseEventArgs(MouseButtons.Left, 2, 0, 0, 0))
+        t.Dispose()
+        Assert.Equal("09:30", f.Grid1.Cell(1, 6).Text)
+        Assert.Equal({"08:10", "09:30"}, Rows(career, "SELECT 星期三上課時間 FROM time ORDER BY wek").Cast(Of DataRow)().Select(Function(r) CStr(r(0))).ToArray())
+        f.Dispose()
+    End Sub
+
     ' --- the timetable ---
 
     ' Two days, sessions 08:00-10:00 and 14:00-16:00 in 60-minute slots, one event with id 1.
     Private Shared Function Timetable(ByVal meet As String) As time_view
-        Exec(meet, "INSERT INTO dates (begindate, enddate) VALUES ('2026-05-01','2026-05-02')")
+        Exec(meet, "UPDATE dates SET begindate='2026-05-01', enddate='2026-05-02'")
         Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
         Exec(meet, "INSERT INTO folder_qx (items_date) VALUES ('')")
@@ -200,14 +238,40 @@ Public Class TimingTests
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next
-        ' time_view is not shown (its Shown runs gettimes, whose SQL is empty in the given code): the
-        ' routines that Load, the buttons and the menu run are called as they call them.
+        ' time_view is not shown here (TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid shows it):
+        ' the routines that Load, the buttons and the menu run are called as they call them.
         Dim tv As New time_view
         Run(tv, "Grid1_Load", tv.Grid1, EventArgs.Empty)
         Run(tv, "load_time")
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "grid_start"))
         Return tv
     End Function
+
+    ' The main window's nav label opens the timetable on a new meet with one event: referee_Dialog
+    ' (no itembasic yet) and SetHDW (the template's empty dates row) are answered OK, and the window
+    ' builds its grid from the picked days (SetHDW's default: today to today + 3), the sessions and
+    ' the events.
+    <Fact>
+    Public Sub TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
+        Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
+        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
+        ModuleMain.timeJG = 60
+        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
+            IO.File.Delete(f)
+        Next
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim main = forms.GetType().GetProperty("SpcmsMain").GetValue(forms)
+        Dim tv = CType(forms.GetType().GetProperty("time_view").GetValue(forms), time_view)
+        Dim built As String() = Nothing
+        AddHandler tv.FormClosing, Sub() built = Enumerable.Range(0, tv.Grid1.Cols).Select(Function(c) tv.Grid1.Cell(1, c).Text & "/" & tv.Grid1.Cell(0, c).Text).ToArray()
+        AnsweringShown(Sub() Run(main, "Label33_Click", Nothing, EventArgs.Empty))
+        Dim days = Rows(meet, "SELECT begindate, enddate FROM dates")
+        Assert.Equal(1, days.Count)
+        Assert.Equal(Today.AddDays(3), CDate(days(0)(1)))
+        Assert.Equal({"游泳/项目", "一号馆/场地", Format(Today, "yyyy-MM-dd") & "/日期", "/08:00"}, built.Skip(2).Take(4).ToArray())
+    End Sub
 
     Private Shared Sub Book(ByVal tv As time_view, ByVal text As String, ByVal c1 As Integer, ByVal c2 As Integer)
         tv.Grid1.Locked = False
@@ -344,6 +408,31 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() Run(main, "Label46_Click", Nothing, EventArgs.Empty))
         Assert.Equal(1, FormDriver.Shown.Count)
         Assert.False(Application.OpenForms.OfType(Of Etiming)().Any())
+    End Sub
+
+    ' Etiming's Button3 (to_excel): each listed heat's timing records (SPORT_REC, by event, heat
+    ' number and group) go to the named Excel file.
+    <Fact>
+    Public Sub TimingRecordsOfTheListedHeatsAreExported()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO time_record VALUES ('男子组100米','3','12','','男子组','决赛','100米','','')")
+        Exec(meet, "INSERT INTO SPORT_REC (SPORT_ITEMID, sport_nom, id_no, SPORT_REL) VALUES ('男子组100米', 3, '12', '12.50')")
+        ModuleMain.FileDBPath = ""
+        Dim f As New Etiming
+        Run(f, "ItemList")
+        Dim xls = IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName() & ".xls")
+        FormDriver.TypedFile = xls
+        Try
+            FormDriver.Answering(DialogResult.OK, Sub() Run(f, "Button3_Click", Nothing, EventArgs.Empty))
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Using s = IO.File.OpenRead(xls)
+            Dim row = New NPOI.HSSF.UserModel.HSSFWorkbook(s).GetSheetAt(0).GetRow(1)
+            Assert.Equal({"男子组100米", "12.50", "3"}, {1, 5, 6}.Select(Function(c) row.GetCell(c).StringCellValue).ToArray())
+        End Using
+        IO.File.Delete(xls)
+        f.Dispose()
     End Sub
 
     ' A results file: its header (男子组100米决赛3: unit 3 of that event), results from line 7 (the default).

@@ -20,6 +20,7 @@ CREATE TABLE "C单位名称表" ("ID" TEXT, "姓名" TEXT, "组别" TEXT, "项�
 CREATE TABLE "dataitem" ("instr" TEXT, "c1" TEXT);
 CREATE TABLE "Date_Ttime" ("Group_name" TEXT, "item_time" TEXT, "Date" TEXT);
 CREATE TABLE "dates" ("begindate" TEXT, "enddate" TEXT);
+INSERT INTO "dates" VALUES (NULL, NULL);
 CREATE TABLE "dw" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "单位编号" TEXT, "单位名称" TEXT);
 CREATE TABLE "delsch" ("c0" TEXT, "c1" TEXT);
 CREATE TABLE "emptyfield" ("fname" TEXT, "yesno" BOOLEAN);
@@ -125,7 +126,7 @@ CREATE TABLE "sp_game" ("team1" TEXT, "team2" TEXT, "iresult" TEXT, "ihalfdpl" T
 CREATE TABLE "sp_game_his" ("gtype" TEXT, "gdate" TEXT, "gtime" TEXT, "team1" TEXT, "team2" TEXT, "iremark1" TEXT, "iremark2" TEXT, "iresult" TEXT, "ihalfdpl" TEXT, "iname" TEXT, "itype" TEXT);
 CREATE TABLE "spcms" ("IName" TEXT, "GroupNo" TEXT, "IDNo" TEXT, "codeg" TEXT, "order1" INTEGER);
 CREATE TABLE "spda" ("ids" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT);
-CREATE TABLE "SPORT_REC" ("SPORT_ITEMID" TEXT, "sport_nom" TEXT, "id_no" TEXT, "SPORT_REL" TEXT, "COEFFICIENT" TEXT, "SPORT_LAP" TEXT, "SPORT_GROUP" TEXT);
+CREATE TABLE "SPORT_REC" ("SPORT_ITEMID" TEXT, "sport_nom" DOUBLE, "id_no" TEXT, "SPORT_REL" TEXT, "COEFFICIENT" TEXT, "SPORT_LAP" TEXT, "SPORT_GROUP" TEXT);
 CREATE TABLE "sportifo" ("Sportifo" TEXT, "flock" BOOLEAN, "Password" TEXT, "sportpd" TEXT, "sportwd" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT, "sporttype" TEXT, "SportCD" TEXT, "SportJFFS" TEXT);
 CREATE TABLE "sportinfo" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT);
 CREATE TABLE "SportRC" ("name" TEXT);
@@ -173,7 +174,7 @@ CREATE TABLE "wwwwwww" ("NUM" INTEGER PRIMARY KEY AUTOINCREMENT, "CHN" TEXT, "CH
 CREATE TABLE "xmlb" ("LB" TEXT, "Xm" TEXT, "xmje" TEXT, "BXLX" TEXT, "JBDWMC" TEXT, "ch" TEXT);
 CREATE TABLE "zctrack" ("zcnum" TEXT, "zctrack1" TEXT, "zctrack2" TEXT, "zctrack3" TEXT, "memo" TEXT);
 CREATE TABLE "【参赛裁判】" ("【裁判名称】" TEXT, "【裁判身份】" TEXT);
-CREATE TABLE "【场地名称】" ("id" TEXT, "【场地名称】" TEXT);
+CREATE TABLE "【场地名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "【场地名称】" TEXT);
 CREATE TABLE "【比赛通知】" ("item_01id" TEXT, "EnableArrangeReferee" BOOLEAN, "referee" TEXT, "表" TEXT);
 CREATE TABLE "【裁判名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "name" TEXT, "场地名称" TEXT);
 CREATE TABLE "【裁判设置】" ("id" INTEGER, "name" TEXT, "description" TEXT, "name_index" INTEGER, "description_index" INTEGER, "bl_havengotgroups" BOOLEAN);
