@@ -1025,10 +1025,10 @@ Namespace FlexCell
                             Dim state As Drawing2D.GraphicsState = g.Save()
                             g.TranslateTransform(inner.Left, inner.Bottom)
                             g.RotateTransform(-90)
-                            g.DrawString(text, CellFont(row, col), br, New RectangleF(0, 0, inner.Height, inner.Width), sf)
+                            DrawText(g, text, CellFont(row, col), br, New RectangleF(0, 0, inner.Height, inner.Width), sf, forPrint)
                             g.Restore(state)
                         Else
-                            g.DrawString(text, CellFont(row, col), br, inner, sf)
+                            DrawText(g, text, CellFont(row, col), br, inner, sf, forPrint)
                         End If
                     End Using
                 End Using
@@ -1048,6 +1048,23 @@ Namespace FlexCell
             If active AndAlso DisplayFocusRect AndAlso Focused Then
                 ControlPaint.DrawFocusRectangle(g, Rectangle.Inflate(rect, -1, -1))
             End If
+        End Sub
+
+        ''' <summary>Mono's print surface places text as if the page unit were points, whatever it is: a list printed
+        ''' in 1/100 inch loses its text (each cell's lands off the cell and is clipped away). On paper the text is
+        ''' drawn with the page unit in points, the world scaled to 1/100 inch and the font enlarged by as much.</summary>
+        Friend Sub DrawText(g As Graphics, text As String, font As Font, br As Brush, rect As RectangleF, sf As StringFormat, forPrint As Boolean)
+            If Not (forPrint AndAlso onPaper) Then
+                g.DrawString(text, font, br, rect, sf)
+                Return
+            End If
+            Dim state As Drawing2D.GraphicsState = g.Save()
+            g.PageUnit = GraphicsUnit.Point
+            g.ScaleTransform(0.72F, 0.72F, Drawing2D.MatrixOrder.Append)
+            Using f As New Font(font.FontFamily, font.Size / 0.72F, font.Style, font.Unit)
+                g.DrawString(text, f, br, rect, sf)
+            End Using
+            g.Restore(state)
         End Sub
 
         Private Shared Sub DrawEdge(g As Graphics, style As LineStyleEnum, x1 As Integer, y1 As Integer, x2 As Integer, y2 As Integer)

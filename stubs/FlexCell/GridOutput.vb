@@ -264,6 +264,9 @@ Namespace FlexCell
 #End Region
 
 #Region "Printing"
+        ' Whether the page being drawn goes to a printer (not to the preview).
+        Private onPaper As Boolean
+
         ''' <summary>Draws one page from row nextRow on; returns whether rows remain.</summary>
         Private Function PrintPage(g As Graphics, bounds As Rectangle, ByRef nextRow As Integer, pageNo As Integer) As Boolean
             Dim colsOut As List(Of Integer) = ShownCols()
@@ -271,9 +274,9 @@ Namespace FlexCell
             Dim scale As Single = If(tableW > bounds.Width, CSng(bounds.Width / tableW), 1.0F)
             Using f As New Font(DefaultFont.FontFamily, 10)
                 Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Far}
-                    If mPageSetup.CenterHeader <> "" Then g.DrawString(mPageSetup.CenterHeader, f, Brushes.Black, New RectangleF(bounds.Left, 0, bounds.Width, bounds.Top - 4), sf)
+                    If mPageSetup.CenterHeader <> "" Then DrawText(g, mPageSetup.CenterHeader, f, Brushes.Black, New RectangleF(bounds.Left, 0, bounds.Width, bounds.Top - 4), sf, True)
                     sf.LineAlignment = StringAlignment.Near
-                    If mPageSetup.CenterFooter <> "" Then g.DrawString(mPageSetup.CenterFooter, f, Brushes.Black, New RectangleF(bounds.Left, bounds.Bottom + 4, bounds.Width, 40), sf)
+                    If mPageSetup.CenterFooter <> "" Then DrawText(g, mPageSetup.CenterFooter, f, Brushes.Black, New RectangleF(bounds.Left, bounds.Bottom + 4, bounds.Width, 40), sf, True)
                 End Using
             End Using
             Dim x0 As Single = bounds.Left
@@ -340,6 +343,7 @@ Namespace FlexCell
                                        End Sub
             AddHandler doc.PrintPage, Sub(s As Object, e As PrintPageEventArgs)
                                           pageNo += 1
+                                          onPaper = Not doc.PrintController.IsPreview
                                           e.HasMorePages = PrintPage(e.Graphics, e.MarginBounds, nextRow, pageNo)
                                       End Sub
             Return doc

@@ -283,15 +283,17 @@ Public Class ListsTests
     End Sub
 
     ' Printing a list goes to the default printer (.ci/run installs CUPS with a PDF printer, which writes
-    ' ~/PDF/*.pdf); the preview shows the list without a message.
+    ' ~/PDF/*.pdf, read back with pdftotext): the cells' text is printed; the preview shows the list without a message.
     <Fact>
     Public Sub ListIsPrintedAndPreviewed()
         Dim pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf").Length, 0)
         Using f As New ItemCheck
-            f.Grid1.Rows = 3
-            f.Grid1.Cols = 3
-            f.Grid1.Cell(1, 1).Text = "张三"
+            f.Grid1.Rows = 11
+            f.Grid1.Cols = 4
+            For r = 1 To 10
+                f.Grid1.Cell(r, 3).Text = "张三" & r
+            Next
             FormDriver.Said.Clear()
             FormDriver.Shown.Clear()
             Answering(DialogResult.OK, Sub() Run(f, "mnuPrint_Click"))
@@ -304,6 +306,11 @@ Public Class ListsTests
             Threading.Thread.Sleep(200)
         End While
         Assert.Equal(before + 1, Directory.GetFiles(pdfs, "*.pdf").Length)
+        Dim pdf = Directory.GetFiles(pdfs, "*.pdf").OrderBy(Function(x) IO.File.GetLastWriteTime(x)).Last()
+        Using p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim printed = p.StandardOutput.ReadToEnd()
+            Assert.All(Enumerable.Range(1, 10), Sub(r) Assert.Contains("张三" & r, printed))
+        End Using
     End Sub
 
     ' Page setup (with CheckBox1 ticked) starts from sports.ini, shows the dialog and keeps the paper and margins there.
