@@ -83,9 +83,9 @@ Public Class ListsTests
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "1", "", "张三", "100米-09:00", "0101", "甲组", "预赛")
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "2", "", "李四", "100米-09:00", "0102", "甲组", "预赛")
         IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), "赛会管理.mdb"), Manage, True)
-        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米-09:00", "", "", "80，80", "30",
+        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米-09:00", "", "80，80", "30",
              Layout.Replace("一", "{组别名称}{项目名称}{项目顺序}") & "?" & Layout.Replace("一", "{不定}"), "", "20",
-             Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "")
+             Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "", "")
         Dim f As New ItemCheck
         f.ComboBoxGroup.Text = "甲组"
         f.ComboBoxItem.Text = "100米-09:00"
@@ -108,12 +108,13 @@ Public Class ListsTests
                                    End Sub)
     End Sub
 
-    ' The check-in/start list (gridshow1, run by Find) stops at its first query: it names 入场表 outside
-    ' its FROM, with columns 入场表 lacks, so it ends in "操作失败" with only the fixed row (original SQL).
+    ' The check-in/start list (gridshow1, run by Find): the round's entrants laid out by the event's layout.
     <Fact>
-    Public Sub StartListStopsAtItsFirstQuery()
+    Public Sub StartListLaysOutTheEntries()
+        FormDriver.Said.Clear()
         Using f = StartList()
-            Assert.Equal(1, f.Grid1.Rows)
+            Assert.Empty(FormDriver.Said)
+            Assert.Equal({"|", "甲组100米-09:00预赛|100米", "张三|0101", "李四|0102", "完|"}, Enumerable.Range(0, f.Grid1.Rows).Select(Function(r) String.Join("|", Enumerable.Range(1, f.Grid1.Cols - 1).Select(Function(c) f.Grid1.Cell(r, c).Text))))
         End Using
     End Sub
 

@@ -63,7 +63,7 @@ Namespace drareno
                 myDataSet = New DataSet()
                 oleDbConnection1.Open()
 
-                OleDbCommand = New System.Data.OleDb.OleDbDataAdapter("Select 项目名称 from 项目 where  项目  =  入场表.项目 and 入场表.项目  =  ? and 入场表.组别 = ?", oleDbConnection1)
+                OleDbCommand = New System.Data.OleDb.OleDbDataAdapter("Select 项目名称 from 项目, 入场表 where  项目  =  入场表.参赛项名称 and 入场表.参赛项名称  =  ? and 入场表.参赛组别 = ?", oleDbConnection1)
                 ' Positional parameters: the item value goes first and the group value second,
                 ' matching the order of the ? markers.
                 OleDbCommand.SelectCommand.Parameters.AddWithValue("@item", ItemName)
@@ -80,9 +80,8 @@ Namespace drareno
                     all_xiugai = System.Windows.Forms.Application.StartupPath + "\赛会管理.mdb"
                     ' This fallback runs when the entry database gives no event type. ItemName is
                     ' split at its first "(": "跳远(甲组)" gives "跳远" and "甲组)", and the right part
-                    ' keeps the closing bracket. A name without "(" makes Left receive -1 and
-                    ' throw, which ends in the outer handler.
-                    item_f = Microsoft.VisualBasic.Left(ItemName, InStr(ItemName, "(", CompareMethod.Binary) - 1)
+                    ' keeps the closing bracket. A name without "(" gives the whole name to both.
+                    item_f = Split(ItemName, "(")(0)
                     item_r = Microsoft.VisualBasic.Right(ItemName, Len(ItemName) - InStr(ItemName, "(", CompareMethod.Binary))
                     connT = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + all_xiugai)
                     connT.Open()
@@ -1403,7 +1402,7 @@ Namespace drareno
                 ToolStripProgressBar1.Visible = False
             Catch ex As Exception
                 ' Any failure not caught above ends here, with the sheet as far as it got: a name
-                ' without "(" or "-", a null column, or a non-numeric width or height.
+                ' without "-", a null column, or a non-numeric width or height.
                 MsgBox("操作失败", vbCritical + vbOKOnly, "系统信息提示")
             End Try
             t.Abort()
