@@ -373,12 +373,12 @@ Public Class ResultsTests
     <Fact>
     Public Sub PrintedResultsLayOutTheRound()
         Dim file = Meet()
-        ModuleMain.ItemSequence = "主推单品J1"
+        ModuleMain.ItemSequence = "决赛"
         ModuleMain.ItemLQMC = 8
         ModuleMain.WriteINI("print", "是否定制纸", "False", Beside("设置/系统配置.ini"))
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
-        Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?)",
-             "0101", "1", "一中", "11.2", "100米", "甲组", "8", "主推单品J1")
+        Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Sku_Recommend, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?,?)",
+             "0101", "1", "一中", "11.2", "1", "100米", "甲组", "8", "决赛")
         Dim f As New Itemprocess()
         ' The dialog is the program's default instance (My.Forms).
         Dim forms = GetType(ItemProPrint).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
@@ -387,7 +387,7 @@ Public Class ResultsTests
             f.Show()
             Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())
             Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
-            Assert.Contains("0101|张一|一中|11.2||否", RowTexts(p.Grid1))
+            Assert.Contains("0101|张一|一中|11.2||1", RowTexts(p.Grid1))
             ' The dialog has closed: its OK handler is raised on it as the button would.
             Previews(Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
         Finally

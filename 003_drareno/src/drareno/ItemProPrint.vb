@@ -62,7 +62,7 @@ Public Class ItemProPrint
         DBdat = New DataSet
         ItemLQMC = CInt(Int(NumericUpDown1.Value)) '每行显示
         DbCommind.Open()
-        myDataAdapter = New OleDbDataAdapter("select Item_Sku_no ,Item_Sku_TradeName ,Item_Sku_Brand_Goods_Name ,Item_Sku_Retail_Price,Item_Sku_Member_Price_Desc,item_Sku_Member_Price,Item_Sku_Description from 单品明细表 where Item_Name=? and Group_Name=? and Item_LQMC=? and Item_Sequence=?  order by Item_Sequence ", DbCommind)
+        myDataAdapter = New OleDbDataAdapter("select Item_Sku_no ,Item_Sku_TradeName ,Item_Sku_Brand_Goods_Name ,Item_Sku_Retail_Price,Item_Sku_Member_Price_Desc,item_Sku_Member_Price,Item_Sku_Description,Item_Sku_Recommend from 单品明细表 where Item_Name=? and Group_Name=? and Item_LQMC=? and Item_Sequence=?  order by Item_Sequence ", DbCommind)
         ' OLE DB binds ? placeholders by position, not by name, so these calls must stay in the
         ' same order as the placeholders in the SQL.
         myDataAdapter.SelectCommand.Parameters.AddWithValue("@Item_Name", If(ModuleMain.ItemName, ""))
@@ -76,7 +76,7 @@ Public Class ItemProPrint
         ' query, which ignores Item_LQMC, are added after the first ones, and all of them are laid
         ' out.
         If CheckBoxFG.Checked Then
-            myDataAdapter = New OleDbDataAdapter("select Item_Sku_no ,Item_Sku_TradeName ,Item_Sku_Brand_Goods_Name ,Item_Sku_Retail_Price,Item_Sku_Member_Price_Desc,item_Sku_Member_Price,Item_Sku_Description from 单品明细表 where Item_Name=? and Group_Name=? and Item_Sequence=? ", DbCommind)
+            myDataAdapter = New OleDbDataAdapter("select Item_Sku_no ,Item_Sku_TradeName ,Item_Sku_Brand_Goods_Name ,Item_Sku_Retail_Price,Item_Sku_Member_Price_Desc,item_Sku_Member_Price,Item_Sku_Description,Item_Sku_Recommend from 单品明细表 where Item_Name=? and Group_Name=? and Item_Sequence=? ", DbCommind)
             myDataAdapter.SelectCommand.Parameters.AddWithValue("@Item_Name", If(ModuleMain.ItemName, ""))
             myDataAdapter.SelectCommand.Parameters.AddWithValue("@Group_Name", If(ModuleMain.GroupName, ""))
             myDataAdapter.SelectCommand.Parameters.AddWithValue("@Item_Sequence", If(ModuleMain.ItemSequence, ""))
@@ -646,7 +646,7 @@ Public Class ItemProPrint
         DBdat = New DataSet
         ItemLQMC = CInt(Int(NumericUpDown1.Value)) '每行显示
         DbCommind.Open()
-        myDataAdapter = New OleDbDataAdapter("select Item_Sku_no ,Item_Sku_TradeName ,Item_Sku_Brand_Goods_Name ,Item_Sku_Retail_Price,Item_Sku_Member_Price_Desc,item_Sku_Member_Price,Item_Sku_Description from 单品明细表 where Item_Name=? and Group_Name=? and Item_LQMC=? Order by Item_Group, ID_SKU", DbCommind)
+        myDataAdapter = New OleDbDataAdapter("select Item_Sku_no ,Item_Sku_TradeName ,Item_Sku_Brand_Goods_Name ,Item_Sku_Retail_Price,Item_Sku_Member_Price_Desc,item_Sku_Member_Price,Item_Sku_Description,Item_Sku_Recommend from 单品明细表 where Item_Name=? and Group_Name=? and Item_LQMC=? Order by Item_Group, ID_SKU", DbCommind)
         myDataAdapter.SelectCommand.Parameters.AddWithValue("@Item_Name", If(ModuleMain.AllItem_Name, ""))
         myDataAdapter.SelectCommand.Parameters.AddWithValue("@Group_Name", If(ModuleMain.GroupName, ""))
         myDataAdapter.SelectCommand.Parameters.AddWithValue("@Item_LQMC", ModuleMain.ItemLQMC)

@@ -181,7 +181,7 @@ CREATE TABLE "分组" ("IA组别" TEXT, "IB项目" TEXT, "成绩" TEXT);
 CREATE TABLE "单位ID编号表" ("单位简称" TEXT, "单位ID编号" TEXT, "项目编号" TEXT, "单位编号" TEXT);
 CREATE TABLE "单位报名表" ("性别" TEXT);
 CREATE TABLE "单位项目编号表" ("项目编号" DOUBLE, "单位ID编号" DOUBLE, "报名编号" TEXT);
-CREATE TABLE "单品明细表" ("Item_Sku_no" TEXT, "Item_Sku_TradeName" TEXT, "Item_Sku_Brand_Goods_Name" TEXT, "Item_Sku_Retail_Price" TEXT, "Item_Sku_Member_Price_Desc" TEXT, "item_Sku_Member_Price" TEXT, "Item_Sku_Description" TEXT, "Item_Name" TEXT, "Group_Name" TEXT, "Item_LQMC" TEXT, "Item_Sequence" TEXT, "Item_Group" TEXT, "ID_SKU" TEXT);
+CREATE TABLE "单品明细表" ("Item_Sku_no" TEXT, "Item_Sku_TradeName" TEXT, "Item_Sku_Brand_Goods_Name" TEXT, "Item_Sku_Retail_Price" TEXT, "Item_Sku_Member_Price_Desc" TEXT, "item_Sku_Member_Price" TEXT, "Item_Sku_Description" TEXT, "Item_Sku_Recommend" TEXT, "Item_Name" TEXT, "Group_Name" TEXT, "Item_LQMC" TEXT, "Item_Sequence" TEXT, "Item_Group" TEXT, "ID_SKU" TEXT);
 CREATE TABLE "器材购买" ("使用单位" TEXT, "姓名" TEXT, "性别" TEXT, "身份证号" TEXT, "运动项目" TEXT, "证书编号" TEXT, "代表单位" TEXT, "运动员编号" TEXT, "号码服组" TEXT);
 CREATE TABLE "基础设置" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "女子报名表" ("姓名" TEXT, "项目代号" TEXT, "参赛单位" TEXT);
