@@ -252,7 +252,7 @@ Public Class ResultsTests
         Assert.Equal("9.5", ModuleKey_Convert.dec_cj_num("", 9.5))
         Assert.Equal("12.5", ModuleKey_Convert.get_cj_num("12.5"))
     End Sub
-    ' Certificates: the round's placed athletes (the event's own result table) are merged into the
+    ' Certificates: the round's first places (the event's own result table) are merged into the
     ' Word template named in lrxm.ini, one copy per athlete, saved as jz_test.doc.
     <Fact>
     Public Sub CertificatesMergeThePlacesIntoTheTemplate()
@@ -261,7 +261,9 @@ Public Class ResultsTests
         ModuleMain.ItemName = "跳远"
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "create table [跳远_甲组] (c0 text, c1 text, c2 double, c3 integer, c4 text, c5 text, c6 text, ModSequence integer)")
-        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0101", "1", 11.2, 1, "个人", "一中", "", 4)
+        Exec(file, "insert into au (name, id) values (?, ?)", "李二", "2")
+        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0101", "1", 11.2, 1, "个人", "一中", "", 1)
+        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0102", "2", 10.8, 2, "个人", "二中", "", 2)
         Dim template = Beside("jz_mb_test.docx")
         Dim doc As New NPOI.XWPF.UserModel.XWPFDocument()
         For Each name In {"项目名称", "数据类型"}
@@ -286,6 +288,8 @@ Public Class ResultsTests
             Dim text = String.Join("|", New NPOI.XWPF.UserModel.XWPFDocument(fs).Paragraphs.Select(Function(p) p.Text))
             Assert.Contains("张一", text)
             Assert.Contains("第一名", text)
+            Assert.Contains("李二", text)
+            Assert.Contains("第二名", text)
         End Using
     End Sub
 

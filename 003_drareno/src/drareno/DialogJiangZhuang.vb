@@ -75,7 +75,7 @@ Public Class DialogJiangZhuang
         OleDbconnection.Open()
 
         dataadapter = New OleDb.OleDbDataAdapter("Select * from " & ItemName & "_" & GroupName & _
-                                          " WHERE ModSequence = " & numb + 1 & " ORDER BY ModSequence", OleDbconnection)
+                                          " WHERE ModSequence < " & numb + 1 & " ORDER BY ModSequence", OleDbconnection)
         Dim AllPhotoNames As String = Get_ItemCJGS(ItemName, GroupName)
 
         dataadapter.Fill(dataset, "MyTable")
