@@ -290,18 +290,20 @@ Public Class SetupDialogTests
         Assert.Equal("七项全能", Rows(db, "select c2 from Items where c1=?", "01")(0)(0))
     End Sub
 
-    ' Heats and lanes: the heats of an event are found, merged into one run, given lanes from the middle out and saved.
+    ' Heats and lanes: the group's events are listed, the heats of an event are found, merged into one run, given
+    ' lanes from the middle out (8 lanes) and saved, each to its own row.
     <Fact>
     Public Sub HeatsGetLanesFromTheMiddle()
         Dim file = NewMeet()
-        Exec(file, "insert into itemnames (itemgroup, itemname, isgroup, itemtype) values (?, ?, ?, ?)", "甲组", "100米", "8", "1")
+        Exec(file, "insert into itemnames (itemgroup, itemname, isgroup, itemtype, sportpd) values (?, ?, ?, ?, ?)", "甲组", "100米", "False", "径赛", "8")
         For Each s In {"1", "2", "3"}
             Exec(file, "insert into items (itemname, itemtype, itemsequence, itemtext, itemtext2, itemplay) values (?, ?, ?, ?, ?, ?)", "100米", "甲组", s, "", "", "")
         Next
         Using f As New ItemDcEdit
             f.Show()
             f.ComboBoxGroup.Text = "甲组"
-            f.ComboBoxItem.Text = "100米"
+            GetType(ItemDcEdit).GetMethod("ComboBoxGroup_SelectedIndexChanged", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.ComboBoxGroup, EventArgs.Empty})
+            Assert.Equal({"100米"}, f.ComboBoxItem.Items.Cast(Of String)())
             f.ComboBoxItemType.Text = "1"
             f.ButtonFind.PerformClick()
             Assert.Equal(4, f.Grid1.Rows)
@@ -309,9 +311,7 @@ Public Class SetupDialogTests
             Assert.Equal({"1A01", "4", "5", "3"}, {f.Grid1.Cell(1, 4).Text, f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
             Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
         End Using
-        ' The save writes the heat of the chosen run.
-        Dim r = Rows(file, "select itemplay, itemplaytouid from items where itemsequence=?", "1")(0)
-        Assert.Equal({"1A01", "4"}, {CStr(r(0)), CStr(r(1))})
+        Assert.Equal({"1A01|4", "1A01|5", "1A01|3"}, Rows(file, "select itemplay, itemplaytouid from items order by itemsequence").Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1)))
     End Sub
 
     ' Find in the grid: the next cell of the main window's grid holding the text gets the focus.

@@ -227,9 +227,9 @@ Public Class ItemDcEdit
                 ModuleMain.SportPD = 8
 
             Else
-                ' The first selected column, isgroup, supplies SportPD here. ButtonHB_Click uses
+                ' The third selected column, sportpd, supplies SportPD here. ButtonHB_Click uses
                 ' SportPD both as the PaoDao index and as the point limit.
-                ModuleMain.SportPD = MyDs.Tables("players").Rows(0).Item(0)
+                ModuleMain.SportPD = MyDs.Tables("players").Rows(0).Item(2)
             End If
 
 
@@ -374,7 +374,7 @@ Public Class ItemDcEdit
         For i = 0 To Grid1.Rows - 1
             If Trim(Grid1.Cell(i, 1).Text) <> "" Then
                 iid = Trim(Grid1.Cell(i, 1).Text)
-                StrSQL = "UPDATE items SET itemplay=?,itemplaytouid=? Where itemsequence=? AND itemname=? AND itemtype=? AND itemsequence=? ORDER BY itemsequence ASC"
+                StrSQL = "UPDATE items SET itemplay=?,itemplaytouid=? Where itemsequence=? AND itemname=? AND itemtype=? ORDER BY itemsequence ASC"
                 ' The connection is opened and closed once per row.
                 myConn2.Open()
 
@@ -384,7 +384,6 @@ Public Class ItemDcEdit
                 MyCommand.Parameters.AddWithValue("?", iid)
                 MyCommand.Parameters.AddWithValue("?", ModuleMain.ItemName)
                 MyCommand.Parameters.AddWithValue("?", ModuleMain.GroupName)
-                MyCommand.Parameters.AddWithValue("?", ModuleMain.ItemSequence)
                 MyCommand.ExecuteNonQuery()
                 MyCommand = Nothing
                 myConn2.Close()

@@ -71,7 +71,7 @@ CREATE TABLE "itemmasterfile" ("BrandCode" TEXT, "ItemNo" TEXT, "BrandName" TEXT
 CREATE TABLE "ItemMC" ("bz" TEXT, "orgcode" TEXT, "scbz" TEXT, "lqmc" TEXT, "bzs" TEXT, "zblx" TEXT);
 CREATE TABLE "ItemName" ("Max_num" TEXT, "Item" TEXT, "Item_name" TEXT, "Remark" TEXT);
 CREATE TABLE "itemnamedefine" ("ItemName" TEXT, "unit2" TEXT, "itemid" TEXT, "sports" TEXT, "itemno" TEXT);
-CREATE TABLE "itemnames" ("itemgroup" TEXT, "itemname" TEXT, "isgroup" TEXT, "itemtype" TEXT, "sportpd" TEXT);
+CREATE TABLE "itemnames" ("itemname" TEXT, "itemtype" TEXT, "itemgroup" TEXT, "isgroup" TEXT, "sportpd" TEXT);
 CREATE TABLE "ItemProgam" ("Article_num" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "Item_num" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
 CREATE TABLE "itemprop" ("项目类别" TEXT, "项目序号" TEXT, "项目名称" TEXT, "NNNN1" TEXT, "IID" TEXT, "INME" TEXT, "ILTM" TEXT, "ICLA" TEXT, "ICSO" INTEGER, "IPNM" TEXT, "IPCD" TEXT, "IRRE" TEXT, "IPRO" TEXT, "ILID" TEXT);
 CREATE TABLE "ItemResult" ("schoolname" TEXT, "Sex" TEXT, "class" TEXT, "No" INTEGER);
