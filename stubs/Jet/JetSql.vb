@@ -185,7 +185,7 @@ Namespace Global.System.Data.OleDb
             Dim t = Lex(sql)
             Dim first = NextSig(t, -1)
             ' Jet lets an UPDATE end in ORDER BY and ignores it; SQLite rejects it.
-            If Up(t, first) = "UPDATE" Then DropOrderBy(t)
+            If Up(t, first) = "UPDATE" Then DropOrderBy(t) : DropSetQualifiers(t)
             For Each x In t
                 If files IsNot Nothing AndAlso x.Kind = "b"c AndAlso x.Text.StartsWith("[;database=", StringComparison.OrdinalIgnoreCase) Then
                     Dim f = x.Text.Substring(11, x.Text.Length - 12)
@@ -256,6 +256,19 @@ Namespace Global.System.Data.OleDb
             Next
             Return Join(t) & tail.ToString()
         End Function
+
+        ' Jet takes table.column as the column that an UPDATE sets; SQLite only the bare column.
+        Private Sub DropSetQualifiers(t As List(Of Tok))
+            Dim inSet = False
+            For i = 0 To t.Count - 1
+                If Up(t, i) = "SET" Then inSet = True
+                If Up(t, i) = "WHERE" Then Exit For
+                Dim dot = NextSig(t, i)
+                If inSet AndAlso (t(i).Kind = "w"c OrElse t(i).Kind = "b"c) AndAlso Txt(t, dot) = "." AndAlso Txt(t, NextSig(t, NextSig(t, dot))) = "=" Then
+                    t(i).Text = "" : t(dot).Text = ""
+                End If
+            Next
+        End Sub
 
         Private Sub DropOrderBy(t As List(Of Tok))
             Dim depth = 0

@@ -331,18 +331,67 @@ Public Class ListsTests
         Assert.Contains("marginBottom=3", text)
     End Sub
 
-    ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults), then
-    ' stops at hasNullDateTime's query, which is a placeholder in the original ("<SQL_NULL_DATETIME>"), before
-    ' its licence check and before it touches the main window's help text.
+    ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults); a
+    ' timetable row without a start time turns the schedule order off; past its licence check it puts its
+    ' help into the main window.
     <Fact>
-    Public Sub ProgramBookLoadStopsAtItsPlaceholderQuery()
-        NewMeet()
+    Public Sub ProgramBookLoadTakesTheTimetable()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into Programe (ProgFrom, DayNumber) values (?, ?)", "P1", "1")
+        Exec(meet, "insert into TimeList (ProgScatherNo, TimeList) values (?, ?)", "P1", "100米")
         Using f As New ItemProgamList
-            Dim e = Assert.Throws(Of TargetInvocationException)(Sub() Run(f, "ItemProgamList_Load"))
-            Assert.Equal("OleDbException", e.InnerException.GetType().Name)
+            Run(f, "ItemProgamList_Load")
             Assert.Equal({18D, 12D, 14D, 9D, 9D}, {f.NumericUpDown1.Value, f.NumericUpDown2.Value, f.NumericUpDown5.Value, f.NumericUpDown3.Value, f.NumericUpDown4.Value})
             Assert.Equal({"20", "Order from Group"}, {f.ComboBox1.Text, f.BSort.Text})
-            Assert.False(f.ProgressBar1.Visible)
+            Assert.True(f.RadioButton3.Checked AndAlso Not f.RadioButton4.Checked)
+            Assert.StartsWith("导入：", CType(DefaultForm("SpcmsMain"), SpcmsMain).textboxhelp.Text)
+        End Using
+    End Sub
+
+    ' The program book in Word: the number list heads each unit's block with its athletes' numbers (UserInfo
+    ' read by position: No first, SchoolName last), and the timetable lists the races by day and start time.
+    <Fact>
+    Public Sub ProgramBookInWordListsNumbersAndTimetable()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into UserInfo (No, ClassName, Sex, SchoolName) values (?, ?, ?, ?)", 7, "初一", "男", "一中")
+        Exec(meet, "insert into ItemResult (schoolname, Sex, class, No, c5) values (?, ?, ?, ?, ?)", "一中", "男", "初一", 7, "100米")
+        Exec(meet, "insert into Programe (ProgFrom, DayNumber) values (?, ?)", "P1", "1")
+        Exec(meet, "insert into TimeList (c0, c1, c2, c3, c5, c6, TimeFrom, c9, ProgScatherNo, TimeList) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "径赛", "甲组", "1", "第一天", "100", "1", "09:00", "奖", "P1", "100米")
+        Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
+        ' A meet opened in the by-unit layout (as File>Open sets it for such a file).
+        ModuleMain.ProUnitItem = False
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = True
+            f.CheckBox7.Checked = False
+            f.CheckBox8.Checked = True
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file)
+            Answering(DialogResult.No, Sub() Run(f, "makeword"))
+        End Using
+        ModuleMain.ProUnitItem = True
+        Using s = IO.File.OpenRead(file)
+            Dim d = New NPOI.XWPF.UserModel.XWPFDocument(s)
+            Dim text = String.Join("|", d.BodyElements.Select(Function(x) If(TypeOf x Is NPOI.XWPF.UserModel.XWPFTable, CType(x, NPOI.XWPF.UserModel.XWPFTable).Text, CType(x, NPOI.XWPF.UserModel.XWPFParagraph).Text)))
+            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中", "初一组组  0", "一中" & vbTab & "男" & vbTab & "100米", "", "", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
+                                              "موعد السباق  ..  第一天  09:00", String.Join(vbTab, {"1", "径赛", "甲组", "1", "100", "1", "", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
+        End Using
+    End Sub
+
+    ' The program book in Excel: the event list reads each group's events from 竞赛项目 (by its feiyue and
+    ' nan totals) and logs an event whose final score is not set, in both of its passes.
+    <Fact>
+    Public Sub ProgramBookInExcelListsEachGroupsEvents()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        Dim g = ModuleMain.allgroupnames().Split("#"c).First(Function(x) x <> "")
+        Exec(meet, "insert into 竞赛项目 (feiyue, nan, 运动) values (?, ?, ?)", 1, 2, g)
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = False
+            f.CheckBox7.Checked = True
+            f.RadioButton3.Checked = True
+            f.CheckBox8.Checked = False
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls"))
+            Answering(DialogResult.No, Sub() Run(f, "makeExcel"))
+            Assert.Equal({g & "1没有设置最后得分.", g & "1没有设置最后得分.", ""}, f.RichTextBox1.Text.Split(CChar(vbCr)))
         End Using
     End Sub
 

@@ -9,11 +9,14 @@ Partial Public Class ItemProgamList
         Dim conn As OleDbConnection
         conn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & OpenFileName)
         Dim ds As DataSet = New DataSet
-        Dim SQL As String = "<SQL_NULL_DATETIME>"
+        ' Timetable rows without a day (Programe.DayNumber) or a start time (TimeList.TimeFrom).
+        Dim SQL As String = "SELECT TimeList.ProgScatherNo FROM TimeList LEFT JOIN Programe ON TimeList.ProgScatherNo = Programe.ProgFrom WHERE Programe.DayNumber IS NULL OR Programe.DayNumber = ? OR TimeList.TimeFrom IS NULL OR TimeList.TimeFrom = ?"
         ds.Clear()
 
         Dim Recount As Integer
         Adapter = New OleDbDataAdapter(SQL, conn)
+        Adapter.SelectCommand.Parameters.AddWithValue("?", "")
+        Adapter.SelectCommand.Parameters.AddWithValue("?", "")
         ' Fill opens the closed connection itself and closes it again afterwards, so no explicit
         ' Open is needed.
         Adapter.Fill(ds, "选手")
@@ -30,11 +33,13 @@ Partial Public Class ItemProgamList
         Dim conn As OleDbConnection
         conn = New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & OpenFileName)
         Dim ds As DataSet = New DataSet
-        Dim SQL As String = "<SQL_SC_OK>"
+        ' Meet rows without a meet name.
+        Dim SQL As String = "SELECT Sportifo FROM sportifo WHERE Sportifo IS NULL OR Sportifo = ?"
         ds.Clear()
 
         Dim Recount As Integer
         Adapter = New OleDbDataAdapter(SQL, conn)
+        Adapter.SelectCommand.Parameters.AddWithValue("?", "")
         Adapter.Fill(ds, "选手")
         Recount = ds.Tables("选手").Rows.Count
         ' The result is inverted: True only when the query returns no rows; any row means the

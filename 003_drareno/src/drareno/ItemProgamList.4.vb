@@ -300,7 +300,7 @@ Partial Public Class ItemProgamList
 
                         ' Doubling single quotes keeps a sport name that contains ' inside the SQL
                         ' string literal.
-                        Report_table = "select distinct int(feiyue), sum(nan) from 竞赛项目 where 运动 ='" & Replace(sportass, "'", "''") & "'" '获取这个运动的所有组
+                        Report_table = "select distinct int(竞赛项目.feiyue) as feiyue, sum(竞赛项目.nan) as nan from 竞赛项目 where 运动 ='" & Replace(sportass, "'", "''") & "' group by int(竞赛项目.feiyue)" '获取这个运动的所有组
 
                         ' The DataSet is reused for every sport. Without Clear, each Fill would
                         ' add rows to the previous sport's grouplist.
@@ -474,7 +474,7 @@ Partial Public Class ItemProgamList
                     If allgroupnamelist(LineMark) <> "" Then
 
                         sportass = allgroupnamelist(LineMark)
-                        Report_table = "select distinct int(feiyue), sum(nan) from 竞赛项目 where 运动 ='" & Replace(sportass, "'", "''") & "'" '获取这个运动的所有组
+                        Report_table = "select distinct int(竞赛项目.feiyue) as feiyue, sum(竞赛项目.nan) as nan from 竞赛项目 where 运动 ='" & Replace(sportass, "'", "''") & "' group by int(竞赛项目.feiyue)" '获取这个运动的所有组
 
                         groupDataset.Clear()
 

@@ -74,7 +74,7 @@ CREATE TABLE "itemnamedefine" ("ItemName" TEXT, "unit2" TEXT, "itemid" TEXT, "sp
 CREATE TABLE "itemnames" ("itemname" TEXT, "itemtype" TEXT, "itemgroup" TEXT, "isgroup" TEXT, "sportpd" TEXT);
 CREATE TABLE "ItemProgam" ("Article_num" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "Item_num" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
 CREATE TABLE "itemprop" ("项目类别" TEXT, "项目序号" TEXT, "项目名称" TEXT, "NNNN1" TEXT, "IID" TEXT, "INME" TEXT, "ILTM" TEXT, "ICLA" TEXT, "ICSO" INTEGER, "IPNM" TEXT, "IPCD" TEXT, "IRRE" TEXT, "IPRO" TEXT, "ILID" TEXT);
-CREATE TABLE "ItemResult" ("schoolname" TEXT, "Sex" TEXT, "class" TEXT, "No" INTEGER);
+CREATE TABLE "ItemResult" ("schoolname" TEXT, "Sex" TEXT, "class" TEXT, "No" INTEGER, "c4" TEXT, "c5" TEXT);
 CREATE TABLE "items" ("itemplay" TEXT, "itemplaytouid" TEXT, "itemsequence" TEXT, "itemname" TEXT, "itemtype" TEXT, "itemtext" TEXT, "itemtext2" TEXT, "Item_Record" TEXT, "GROUPID" TEXT, "NAME" TEXT, "SEQUENCE" TEXT, "item" TEXT, "bz1" TEXT, "mcselect" TEXT, "mc1" TEXT, "mc2" TEXT, "mc3" TEXT, "mc4" TEXT, "mc5" TEXT, "itemsource" TEXT, "samenum" INTEGER, "bz2" BOOLEAN);
 CREATE TABLE "itemset_cj" ("groupname" TEXT, "itemname" TEXT, "itemsequence" TEXT);
 CREATE TABLE "ItemTMCç" ("cj" TEXT);
@@ -152,7 +152,7 @@ CREATE TABLE "TeamCatchScores" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "SportsG
 CREATE TABLE "TEM" ("c0" TEXT, "c1" TEXT);
 CREATE TABLE "time_itable" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "time_record" ("id" TEXT, "end_time" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT);
-CREATE TABLE "TimeList" ("ProgScatherNo" TEXT, "TimeFrom" TEXT, "TimeList" TEXT);
+CREATE TABLE "TimeList" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "TimeFrom" TEXT, "SexP" TEXT, "c9" TEXT, "ProgScatherNo" TEXT, "TimeList" TEXT);
 CREATE TABLE "times" ("begintime" TEXT, "endtime" TEXT, "mbegintime" TEXT, "mendtime" TEXT, "obegintime" TEXT, "oendtime" TEXT);
 CREATE TABLE "tmcPoint" ("xm100" TEXT, "xm109" TEXT, "itemMCJ" TEXT, "GroupName" TEXT, "beizhu" TEXT);
 CREATE TABLE "toplevel" ("Level" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT);
@@ -164,7 +164,7 @@ CREATE TABLE "unitName" ("itemName" TEXT, "ID" TEXT);
 CREATE TABLE "UnitrankType" ("ucode" TEXT, "gname" TEXT);
 CREATE TABLE "unityn" ("item" TEXT, "unitid" TEXT, "itemtext" TEXT, "groupname" TEXT);
 CREATE TABLE "usercms" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT, "c10" TEXT, "c11" TEXT, "BegMD" DATETIME, "EndMD" DATETIME);
-CREATE TABLE "UserInfo" ("SchoolName" TEXT, "ClassName" TEXT, "Sex" TEXT, "No" INTEGER, "c4" TEXT);
+CREATE TABLE "UserInfo" ("No" INTEGER, "ClassName" TEXT, "Sex" TEXT, "c3" TEXT, "SchoolName" TEXT);
 CREATE TABLE "UsubUnit" ("UCODE1" TEXT, "gname" TEXT);
 CREATE TABLE "Uuu" ("gr_name" TEXT, "group_name" TEXT, "score" DOUBLE);
 CREATE TABLE "wwwwwww" ("NUM" INTEGER PRIMARY KEY AUTOINCREMENT, "CHN" TEXT, "CHN1" TEXT, "CHN2" TEXT, "CHN3" TEXT, "GEN" TEXT, "MEMO1" TEXT, "MEMO2" TEXT, "MEMO6" TEXT);
