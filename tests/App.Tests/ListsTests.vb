@@ -83,9 +83,9 @@ Public Class ListsTests
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "1", "", "张三", "100米-09:00", "0101", "甲组", "预赛")
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "2", "", "李四", "100米-09:00", "0102", "甲组", "预赛")
         IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), "赛会管理.mdb"), Manage, True)
-        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米-09:00", "", "", "80，80", "30",
+        Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米-09:00", "", "80，80", "30",
              Layout.Replace("一", "{组别名称}{项目名称}{项目顺序}") & "?" & Layout.Replace("一", "{不定}"), "", "20",
-             Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "")
+             Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "", "")
         Dim f As New ItemCheck
         f.ComboBoxGroup.Text = "甲组"
         f.ComboBoxItem.Text = "100米-09:00"
@@ -108,12 +108,13 @@ Public Class ListsTests
                                    End Sub)
     End Sub
 
-    ' The check-in/start list (gridshow1, run by Find) stops at its first query: it names 入场表 outside
-    ' its FROM, with columns 入场表 lacks, so it ends in "操作失败" with only the fixed row (original SQL).
+    ' The check-in/start list (gridshow1, run by Find): the round's entrants laid out by the event's layout.
     <Fact>
-    Public Sub StartListStopsAtItsFirstQuery()
+    Public Sub StartListLaysOutTheEntries()
+        FormDriver.Said.Clear()
         Using f = StartList()
-            Assert.Equal(1, f.Grid1.Rows)
+            Assert.Empty(FormDriver.Said)
+            Assert.Equal({"|", "甲组100米-09:00预赛|100米", "张三|0101", "李四|0102", "完|"}, Enumerable.Range(0, f.Grid1.Rows).Select(Function(r) String.Join("|", Enumerable.Range(1, f.Grid1.Cols - 1).Select(Function(c) f.Grid1.Cell(r, c).Text))))
         End Using
     End Sub
 
@@ -283,15 +284,17 @@ Public Class ListsTests
     End Sub
 
     ' Printing a list goes to the default printer (.ci/run installs CUPS with a PDF printer, which writes
-    ' ~/PDF/*.pdf); the preview shows the list without a message.
+    ' ~/PDF/*.pdf, read back with pdftotext): the cells' text is printed; the preview shows the list without a message.
     <Fact>
     Public Sub ListIsPrintedAndPreviewed()
         Dim pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf").Length, 0)
         Using f As New ItemCheck
-            f.Grid1.Rows = 3
-            f.Grid1.Cols = 3
-            f.Grid1.Cell(1, 1).Text = "张三"
+            f.Grid1.Rows = 11
+            f.Grid1.Cols = 4
+            For r = 1 To 10
+                f.Grid1.Cell(r, 3).Text = "张三" & r
+            Next
             FormDriver.Said.Clear()
             FormDriver.Shown.Clear()
             Answering(DialogResult.OK, Sub() Run(f, "mnuPrint_Click"))
@@ -304,6 +307,11 @@ Public Class ListsTests
             Threading.Thread.Sleep(200)
         End While
         Assert.Equal(before + 1, Directory.GetFiles(pdfs, "*.pdf").Length)
+        Dim pdf = Directory.GetFiles(pdfs, "*.pdf").OrderBy(Function(x) IO.File.GetLastWriteTime(x)).Last()
+        Using p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+            Dim printed = p.StandardOutput.ReadToEnd()
+            Assert.All(Enumerable.Range(1, 10), Sub(r) Assert.Contains("张三" & r, printed))
+        End Using
     End Sub
 
     ' Page setup (with CheckBox1 ticked) starts from sports.ini, shows the dialog and keeps the paper and margins there.
@@ -323,18 +331,67 @@ Public Class ListsTests
         Assert.Contains("marginBottom=3", text)
     End Sub
 
-    ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults), then
-    ' stops at hasNullDateTime's query, which is a placeholder in the original ("<SQL_NULL_DATETIME>"), before
-    ' its licence check and before it touches the main window's help text.
+    ' The program book's Load, unregistered: it takes its settings (res\win.ini absent: the defaults); a
+    ' timetable row without a start time turns the schedule order off; past its licence check it puts its
+    ' help into the main window.
     <Fact>
-    Public Sub ProgramBookLoadStopsAtItsPlaceholderQuery()
-        NewMeet()
+    Public Sub ProgramBookLoadTakesTheTimetable()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into Programe (ProgFrom, DayNumber) values (?, ?)", "P1", "1")
+        Exec(meet, "insert into TimeList (ProgScatherNo, TimeList) values (?, ?)", "P1", "100米")
         Using f As New ItemProgamList
-            Dim e = Assert.Throws(Of TargetInvocationException)(Sub() Run(f, "ItemProgamList_Load"))
-            Assert.Equal("OleDbException", e.InnerException.GetType().Name)
+            Run(f, "ItemProgamList_Load")
             Assert.Equal({18D, 12D, 14D, 9D, 9D}, {f.NumericUpDown1.Value, f.NumericUpDown2.Value, f.NumericUpDown5.Value, f.NumericUpDown3.Value, f.NumericUpDown4.Value})
             Assert.Equal({"20", "Order from Group"}, {f.ComboBox1.Text, f.BSort.Text})
-            Assert.False(f.ProgressBar1.Visible)
+            Assert.True(f.RadioButton3.Checked AndAlso Not f.RadioButton4.Checked)
+            Assert.StartsWith("导入：", CType(DefaultForm("SpcmsMain"), SpcmsMain).textboxhelp.Text)
+        End Using
+    End Sub
+
+    ' The program book in Word: the number list heads each unit's block with its athletes' numbers (UserInfo
+    ' read by position: No first, SchoolName last), and the timetable lists the races by day and start time.
+    <Fact>
+    Public Sub ProgramBookInWordListsNumbersAndTimetable()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into UserInfo (No, ClassName, Sex, SchoolName) values (?, ?, ?, ?)", 7, "初一", "男", "一中")
+        Exec(meet, "insert into ItemResult (schoolname, Sex, class, No, c5) values (?, ?, ?, ?, ?)", "一中", "男", "初一", 7, "100米")
+        Exec(meet, "insert into Programe (ProgFrom, DayNumber) values (?, ?)", "P1", "1")
+        Exec(meet, "insert into TimeList (c0, c1, c2, c3, c5, c6, TimeFrom, c9, ProgScatherNo, TimeList) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "径赛", "甲组", "1", "第一天", "100", "1", "09:00", "奖", "P1", "100米")
+        Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
+        ' A meet opened in the by-unit layout (as File>Open sets it for such a file).
+        ModuleMain.ProUnitItem = False
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = True
+            f.CheckBox7.Checked = False
+            f.CheckBox8.Checked = True
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file)
+            Answering(DialogResult.No, Sub() Run(f, "makeword"))
+        End Using
+        ModuleMain.ProUnitItem = True
+        Using s = IO.File.OpenRead(file)
+            Dim d = New NPOI.XWPF.UserModel.XWPFDocument(s)
+            Dim text = String.Join("|", d.BodyElements.Select(Function(x) If(TypeOf x Is NPOI.XWPF.UserModel.XWPFTable, CType(x, NPOI.XWPF.UserModel.XWPFTable).Text, CType(x, NPOI.XWPF.UserModel.XWPFParagraph).Text)))
+            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中", "初一组组  0", "一中" & vbTab & "男" & vbTab & "100米", "", "", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
+                                              "موعد السباق  ..  第一天  09:00", String.Join(vbTab, {"1", "径赛", "甲组", "1", "100", "1", "", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
+        End Using
+    End Sub
+
+    ' The program book in Excel: the event list reads each group's events from 竞赛项目 (by its feiyue and
+    ' nan totals) and logs an event whose final score is not set, in both of its passes.
+    <Fact>
+    Public Sub ProgramBookInExcelListsEachGroupsEvents()
+        Dim meet = NewMeet()
+        Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        Dim g = ModuleMain.allgroupnames().Split("#"c).First(Function(x) x <> "")
+        Exec(meet, "insert into 竞赛项目 (feiyue, nan, 运动) values (?, ?, ?)", 1, 2, g)
+        Using f As New ItemProgamList
+            f.CheckBox6.Checked = False
+            f.CheckBox7.Checked = True
+            f.RadioButton3.Checked = True
+            f.CheckBox8.Checked = False
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls"))
+            Answering(DialogResult.No, Sub() Run(f, "makeExcel"))
+            Assert.Equal({g & "1没有设置最后得分.", g & "1没有设置最后得分.", ""}, f.RichTextBox1.Text.Split(CChar(vbCr)))
         End Using
     End Sub
 

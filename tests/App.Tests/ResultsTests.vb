@@ -307,7 +307,7 @@ Public Class ResultsTests
         Assert.Equal("9.5", ModuleKey_Convert.dec_cj_num("", 9.5))
         Assert.Equal("12.5", ModuleKey_Convert.get_cj_num("12.5"))
     End Sub
-    ' Certificates: the round's placed athletes (the event's own result table) are merged into the
+    ' Certificates: the round's first places (the event's own result table) are merged into the
     ' Word template named in lrxm.ini, one copy per athlete, saved as jz_test.doc.
     <Fact>
     Public Sub CertificatesMergeThePlacesIntoTheTemplate()
@@ -316,7 +316,9 @@ Public Class ResultsTests
         ModuleMain.ItemName = "跳远"
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "create table [跳远_甲组] (c0 text, c1 text, c2 double, c3 integer, c4 text, c5 text, c6 text, ModSequence integer)")
-        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0101", "1", 11.2, 1, "个人", "一中", "", 4)
+        Exec(file, "insert into au (name, id) values (?, ?)", "李二", "2")
+        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0101", "1", 11.2, 1, "个人", "一中", "", 1)
+        Exec(file, "insert into [跳远_甲组] values (?,?,?,?,?,?,?,?)", "0102", "2", 10.8, 2, "个人", "二中", "", 2)
         Dim template = Beside("jz_mb_test.docx")
         Dim doc As New NPOI.XWPF.UserModel.XWPFDocument()
         For Each name In {"项目名称", "数据类型"}
@@ -341,6 +343,8 @@ Public Class ResultsTests
             Dim text = String.Join("|", New NPOI.XWPF.UserModel.XWPFDocument(fs).Paragraphs.Select(Function(p) p.Text))
             Assert.Contains("张一", text)
             Assert.Contains("第一名", text)
+            Assert.Contains("李二", text)
+            Assert.Contains("第二名", text)
         End Using
     End Sub
 
@@ -428,12 +432,12 @@ Public Class ResultsTests
     <Fact>
     Public Sub PrintedResultsLayOutTheRound()
         Dim file = Meet()
-        ModuleMain.ItemSequence = "主推单品J1"
+        ModuleMain.ItemSequence = "决赛"
         ModuleMain.ItemLQMC = 8
         ModuleMain.WriteINI("print", "是否定制纸", "False", Beside("设置/系统配置.ini"))
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
-        Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?)",
-             "0101", "1", "一中", "11.2", "100米", "甲组", "8", "主推单品J1")
+        Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Sku_Recommend, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?,?)",
+             "0101", "1", "一中", "11.2", "1", "100米", "甲组", "8", "决赛")
         Dim f As New Itemprocess()
         ' The dialog is the program's default instance (My.Forms).
         Dim forms = GetType(ItemProPrint).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
@@ -442,7 +446,7 @@ Public Class ResultsTests
             f.Show()
             Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())
             Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
-            Assert.Contains("0101|张一|一中|11.2||否", RowTexts(p.Grid1))
+            Assert.Contains("0101|张一|一中|11.2||1", RowTexts(p.Grid1))
             ' The dialog has closed: its OK handler is raised on it as the button would.
             Previews(Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
         Finally
