@@ -381,7 +381,7 @@ Public Class ListsTests
     <Fact>
     Public Sub ProgramBookInExcelListsEachGroupsEvents()
         Dim meet = NewMeet()
-        Exec(meet, "insert into [group] (groupname, jlgroup, base, item) values (?, ?, ?, ?)", "甲组", "True", "False", "False")
+        Exec(meet, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         Dim g = ModuleMain.allgroupnames().Split("#"c).First(Function(x) x <> "")
         Exec(meet, "insert into 竞赛项目 (feiyue, nan, 运动) values (?, ?, ?)", 1, 2, g)
         Using f As New ItemProgamList
