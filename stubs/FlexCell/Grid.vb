@@ -1481,7 +1481,8 @@ Namespace FlexCell
             rowList.Clear()
             merges.Clear()
             Cols = t.Columns.Count + 1
-            Rows = boundView.Count + 1
+            ' The records and a blank last row, in which a new record is typed.
+            Rows = boundView.Count + 2
             For c As Integer = 0 To t.Columns.Count - 1
                 colList(c + 1).BoundColumn = t.Columns(c).ColumnName
                 GetData(0, c + 1, True).Text = t.Columns(c).ColumnName
@@ -1507,7 +1508,25 @@ Namespace FlexCell
             If boundView Is Nothing OrElse loadingBound Then Return
             Dim drv As DataRowView = RowInfo(row).BoundRow
             Dim name As String = ColInfo(col).BoundColumn
-            If drv Is Nothing OrElse name Is Nothing Then Return
+            If name Is Nothing Then Return
+            If drv Is Nothing Then
+                ' Text put into the blank last row adds a record, and a new blank row follows it.
+                If row <> Rows - 1 OrElse row < mFixedRows OrElse value = "" Then Return
+                loadingBound = True
+                Try
+                    drv = boundView.AddNew()
+                    drv(name) = value
+                    drv.EndEdit()
+                Catch ex As Exception When TypeOf ex Is ArgumentException OrElse TypeOf ex Is FormatException OrElse TypeOf ex Is InvalidCastException
+                    drv.CancelEdit()
+                    GetData(row, col, True).Text = ""
+                    Return
+                Finally
+                    loadingBound = False
+                End Try
+                rowList(row).BoundRow = drv
+                rowList.Add(New RowData With {.Height = mDefaultRowHeight})
+            End If
             loadingBound = True
             Try
                 If value = "" OrElse value = NullText Then

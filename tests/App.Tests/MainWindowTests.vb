@@ -159,7 +159,8 @@ Public Class MainWindowTests
         Assert.Equal("实验一中", Rows(file, "select 单位名称 from dw")(0)(0))
     End Sub
 
-    ' Groups grid: the zx table is shown with the rows the group dialog adds.
+    ' Groups grid: the zx table is shown with the rows the group dialog adds; a group typed into the
+    ' blank last row is stored on save.
     <Fact>
     Public Sub GroupGridShowsTheGroups()
         Dim m = Main()
@@ -169,6 +170,10 @@ Public Class MainWindowTests
         m.FZGLToolStripMenuItem.PerformClick()
         Assert.Equal("zx", ModuleMain.NowTable)
         Assert.Equal("甲组", m.Grid1.Cell(1, 2).Text)
+        Assert.Equal(3, m.Grid1.Rows)
+        m.Grid1.Cell(2, 2).Text = "乙组"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal({"甲组", "乙组"}, Rows(file, "select 组名 from zx order by ID").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
     ' Events per group: with no groups set up it falls back to the groups grid. (With groups, the grid
