@@ -248,20 +248,24 @@ Public Class SetupDialogTests
         Assert.Equal(0, Rows(file, "select * from result").Count)
     End Sub
 
-    ' Points per place: the points typed under an event are saved to tb_fenshu.
+    ' Points per place: the event typed into the second tab's blank row is stored in tb_fenshu, and the
+    ' points typed under it are saved there, one field a place.
     <Fact>
     Public Sub PointsPerPlaceAreSaved()
         Dim file = NewMeet()
         Exec(file, "insert into fz (FZ) values (?)", "径赛")
-        Exec(file, "insert into tb_fenshu (xmvalue, xmtext) values (?, ?)", "", "径赛")
         Using f As New DialogFenshu
             f.Show()
+            f.TabControl1.SelectedTab = f.TabPage2
+            f.Grid2.Cell(1, 2).Text = "径赛"
+            Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
+            f.TabControl1.SelectedTab = f.TabPage1
             Assert.Equal("径赛", f.Grid1.Cell(0, 1).Text)
-            f.Grid1.Cell(1, 1).Text = "7"
-            f.Grid1.Cell(2, 1).Text = "5"
+            f.Grid1.Cell(1, 1).Text = "9"
+            f.Grid1.Cell(3, 1).Text = "4"
             f.OK_Button.PerformClick()
         End Using
-        Assert.Equal("7,5", Rows(file, "select xmvalue from tb_fenshu where xmtext=?", "径赛")(0)(0))
+        Assert.Equal("9,,4", Rows(file, "select xmvalue from tb_fenshu where xmtext=?", "径赛")(0)(0))
     End Sub
 
     ' Standard events: the events of LSRP.mdb are offered.

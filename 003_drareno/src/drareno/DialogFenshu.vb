@@ -112,8 +112,8 @@ Public Class DialogFenshu
 
         Dim value As String
 
-        ' With every row numeric, for example 5 and 3 in rows 1 and 2, value starts ",,5,3".
-        ' Stripping ",," yields "5,3,...".
+        ' Each row gives one field, so 9, blank, 4 in rows 1 to 3 starts ",,9,,4". The leading ",,"
+        ' and the trailing empty fields are stripped, giving "9,,4".
         value = ","
         For i = 1 To 40
             If IsNumeric(Grid1.Cell(i, Valuecols).Text) Then
@@ -122,7 +122,7 @@ Public Class DialogFenshu
                 value = value & ","
             End If
         Next
-        value = Replace(value, ",,", "")
+        value = Mid(value, 3).TrimEnd(","c)
 
         Dim myConnection As OleDbConnection
         myConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName)

@@ -143,7 +143,7 @@ CREATE TABLE "T_GameResult" ("Score" TEXT, "GCode" TEXT, "Grp" TEXT);
 CREATE TABLE "T_Item" ("I_num" TEXT, "modified" BOOLEAN, "I_type" TEXT, "G_name" TEXT, "I_name" TEXT, "i_Timecost" TEXT, "ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "T_REGISTEREDPROJECT" ("Item_Class" TEXT, "GroupNAME" TEXT, "Item" TEXT);
 CREATE TABLE "T_Timecost" ("G_name" TEXT, "i_Item" TEXT, "I_name" TEXT, "I_num" TEXT, "I_type" TEXT, "I_cnt" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT);
-CREATE TABLE "tb_fenshu" ("xmvalue" TEXT, "xmtext" TEXT);
+CREATE TABLE "tb_fenshu" ("xmvalue" TEXT, "xmtext" TEXT, "ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "tbl1" ("GROUP" TEXT, "code" TEXT, "BMName" TEXT, "item" TEXT, "xb" TEXT, "Result" DOUBLE, "id" TEXT, "Code2" TEXT, "sex" TEXT);
 CREATE TABLE "tbl2" ("PROGRAMENAME" TEXT, "code" TEXT, "programenum" TEXT, "item" TEXT, "groupname" TEXT, "tbl2" TEXT, "table2" TEXT, "xxcode" TEXT, "newxxcode" TEXT, "xxcode7" TEXT, "xxcode8" TEXT, "xxcode16" TEXT);
 CREATE TABLE "tbSportItemName_delete" ("Temp1" TEXT, "SportItem_RoundNum" TEXT, "SportItem_Code" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
