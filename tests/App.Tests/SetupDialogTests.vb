@@ -16,9 +16,9 @@ Public Class SetupDialogTests
         ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
     End Sub
 
-    Private Function Beside(ByVal name As String, Optional ByVal built As String = Nothing) As String
+    Private Function Beside(ByVal name As String) As String
         Dim target = Path.Combine(Application.StartupPath, name)
-        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), If(built, name))
+        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), name)
         Directory.CreateDirectory(Path.GetDirectoryName(target))
         If File.Exists(source) Then File.Copy(source, target, True) Else File.Delete(target)
         placed.Add(target)
@@ -169,11 +169,12 @@ Public Class SetupDialogTests
         Assert.True(IsDBNull(r(0)(1)))
     End Sub
 
-    ' Events to groups: an event of the library ticked under a group is added to the meet's items for that group.
+    ' Events to groups: an event of the library (of two) ticked under a group is added to the meet's items for that group.
     <Fact>
     Public Sub EventsAreAssignedToGroups()
-        Dim catalogue = Beside("database/sportname.mdb", "Database/sportname.mdb")
+        Dim catalogue = Beside("database/sportname.mdb")
         Exec(catalogue, "insert into sportname (c0) values (?)", "跳高")
+        Exec(catalogue, "insert into sportname (c0) values (?)", "跳远")
         Exec(catalogue, "create table [跳高] (c0 text, c1 text, item text, bz1 text, mcselect text, mc1 text, mc2 text, mc3 text, mc4 text, mc5 text, samenum integer)")
         Exec(catalogue, "insert into [跳高] values ('', '', '跳高', '米', 'cj', '1', '2', '3', '4', '5', 2)")
         Dim file = NewMeet()

@@ -394,7 +394,8 @@ Public Class DiaLog_Add_Item
       Next
 
 
-      itemname = Replace(itemname, " or ", "")
+      ' Only the leading " or " goes, so two or more rows keep theirs between the conditions.
+      itemname = Replace(itemname, " or ", "", 1, 1)
 
       ' The query equals the bare prefix only when the grid has no data rows. In that case the
       ' whole table is read and no parameters are bound.
