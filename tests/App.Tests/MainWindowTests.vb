@@ -176,14 +176,25 @@ Public Class MainWindowTests
         Assert.Equal({"甲组", "乙组"}, Rows(file, "select 组名 from zx order by ID").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
-    ' Events per group: with no groups set up it falls back to the groups grid. (With groups, the grid
+    ' Events per group: an event with no duration takes its own from the standard list (mdb\namelist.mdb)
+    ' when the user agrees; with no groups set up it falls back to the groups grid. (With groups, the grid
     ' binds to a table named by a hidden string: not reachable here.)
     <Fact>
     Public Sub EventsPerGroupFallsBackToGroupsWhenNoneAreSetUp()
         Dim m = Main()
         Dim file = NewMeet()
+        Exec(file, "insert into T_Item (I_name, I_type) values (?, ?)", "跳远", "田赛")
+        Dim list = Path.Combine(Application.StartupPath, "mdb", "namelist.mdb")
+        Directory.CreateDirectory(Path.GetDirectoryName(list))
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "mdb", "namelist.mdb"), list, True)
+        Exec(list, "insert into MyTable1 (I_name, I_type, G_name, TIMECOSTS) values (?, ?, ?, ?)", "跳远", "田赛", "1", "6")
         m.FormUNLock()
-        Answering(DialogResult.OK, Sub() m.fzxmglToolStripMenuItem.PerformClick())
+        Try
+            Answering(DialogResult.Yes, Sub() m.fzxmglToolStripMenuItem.PerformClick())
+        Finally
+            IO.File.Delete(list)
+        End Try
+        Assert.Equal("6", Rows(file, "select i_Timecost from T_Item")(0)(0))
         Assert.Equal("zx", ModuleMain.NowTable)
     End Sub
 
