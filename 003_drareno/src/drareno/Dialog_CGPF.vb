@@ -208,11 +208,11 @@ Partial Public Class Dialog_CGPF
         Grid1.Column(3).Width = 30
         Grid1.Column(4).Width = 80
         Grid1.Column(5).Width = 30
-        Grid1.Cell(0, 2).Text = "体育项目"
-        Grid1.Cell(0, 3).Text = "性别"
-        Grid1.Cell(0, 4).Text = "评分等级"
-        Grid1.Cell(0, 5).Text = "评分起点"
-        Grid1.Cell(0, 6).Text = "评分止点"
+        Grid1.Cell(0, 2).Text = "评分起点"
+        Grid1.Cell(0, 3).Text = "起点比较"
+        Grid1.Cell(0, 4).Text = "评分止点"
+        Grid1.Cell(0, 5).Text = "线下标识"
+        Grid1.Cell(0, 6).Text = "评分"
     End Sub
 
     Private Sub grid2_list()
@@ -268,11 +268,12 @@ Partial Public Class Dialog_CGPF
         Grid2.Column(4).Width = 60
         Grid2.Column(5).Width = 50
         Grid2.Cell(0, 2).Text = "体育项目"
-        Grid2.Cell(0, 3).Text = "性别"
-        Grid2.Cell(0, 4).Text = "评分等级"
-        Grid2.Cell(0, 5).Text = "学生评分"
-        Grid2.Cell(0, 6).Text = "线下标识"
-        Grid2.Cell(0, 6).WrapText = True
+        Grid2.Cell(0, 3).Text = "姓名"
+        Grid2.Cell(0, 4).Text = "班级"
+        Grid2.Cell(0, 5).Text = "性别"
+        Grid2.Cell(0, 6).Text = "学生评分"
+        Grid2.Cell(0, 7).Text = "线下标识"
+        Grid2.Cell(0, 7).WrapText = True
     End Sub
 
     ''' <summary>
