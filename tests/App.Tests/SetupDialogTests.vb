@@ -224,8 +224,9 @@ Public Class SetupDialogTests
         End Using
     End Sub
 
-    ' Add and remove rounds: 计分 to 排名 adds the ranking and points-entry rounds; 计分 to 积分 removes the
-    ' points-entry round with its results.
+    ' Add and remove rounds: opened as the main window opens it, the dialog offers the meet's groups and
+    ' their events with their rounds; 计分 to 排名 adds the ranking and points-entry rounds; 计分 to 积分
+    ' removes the points-entry round with its results.
     <Fact>
     Public Sub RoundsAreAddedAndRemoved()
         Dim change = Sub(oldsc As String, sc As String)
@@ -236,9 +237,17 @@ Public Class SetupDialogTests
                          End Using
                      End Sub
         Dim file = NewMeet()
-        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)
-        change("计分", "排名")
-        Assert.Equal({"排名", "积分", "积分输入"}, Rows(file, "select sc from item order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        ' The group (men), the event's round and its schedule row.
+        Exec(file, "insert into [group] values (?, ?, ?, ?)", "甲组", True, False, False)
+        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲男组", "跳远", "计分", 1)
+        Exec(file, "insert into item (itemgroup, item, sc, Columnwidth) values (?, ?, ?, ?)", "甲男组", "跳远", "赛程", "1")
+        Using f As New EditSaiCheng
+            f.Show()
+            Assert.Equal({"甲男组", "跳远", "计分"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
+            f.ComboBoxItemType.Text = "排名"
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Assert.Equal({"排名", "积分", "积分输入", "赛程"}, Rows(file, "select sc from item order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
 
         file = NewMeet()
         Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)
@@ -393,13 +402,14 @@ Public Class SetupDialogTests
         Assert.Equal("春季运动会|2026-04-01", String.Join("|", Rows(file, "select * from 标准资料配置表")(0).ItemArray))
     End Sub
 
-    ' Grade standards: a grade's end point edited in the grid is saved to PESCOREGRAD in sports.mdb.
+    ' Grade standards: a grade's end point, under its own header, edited in the grid is saved to PESCOREGRAD in sports.mdb.
     <Fact>
     Public Sub GradeStandardsAreSaved()
         Dim db = Beside("sports.mdb")
         Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "女", "优秀", 5.5, 6, "优秀")
         Using f As New Dialog_CGPF
             f.Show()
+            Assert.Equal({"评分起点", "评分止点"}, {f.Grid1.Cell(0, 2).Text, f.Grid1.Cell(0, 4).Text})
             Assert.Equal("6", f.Grid1.Cell(1, 4).Text)
             f.Grid1.Cell(1, 4).Text = "6.5"
             Answering(DialogResult.OK, Sub() f.Button4.PerformClick())

@@ -331,8 +331,8 @@ Public Class EditSaiCheng
         End If
     End Sub
     ''' <summary>
-    ''' A preset Gname takes precedence; otherwise groups come from allgroupnames split on "-|-"
-    ''' with empty parts skipped, so "A-|--|-B" yields A and B.
+    ''' A preset Gname takes precedence; otherwise groups come from allgroupnames split on "#"
+    ''' with empty parts skipped, so "#A#B#" yields A and B.
     ''' </summary>
     Private Sub LoadListGroup()
         Dim cclass() As String
@@ -340,7 +340,7 @@ Public Class EditSaiCheng
         If Gname <> "" Then
             ComboBoxGroup.Text = Gname
         Else
-            cclass = Split(allgroupnames, "-|-")
+            cclass = Split(allgroupnames, "#")
             ComboBoxGroup.Items.Clear()
             For i = 0 To UBound(cclass)
                 If cclass(i) <> "" Then ComboBoxGroup.Items.Add(cclass(i))
