@@ -83,9 +83,11 @@ Public Class SetupDialogTests
         End Using
     End Sub
 
-    ' Rounds per group: the group's cell (15 comma-separated counts, as the main window writes it back) is shown.
+    ' Rounds per group: the group's cell (15 comma-separated counts, as the main window writes it back) is
+    ' shown; OK keeps the counts in config.ini, from which a group with an empty cell is shown them.
     <Fact>
     Public Sub RoundsPerGroupShowTheGroupsCounts()
+        Beside("config.ini")
         Using f As New setItem_Num
             f.num_str = "1,2,3,4,5,6,7,8,9,10,11,12,13,14,15"
             f.Show()
@@ -94,6 +96,10 @@ Public Class SetupDialogTests
             Assert.Equal(15D, f.Num_QN3.Value)
             f.OK_Button.PerformClick()
             Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+        Using f As New setItem_Num
+            f.Show()
+            Assert.Equal({5D, 12D, 15D}, {f.Num_J5.Value, f.Num_J12.Value, f.Num_QN3.Value})
         End Using
     End Sub
 
@@ -354,22 +360,23 @@ Public Class SetupDialogTests
         Assert.Equal(order, ModuleMain.PaoDao(lanes))
     End Sub
 
-    ' Age limits: the summary the main window stores for a group gives one range (or one pair of birth dates)
-    ' when men and women share it, and both otherwise.
+    ' Age limits: the summary the main window stores for a group, in the fields its cell reader takes (the
+    ' date, then "min加max" ranges; or birth dates), gives one range (or one pair of birth dates) when men
+    ' and women share it, and both otherwise.
     <Fact>
     Public Sub AgeLimitsCollapseWhenBothDivisionsAgree()
         Using f As New ageset
             f.Show()
             f.dates.Value = New Date(2026, 5, 1)
             f.Num1.Value = 10 : f.Num2.Value = 16 : f.Num3.Value = 10 : f.Num4.Value = 16
-            Assert.Equal("Fri, 01 May 2026 00:00:00 GMT；10~16", f.Label8.Text)
+            Assert.Equal("2026-05-01,10加16", f.Label8.Text)
             f.Num4.Value = 15
-            Assert.EndsWith("；10~16；10~15", f.Label8.Text)
+            Assert.Equal("2026-05-01,10加16,10加15", f.Label8.Text)
             f.DateTimeM1.Value = New Date(2010, 1, 1) : f.DateTimeW1.Value = New Date(2010, 1, 1)
             f.DateTimeM2.Value = New Date(2012, 12, 31) : f.DateTimeW2.Value = New Date(2012, 12, 31)
-            Assert.Equal("Fri, 01 Jan 2010 00:00:00 GMT；Mon, 31 Dec 2012 00:00:00 GMT", f.Label8.Text)
+            Assert.Equal("2010-01-01,2012-12-31", f.Label8.Text)
             f.DateTimeW2.Value = New Date(2013, 12, 31)
-            Assert.Equal(4, f.Label8.Text.Split("；"c).Length)
+            Assert.Equal("2010-01-01,2012-12-31,2010-01-01,2013-12-31", f.Label8.Text)
         End Using
     End Sub
 

@@ -17,7 +17,7 @@ Public Class setItem_Num
         ' See the How to Transfer Information from Forms topic at...
         ' ms-help://MS.VSCC.v90/MS.MSDNQTR.v90.chs/dv_fxfund/html/c207f1a6-fa96-40c3-b7cd-094cb57b07fd.htm
         ' for more information.
-        Dim path As String = (System.Windows.Forms.Application.StartupPath + "\")
+        Dim path As String = (System.Windows.Forms.Application.StartupPath + "\config.ini")
         ModuleMain.WriteINI("数据", "Num_J1", Num_J1.Value, path)
         ModuleMain.WriteINI("数据", "Num_J2", Num_J2.Value, path)
         ModuleMain.WriteINI("数据", "Num_J3", Num_J3.Value, path)
@@ -124,7 +124,7 @@ Public Class setItem_Num
     End Sub
 
     Private Sub load_setNum()
-        Dim path As String = (System.Windows.Forms.Application.StartupPath + "\")
+        Dim path As String = (System.Windows.Forms.Application.StartupPath + "\config.ini")
 
         ' Values are loaded before the flags on purpose. While a flag is still unchecked, the
         ' round-one handlers copy nothing, so each stored value lands in its own box first.
