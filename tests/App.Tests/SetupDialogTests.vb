@@ -138,6 +138,29 @@ Public Class SetupDialogTests
         Next
     End Sub
 
+    ' Records from a plan file (another meet file): its planned events are listed, with their times on the
+    ' 24-hour clock, and OK stores them in the open meet.
+    <Fact>
+    Public Sub PlannedRecordsAreImportedFromAnotherMeet()
+        Dim plan = NewMeet()
+        Exec(plan, "insert into 計劃項目Master (運動名稱, 組別C, 組別I, 組別G, 項目名稱, 運動場地, 開始時間, 運動時間, 起跑數目, 項目序號) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
+             "田徑", "甲", "男", "A", "100米", "主場", "14:00:00", "0:00:12", "8", "1")
+        Dim file = NewMeet()
+        ModuleMain.RecordWay = ""
+        Try
+            Using f As New ProRecordIn
+                f.Show()
+                FormDriver.TypedFile = plan
+                Answering(DialogResult.OK, Sub() f.OpenButtion.PerformClick())
+                Assert.Equal({"田徑", "14:00:00"}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(1, 7).Text})
+                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            End Using
+        Finally
+            FormDriver.TypedFile = Nothing
+        End Try
+        Assert.Equal("100米|14:00:00", String.Join("|", Rows(file, "select 項目名稱, 開始時間 from 計劃項目記錄Master")(0).ItemArray))
+    End Sub
+
     ' Unit sections: each unit of the classes gets its section in part (a blank section stays empty).
     <Fact>
     Public Sub UnitSectionsAreSavedToPart()
