@@ -147,17 +147,13 @@ Public Class SetupDialogTests
              "田徑", "甲", "男", "A", "100米", "主場", "14:00:00", "0:00:12", "8", "1")
         Dim file = NewMeet()
         ModuleMain.RecordWay = ""
-        Try
-            Using f As New ProRecordIn
-                f.Show()
-                FormDriver.TypedFile = plan
-                Answering(DialogResult.OK, Sub() f.OpenButtion.PerformClick())
-                Assert.Equal({"田徑", "14:00:00"}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(1, 7).Text})
-                Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
-            End Using
-        Finally
-            FormDriver.TypedFile = Nothing
-        End Try
+        ' The file chosen before the dialog opens, which it then reads straight away.
+        ModuleMain.oldfilename = plan
+        Using f As New ProRecordIn
+            Answering(DialogResult.OK, Sub() f.Show())
+            Assert.Equal({"田徑", "14:00:00"}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(1, 7).Text})
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
         Assert.Equal("100米|14:00:00", String.Join("|", Rows(file, "select 項目名稱, 開始時間 from 計劃項目記錄Master")(0).ItemArray))
     End Sub
 
