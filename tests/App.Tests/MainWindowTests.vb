@@ -198,6 +198,39 @@ Public Class MainWindowTests
         Assert.Equal("zx", ModuleMain.NowTable)
     End Sub
 
+    ' Standard events (events view of a group with no events yet, the add-events dialog closed): an event
+    ' ticked in LSRP.mdb's list becomes the grid's first event, numbered 1.
+    <Fact>
+    Public Sub StandardEventsAreAddedToTheEventsView()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into [group] values (?, ?, ?, ?)", "甲组", True, False, False)
+        Dim db = Path.Combine(Application.StartupPath, "LSRP.mdb")
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "LSRP.mdb"), db, True)
+        Exec(db, "insert into allitem (c0, c1, c2) values (?, ?, ?)", "1", "田径", "跳高")
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 1
+        m.FormUNLock()
+        ' The picker's row is ticked before each dialog is answered.
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).Reverse().Take(1).ToList()
+                                   If TypeOf f Is AllitemADD Then DirectCast(f, AllitemADD).Grid1.Cell(1, 1).Text = "1"
+                                   f.DialogResult = If(TypeOf f Is DiaLog_Add_Item, DialogResult.Cancel, DialogResult.OK)
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            m.fzxmglToolStripMenuItem.PerformClick()
+            Assert.Equal("items", ModuleMain.NowTable)
+            Run(m, "ToolStripButtonQN_Click", m.ToolStripButtonQN, EventArgs.Empty)
+        Finally
+            t.Dispose()
+            IO.File.Delete(db)
+        End Try
+        Assert.Equal({"1", "跳高"}, {m.Grid1.Cell(1, 3).Text, m.Grid1.Cell(1, 4).Text})
+    End Sub
+
     ' Duplicate bibs: a repeated number is marked red, the first one stays.
     <Fact>
     Public Sub DuplicateBibsAreMarked()

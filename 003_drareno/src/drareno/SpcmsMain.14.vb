@@ -36,10 +36,10 @@ Partial Public Class SpcmsMain
             SUBFZGL()
         Else
             ' Fewer than 3 grid rows with a group chosen opens the add-item dialog, and the grid
-            ' is then rebound with NowTable emptied.
+            ' is then rebound to the events table, as Button_ADD does after the same dialog.
             If Grid1.Rows < 3 And Not (ComboBoxGroup.Text = "") Then
                 My.Forms.DiaLog_Add_Item.ShowDialog()
-                ModuleMain.NowTable = ""
+                ModuleMain.NowTable = rSt_BMITEM
                 ' Redraw is off while binding so the grid paints once, at the Refresh below.
                 Grid1.AutoRedraw = False
                 SetDataBinding()
