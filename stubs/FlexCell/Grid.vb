@@ -599,6 +599,8 @@ Namespace FlexCell
         Friend Sub SortRows(first As Integer, last As Integer, col As Integer, order As SortEnum)
             first = Math.Max(first, 0)
             last = Math.Min(last, Rows - 1)
+            ' A bound grid's blank new-record row stays last.
+            If boundView IsNot Nothing AndAlso last = Rows - 1 AndAlso rowList(last).BoundRow Is Nothing Then last -= 1
             If last <= first Then Return
             EndEdit(True)
             Dim part As List(Of RowData) = rowList.GetRange(first, last - first + 1)
