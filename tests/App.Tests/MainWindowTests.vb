@@ -247,7 +247,8 @@ Public Class MainWindowTests
         Assert.Contains("三中", Enumerable.Range(1, m.Grid1.Rows - 1).Select(Function(r) m.Grid1.Cell(r, 3).Text))
     End Sub
 
-    ' Groups grid: the zx table is shown with the rows the group dialog adds.
+    ' Groups grid: the zx table is shown with the rows the group dialog adds; a group typed into the
+    ' blank last row is stored on save.
     <Fact>
     Public Sub GroupGridShowsTheGroups()
         Dim m = Main()
@@ -257,6 +258,10 @@ Public Class MainWindowTests
         m.FZGLToolStripMenuItem.PerformClick()
         Assert.Equal("zx", ModuleMain.NowTable)
         Assert.Equal("甲组", m.Grid1.Cell(1, 2).Text)
+        Assert.Equal(3, m.Grid1.Rows)
+        m.Grid1.Cell(2, 2).Text = "乙组"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal({"甲组", "乙组"}, Rows(file, "select 组名 from zx order by ID").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
     End Sub
 
     ' Deleting rows on the groups view: the selected group goes from zx, the other stays.
@@ -290,15 +295,59 @@ Public Class MainWindowTests
         Assert.Equal(15, m.Grid1.Cell(1, 7).Text.Split(","c).Length)
     End Sub
 
-    ' Events per group: with no groups set up it falls back to the groups grid. (With groups, the grid
+    ' Events per group: an event with no duration takes its own from the standard list (mdb\namelist.mdb)
+    ' when the user agrees; with no groups set up it falls back to the groups grid. (With groups, the grid
     ' binds to a table named by a hidden string: not reachable here.)
     <Fact>
     Public Sub EventsPerGroupFallsBackToGroupsWhenNoneAreSetUp()
         Dim m = Main()
         Dim file = NewMeet()
+        Exec(file, "insert into T_Item (I_name, I_type) values (?, ?)", "跳远", "田赛")
+        Dim list = Path.Combine(Application.StartupPath, "mdb", "namelist.mdb")
+        Directory.CreateDirectory(Path.GetDirectoryName(list))
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "mdb", "namelist.mdb"), list, True)
+        Exec(list, "insert into MyTable1 (I_name, I_type, G_name, TIMECOSTS) values (?, ?, ?, ?)", "跳远", "田赛", "1", "6")
         m.FormUNLock()
-        Answering(DialogResult.OK, Sub() m.fzxmglToolStripMenuItem.PerformClick())
+        Try
+            Answering(DialogResult.Yes, Sub() m.fzxmglToolStripMenuItem.PerformClick())
+        Finally
+            IO.File.Delete(list)
+        End Try
+        Assert.Equal("6", Rows(file, "select i_Timecost from T_Item")(0)(0))
         Assert.Equal("zx", ModuleMain.NowTable)
+    End Sub
+
+    ' Standard events (events view of a group with no events yet, the add-events dialog closed): an event
+    ' ticked in LSRP.mdb's list becomes the grid's first event, numbered 1.
+    <Fact>
+    Public Sub StandardEventsAreAddedToTheEventsView()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into [group] values (?, ?, ?, ?)", "甲组", True, False, False)
+        Dim db = Path.Combine(Application.StartupPath, "LSRP.mdb")
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "LSRP.mdb"), db, True)
+        Exec(db, "insert into allitem (c0, c1, c2) values (?, ?, ?)", "1", "田径", "跳高")
+        m.Grid1.DataSource = Nothing
+        m.Grid1.Rows = 1
+        m.FormUNLock()
+        ' The picker's row is ticked before each dialog is answered.
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               For Each f As Form In Application.OpenForms.Cast(Of Form)().Where(Function(x) x.Modal).Reverse().Take(1).ToList()
+                                   If TypeOf f Is AllitemADD Then DirectCast(f, AllitemADD).Grid1.Cell(1, 1).Text = "1"
+                                   f.DialogResult = If(TypeOf f Is DiaLog_Add_Item, DialogResult.Cancel, DialogResult.OK)
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            m.fzxmglToolStripMenuItem.PerformClick()
+            Assert.Equal("items", ModuleMain.NowTable)
+            Run(m, "ToolStripButtonQN_Click", m.ToolStripButtonQN, EventArgs.Empty)
+        Finally
+            t.Dispose()
+            IO.File.Delete(db)
+        End Try
+        Assert.Equal({"1", "跳高"}, {m.Grid1.Cell(1, 3).Text, m.Grid1.Cell(1, 4).Text})
     End Sub
 
     ' Duplicate bibs: a repeated number is marked red, the first one stays.

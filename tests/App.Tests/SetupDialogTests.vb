@@ -16,9 +16,9 @@ Public Class SetupDialogTests
         ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
     End Sub
 
-    Private Function Beside(ByVal name As String, Optional ByVal built As String = Nothing) As String
+    Private Function Beside(ByVal name As String) As String
         Dim target = Path.Combine(Application.StartupPath, name)
-        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), If(built, name))
+        Dim source = Path.Combine(Path.GetDirectoryName(GetType(SetupDialogTests).Assembly.Location), name)
         Directory.CreateDirectory(Path.GetDirectoryName(target))
         If File.Exists(source) Then File.Copy(source, target, True) Else File.Delete(target)
         placed.Add(target)
@@ -95,9 +95,11 @@ Public Class SetupDialogTests
         End Using
     End Sub
 
-    ' Rounds per group: the group's cell (15 comma-separated counts, as the main window writes it back) is shown.
+    ' Rounds per group: the group's cell (15 comma-separated counts, as the main window writes it back) is
+    ' shown; OK keeps the counts in config.ini, from which a group with an empty cell is shown them.
     <Fact>
     Public Sub RoundsPerGroupShowTheGroupsCounts()
+        Beside("config.ini")
         Using f As New setItem_Num
             f.num_str = "1,2,3,4,5,6,7,8,9,10,11,12,13,14,15"
             f.Show()
@@ -106,6 +108,10 @@ Public Class SetupDialogTests
             Assert.Equal(15D, f.Num_QN3.Value)
             f.OK_Button.PerformClick()
             Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+        Using f As New setItem_Num
+            f.Show()
+            Assert.Equal({5D, 12D, 15D}, {f.Num_J5.Value, f.Num_J12.Value, f.Num_QN3.Value})
         End Using
     End Sub
 
@@ -142,6 +148,25 @@ Public Class SetupDialogTests
             Assert.Single(FormDriver.Shown)
             Assert.StartsWith(gate(1), FormDriver.Shown(0))
         Next
+    End Sub
+
+    ' Records from a plan file (another meet file): its planned events are listed, with their times on the
+    ' 24-hour clock, and OK stores them in the open meet.
+    <Fact>
+    Public Sub PlannedRecordsAreImportedFromAnotherMeet()
+        Dim plan = NewMeet()
+        Exec(plan, "insert into 計劃項目Master (運動名稱, 組別C, 組別I, 組別G, 項目名稱, 運動場地, 開始時間, 運動時間, 起跑數目, 項目序號) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
+             "田徑", "甲", "男", "A", "100米", "主場", "14:00:00", "0:00:12", "8", "1")
+        Dim file = NewMeet()
+        ModuleMain.RecordWay = ""
+        ' The file chosen before the dialog opens, which it then reads straight away.
+        ModuleMain.oldfilename = plan
+        Using f As New ProRecordIn
+            Answering(DialogResult.OK, Sub() f.Show())
+            Assert.Equal({"田徑", "14:00:00"}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(1, 7).Text})
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Assert.Equal("100米|14:00:00", String.Join("|", Rows(file, "select 項目名稱, 開始時間 from 計劃項目記錄Master")(0).ItemArray))
     End Sub
 
     ' Unit sections: each unit of the classes gets its section in part (a blank section stays empty).
@@ -181,11 +206,12 @@ Public Class SetupDialogTests
         Assert.True(IsDBNull(r(0)(1)))
     End Sub
 
-    ' Events to groups: an event of the library ticked under a group is added to the meet's items for that group.
+    ' Events to groups: an event of the library (of two) ticked under a group is added to the meet's items for that group.
     <Fact>
     Public Sub EventsAreAssignedToGroups()
-        Dim catalogue = Beside("database/sportname.mdb", "Database/sportname.mdb")
+        Dim catalogue = Beside("database/sportname.mdb")
         Exec(catalogue, "insert into sportname (c0) values (?)", "跳高")
+        Exec(catalogue, "insert into sportname (c0) values (?)", "跳远")
         Exec(catalogue, "create table [跳高] (c0 text, c1 text, item text, bz1 text, mcselect text, mc1 text, mc2 text, mc3 text, mc4 text, mc5 text, samenum integer)")
         Exec(catalogue, "insert into [跳高] values ('', '', '跳高', '米', 'cj', '1', '2', '3', '4', '5', 2)")
         Dim file = NewMeet()
@@ -235,8 +261,9 @@ Public Class SetupDialogTests
         End Using
     End Sub
 
-    ' Add and remove rounds: 计分 to 排名 adds the ranking and points-entry rounds; 计分 to 积分 removes the
-    ' points-entry round with its results.
+    ' Add and remove rounds: opened as the main window opens it, the dialog offers the meet's groups and
+    ' their events with their rounds; 计分 to 排名 adds the ranking and points-entry rounds; 计分 to 积分
+    ' removes the points-entry round with its results.
     <Fact>
     Public Sub RoundsAreAddedAndRemoved()
         Dim change = Sub(oldsc As String, sc As String)
@@ -247,9 +274,17 @@ Public Class SetupDialogTests
                          End Using
                      End Sub
         Dim file = NewMeet()
-        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)
-        change("计分", "排名")
-        Assert.Equal({"排名", "积分", "积分输入"}, Rows(file, "select sc from item order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        ' The group (men), the event's round and its schedule row.
+        Exec(file, "insert into [group] values (?, ?, ?, ?)", "甲组", True, False, False)
+        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲男组", "跳远", "计分", 1)
+        Exec(file, "insert into item (itemgroup, item, sc, Columnwidth) values (?, ?, ?, ?)", "甲男组", "跳远", "赛程", "1")
+        Using f As New EditSaiCheng
+            f.Show()
+            Assert.Equal({"甲男组", "跳远", "计分"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
+            f.ComboBoxItemType.Text = "排名"
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Assert.Equal({"排名", "积分", "积分输入", "赛程"}, Rows(file, "select sc from item order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
 
         file = NewMeet()
         Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)
@@ -260,20 +295,24 @@ Public Class SetupDialogTests
         Assert.Equal(0, Rows(file, "select * from result").Count)
     End Sub
 
-    ' Points per place: the points typed under an event are saved to tb_fenshu.
+    ' Points per place: the event typed into the second tab's blank row is stored in tb_fenshu, and the
+    ' points typed under it are saved there, one field a place.
     <Fact>
     Public Sub PointsPerPlaceAreSaved()
         Dim file = NewMeet()
         Exec(file, "insert into fz (FZ) values (?)", "径赛")
-        Exec(file, "insert into tb_fenshu (xmvalue, xmtext) values (?, ?)", "", "径赛")
         Using f As New DialogFenshu
             f.Show()
+            f.TabControl1.SelectedTab = f.TabPage2
+            f.Grid2.Cell(1, 2).Text = "径赛"
+            Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
+            f.TabControl1.SelectedTab = f.TabPage1
             Assert.Equal("径赛", f.Grid1.Cell(0, 1).Text)
-            f.Grid1.Cell(1, 1).Text = "7"
-            f.Grid1.Cell(2, 1).Text = "5"
+            f.Grid1.Cell(1, 1).Text = "9"
+            f.Grid1.Cell(3, 1).Text = "4"
             f.OK_Button.PerformClick()
         End Using
-        Assert.Equal("7,5", Rows(file, "select xmvalue from tb_fenshu where xmtext=?", "径赛")(0)(0))
+        Assert.Equal("9,,4", Rows(file, "select xmvalue from tb_fenshu where xmtext=?", "径赛")(0)(0))
     End Sub
 
     ' Standard events: the events of LSRP.mdb are offered.
@@ -352,22 +391,23 @@ Public Class SetupDialogTests
         Assert.Equal(order, ModuleMain.PaoDao(lanes))
     End Sub
 
-    ' Age limits: the summary the main window stores for a group gives one range (or one pair of birth dates)
-    ' when men and women share it, and both otherwise.
+    ' Age limits: the summary the main window stores for a group, in the fields its cell reader takes (the
+    ' date, then "min加max" ranges; or birth dates), gives one range (or one pair of birth dates) when men
+    ' and women share it, and both otherwise.
     <Fact>
     Public Sub AgeLimitsCollapseWhenBothDivisionsAgree()
         Using f As New ageset
             f.Show()
             f.dates.Value = New Date(2026, 5, 1)
             f.Num1.Value = 10 : f.Num2.Value = 16 : f.Num3.Value = 10 : f.Num4.Value = 16
-            Assert.Equal("Fri, 01 May 2026 00:00:00 GMT；10~16", f.Label8.Text)
+            Assert.Equal("2026-05-01,10加16", f.Label8.Text)
             f.Num4.Value = 15
-            Assert.EndsWith("；10~16；10~15", f.Label8.Text)
+            Assert.Equal("2026-05-01,10加16,10加15", f.Label8.Text)
             f.DateTimeM1.Value = New Date(2010, 1, 1) : f.DateTimeW1.Value = New Date(2010, 1, 1)
             f.DateTimeM2.Value = New Date(2012, 12, 31) : f.DateTimeW2.Value = New Date(2012, 12, 31)
-            Assert.Equal("Fri, 01 Jan 2010 00:00:00 GMT；Mon, 31 Dec 2012 00:00:00 GMT", f.Label8.Text)
+            Assert.Equal("2010-01-01,2012-12-31", f.Label8.Text)
             f.DateTimeW2.Value = New Date(2013, 12, 31)
-            Assert.Equal(4, f.Label8.Text.Split("；"c).Length)
+            Assert.Equal("2010-01-01,2012-12-31,2010-01-01,2013-12-31", f.Label8.Text)
         End Using
     End Sub
 
@@ -400,13 +440,14 @@ Public Class SetupDialogTests
         Assert.Equal("春季运动会|2026-04-01", String.Join("|", Rows(file, "select * from 标准资料配置表")(0).ItemArray))
     End Sub
 
-    ' Grade standards: a grade's end point edited in the grid is saved to PESCOREGRAD in sports.mdb.
+    ' Grade standards: a grade's end point, under its own header, edited in the grid is saved to PESCOREGRAD in sports.mdb.
     <Fact>
     Public Sub GradeStandardsAreSaved()
         Dim db = Beside("sports.mdb")
         Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "女", "优秀", 5.5, 6, "优秀")
         Using f As New Dialog_CGPF
             f.Show()
+            Assert.Equal({"评分起点", "评分止点"}, {f.Grid1.Cell(0, 2).Text, f.Grid1.Cell(0, 4).Text})
             Assert.Equal("6", f.Grid1.Cell(1, 4).Text)
             f.Grid1.Cell(1, 4).Text = "6.5"
             Answering(DialogResult.OK, Sub() f.Button4.PerformClick())
