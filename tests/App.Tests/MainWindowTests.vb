@@ -323,7 +323,7 @@ Public Class MainWindowTests
     Public Sub StandardEventsAreAddedToTheEventsView()
         Dim m = Main()
         Dim file = NewMeet()
-        Exec(file, "insert into [group] values (?, ?, ?, ?)", "甲组", True, False, False)
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         Dim db = Path.Combine(Application.StartupPath, "LSRP.mdb")
         IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "LSRP.mdb"), db, True)
         Exec(db, "insert into allitem (c0, c1, c2) values (?, ?, ?)", "1", "田径", "跳高")

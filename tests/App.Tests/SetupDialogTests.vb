@@ -275,7 +275,7 @@ Public Class SetupDialogTests
                      End Sub
         Dim file = NewMeet()
         ' The group (men), the event's round and its schedule row.
-        Exec(file, "insert into [group] values (?, ?, ?, ?)", "甲组", True, False, False)
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲男组", "跳远", "计分", 1)
         Exec(file, "insert into item (itemgroup, item, sc, Columnwidth) values (?, ?, ?, ?)", "甲男组", "跳远", "赛程", "1")
         Using f As New EditSaiCheng
