@@ -132,6 +132,7 @@ Public Class MainWindowTests
         End Try
         Assert.Equal(file, ModuleMain.OpenFileName)
         Assert.True(m.Panel1.Enabled)
+        Assert.True(IsNumeric(ModuleMain.RecordWay))
     End Sub
 
     ' Welcome lists the meets the main window wrote to the recent list, newest first.

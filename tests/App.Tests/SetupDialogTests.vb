@@ -158,7 +158,8 @@ Public Class SetupDialogTests
         Exec(plan, "insert into 計劃項目Master (運動名稱, 組別C, 組別I, 組別G, 項目名稱, 運動場地, 開始時間, 運動時間, 起跑數目, 項目序號) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
              "田徑", "甲", "男", "A", "100米", "主場", "14:00:00", "0:00:12", "8", "1")
         Dim file = NewMeet()
-        ModuleMain.RecordWay = ""
+        ' The record-number rule as opening a meet reads it from the shipped settings (0: all planned events).
+        ModuleMain.RecordWay = "0"
         ' The file chosen before the dialog opens, which it then reads straight away.
         ModuleMain.oldfilename = plan
         Using f As New ProRecordIn

@@ -222,9 +222,8 @@ Public Class ProRecordIn
                     ' columns, so the 計劃項目Master rows fill that same table. Fill matches columns
                     ' by name, and the ordinals read below follow that table's column order.
                     myTable.Clear()
-                    ' RecordWay "1" lists only items flagged as 正選, 預賽 or 決賽; it is text, and empty when
-                    ' sportinfo20.ini gives none.
-                    If RecordWay = "1" Then
+                    ' RecordWay 1 lists only items flagged as 正選, 預賽 or 決賽.
+                    If RecordWay = 1 Then
                         sqlstr = "Select *From  計劃項目Master  where 是否正選=true or 是否預賽=true or 是否決賽=true order by  項目序號"
                     Else
                         sqlstr = "Select *From  計劃項目Master   order by  項目序號"
@@ -295,7 +294,7 @@ Public Class ProRecordIn
                         DBadapter = Nothing
                     Else
                         If RecordCount > 0 Then
-                            If RecordWay = "1" Then
+                            If RecordWay = 1 Then
                                 MsgBox("計劃項目記錄:" & RecordCount & "行記錄, 沒有正/預/決賽項目", MsgBoxStyle.Information, Title)
                             Else
                                 MsgBox("計劃項目記錄:" & RecordCount & "行記錄, 計劃項目為空", MsgBoxStyle.Information, Title)
