@@ -171,7 +171,7 @@ Public Class SetNumForm
                 da.Fill(ds2, "ds")
                 Dim EM = ds2.Tables("ds").Rows.Count - 1
                 For j = 0 To EM
-                    str1 = "Select 单位ID编号 from 单位项目编号表 WHERE 项目编号=? ORDER BY CInt(单位ID编号) " + UnitImage
+                    str1 = "Select 单位ID编号 from 单位项目编号表 WHERE 项目编号=? ORDER BY CInt(单位ID编号)"
                     da = NewAdapter(str1, conA, CStr(ds2.Tables("ds").Rows(j)(0)))
                     ds3.Clear()
                     da.Fill(ds3, "ds")
@@ -207,7 +207,7 @@ Public Class SetNumForm
                 Next
             Else
                 '-----从结构库中
-                str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号); " + UnitImage
+                str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号);"
                 da = New OleDbDataAdapter(str1, conA)
                 ds3.Clear()
                 da.Fill(ds3, "ds")
@@ -247,7 +247,7 @@ Public Class SetNumForm
             Dim i_s, itemcs As Integer
             itemcs = dspup.Tables("ds").Rows.Count
             If itemcs > 0 Then
-                str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号);" + UnitImage
+                str1 = "Select 项目编号 from 单位项目编号表 ORDER BY CInt(项目编号);"
                 da = New OleDbDataAdapter(str1, conA)
                 ds3.Clear()
                 da.Fill(ds3, "ds")
