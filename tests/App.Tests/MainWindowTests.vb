@@ -318,12 +318,16 @@ Public Class MainWindowTests
     End Sub
 
     ' Standard events (events view of a group with no events yet, the add-events dialog closed): an event
-    ' ticked in LSRP.mdb's list becomes the grid's first event, numbered 1.
+    ' ticked in LSRP.mdb's list becomes the grid's first event, numbered 1; column 12 offers each scoring
+    ' scheme.
     <Fact>
     Public Sub StandardEventsAreAddedToTheEventsView()
         Dim m = Main()
         Dim file = NewMeet()
         Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
+        For Each s In {"六名制", "八名制"}
+            Exec(file, "insert into fz (FZ) values (?)", s)
+        Next
         Dim db = Path.Combine(Application.StartupPath, "LSRP.mdb")
         IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "LSRP.mdb"), db, True)
         Exec(db, "insert into allitem (c0, c1, c2) values (?, ?, ?)", "1", "田径", "跳高")
@@ -348,6 +352,31 @@ Public Class MainWindowTests
             IO.File.Delete(db)
         End Try
         Assert.Equal({"1", "跳高"}, {m.Grid1.Cell(1, 3).Text, m.Grid1.Cell(1, 4).Text})
+        Assert.Equal({"六名制", "八名制"}, m.Grid1.ComboBox(12).Items.Cast(Of String)())
+    End Sub
+
+    ' Series list (Tools, AllItemForm): 非固定注数 offers each of the meet's scoring schemes, then 非封闭;
+    ' 非固定 picked in 计奖方式 takes the first scheme.
+    <Fact>
+    Public Sub SeriesListOffersEachScoringScheme()
+        Dim file = NewMeet()
+        For Each s In {"六名制", "八名制"}
+            Exec(file, "insert into fz (FZ) values (?)", s)
+        Next
+        Dim db = Shipped("ItemBase.mdb")
+        Exec(db, "insert into Items (c1) values (?)", "1")
+        Try
+            Using f As New AllItemForm
+                f.Show()
+                Assert.Equal({"六名制", "八名制", "非封闭"}, f.Grid1.ComboBox(5).Items.Cast(Of String)())
+                f.Grid1.Cell(1, 4).Text = "非固定"
+                Dim change = Activator.CreateInstance(GetType(FlexCell.Grid.CellChangeEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {1, 4}, Nothing)
+                GetType(AllItemForm).GetMethod("Grid1_CellChange", Flags).Invoke(f, {f.Grid1, change})
+                Assert.Equal("六名制", f.Grid1.Cell(1, 5).Text)
+            End Using
+        Finally
+            IO.File.Delete(db)
+        End Try
     End Sub
 
     ' Duplicate bibs: a repeated number is marked red, the first one stays.

@@ -161,15 +161,20 @@ Public Class TimingTests
         Assert.Equal("二号馆", Rows(meet, "SELECT 【场地名称】 FROM 【场地名称】")(0)(0))
     End Sub
 
-    ' SetItem: a rule picked for an event is saved at once (分组.成绩 and the entrants' 得分); OK then
-    ' rewrites 积分/原始得分/预赛 events as 淘汰赛 and empties their entrants' scores.
+    ' SetItem: the group filter lists 全部 and each group; a rule picked for an event is saved at once
+    ' (分组.成绩 and the entrants' 得分); OK then rewrites 积分/原始得分/预赛 events as 淘汰赛 and empties
+    ' their entrants' scores.
     <Fact>
     Public Sub ScoringRuleIsSavedWhenPickedAndConfirmClearsScores()
         Dim meet = NewMeet()
+        For Each g In {"丙组", "甲组"}
+            Exec(meet, "INSERT INTO [group] (item, male, female, malefemale) VALUES (?, ?, ?, ?)", g, True, False, False)
+        Next
         Exec(meet, "INSERT INTO 分组 (IA组别, IB项目, 成绩) VALUES ('A组','100米','个人赛')")
         Exec(meet, "INSERT INTO 报名 (个人成绩, 得分, ID组别, IE项目) VALUES ('9.8','3','A组','100米')")
         Dim f As New SetItem
         f.Show()
+        Assert.Equal({"全部", "丙男组", "甲男组"}, f.ComboBoxGroup.Items.Cast(Of String)())
         Assert.Equal("100米", f.Grid1.Cell(1, 3).Text)
         ' a rule picked in column 4 is written at once
         f.Grid1.Cell(1, 4).Text = "原始得分"

@@ -84,7 +84,7 @@ Public Class AllItemFS
         Else
             ComboBoxBz.Items.Clear()
             Dim strBzL() As String
-            strBzL = Split(ModuleMain.load_fengzhi(), vbNewLine)
+            strBzL = Split(ModuleMain.load_fengzhi(), "#")
             Dim iBz As Integer = 0
             For iBz = 0 To UBound(strBzL)
                 If strBzL(iBz) <> "" Then

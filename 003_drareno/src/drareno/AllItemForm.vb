@@ -167,7 +167,7 @@ Public Class AllItemForm
                 ' With no open file name, column 5 stays free text and feizhistr is not set.
                 If OpenFileName = "" Then
                 Else
-                    Dim sC_FengzhiArr() As String = Split(load_fengzhi(), ",")
+                    Dim sC_FengzhiArr() As String = Split(load_fengzhi(), "#")
                     Dim f_g As Integer = 0
                     Grid1.Column(5).CellType = CellTypeEnum.ComboBox
                     Grid1.ComboBox(5).AutoComplete = True
@@ -190,7 +190,7 @@ Public Class AllItemForm
                         ds = ds.Replace(",,", "")
                     End With
                     If InStr(ds, ",") > 1 Then
-                        feizhistr = ds.Split("#"c)
+                        feizhistr = ds.Split(","c)
                     Else
                         feizhistr = New String() {ds}
                     End If

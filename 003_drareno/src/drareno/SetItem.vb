@@ -198,9 +198,9 @@ Public Class SetItem
   Private Sub SetItem_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
     Dim s() As String
     Dim i As Integer
-    ' Empty pieces from the split, such as one after a trailing comma, are skipped. 全部 stays at
+    ' Empty pieces from the split, such as the one before the leading "#", are skipped. 全部 stays at
     ' index 0 as the default, and Button1_Click treats it as no filter.
-    s = Split(allgroupnames(), ",")
+    s = Split(allgroupnames(), "#")
     ComboBoxGroup.Items.Clear()
     ComboBoxGroup.Items.Add("全部")
     For i = 0 To UBound(s)

@@ -216,9 +216,9 @@ Partial Public Class SpcmsMain
                 Dim sL() As String
                 Dim n As Integer
                 ss = load_fengzhi()
-                ' load_fengzhi returns a comma list. Empty entries, including the one left by a
-                ' trailing comma, are not added.
-                sL = Split(ss, ",")
+                ' load_fengzhi returns a "#" list. Empty entries, including the one before the
+                ' leading "#", are not added.
+                sL = Split(ss, "#")
                 n = 0
                 With Grid1.ComboBox(12).Items
                     For n = 0 To UBound(sL)
@@ -284,8 +284,8 @@ Partial Public Class SpcmsMain
                     End With
                 Else
                     Dim groupNames() As String
-                    ' allgroupnames is a comma list, and empty names are skipped.
-                    groupNames = Split(allgroupnames(), ",")
+                    ' allgroupnames is a "#" list, and empty names are skipped.
+                    groupNames = Split(allgroupnames(), "#")
                     Grid1.ComboBox(3).Items.Clear()
                     For Each i In groupNames
                         If i <> "" Then Grid1.ComboBox(3).Items.Add(i)

@@ -269,8 +269,8 @@ Partial Public Class SpcmsMain
 
                 Dim str() As String, i1 As Integer
 
-                ' The load_fengzhi result is comma-separated, and empty pieces are skipped.
-                str = Split(TemPasStr, ",")
+                ' The load_fengzhi result is "#"-separated, and empty pieces are skipped.
+                str = Split(TemPasStr, "#")
                 i1 = 0
                 With Grid1.ComboBox(12).Items
                     For i1 = 0 To UBound(str)
