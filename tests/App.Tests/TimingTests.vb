@@ -233,8 +233,9 @@ Public Class TimingTests
 
     ' --- the timetable ---
 
-    ' Two days, sessions 08:00-10:00 and 14:00-16:00 in 60-minute slots, one event with id 1.
-    Private Shared Function Timetable(ByVal meet As String) As time_view
+    ' Two days, sessions 08:00-10:00 and 14:00-16:00 in 60-minute slots, one event with id 1; on a
+    ' new time_view unless the one given (the default form that Item_list places into).
+    Private Shared Function Timetable(ByVal meet As String, Optional ByVal tv As time_view = Nothing) As time_view
         Exec(meet, "UPDATE dates SET begindate='2026-05-01', enddate='2026-05-02'")
         Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
@@ -245,7 +246,7 @@ Public Class TimingTests
         Next
         ' time_view is not shown here (TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid shows it):
         ' the routines that Load, the buttons and the menu run are called as they call them.
-        Dim tv As New time_view
+        If tv Is Nothing Then tv = New time_view
         Run(tv, "Grid1_Load", tv.Grid1, EventArgs.Empty)
         Run(tv, "load_time")
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "grid_start"))
@@ -361,6 +362,30 @@ Public Class TimingTests
         Dim forms = GetType(time_view).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
         Dim list = CType(forms.GetType().GetProperty("Item_list").GetValue(forms), Item_list)
         Assert.Equal("游泳", list.Grid1.Cell(1, 2).Text)
+    End Sub
+
+    ' A double-click on a free slot opens the item list; a double-click on an event there places its
+    ' group's booking in the slot (Grid2_DoubleClick matches the groups that allgroupnames lists).
+    <Fact>
+    Public Sub EventDoubleClickedInTheItemListIsPlaced()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO [group] (item, male, female, malefemale) VALUES (?, ?, ?, ?)", "甲组", True, False, False)
+        Exec(meet, "INSERT INTO 订单总表 (内容, 组名, 项目) VALUES ('决赛','甲男组','游泳')")
+        Exec(meet, "INSERT INTO T_Item (G_name, I_name, i_Timecost) VALUES ('甲男组','游泳','60')")
+        Exec(meet, "INSERT INTO item_group (Large_Class, Group_name, Item) VALUES ('径赛','甲男组','游泳')")
+        Dim forms = GetType(time_view).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim tv = Timetable(meet, CType(forms.GetType().GetProperty("time_view").GetValue(forms), time_view))
+        Dim list = CType(forms.GetType().GetProperty("Item_list").GetValue(forms), Item_list)
+        Try
+            tv.Grid1.Cell(1, 5).SetFocus()
+            Run(tv, "Grid1_DoubleClick", tv.Grid1, EventArgs.Empty)
+            list.Grid2.Cell(1, 1).SetFocus()
+            Run(list, "Grid2_DoubleClick", list.Grid2, EventArgs.Empty)
+            Assert.Equal("甲男组 游泳 决赛", tv.Grid1.Cell(1, 5).Text)
+            Assert.Equal("08:00@09:00", Rows(meet, "SELECT 具体时间 FROM 订单总表")(0)(0))
+        Finally
+            list.Dispose() : tv.Dispose()
+        End Try
     End Sub
 
     <Fact>

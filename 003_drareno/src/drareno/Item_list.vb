@@ -18,8 +18,8 @@ Public Class Item_list
     End Sub
 
     ''' <summary>
-    ''' getallgroup is read once and split on "@". The grids are locked so double-clicks pick rows
-    ''' instead of editing them.
+    ''' getallgroup is read once and split on "#", as allgroupnames joins it. The grids are locked so
+    ''' double-clicks pick rows instead of editing them.
     ''' </summary>
     Private Sub Item_list_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
         getallgroup = allgroupnames()
@@ -419,7 +419,7 @@ Public Class Item_list
         Dim freturn As Boolean
         If Grid2.Rows > 1 And Grid2.ActiveCell.Row <> 0 Then
             Panel1.Visible = True
-            Dim gpArray() As String = Split(getallgroup, "@")
+            Dim gpArray() As String = Split(getallgroup, "#")
             Dim cc As Boolean = True
             For o = 0 To UBound(gpArray)
                 For i = 1 To Grid1.Rows - 1
@@ -756,7 +756,7 @@ check_left:
             Dim ncc As String = Grid2.Cell(cc, 1).Text
             Dim Item_name As String = Grid2.Cell(cc, 2).Text
             Panel1.Visible = True
-            Dim gpArray() As String = Split(getallgroup, "@")
+            Dim gpArray() As String = Split(getallgroup, "#")
             Dim bc As Boolean = True
             For o = 0 To UBound(gpArray)
                 For i = 1 To Grid1.Rows - 1
