@@ -1545,6 +1545,7 @@ Namespace FlexCell
                 End Try
                 rowList(row).BoundRow = drv
                 rowList.Add(New RowData With {.Height = mDefaultRowHeight})
+                Return
             End If
             loadingBound = True
             Try
