@@ -430,8 +430,7 @@ Public Class OptionsDialogTests
     ' L: the options dialog, opened on the shipped Profile.ini, saves its settings there, takes them up, and shows them when opened again.
     <Fact>
     Public Sub OptionsAreSavedAndShownAgain()
-        Dim ini = Path.Combine(Application.StartupPath, "Profile.ini")
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(OptionsDialogTests).Assembly.Location), "Profile.ini"), ini, True)
+        Dim ini = Shipped("Profile.ini")
         Dim folder = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
         Try
             Using f As New optionForm

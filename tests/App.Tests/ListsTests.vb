@@ -31,8 +31,7 @@ Public Class ListsTests
 
     ' A database file read beside the program, placed there fresh from the test output (removed after).
     Private Function Beside(ByVal name As String) As String
-        Dim target = Path.Combine(Application.StartupPath, name)
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), name), target, True)
+        Dim target = Shipped(name)
         placed.Add(target)
         Return target
     End Function
@@ -82,7 +81,7 @@ Public Class ListsTests
         Dim meet = NewMeet()
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "1", "", "张三", "100米-09:00", "0101", "甲组", "预赛")
         Exec(meet, "insert into 入场表 (单位序号, 单位名称, 姓名, 参赛项名称, 参赛编号, 参赛组别, 项目顺序) values (?, ?, ?, ?, ?, ?, ?)", "2", "", "李四", "100米-09:00", "0102", "甲组", "预赛")
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(ListsTests).Assembly.Location), "赛会管理.mdb"), Manage, True)
+        Shipped("赛会管理.mdb")
         Exec(Manage, "insert into 项目 values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "100米-09:00", "", "80，80", "30",
              Layout.Replace("一", "{组别名称}{项目名称}{项目顺序}") & "?" & Layout.Replace("一", "{不定}"), "", "20",
              Layout.Replace("一", "{姓名}") & "?" & Layout.Replace("一", "{单位电话}"), "", "20", Layout.Replace("一", "完"), "", "")

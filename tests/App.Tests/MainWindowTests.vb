@@ -77,13 +77,6 @@ Public Class MainWindowTests
         End Using
     End Sub
 
-    ' A settings file that ships beside the program, placed fresh beside the test host (removed after).
-    Private Shared Function Shipped(ByVal name As String) As String
-        Dim target = Path.Combine(Application.StartupPath, name)
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), name), target, True)
-        Return target
-    End Function
-
     ' Open a meet through the recent-files routine, close it, and reopen it from the recent list.
     ' The routine reads its settings from the shipped sportinfo20.ini, two of them as Boolean.
     <Fact>
@@ -304,9 +297,7 @@ Public Class MainWindowTests
         Dim m = Main()
         Dim file = NewMeet()
         Exec(file, "insert into T_Item (I_name, I_type) values (?, ?)", "跳远", "田赛")
-        Dim list = Path.Combine(Application.StartupPath, "mdb", "namelist.mdb")
-        Directory.CreateDirectory(Path.GetDirectoryName(list))
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "mdb", "namelist.mdb"), list, True)
+        Dim list = Shipped(Path.Combine("mdb", "namelist.mdb"))
         Exec(list, "insert into MyTable1 (I_name, I_type, G_name, TIMECOSTS) values (?, ?, ?, ?)", "跳远", "田赛", "1", "6")
         m.FormUNLock()
         Try
@@ -329,8 +320,7 @@ Public Class MainWindowTests
         For Each s In {"六名制", "八名制"}
             Exec(file, "insert into fz (FZ) values (?)", s)
         Next
-        Dim db = Path.Combine(Application.StartupPath, "LSRP.mdb")
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MainWindowTests).Assembly.Location), "LSRP.mdb"), db, True)
+        Dim db = Shipped("LSRP.mdb")
         Exec(db, "insert into allitem (c0, c1, c2) values (?, ?, ?)", "1", "田径", "跳高")
         m.Grid1.DataSource = Nothing
         m.Grid1.Rows = 1
@@ -638,9 +628,7 @@ Public Class MainWindowTests
     <InlineData("Label35_Click", "除名单裁判号外项目登入制谱/裁判号获取流程.docx")>
     Public Sub DocumentOpensTheShippedFile(ByVal handler As String, ByVal name As String)
         Dim m = Main()
-        Dim target = Path.Combine(Application.StartupPath, name)
-        Directory.CreateDirectory(Path.GetDirectoryName(target))
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(SpcmsMain).Assembly.Location), name), target, True)
+        Dim target = Shipped(name)
         Try
             Dim e = Assert.Throws(Of TargetInvocationException)(Sub() Run(m, handler, m, EventArgs.Empty))
             Assert.Equal(5, DirectCast(e.InnerException, ComponentModel.Win32Exception).NativeErrorCode)

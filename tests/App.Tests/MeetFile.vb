@@ -12,6 +12,14 @@ Module MeetFile
         Return file
     End Function
 
+    ' A file that ships beside the program, placed fresh beside the test host (the caller removes it).
+    Function Shipped(ByVal name As String) As String
+        Dim target = Path.Combine(Windows.Forms.Application.StartupPath, name)
+        Directory.CreateDirectory(Path.GetDirectoryName(target))
+        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MeetFile).Assembly.Location), name), target, True)
+        Return target
+    End Function
+
     Sub Exec(ByVal file As String, ByVal sql As String, ParamArray values() As Object)
         Using cn As New OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & file)
             cn.Open()

@@ -113,8 +113,7 @@ Public Class MissingFormsTests
     ' the program.
     <Fact>
     Public Sub GradeIsAddedToTheScale()
-        Dim db = Path.Combine(Application.StartupPath, "sports.mdb")
-        IO.File.Copy(Path.Combine(Path.GetDirectoryName(GetType(MissingFormsTests).Assembly.Location), "sports.mdb"), db, True)
+        Dim db = Shipped("sports.mdb")
         Try
             Using f As New Dialog_ADD_GRADE
                 f.Show()
