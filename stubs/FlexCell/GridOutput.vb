@@ -272,11 +272,15 @@ Namespace FlexCell
             Dim colsOut As List(Of Integer) = ShownCols()
             Dim tableW As Integer = colsOut.Sum(Function(c) ColWidth(c))
             Dim scale As Single = If(tableW > bounds.Width, CSng(bounds.Width / tableW), 1.0F)
+            Dim limit As Single = bounds.Height / scale
+            ' Page codes of the header and footer: &D date, &T time, &P page number, &N and &Q page count.
+            Dim total As String = CStr(PageCount(limit))
+            Dim fill As Func(Of String, String) = Function(s) s.Replace("&D", Now.ToShortDateString()).Replace("&T", Now.ToShortTimeString()).Replace("&P", CStr(pageNo)).Replace("&N", total).Replace("&Q", total)
             Using f As New Font(DefaultFont.FontFamily, 10)
                 Using sf As New StringFormat With {.Alignment = StringAlignment.Center, .LineAlignment = StringAlignment.Far}
-                    If mPageSetup.CenterHeader <> "" Then DrawText(g, mPageSetup.CenterHeader, f, Brushes.Black, New RectangleF(bounds.Left, 0, bounds.Width, bounds.Top - 4), sf, True)
+                    If mPageSetup.CenterHeader <> "" Then DrawText(g, fill(mPageSetup.CenterHeader), f, Brushes.Black, New RectangleF(bounds.Left, 0, bounds.Width, bounds.Top - 4), sf, True)
                     sf.LineAlignment = StringAlignment.Near
-                    If mPageSetup.CenterFooter <> "" Then DrawText(g, mPageSetup.CenterFooter, f, Brushes.Black, New RectangleF(bounds.Left, bounds.Bottom + 4, bounds.Width, 40), sf, True)
+                    If mPageSetup.CenterFooter <> "" Then DrawText(g, fill(mPageSetup.CenterFooter), f, Brushes.Black, New RectangleF(bounds.Left, bounds.Bottom + 4, bounds.Width, 40), sf, True)
                 End Using
             End Using
             Dim x0 As Single = bounds.Left
@@ -284,7 +288,6 @@ Namespace FlexCell
             Dim state As Drawing2D.GraphicsState = g.Save()
             g.TranslateTransform(x0, bounds.Top)
             g.ScaleTransform(scale, scale)
-            Dim limit As Single = bounds.Height / scale
             Dim xs As New Dictionary(Of Integer, Integer)
             Dim x As Integer = 0
             For Each c As Integer In colsOut
@@ -327,6 +330,21 @@ Namespace FlexCell
             g.Restore(state)
             nextRow = r
             Return r < Rows
+        End Function
+
+        ''' <summary>The pages that the rows take, each page holding rows up to limit high, as PrintPage lays them out.</summary>
+        Private Function PageCount(limit As Single) As Integer
+            Dim pages As Integer = 1
+            Dim y As Integer = 0
+            For r As Integer = 0 To Rows - 1
+                Dim h As Integer = rowList(r).Height
+                If h > 0 AndAlso y > 0 AndAlso y + h > limit Then
+                    pages += 1
+                    y = 0
+                End If
+                y += Math.Max(h, 0)
+            Next
+            Return pages
         End Function
 
         Private Function MakeDocument() As PrintDocument

@@ -282,18 +282,14 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' Printing a list goes to the default printer (.ci/run installs CUPS with a PDF printer, which writes
-    ' ~/PDF/*.pdf, read back with pdftotext): the cells' text is printed; the preview shows the list without a message.
+    ' Printing a start list goes to the default printer (.ci/run installs CUPS with a PDF printer, which writes
+    ' ~/PDF/*.pdf, read back with pdftotext): the cells' text is printed, and the footer that the list sets
+    ' with its page codes gets the date, the page and the page count; the preview shows the list without a message.
     <Fact>
     Public Sub ListIsPrintedAndPreviewed()
         Dim pdfs = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "PDF")
         Dim before = If(Directory.Exists(pdfs), Directory.GetFiles(pdfs, "*.pdf").Length, 0)
-        Using f As New ItemCheck
-            f.Grid1.Rows = 11
-            f.Grid1.Cols = 4
-            For r = 1 To 10
-                f.Grid1.Cell(r, 3).Text = "张三" & r
-            Next
+        Using f = StartList()
             FormDriver.Said.Clear()
             FormDriver.Shown.Clear()
             Answering(DialogResult.OK, Sub() Run(f, "mnuPrint_Click"))
@@ -309,7 +305,7 @@ Public Class ListsTests
         Dim pdf = Directory.GetFiles(pdfs, "*.pdf").OrderBy(Function(x) IO.File.GetLastWriteTime(x)).Last()
         Using p = Process.Start(New ProcessStartInfo("pdftotext", """" & pdf & """ -") With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim printed = p.StandardOutput.ReadToEnd()
-            Assert.All(Enumerable.Range(1, 10), Sub(r) Assert.Contains("张三" & r, printed))
+            Assert.All({"张三", "0101", "李四", "0102", "印制日期:" & Now.ToShortDateString(), "第1页/共1页"}, Sub(x) Assert.Contains(x, printed))
         End Using
     End Sub
 
@@ -347,8 +343,9 @@ Public Class ListsTests
         End Using
     End Sub
 
-    ' The program book in Word: the number list heads each unit's block with its athletes' numbers (UserInfo
-    ' read by position: No first, SchoolName last), and the timetable lists the races by day and start time.
+    ' The program book in Word, with its Load's defaults (the leader's column on, the entry list in timetable
+    ' order): the number list heads each unit's block with its athletes' numbers (UserInfo read by position:
+    ' No first, SchoolName last), and the timetable lists the races by day and start time.
     <Fact>
     Public Sub ProgramBookInWordListsNumbersAndTimetable()
         Dim meet = NewMeet()
@@ -360,8 +357,10 @@ Public Class ListsTests
         ' A meet opened in the by-unit layout (as File>Open sets it for such a file).
         ModuleMain.ProUnitItem = False
         Using f As New ItemProgamList
+            Run(f, "ItemProgamList_Load")
+            Assert.True(f.BLeader.Checked AndAlso f.RadioButton4.Checked)
             f.CheckBox6.Checked = True
-            f.CheckBox7.Checked = False
+            f.CheckBox7.Checked = True
             f.CheckBox8.Checked = True
             GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file)
             Answering(DialogResult.No, Sub() Run(f, "makeword"))
@@ -370,7 +369,7 @@ Public Class ListsTests
         Using s = IO.File.OpenRead(file)
             Dim d = New NPOI.XWPF.UserModel.XWPFDocument(s)
             Dim text = String.Join("|", d.BodyElements.Select(Function(x) If(TypeOf x Is NPOI.XWPF.UserModel.XWPFTable, CType(x, NPOI.XWPF.UserModel.XWPFTable).Text, CType(x, NPOI.XWPF.UserModel.XWPFParagraph).Text)))
-            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中", "初一组组  0", "一中" & vbTab & "男" & vbTab & "100米", "", "", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
+            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中   7", "7号选手1个项目成绩：", String.Join(vbTab, {"一中", "男", "初一", "100米"}), "", "项目：" & ModuleMain.Sportifo & "分类编排表", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
                                               "موعد السباق  ..  第一天  09:00", String.Join(vbTab, {"1", "径赛", "甲组", "1", "100", "1", "", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
         End Using
     End Sub
@@ -489,7 +488,7 @@ Public Class ListsTests
         For Each g In {"丙组", "甲组"}
             Exec(meet, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", g, True, False, False)
         Next
-        Exec(meet, "insert into item (itemgroup, Itemname, itemtype) values (?, ?, ?)", "丙男组", "100米", "预赛")
+        Exec(meet, "insert into item (itemgroup, item, itemtype) values (?, ?, ?)", "丙男组", "100米", "预赛")
         Using f As New ItemCheck
             Answering(DialogResult.OK, Sub() Run(f, "ItemCheck_Load"))
             Assert.Equal({"丙男组", "甲男组"}, f.ComboBoxGroup.Items.Cast(Of String)())

@@ -136,6 +136,35 @@ Public Class ResultsTests
         End Try
     End Sub
 
+    ' Results entry from the main window, on a meet whose event the rounds editor added to the group:
+    ' its Load lists the group's events from item, and Find lists the round and its athletes.
+    <Fact>
+    Public Sub ResultsEntryOpensFromTheMainWindowOnTheEditorsEvents()
+        Dim file = Meet()
+        Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
+        Using ed As New EditSaiCheng With {.Gname = "甲男组", .Iname = "100米", .oldsc = "排名"}
+            ed.Show()
+            ed.ComboBoxItemType.Text = "晋级"
+            Answering(DialogResult.OK, Sub() ed.OK_Button.PerformClick())
+        End Using
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)", "0101", "1", "11.2", "1", "100米", "甲组", "决赛", "1", "1")
+        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+        Dim main = CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        main.FormUNLock()
+        Answering(DialogResult.OK, Sub() main.CJLRToolStripMenuItem.PerformClick())
+        Dim f = CType(forms.GetType().GetProperty("Itemprocess").GetValue(forms), Itemprocess)
+        Try
+            Assert.True(f.Visible)
+            Assert.Equal("甲男组", f.ComboBoxGroup.Text)
+            Assert.Contains("100米", f.ComboBoxItem.Items.Cast(Of String)())
+            Find(f)
+            Assert.Contains("张一", GridText(f.Grid1))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
     ' A combined event's round, named "event(part)", is found through its event's row in groupi and
     ' the parts' settings in config\ESP.mdb (PublicGroupI): the round is entered as a combined event.
     <Fact>

@@ -342,28 +342,37 @@ Public Class SetupDialogTests
         Assert.Equal("七项全能", Rows(db, "select c2 from Items where c1=?", "01")(0)(0))
     End Sub
 
-    ' Heats and lanes: the group's events are listed, the heats of an event are found, merged into one run, given
-    ' lanes from the middle out (8 lanes) and saved, each to its own row.
+    ' Heats and lanes, on a round as the heats job draws it (every row has the round's itemsequence):
+    ' the group's events are listed, the round is found, given lanes from the middle out (8 lanes) and
+    ' saved, each lane to its own athlete.
     <Fact>
     Public Sub HeatsGetLanesFromTheMiddle()
         Dim file = NewMeet()
         Exec(file, "insert into itemnames (itemgroup, itemname, isgroup, itemtype, sportpd) values (?, ?, ?, ?, ?)", "甲组", "100米", "False", "径赛", "8")
-        For Each s In {"1", "2", "3"}
-            Exec(file, "insert into items (itemname, itemtype, itemsequence, itemtext, itemtext2, itemplay) values (?, ?, ?, ?, ?, ?)", "100米", "甲组", s, "", "", "")
+        For Each a In {({"1", "张一"}), ({"2", "李二"}), ({"3", "王三"})}
+            Exec(file, "insert into au (id, name) values (?, ?)", a(0), a(1))
+            Exec(file, "insert into items (itemname, itemtype, itemsequence, itemtext, itemtext2) values (?, ?, ?, ?, ?)", "100米", "甲组", "预赛", a(0), "")
         Next
+        Using f As New SetItemGroup
+            f.Show()
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+        End Using
+        Dim shown As String()
         Using f As New ItemDcEdit
             f.Show()
             f.ComboBoxGroup.Text = "甲组"
             GetType(ItemDcEdit).GetMethod("ComboBoxGroup_SelectedIndexChanged", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.ComboBoxGroup, EventArgs.Empty})
             Assert.Equal({"100米"}, f.ComboBoxItem.Items.Cast(Of String)())
-            f.ComboBoxItemType.Text = "1"
+            f.ComboBoxItemType.Text = "预赛"
             f.ButtonFind.PerformClick()
             Assert.Equal(4, f.Grid1.Rows)
             f.ButtonHB.PerformClick()
-            Assert.Equal({"1A01", "4", "5", "3"}, {f.Grid1.Cell(1, 4).Text, f.Grid1.Cell(1, 5).Text, f.Grid1.Cell(2, 5).Text, f.Grid1.Cell(3, 5).Text})
+            shown = Enumerable.Range(1, 3).Select(Function(r) f.Grid1.Cell(r, 2).Text & "|" & f.Grid1.Cell(r, 4).Text & "|" & f.Grid1.Cell(r, 5).Text).ToArray()
+            Assert.Equal({"1A01|4", "1A01|5", "1A01|3"}, shown.Select(Function(x) x.Substring(x.IndexOf("|"c) + 1)))
             Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
         End Using
-        Assert.Equal({"1A01|4", "1A01|5", "1A01|3"}, Rows(file, "select itemplay, itemplaytouid from items order by itemsequence").Cast(Of DataRow)().Select(Function(r) r(0) & "|" & r(1)))
+        Dim saved = Rows(file, "select au.name, itemplay, itemplaytouid from items inner join au on au.id = items.itemtext").Cast(Of DataRow)().Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)) & "|" & CStr(r(2)))
+        Assert.Equal(shown.OrderBy(Function(x) x).ToArray(), saved.OrderBy(Function(x) x).ToArray())
     End Sub
 
     ' Find in the grid: the next cell of the main window's grid holding the text gets the focus.

@@ -143,8 +143,10 @@ Public Class ItemDcEdit
             .Cell(0, 3).Text = "序列"
             .Cell(0, 4).Text = "播报模板"
             .Cell(0, 5).Text = "人数"
-            ' Columns 1 to 5 are written below and by ButtonFind_Click's rows, so the grid has six.
-            .Cols = 6
+            ' Columns 1 to 5 are written below and by ButtonFind_Click's rows; the hidden column 6
+            ' keeps the itemtext that each row was read from, which Buttonsave_Click matches.
+            .Cols = 7
+            .Column(6).Visible = False
             .Column(1).Width = 70
             .Column(2).Width = 70
             .Column(3).Width = 140
@@ -334,8 +336,8 @@ Public Class ItemDcEdit
 
             Dim r As FlexCell.Range
 
-            ' The tab-separated fields map to columns 1 to 5, in the header order.
-            Grid1.AddItem(SerialName + ControlChars.Tab + ModuleMain.IdToName(PointName) + ControlChars.Tab + ItemText2 + ControlChars.Tab + PlayName + ControlChars.Tab + PlayToUid, True)
+            ' The tab-separated fields map to columns 1 to 5, in the header order, and the hidden 6.
+            Grid1.AddItem(SerialName + ControlChars.Tab + ModuleMain.IdToName(PointName) + ControlChars.Tab + ItemText2 + ControlChars.Tab + PlayName + ControlChars.Tab + PlayToUid + ControlChars.Tab + PointName, True)
             ' For the first data row, Rows - 2 is the header row, so the comparison is against the
             ' header text. haveit flips at each change of template, which gives each run of equal
             ' templates its own band colour.
@@ -369,12 +371,12 @@ Public Class ItemDcEdit
         ItemText = ""
         ItemText2 = ""
 
-        ' Rows that have a sequence in column 1 are matched by itemsequence; other rows are
-        ' matched by the column 2 text.
+        ' Rows that have a sequence in column 1 are matched by itemsequence and their own itemtext
+        ' (column 6); other rows are matched by the column 2 text.
         For i = 0 To Grid1.Rows - 1
             If Trim(Grid1.Cell(i, 1).Text) <> "" Then
                 iid = Trim(Grid1.Cell(i, 1).Text)
-                StrSQL = "UPDATE items SET itemplay=?,itemplaytouid=? Where itemsequence=? AND itemname=? AND itemtype=? ORDER BY itemsequence ASC"
+                StrSQL = "UPDATE items SET itemplay=?,itemplaytouid=? Where itemsequence=? AND itemname=? AND itemtype=? AND itemtext=? ORDER BY itemsequence ASC"
                 ' The connection is opened and closed once per row.
                 myConn2.Open()
 
@@ -384,6 +386,7 @@ Public Class ItemDcEdit
                 MyCommand.Parameters.AddWithValue("?", iid)
                 MyCommand.Parameters.AddWithValue("?", ModuleMain.ItemName)
                 MyCommand.Parameters.AddWithValue("?", ModuleMain.GroupName)
+                MyCommand.Parameters.AddWithValue("?", Grid1.Cell(i, 6).Text)
                 MyCommand.ExecuteNonQuery()
                 MyCommand = Nothing
                 myConn2.Close()

@@ -24,7 +24,7 @@ Partial Public Class Itemprocess
         rs_shopAcessAdapt.Fill(ds_ShopAcess, "Item")
 		ComboBoxItem.Items.Clear()
         For i = 0 To ds_ShopAcess.Tables("Item").Rows.Count - 1
-            If ds_ShopAcess.Tables("Item").Rows(i).Item(1) <> "_Select" Then
+            If ds_ShopAcess.Tables("Item").Rows(i).Item(0) <> "_Select" Then
                 ComboBoxItem.Items.Add(ds_ShopAcess.Tables("Item").Rows(i).Item(0))
                 If IsDBNull(ds_ShopAcess.Tables("Item").Rows(i).Item(0)) Then
                     MsgBox("Chưa thiết lập Item cho nhóm:" & Trim(ComboBoxGroup.Text) & "!", MsgBoxStyle.Critical, "Error")
