@@ -193,12 +193,14 @@ Public Class MainWindowTests
         Assert.Equal(5, ModuleMain.MaxRFiles)
     End Sub
 
-    ' Units grid: the dw table is shown (code, then name) and a cell edit reaches the meet file on save.
+    ' Units grid: the dw table is shown (code, then name) with the unit that the unit dialog stores in unit;
+    ' a cell edit reaches the meet file on save, in dw and in unit (where the entry import reads units), and
+    ' a deleted row leaves both.
     <Fact>
     Public Sub UnitGridEditsAreSaved()
         Dim m = Main()
         Dim file = NewMeet()
-        Exec(file, "insert into dw (单位编号, 单位名称) values (?, ?)", "01", "一中")
+        Exec(file, "insert into unit (id, unitname) values (?, ?)", "01", "一中")
         m.FormUNLock()
         m.dwglToolStripMenuItem.PerformClick()
         Assert.Equal("dw", ModuleMain.NowTable)
@@ -207,6 +209,11 @@ Public Class MainWindowTests
         m.Grid1.Cell(1, 3).Text = "实验一中"
         Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
         Assert.Equal("实验一中", Rows(file, "select 单位名称 from dw")(0)(0))
+        Assert.Equal("实验一中", Rows(file, "select unitname from unit where id = ?", "01")(0)(0))
+        m.Grid1.Range(1, 2, 1, 2).SelectCells()
+        Answering(DialogResult.Yes, Sub() m.ToolStripButtonDel.PerformClick())
+        Assert.Equal(0, Rows(file, "select * from dw").Count)
+        Assert.Equal(0, Rows(file, "select * from unit").Count)
     End Sub
 
     ' Add button on the units view: the unit dialog follows the last code shown, and the unit it adds

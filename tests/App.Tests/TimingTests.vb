@@ -233,14 +233,13 @@ Public Class TimingTests
 
     ' --- the timetable ---
 
-    ' Two days, sessions 08:00-10:00 and 14:00-16:00 in 60-minute slots, one event with id 1; on a
-    ' new time_view unless the one given (the default form that Item_list places into).
+    ' Two days, the template's sessions (08:00-11:30 and 13:30-17:30) in 30-minute slots, one event with
+    ' id 1; on a new time_view unless the one given (the default form that Item_list places into).
     Private Shared Function Timetable(ByVal meet As String, Optional ByVal tv As time_view = Nothing) As time_view
         Exec(meet, "UPDATE dates SET begindate='2026-05-01', enddate='2026-05-02'")
-        Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
         Exec(meet, "INSERT INTO folder_qx (items_date) VALUES ('')")
-        ModuleMain.timeJG = 60
+        ModuleMain.timeJG = 30
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next
@@ -255,15 +254,14 @@ Public Class TimingTests
 
     ' The main window's nav label opens the timetable on a new meet with one event: referee_Dialog
     ' (no itembasic yet) and SetHDW (the template's empty dates row) are answered OK, and the window
-    ' builds its grid from the picked days (SetHDW's default: today to today + 3), the sessions and
-    ' the events.
+    ' builds its grid from the picked days (SetHDW's default: today to today + 3), the template's
+    ' sessions and the events.
     <Fact>
     Public Sub TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid()
         Dim meet = NewMeet()
         Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
-        Exec(meet, "INSERT INTO times VALUES ('08:00','16:00','08:00','10:00','14:00','16:00')")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
-        ModuleMain.timeJG = 60
+        ModuleMain.timeJG = 30
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next
@@ -293,12 +291,12 @@ Public Class TimingTests
         Dim tv = Timetable(NewMeet())
         Dim g = tv.Grid1
         Assert.Equal(3, g.Rows)
-        Assert.Equal(11, g.Cols)
+        Assert.Equal(22, g.Cols)
         Assert.Equal("游泳", g.Cell(1, 2).Text)
         Assert.Equal("2026-05-01", g.Cell(1, 4).Text)
         Assert.Equal("2026-05-02", g.Cell(2, 4).Text)
-        Assert.Equal({"08:00", "09:00", "10:00", "14:00", "15:00", "16:00"}, Enumerable.Range(5, 6).Select(Function(c) g.Cell(0, c).Text).ToArray())
-        Assert.Equal(480, tv.CanUseTime)
+        Assert.Equal({"08:00", "08:30", "11:00", "11:30", "13:30", "14:00", "17:30"}, {5, 6, 11, 12, 13, 14, 21}.Select(Function(c) g.Cell(0, c).Text).ToArray())
+        Assert.Equal(900, tv.CanUseTime)
     End Sub
 
     <Fact>
@@ -309,13 +307,13 @@ Public Class TimingTests
         Run(tv, "Tool_Edit_A_Click", Nothing, EventArgs.Empty)
         Assert.True(tv.Grid1.Cell(1, 7).MergeCell)
         Dim r = Rows(meet, "SELECT items_date, value_time, tname, tel, bz FROM folder_qx")(0)
-        Assert.Equal({"2026-05-01", "08:00-14:00", "张三", "138", "备注"}, r.ItemArray.Select(Function(x) CStr(x)).ToArray())
+        Assert.Equal({"2026-05-01", "08:00-09:30", "张三", "138", "备注"}, r.ItemArray.Select(Function(x) CStr(x)).ToArray())
 
         tv.Grid1.Range(1, 5, 1, 7).SelectCells()
         Run(tv, "Tool_Edit_S_Click", Nothing, EventArgs.Empty)
         Assert.False(tv.Grid1.Cell(1, 7).MergeCell)
         Assert.True(tv.Grid1.Cell(1, 6).MergeCell)
-        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
+        Assert.Equal("08:00-09:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>
@@ -325,14 +323,14 @@ Public Class TimingTests
         Book(tv, Booking, 5, 6)
         Run(tv, "Tool_Move_Click", Nothing, EventArgs.Empty)
         Assert.Equal("", tv.Grid1.Cell(1, 5).Text)
-        ' the mouse over 15:00 of the same row, then a left click drops the booking there
-        Dim rc = tv.Grid1.Cell(1, 9).Bounds
+        ' the mouse over 14:00 of the same row, then a left click drops the booking there
+        Dim rc = tv.Grid1.Cell(1, 14).Bounds
         GetType(FlexCell.Grid).GetMethod("OnMouseMove", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(tv.Grid1, {New MouseEventArgs(MouseButtons.None, 0, rc.X + 2, rc.Y + 2, 0)})
-        Assert.Equal(9, tv.Grid1.MouseCol)
+        Assert.Equal(14, tv.Grid1.MouseCol)
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Grid1_MouseClick", tv.Grid1, New MouseEventArgs(MouseButtons.Left, 1, rc.X + 2, rc.Y + 2, 0)))
-        Assert.Equal(Booking, tv.Grid1.Cell(1, 9).Text)
-        Assert.True(tv.Grid1.Cell(1, 10).MergeCell)
-        Assert.Equal("15:00-16:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
+        Assert.Equal(Booking, tv.Grid1.Cell(1, 14).Text)
+        Assert.True(tv.Grid1.Cell(1, 15).MergeCell)
+        Assert.Equal("14:00-15:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>
@@ -344,7 +342,7 @@ Public Class TimingTests
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "MoveFMenuItem_Click", Nothing, EventArgs.Empty))
         Assert.Equal(Booking, tv.Grid1.Cell(1, 5).Text)
         Assert.Equal("", tv.Grid1.Cell(1, 8).Text)
-        Assert.Equal("08:00-10:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
+        Assert.Equal("08:00-09:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>
