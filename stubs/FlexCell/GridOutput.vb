@@ -294,20 +294,13 @@ Namespace FlexCell
                 xs(c) = x
                 x += ColWidth(c)
             Next
+            Dim r As Integer = PageEnd(nextRow, limit)
             Dim ys As New Dictionary(Of Integer, Integer)
             Dim y As Integer = 0
-            Dim r As Integer = nextRow
-            Dim first As Boolean = True
-            While r < Rows
-                Dim h As Integer = rowList(r).Height
-                If h > 0 Then
-                    If Not first AndAlso y + h > limit Then Exit While
-                    ys(r) = y
-                    y += h
-                    first = False
-                End If
-                r += 1
-            End While
+            For Each row As Integer In Enumerable.Range(nextRow, r - nextRow).Where(Function(k) rowList(k).Height > 0)
+                ys(row) = y
+                y += rowList(row).Height
+            Next
             For Each row As Integer In ys.Keys
                 For Each c As Integer In colsOut
                     Dim m As MergeArea = FindMerge(row, c)
@@ -332,18 +325,30 @@ Namespace FlexCell
             Return r < Rows
         End Function
 
-        ''' <summary>The pages that the rows take, each page holding rows up to limit high, as PrintPage lays them out.</summary>
+        ''' <summary>The row that the page after the one starting at row first starts at: a page takes the
+        ''' rows (at least one) that fit into limit.</summary>
+        Private Function PageEnd(first As Integer, limit As Single) As Integer
+            Dim y As Integer = 0
+            Dim r As Integer = first
+            While r < Rows
+                Dim h As Integer = rowList(r).Height
+                If h > 0 Then
+                    If y > 0 AndAlso y + h > limit Then Exit While
+                    y += h
+                End If
+                r += 1
+            End While
+            Return r
+        End Function
+
+        ''' <summary>The pages that the rows take, as PrintPage lays them out.</summary>
         Private Function PageCount(limit As Single) As Integer
             Dim pages As Integer = 1
-            Dim y As Integer = 0
-            For r As Integer = 0 To Rows - 1
-                Dim h As Integer = rowList(r).Height
-                If h > 0 AndAlso y > 0 AndAlso y + h > limit Then
-                    pages += 1
-                    y = 0
-                End If
-                y += Math.Max(h, 0)
-            Next
+            Dim r As Integer = PageEnd(0, limit)
+            While r < Rows
+                pages += 1
+                r = PageEnd(r, limit)
+            End While
             Return pages
         End Function
 
