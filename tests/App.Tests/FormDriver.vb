@@ -8,6 +8,12 @@ Module FormDriver
     ' The file that an accepted file dialog is given (Nothing: none typed).
     Public TypedFile As String
 
+    ' A form's default instance (My.Forms), as the program's own code reaches it.
+    Function DefaultForm(Of T As Form)() As T
+        Dim forms = GetType(T).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
+        Return CType(forms.GetType().GetProperty(GetType(T).Name).GetValue(forms), T)
+    End Function
+
     Sub Answering(ByVal answer As DialogResult, ByVal job As Action)
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()

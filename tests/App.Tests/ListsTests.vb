@@ -42,12 +42,6 @@ Public Class ListsTests
         Run(f, "TabControl1_TabStopChanged")
     End Sub
 
-    ' A form's default instance (My.Forms), as the program's dialogs reach it.
-    Private Shared Function DefaultForm(ByVal name As String) As Form
-        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty(name).GetValue(forms), Form)
-    End Function
-
     Private Shared Function Run(ByVal target As Object, ByVal name As String) As Object
         Dim m = target.GetType().GetMethod(name, BindingFlags.Instance Or BindingFlags.NonPublic)
         Return m.Invoke(target, If(m.GetParameters().Length = 2, New Object() {Nothing, EventArgs.Empty}, Nothing))
@@ -200,8 +194,7 @@ Public Class ListsTests
     Public Sub SeriesOverviewListsTheSeries()
         Dim meet = NewMeet()
         Exec(meet, "insert into ItemList (itemgroup, itemorder, sex, item, c4, c5, c6, c7) values (?, ?, ?, ?, ?, ?, ?, ?)", "田径", "一中", "男", "2026", "甲队", "张教练", "男", "2027")
-        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim main = CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        Dim main = DefaultForm(Of SpcmsMain)()
         Answering(DialogResult.OK, Sub() Run(main, "ItemList"))
         Assert.Equal(2, main.Grid1.Rows)
         Assert.Equal({"甲队", "男", "张教练", "田径", "一中", "男", "2026", "2027"}, Enumerable.Range(1, 8).Select(Function(c) main.Grid1.Cell(1, c).Text))
@@ -264,7 +257,7 @@ Public Class ListsTests
         Exec(meet, "insert into au (name, id) values (?, ?)", "张三", "7")
         Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "甲@乙", "7", "预赛", "一ΦΨ*&跑", "B-接力", "甲组")
         Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "丁", "7", "预赛", "一ΦΨ*&跑", "B-接力", "乙组")
-        Using check = CType(DefaultForm("ItemCheck"), ItemCheck)
+        Using check = DefaultForm(Of ItemCheck)()
             check.ComboBoxGroup.Text = "甲组"
             check.ComboBoxItem.Text = "B-接力"
             check.ComboBoxItemType.Text = "预赛"
@@ -339,7 +332,7 @@ Public Class ListsTests
             Assert.Equal({18D, 12D, 14D, 9D, 9D}, {f.NumericUpDown1.Value, f.NumericUpDown2.Value, f.NumericUpDown5.Value, f.NumericUpDown3.Value, f.NumericUpDown4.Value})
             Assert.Equal({"20", "Order from Group"}, {f.ComboBox1.Text, f.BSort.Text})
             Assert.True(f.RadioButton3.Checked AndAlso Not f.RadioButton4.Checked)
-            Assert.StartsWith("导入：", CType(DefaultForm("SpcmsMain"), SpcmsMain).textboxhelp.Text)
+            Assert.StartsWith("导入：", DefaultForm(Of SpcmsMain)().textboxhelp.Text)
         End Using
     End Sub
 
@@ -472,7 +465,7 @@ Public Class ListsTests
             OnItsThread(f, "Button4_Click")
             Assert.Equal(rows, f.Grid1.Rows)
         End Using
-        Using check = CType(DefaultForm("ItemCheck"), ItemCheck), f As New DialogJLBS
+        Using check = DefaultForm(Of ItemCheck)(), f As New DialogJLBS
             check.ComboBoxItem.Text = "100米"
             Answering(DialogResult.OK, Sub() f.Show())
             Assert.True(f.IsDisposed)

@@ -12,9 +12,7 @@ Public Class MainWindowTests
     Const Flags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
 
     Private Shared Function Main() As SpcmsMain
-        Dim my = GetType(SpcmsMain).Assembly.GetType("My.MyProject")
-        Dim forms = my.GetProperty("Forms", BindingFlags.NonPublic Or BindingFlags.Static).GetValue(Nothing)
-        Dim m = DirectCast(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        Dim m = DefaultForm(Of SpcmsMain)()
         ModuleMain.NT888 = False : ModuleMain.RegUnit = "未注册用户" : ModuleMain.RegUsername = "未注册" : ModuleMain.RegUserCode = "NO Code"
         ' The recent list's registry names, as Explorer1_Load leaves them (Welcome reads the same).
         GetType(SpcmsMain).GetField("A_Name", Flags).SetValue(m, "CJSlotGameSet")

@@ -149,11 +149,10 @@ Public Class ResultsTests
         End Using
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no) values (?,?,?,?,?,?,?,?,?)", "0101", "1", "11.2", "1", "100米", "甲组", "决赛", "1", "1")
-        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim main = CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        Dim main = DefaultForm(Of SpcmsMain)()
         main.FormUNLock()
         Answering(DialogResult.OK, Sub() main.CJLRToolStripMenuItem.PerformClick())
-        Dim f = CType(forms.GetType().GetProperty("Itemprocess").GetValue(forms), Itemprocess)
+        Dim f = DefaultForm(Of Itemprocess)()
         Try
             Assert.True(f.Visible)
             Assert.Equal("甲男组", f.ComboBoxGroup.Text)
@@ -469,8 +468,7 @@ Public Class ResultsTests
              "0101", "1", "一中", "11.2", "1", "100米", "甲组", "8", "决赛")
         Dim f As New Itemprocess()
         ' The dialog is the program's default instance (My.Forms).
-        Dim forms = GetType(ItemProPrint).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim p = CType(forms.GetType().GetProperty("ItemProPrint").GetValue(forms), ItemProPrint)
+        Dim p = DefaultForm(Of ItemProPrint)()
         Try
             f.Show()
             Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())

@@ -33,8 +33,7 @@ Public Class SetupDialogTests
 
     ' The main window, as the program's dialogs reach it (its default instance).
     Private Shared Function MainWindow() As SpcmsMain
-        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", Reflection.BindingFlags.Static Or Reflection.BindingFlags.NonPublic).GetValue(Nothing)
-        Return CType(forms.GetType().GetProperty("SpcmsMain").GetValue(forms), SpcmsMain)
+        Return DefaultForm(Of SpcmsMain)()
     End Function
 
 

@@ -265,9 +265,8 @@ Public Class TimingTests
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next
-        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim main = forms.GetType().GetProperty("SpcmsMain").GetValue(forms)
-        Dim tv = CType(forms.GetType().GetProperty("time_view").GetValue(forms), time_view)
+        Dim main = DefaultForm(Of SpcmsMain)()
+        Dim tv = DefaultForm(Of time_view)()
         Dim built As String() = Nothing
         AddHandler tv.FormClosing, Sub() built = Enumerable.Range(0, tv.Grid1.Cols).Select(Function(c) tv.Grid1.Cell(1, c).Text & "/" & tv.Grid1.Cell(0, c).Text).ToArray()
         AnsweringShown(Sub() Run(main, "Label33_Click", Nothing, EventArgs.Empty))
@@ -357,8 +356,7 @@ Public Class TimingTests
         Dim r = Rows(meet, "SELECT 按日期, 具体时间 FROM 订单总表")(0)
         Assert.True(IsDBNull(r(0)) And IsDBNull(r(1)))
         ' the default Item_list form that the program's own code fills
-        Dim forms = GetType(time_view).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim list = CType(forms.GetType().GetProperty("Item_list").GetValue(forms), Item_list)
+        Dim list = DefaultForm(Of Item_list)()
         Assert.Equal("游泳", list.Grid1.Cell(1, 2).Text)
     End Sub
 
@@ -371,9 +369,8 @@ Public Class TimingTests
         Exec(meet, "INSERT INTO 订单总表 (内容, 组名, 项目) VALUES ('决赛','甲男组','游泳')")
         Exec(meet, "INSERT INTO T_Item (G_name, I_name, i_Timecost) VALUES ('甲男组','游泳','60')")
         Exec(meet, "INSERT INTO item_group (Large_Class, Group_name, Item) VALUES ('径赛','甲男组','游泳')")
-        Dim forms = GetType(time_view).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim tv = Timetable(meet, CType(forms.GetType().GetProperty("time_view").GetValue(forms), time_view))
-        Dim list = CType(forms.GetType().GetProperty("Item_list").GetValue(forms), Item_list)
+        Dim tv = Timetable(meet, DefaultForm(Of time_view)())
+        Dim list = DefaultForm(Of Item_list)()
         Try
             tv.Grid1.Cell(1, 5).SetFocus()
             Run(tv, "Grid1_DoubleClick", tv.Grid1, EventArgs.Empty)
@@ -430,8 +427,7 @@ Public Class TimingTests
     <Fact>
     Public Sub TimingWindowIsRefusedWithoutTheDongle()
         NewMeet()
-        Dim forms = GetType(SpcmsMain).Assembly.GetType("My.MyProject").GetProperty("Forms", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
-        Dim main = forms.GetType().GetProperty("SpcmsMain").GetValue(forms)
+        Dim main = DefaultForm(Of SpcmsMain)()
         FormDriver.Shown.Clear()
         FormDriver.Answering(DialogResult.OK, Sub() Run(main, "Label46_Click", Nothing, EventArgs.Empty))
         Assert.Equal(1, FormDriver.Shown.Count)
