@@ -192,8 +192,8 @@ Public Class MainWindowTests
     End Sub
 
     ' Units grid: the dw table is shown (code, then name) with the unit that the unit dialog stores in unit;
-    ' a cell edit reaches the meet file on save, in dw and in unit (where the entry import reads units), and
-    ' a deleted row leaves both.
+    ' a cell edit and a unit typed into the blank row reach the meet file on save, in dw and in unit (where
+    ' the entry import reads units), and a deleted row leaves both.
     <Fact>
     Public Sub UnitGridEditsAreSaved()
         Dim m = Main()
@@ -208,14 +208,20 @@ Public Class MainWindowTests
         Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
         Assert.Equal("实验一中", Rows(file, "select 单位名称 from dw")(0)(0))
         Assert.Equal("实验一中", Rows(file, "select unitname from unit where id = ?", "01")(0)(0))
+        Dim blank = m.Grid1.Rows - 1
+        m.Grid1.Cell(blank, 2).Text = "02"
+        m.Grid1.Cell(blank, 3).Text = "二中"
+        Answering(DialogResult.OK, Sub() m.SaveToolStripMenuItem.PerformClick())
+        Assert.Equal(1, Rows(file, "select * from unit where id = ? and unitname = ?", "02", "二中").Count)
+        Assert.Equal(2, Rows(file, "select * from dw").Count)
         m.Grid1.Range(1, 2, 1, 2).SelectCells()
         Answering(DialogResult.Yes, Sub() m.ToolStripButtonDel.PerformClick())
-        Assert.Equal(0, Rows(file, "select * from dw").Count)
-        Assert.Equal(0, Rows(file, "select * from unit").Count)
+        Assert.Equal("02", Rows(file, "select 单位编号 from dw").Cast(Of DataRow)().Single()(0))
+        Assert.Equal("02", Rows(file, "select id from unit").Cast(Of DataRow)().Single()(0))
     End Sub
 
     ' Add button on the units view: the unit dialog follows the last code shown, and the unit it adds
-    ' shows in the view.
+    ' shows in the view, once in unit and once in dw.
     <Fact>
     Public Sub UnitAddedFromTheUnitsViewShowsInIt()
         Dim m = Main()
@@ -244,6 +250,8 @@ Public Class MainWindowTests
         End Try
         Assert.Equal("dw", ModuleMain.NowTable)
         Assert.Contains("三中", Enumerable.Range(1, m.Grid1.Rows - 1).Select(Function(r) m.Grid1.Cell(r, 3).Text))
+        Assert.Equal(1, Rows(file, "select * from unit where unitname = ?", "三中").Count)
+        Assert.Equal(1, Rows(file, "select * from dw where 单位名称 = ?", "三中").Count)
     End Sub
 
     ' Groups grid: the zx table is shown with the rows the group dialog adds; a group typed into the

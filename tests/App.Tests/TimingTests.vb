@@ -35,6 +35,10 @@ Public Class TimingTests
         ModuleMain.RegUnit = "未注册用户"
         ModuleMain.RegUsername = "未注册"
         ModuleMain.RegUserCode = "NO Code"
+        ' Half-hour slots: the program's slot rule assumes each session is a whole number of slots long.
+        ModuleMain.timeJG = 30
+        ' Each test's meet is newly opened, as File>Open leaves it: the timetable is built, not reread.
+        ModuleMain.form_process_opened = False
     End Sub
 
     ' Runs a private routine of a form, as its own handlers call it.
@@ -62,20 +66,47 @@ Public Class TimingTests
 
     ' --- meet dates and session times ---
 
+    ' The main window's link opens time_process on a new meet: the template's empty range is asked for
+    ' (SetHDW, answered OK) and the template's session times are shown; the times typed there and saved
+    ' with OK bound the timetable that the main window opens next.
     <Fact>
-    Public Sub SessionTimesAreSavedByTimeProcess()
+    Public Sub SessionTimesTypedInTimeProcessBoundTheTimetable()
         Dim meet = NewMeet()
-        Exec(meet, "INSERT INTO gxsj VALUES ('2026-05-01','2026-05-03')")
-        Dim tp As New time_process
-        tp.Show()
-        Assert.Equal(New Date(2026, 5, 1), tp.Date1.Value.Date)
-        tp.starttime.Text = "09:30"
-        tp.Mendtime.Text = "11:45"
-        Run(tp, "endtime_TextChanged", tp.starttime, EventArgs.Empty)
-        FormDriver.Answering(DialogResult.OK, Sub() tp.OK_Button.PerformClick())
-        Assert.Equal("09:30", Rows(meet, "SELECT time FROM start")(0)(0))
-        Assert.Equal("11:45", Rows(meet, "SELECT time FROM mending")(0)(0))
-        Assert.Equal(1, Rows(meet, "SELECT time FROM oending").Count)
+        Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
+        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
+        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
+            IO.File.Delete(f)
+        Next
+        Dim main = DefaultForm(Of SpcmsMain)()
+        Dim tp = DefaultForm(Of time_process)()
+        Dim opened As String = Nothing
+        Dim t As New Timer With {.Interval = 50}
+        AddHandler t.Tick, Sub()
+                               Dim f = Application.OpenForms.Cast(Of Form)().LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
+                               If f Is tp Then
+                                   t.Stop()
+                                   opened = tp.starttime.Text & "-" & tp.Oendtime.Text
+                                   tp.starttime.Text = "09:00" : tp.Mstarttime.Text = "09:00" : tp.Mendtime.Text = "11:00"
+                                   tp.Ostarttime.Text = "14:00" : tp.Oendtime.Text = "16:00" : tp.endtime.Text = "16:00"
+                                   Run(tp, "endtime_TextChanged", tp.starttime, EventArgs.Empty)
+                                   tp.OK_Button.PerformClick()
+                               ElseIf f IsNot Nothing Then
+                                   f.DialogResult = DialogResult.OK
+                               End If
+                           End Sub
+        t.Start()
+        Try
+            Run(main, "LinkLabel7_LinkClicked", main.LinkLabel7, New LinkLabelLinkClickedEventArgs(Nothing))
+        Finally
+            t.Dispose()
+        End Try
+        Assert.Equal("08:00-17:30", opened)
+        Assert.Equal(1, Rows(meet, "SELECT * FROM times").Count)
+        Dim tv = DefaultForm(Of time_view)()
+        Dim header As String() = Nothing
+        AddHandler tv.FormClosing, Sub() header = Enumerable.Range(5, tv.Grid1.Cols - 5).Select(Function(c) tv.Grid1.Cell(0, c).Text).ToArray()
+        AnsweringShown(Sub() Run(main, "Label33_Click", Nothing, EventArgs.Empty))
+        Assert.Equal({"09:00", "16:00"}, {header.First(), header.Last()})
     End Sub
 
     ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
@@ -100,7 +131,7 @@ Public Class TimingTests
     <Fact>
     Public Sub DateLinkStoresTheRangeSetHDWShows()
         Dim meet = NewMeet()
-        Exec(meet, "INSERT INTO gxsj VALUES ('2026-05-01','2026-05-03')")
+        Exec(meet, "UPDATE gxsj SET stime='2026-05-01', etime='2026-05-03'")
         Exec(meet, "INSERT INTO 1_hdw VALUES ('2026-05-01','2026-05-03')")
         Dim tp As New time_process
         tp.Show()
@@ -239,7 +270,6 @@ Public Class TimingTests
         Exec(meet, "UPDATE dates SET begindate='2026-05-01', enddate='2026-05-02'")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
         Exec(meet, "INSERT INTO folder_qx (items_date) VALUES ('')")
-        ModuleMain.timeJG = 30
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next
@@ -252,6 +282,20 @@ Public Class TimingTests
         Return tv
     End Function
 
+    ' Tools>Options' OK takes the slot length chosen there: the timetable built next has 10-minute columns.
+    <Fact>
+    Public Sub SlotLengthChosenInOptionsIsTheTimetables()
+        Dim meet = NewMeet()
+        Beside("Profile.ini")
+        Using f As New optionForm
+            FormDriver.Answering(DialogResult.OK, Sub() f.Show())
+            f.numTimeJG.Value = 10
+            FormDriver.Answering(DialogResult.OK, Sub() f.Button1.PerformClick())
+        End Using
+        Dim g = Timetable(meet).Grid1
+        Assert.Equal({"08:00", "08:10"}, {g.Cell(0, 5).Text, g.Cell(0, 6).Text})
+    End Sub
+
     ' The main window's nav label opens the timetable on a new meet with one event: referee_Dialog
     ' (no itembasic yet) and SetHDW (the template's empty dates row) are answered OK, and the window
     ' builds its grid from the picked days (SetHDW's default: today to today + 3), the template's
@@ -261,7 +305,6 @@ Public Class TimingTests
         Dim meet = NewMeet()
         Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
         Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
-        ModuleMain.timeJG = 30
         For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
             IO.File.Delete(f)
         Next

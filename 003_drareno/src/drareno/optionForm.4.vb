@@ -144,6 +144,7 @@ Partial Public Class optionForm
             ' Globals are reread from the file rather than taken from the controls, so they match
             ' what is stored, including keys not written in this pass.
             WelcomeStr = GetINI("系统设置", "开机欢迎", "", iniFile)
+            timeJG = GetINI("系统设置", "计时间隔", 5, iniFile)
             RecordWay = GetINI("系统设置", "计分方式", "", iniFile)
             RecordType = GetINI("系统设置", "记录标识", "毫秒", iniFile)
             SYSItemName_LF = GetINI("存储路径", "自动备份", "", iniFile) = "开"
