@@ -62,6 +62,9 @@ Namespace FlexCell
         Private ReadOnly rowList As New List(Of RowData)
         Private ReadOnly colList As New List(Of ColData)
         Private ReadOnly merges As New List(Of MergeArea)
+        ' Painting and a form that fills the grid on a thread of its own take turns on the row, column and
+        ' merge lists: each holds this lock while it reads or changes them.
+        Private ReadOnly listLock As New Object()
         Private ReadOnly combos As New Dictionary(Of Integer, GridComboBox)
         Private ReadOnly fontCache As New Dictionary(Of String, Font)
         Private mFixedRows As Integer = 1
@@ -215,11 +218,13 @@ Namespace FlexCell
             Set(value As Integer)
                 If value < 0 Then value = 0
                 EndEdit(True)
-                While rowList.Count < value
-                    rowList.Add(New RowData With {.Height = mDefaultRowHeight})
-                End While
-                If rowList.Count > value Then rowList.RemoveRange(value, rowList.Count - value)
-                merges.RemoveAll(Function(m) m.R2 >= value)
+                SyncLock listLock
+                    While rowList.Count < value
+                        rowList.Add(New RowData With {.Height = mDefaultRowHeight})
+                    End While
+                    If rowList.Count > value Then rowList.RemoveRange(value, rowList.Count - value)
+                    merges.RemoveAll(Function(m) m.R2 >= value)
+                End SyncLock
                 ClampPositions()
                 Changed(True)
             End Set
@@ -232,14 +237,16 @@ Namespace FlexCell
             Set(value As Integer)
                 If value < 0 Then value = 0
                 EndEdit(True)
-                While colList.Count < value
-                    colList.Add(New ColData With {.Width = 64})
-                End While
-                If colList.Count > value Then colList.RemoveRange(value, colList.Count - value)
-                For Each r As RowData In rowList
-                    If r.Cells.Count > value Then r.Cells.RemoveRange(value, r.Cells.Count - value)
-                Next
-                merges.RemoveAll(Function(m) m.C2 >= value)
+                SyncLock listLock
+                    While colList.Count < value
+                        colList.Add(New ColData With {.Width = 64})
+                    End While
+                    If colList.Count > value Then colList.RemoveRange(value, colList.Count - value)
+                    For Each r As RowData In rowList
+                        If r.Cells.Count > value Then r.Cells.RemoveRange(value, r.Cells.Count - value)
+                    Next
+                    merges.RemoveAll(Function(m) m.C2 >= value)
+                End SyncLock
                 ClampPositions()
                 Changed(True)
             End Set
@@ -358,18 +365,20 @@ Namespace FlexCell
 
         ''' <summary>The cell's data; Nothing (or a throw-away when create is set) outside the grid.</summary>
         Friend Function GetData(row As Integer, col As Integer, create As Boolean) As CellData
-            If row < 0 OrElse row >= rowList.Count OrElse col < 0 OrElse col >= colList.Count Then
-                Return If(create, New CellData(), Nothing)
-            End If
-            Dim cells As List(Of CellData) = rowList(row).Cells
-            If col >= cells.Count Then
-                If Not create Then Return Nothing
-                While cells.Count <= col
-                    cells.Add(Nothing)
-                End While
-            End If
-            If cells(col) Is Nothing AndAlso create Then cells(col) = New CellData()
-            Return cells(col)
+            SyncLock listLock
+                If row < 0 OrElse row >= rowList.Count OrElse col < 0 OrElse col >= colList.Count Then
+                    Return If(create, New CellData(), Nothing)
+                End If
+                Dim cells As List(Of CellData) = rowList(row).Cells
+                If col >= cells.Count Then
+                    If Not create Then Return Nothing
+                    While cells.Count <= col
+                        cells.Add(Nothing)
+                    End While
+                End If
+                If cells(col) Is Nothing AndAlso create Then cells(col) = New CellData()
+                Return cells(col)
+            End SyncLock
         End Function
 
         Friend Sub ReplaceData(old As CellData, fresh As CellData)
@@ -515,12 +524,16 @@ Namespace FlexCell
         Friend Sub AddMerge(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
             RemoveMerges(r1, c1, r2, c2)
             If r1 = r2 AndAlso c1 = c2 Then Return
-            merges.Add(New MergeArea With {.R1 = r1, .C1 = c1, .R2 = r2, .C2 = c2})
+            SyncLock listLock
+                merges.Add(New MergeArea With {.R1 = r1, .C1 = c1, .R2 = r2, .C2 = c2})
+            End SyncLock
             Changed()
         End Sub
 
         Friend Sub RemoveMerges(r1 As Integer, c1 As Integer, r2 As Integer, c2 As Integer)
-            merges.RemoveAll(Function(m) m.Overlaps(r1, c1, r2, c2))
+            SyncLock listLock
+                merges.RemoveAll(Function(m) m.Overlaps(r1, c1, r2, c2))
+            End SyncLock
             Changed()
         End Sub
 
@@ -530,7 +543,9 @@ Namespace FlexCell
             EndEdit(False)
             For i As Integer = 0 To count - 1
                 Dim bound As DataRowView = rowList(first).BoundRow
-                rowList.RemoveAt(first)
+                SyncLock listLock
+                    rowList.RemoveAt(first)
+                End SyncLock
                 If bound IsNot Nothing Then
                     loadingBound = True
                     bound.Delete()
@@ -545,7 +560,9 @@ Namespace FlexCell
         Friend Sub InsertRows(first As Integer, count As Integer)
             EndEdit(True)
             For i As Integer = 0 To count - 1
-                rowList.Insert(Math.Min(first, rowList.Count), New RowData With {.Height = mDefaultRowHeight})
+                SyncLock listLock
+                    rowList.Insert(Math.Min(first, rowList.Count), New RowData With {.Height = mDefaultRowHeight})
+                End SyncLock
             Next
             ShiftMerges(first, count, True, True)
             Changed(True)
@@ -555,10 +572,12 @@ Namespace FlexCell
             If first < 0 OrElse first >= Cols Then Return
             count = Math.Min(count, Cols - first)
             EndEdit(False)
-            colList.RemoveRange(first, count)
-            For Each r As RowData In rowList
-                If r.Cells.Count > first Then r.Cells.RemoveRange(first, Math.Min(count, r.Cells.Count - first))
-            Next
+            SyncLock listLock
+                colList.RemoveRange(first, count)
+                For Each r As RowData In rowList
+                    If r.Cells.Count > first Then r.Cells.RemoveRange(first, Math.Min(count, r.Cells.Count - first))
+                Next
+            End SyncLock
             ShiftMerges(first, count, False, False)
             ClampPositions()
             Changed(True)
@@ -567,10 +586,12 @@ Namespace FlexCell
         Friend Sub InsertCols(first As Integer, count As Integer)
             EndEdit(True)
             For i As Integer = 0 To count - 1
-                colList.Insert(Math.Min(first, colList.Count), New ColData With {.Width = 64})
-                For Each r As RowData In rowList
-                    If r.Cells.Count > first Then r.Cells.Insert(first, Nothing)
-                Next
+                SyncLock listLock
+                    colList.Insert(Math.Min(first, colList.Count), New ColData With {.Width = 64})
+                    For Each r As RowData In rowList
+                        If r.Cells.Count > first Then r.Cells.Insert(first, Nothing)
+                    Next
+                End SyncLock
             Next
             ShiftMerges(first, count, False, True)
             Changed(True)
@@ -588,7 +609,10 @@ Namespace FlexCell
                     If a >= first + count Then
                         a += delta : b += delta
                     Else
-                        merges.Remove(m) : Continue For
+                        SyncLock listLock
+                            merges.Remove(m)
+                        End SyncLock
+                        Continue For
                     End If
                 End If
                 If byRow Then m.R1 = a : m.R2 = b Else m.C1 = a : m.C2 = b
@@ -872,6 +896,12 @@ Namespace FlexCell
 
 #Region "Drawing"
         Protected Overrides Sub OnPaint(e As PaintEventArgs)
+            SyncLock listLock
+                PaintGrid(e)
+            End SyncLock
+        End Sub
+
+        Private Sub PaintGrid(e As PaintEventArgs)
             Dim g As Graphics = e.Graphics
             g.Clear(BackColorBkg)
             Dim area As Rectangle = DataArea()
@@ -1489,7 +1519,9 @@ Namespace FlexCell
             EndEdit(True)
             boundSource = source
             boundView = view
-            colList.Clear()
+            SyncLock listLock
+                colList.Clear()
+            End SyncLock
             LoadBound()
         End Sub
 
@@ -1497,8 +1529,10 @@ Namespace FlexCell
             Dim t As DataTable = boundView.Table
             Dim saved As Boolean = mAutoRedraw
             mAutoRedraw = False
-            rowList.Clear()
-            merges.Clear()
+            SyncLock listLock
+                rowList.Clear()
+                merges.Clear()
+            End SyncLock
             Cols = t.Columns.Count + 1
             ' The records and a blank last row, in which a new record is typed.
             Rows = boundView.Count + 2
@@ -1544,7 +1578,9 @@ Namespace FlexCell
                     loadingBound = False
                 End Try
                 rowList(row).BoundRow = drv
-                rowList.Add(New RowData With {.Height = mDefaultRowHeight})
+                SyncLock listLock
+                    rowList.Add(New RowData With {.Height = mDefaultRowHeight})
+                End SyncLock
                 Return
             End If
             loadingBound = True

@@ -48,9 +48,11 @@ Namespace FlexCell
             Dim saved As Boolean = mAutoRedraw
             mAutoRedraw = False
             DataSource = Nothing
-            rowList.Clear()
-            colList.Clear()
-            merges.Clear()
+            SyncLock listLock
+                rowList.Clear()
+                colList.Clear()
+                merges.Clear()
+            End SyncLock
             mFixedRows = CInt(root.@fixedRows)
             mFixedCols = CInt(root.@fixedCols)
             Cols = CInt(root.@cols)
@@ -78,7 +80,9 @@ Namespace FlexCell
                 Next
             Next
             For Each x As XElement In root.Elements("merge")
-                merges.Add(New MergeArea With {.R1 = CInt(x.@r1), .C1 = CInt(x.@c1), .R2 = CInt(x.@r2), .C2 = CInt(x.@c2)})
+                SyncLock listLock
+                    merges.Add(New MergeArea With {.R1 = CInt(x.@r1), .C1 = CInt(x.@c1), .R2 = CInt(x.@r2), .C2 = CInt(x.@c2)})
+                End SyncLock
             Next
             ClampPositions()
             mAutoRedraw = saved

@@ -338,7 +338,8 @@ Public Class ListsTests
 
     ' The program book in Word, with its Load's defaults (the leader's column on, the entry list in timetable
     ' order): the number list heads each unit's block with its athletes' numbers (UserInfo read by position:
-    ' No first, SchoolName last), and the timetable lists the races by day and start time.
+    ' No first, SchoolName last), the entry list heads each ItemProgam group (read by position) and the
+    ' timetable lists the races by day and start time; then the same book in Excel.
     <Fact>
     Public Sub ProgramBookInWordListsNumbersAndTimetable()
         Dim meet = NewMeet()
@@ -346,23 +347,32 @@ Public Class ListsTests
         Exec(meet, "insert into ItemResult (schoolname, Sex, class, No, c5) values (?, ?, ?, ?, ?)", "一中", "男", "初一", 7, "100米")
         Exec(meet, "insert into Programe (ProgFrom, DayNumber) values (?, ?)", "P1", "1")
         Exec(meet, "insert into TimeList (c0, c1, c2, c3, c5, c6, TimeFrom, c9, ProgScatherNo, TimeList) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "径赛", "甲组", "1", "第一天", "100", "1", "09:00", "奖", "P1", "100米")
+        Exec(meet, "insert into ItemProgam (Article_num, Item_num, c2, c3, Start_Time, tz_Num, c7, c8, c9) values (?, ?, ?, ?, ?, ?, ?, ?, ?)", "1", "100米", "男子", "径赛", "09:00", "8", "第一天", "甲组", "预赛")
         Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
         ' A meet opened in the by-unit layout (as File>Open sets it for such a file).
         ModuleMain.ProUnitItem = False
         Using f As New ItemProgamList
             Run(f, "ItemProgamList_Load")
             Assert.True(f.BLeader.Checked AndAlso f.RadioButton4.Checked)
-            f.CheckBox6.Checked = True
-            f.CheckBox7.Checked = True
-            f.CheckBox8.Checked = True
             GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file)
+            Said.Clear()
             Answering(DialogResult.No, Sub() Run(f, "makeword"))
+            ' The entry list reads each event's quota from ItemProgam by its group number and name.
+            Assert.DoesNotContain(Said, Function(m) m.Contains("项目晋级名额未定义"))
+            GetType(ItemProgamList).GetField("OutPut_Files", BindingFlags.Instance Or BindingFlags.NonPublic).SetValue(f, file & ".xls")
+            Answering(DialogResult.No, Sub() Run(f, "makeExcel"))
+        End Using
+        ' The Excel book with the same defaults: the number list (on the sheet's own name), the entry list and the timetable.
+        Using s = IO.File.OpenRead(file & ".xls")
+            Dim book = New NPOI.HSSF.UserModel.HSSFWorkbook(s)
+            Assert.Equal({"Sheet1|" & ModuleMain.Sportifo, "项目编排表|" & ModuleMain.Sportifo & "运动会田赛及乙丙组径赛项目编排表", "Program|" & ModuleMain.Sportifo & vbLf & "竞赛日程表"},
+                         Enumerable.Range(0, book.NumberOfSheets).Select(Function(i) book.GetSheetAt(i).SheetName & "|" & book.GetSheetAt(i).GetRow(book.GetSheetAt(i).LastRowNum).GetCell(0).ToString()))
         End Using
         ModuleMain.ProUnitItem = True
         Using s = IO.File.OpenRead(file)
             Dim d = New NPOI.XWPF.UserModel.XWPFDocument(s)
             Dim text = String.Join("|", d.BodyElements.Select(Function(x) If(TypeOf x Is NPOI.XWPF.UserModel.XWPFTable, CType(x, NPOI.XWPF.UserModel.XWPFTable).Text, CType(x, NPOI.XWPF.UserModel.XWPFParagraph).Text)))
-            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中   7", "7号选手1个项目成绩：", String.Join(vbTab, {"一中", "男", "初一", "100米"}), "", "项目：" & ModuleMain.Sportifo & "分类编排表", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
+            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中   7", "7号选手1个项目成绩：", String.Join(vbTab, {"一中", "男", "初一", "100米"}), "", "项目：" & ModuleMain.Sportifo & "分类编排表组别1：径赛（第一天甲组", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
                                               "موعد السباق  ..  第一天  09:00", String.Join(vbTab, {"1", "径赛", "甲组", "1", "100", "1", "", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
         End Using
     End Sub

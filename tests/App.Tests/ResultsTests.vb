@@ -462,7 +462,7 @@ Public Class ResultsTests
         Dim file = Meet()
         ModuleMain.ItemSequence = "决赛"
         ModuleMain.ItemLQMC = 8
-        ModuleMain.WriteINI("print", "是否定制纸", "False", Beside("设置/系统配置.ini"))
+        Beside("设置/系统配置.ini")
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Sku_Recommend, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?,?)",
              "0101", "1", "一中", "11.2", "1", "100米", "甲组", "8", "决赛")

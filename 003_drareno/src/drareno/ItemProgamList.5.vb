@@ -58,7 +58,7 @@ Partial Public Class ItemProgamList
             End If
         End With
         Worksheet1.Name = "项目编排表"
-        conn1 = New OleDb.OleDbConnection("" + ModuleMain.OpenFileName)
+        conn1 = New OleDb.OleDbConnection(ConnStr1 + ModuleMain.OpenFileName)
         ds1 = New DataSet
         Dim Pic1Path1 As String = Application.StartupPath & "\temp\lwtileft.xls"
         Dim conntile1 As New OleDb.OleDbConnection

@@ -75,7 +75,7 @@ CREATE TABLE "ItemMC" ("bz" TEXT, "orgcode" TEXT, "scbz" TEXT, "lqmc" TEXT, "bzs
 CREATE TABLE "ItemName" ("Max_num" TEXT, "Item" TEXT, "Item_name" TEXT, "Remark" TEXT);
 CREATE TABLE "itemnamedefine" ("ItemName" TEXT, "unit2" TEXT, "itemid" TEXT, "sports" TEXT, "itemno" TEXT);
 CREATE TABLE "itemnames" ("itemname" TEXT, "itemtype" TEXT, "itemgroup" TEXT, "isgroup" TEXT, "sportpd" TEXT);
-CREATE TABLE "ItemProgam" ("Article_num" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "Item_num" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
+CREATE TABLE "ItemProgam" ("Article_num" TEXT, "Item_num" TEXT, "c2" TEXT, "c3" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
 CREATE TABLE "itemprop" ("项目类别" TEXT, "项目序号" TEXT, "项目名称" TEXT, "NNNN1" TEXT, "IID" TEXT, "INME" TEXT, "ILTM" TEXT, "ICLA" TEXT, "ICSO" INTEGER, "IPNM" TEXT, "IPCD" TEXT, "IRRE" TEXT, "IPRO" TEXT, "ILID" TEXT);
 CREATE TABLE "ItemResult" ("schoolname" TEXT, "Sex" TEXT, "class" TEXT, "No" INTEGER, "c4" TEXT, "c5" TEXT);
 CREATE TABLE "items" ("itemplay" TEXT, "itemplaytouid" TEXT, "itemsequence" TEXT, "itemname" TEXT, "itemtype" TEXT, "itemtext" TEXT, "itemtext2" TEXT, "Item_Record" TEXT, "GROUPID" TEXT, "NAME" TEXT, "SEQUENCE" TEXT, "item" TEXT, "bz1" TEXT, "mcselect" TEXT, "mc1" TEXT, "mc2" TEXT, "mc3" TEXT, "mc4" TEXT, "mc5" TEXT, "itemsource" TEXT, "samenum" INTEGER, "bz2" BOOLEAN);
@@ -99,7 +99,7 @@ CREATE TABLE "m组名$" ("记录名" TEXT, "所属类型" TEXT, "成绩高优" T
 CREATE TABLE "name" ("name" TEXT, "ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "oending" ("time" TEXT);
 INSERT INTO "oending" VALUES ('17:30');
-CREATE TABLE "one_team" ("Article_num" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "Item_num" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
+CREATE TABLE "one_team" ("Article_num" TEXT, "Item_num" TEXT, "c2" TEXT, "c3" TEXT, "Start_Time" TEXT, "tz_Num" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
 CREATE TABLE "one_team_group" ("Fz_name" TEXT);
 CREATE TABLE "orderlist" ("ID" TEXT, "Large_Class" TEXT, "Group_Sex" TEXT, "Item_name" TEXT, "Group_name" TEXT);
 CREATE TABLE "Orders" ("ItemName" TEXT, "GroupName" TEXT, "Matchindex" TEXT);

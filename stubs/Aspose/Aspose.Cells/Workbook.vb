@@ -113,7 +113,17 @@ Namespace Aspose.Cells
     End Class
 
     Public Class Worksheet
+        Private sheetName As String
+
+        ''' <summary>An empty name leaves the sheet its own name.</summary>
         Public Property Name As String
+            Get
+                Return sheetName
+            End Get
+            Set(value As String)
+                If value <> "" Then sheetName = value
+            End Set
+        End Property
         Public ReadOnly Property Cells As New Cells()
     End Class
 
