@@ -63,7 +63,7 @@ Namespace FlexCell
         Private ReadOnly colList As New List(Of ColData)
         Private ReadOnly merges As New List(Of MergeArea)
         ' Painting and a form that fills the grid on a thread of its own take turns on the row, column and
-        ' merge lists: each holds this lock while it reads or changes them.
+        ' merge lists and the font cache: each holds this lock while it reads or changes them.
         Private ReadOnly listLock As New Object()
         Private ReadOnly combos As New Dictionary(Of Integer, GridComboBox)
         Private ReadOnly fontCache As New Dictionary(Of String, Font)
@@ -168,7 +168,9 @@ Namespace FlexCell
             End Get
             Set(value As Font)
                 mDefaultFont = value
-                fontCache.Clear()
+                SyncLock listLock
+                    fontCache.Clear()
+                End SyncLock
                 Changed()
             End Set
         End Property
@@ -463,10 +465,12 @@ Namespace FlexCell
             End If
             Dim key As String = name & "|" & size & "|" & CInt(style)
             Dim f As Font = Nothing
-            If Not fontCache.TryGetValue(key, f) Then
-                f = New Font(name, size, style)
-                fontCache(key) = f
-            End If
+            SyncLock listLock
+                If Not fontCache.TryGetValue(key, f) Then
+                    f = New Font(name, size, style)
+                    fontCache(key) = f
+                End If
+            End SyncLock
             Return f
         End Function
 
@@ -476,7 +480,9 @@ Namespace FlexCell
         End Function
 
         Protected Overrides Sub OnFontChanged(e As EventArgs)
-            fontCache.Clear()
+            SyncLock listLock
+                fontCache.Clear()
+            End SyncLock
             MyBase.OnFontChanged(e)
         End Sub
 
