@@ -72,11 +72,6 @@ Public Class TimingTests
     <Fact>
     Public Sub SessionTimesTypedInTimeProcessBoundTheTimetable()
         Dim meet = NewMeet()
-        Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
-        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
-        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
-            IO.File.Delete(f)
-        Next
         Dim main = DefaultForm(Of SpcmsMain)()
         Dim tp = DefaultForm(Of time_process)()
         Dim opened As String = Nothing
@@ -102,11 +97,8 @@ Public Class TimingTests
         End Try
         Assert.Equal("08:00-17:30", opened)
         Assert.Equal(1, Rows(meet, "SELECT * FROM times").Count)
-        Dim tv = DefaultForm(Of time_view)()
-        Dim header As String() = Nothing
-        AddHandler tv.FormClosing, Sub() header = Enumerable.Range(5, tv.Grid1.Cols - 5).Select(Function(c) tv.Grid1.Cell(0, c).Text).ToArray()
-        AnsweringShown(Sub() Run(main, "Label33_Click", Nothing, EventArgs.Empty))
-        Assert.Equal({"09:00", "16:00"}, {header.First(), header.Last()})
+        Dim header = TimetableFromTheMainWindow(meet)(0)
+        Assert.Equal({"09:00", "16:00"}, {header(5), header.Last()})
     End Sub
 
     ' SetHDW, the dialog that time_view and time_process open for the meet's first and last day: up to
@@ -296,6 +288,21 @@ Public Class TimingTests
         Assert.Equal({"08:00", "08:10"}, {g.Cell(0, 5).Text, g.Cell(0, 6).Text})
     End Sub
 
+    ' The timetable as the main window's nav label opens it on the meet with one event (its dialogs answered
+    ' OK, no saved timetable): the texts of its rows 0 and 1 when the window closes.
+    Private Shared Function TimetableFromTheMainWindow(ByVal meet As String) As String()()
+        Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
+        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
+        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
+            IO.File.Delete(f)
+        Next
+        Dim tv = DefaultForm(Of time_view)()
+        Dim grid As String()() = Nothing
+        AddHandler tv.FormClosing, Sub() grid = {0, 1}.Select(Function(r) Enumerable.Range(0, tv.Grid1.Cols).Select(Function(c) tv.Grid1.Cell(r, c).Text).ToArray()).ToArray()
+        AnsweringShown(Sub() Run(DefaultForm(Of SpcmsMain)(), "Label33_Click", Nothing, EventArgs.Empty))
+        Return grid
+    End Function
+
     ' The main window's nav label opens the timetable on a new meet with one event: referee_Dialog
     ' (no itembasic yet) and SetHDW (the template's empty dates row) are answered OK, and the window
     ' builds its grid from the picked days (SetHDW's default: today to today + 3), the template's
@@ -303,16 +310,8 @@ Public Class TimingTests
     <Fact>
     Public Sub TimetableWindowOpensFromTheMainWindowAndBuildsItsGrid()
         Dim meet = NewMeet()
-        Exec(meet, "INSERT INTO item (item) VALUES ('游泳')")
-        Exec(meet, "INSERT INTO 事件信息表 VALUES ('1','游泳','一号馆')")
-        For Each f In IO.Directory.GetFiles(Exe, "数据2*.txt")
-            IO.File.Delete(f)
-        Next
-        Dim main = DefaultForm(Of SpcmsMain)()
-        Dim tv = DefaultForm(Of time_view)()
-        Dim built As String() = Nothing
-        AddHandler tv.FormClosing, Sub() built = Enumerable.Range(0, tv.Grid1.Cols).Select(Function(c) tv.Grid1.Cell(1, c).Text & "/" & tv.Grid1.Cell(0, c).Text).ToArray()
-        AnsweringShown(Sub() Run(main, "Label33_Click", Nothing, EventArgs.Empty))
+        Dim grid = TimetableFromTheMainWindow(meet)
+        Dim built = grid(0).Select(Function(text, c) grid(1)(c) & "/" & text).ToArray()
         Dim days = Rows(meet, "SELECT begindate, enddate FROM dates")
         Assert.Equal(1, days.Count)
         Assert.Equal(Today.AddDays(3), CDate(days(0)(1)))
