@@ -779,7 +779,13 @@ Public Class MeetDataAccess
             Cmd.Parameters.AddWithValue("@PLID", If(PLID, ""))
             Cmd.Parameters.AddWithValue("@PLNAME", If(PLNAME, ""))
             Cmd.Parameters.AddWithValue("@PLNO", PLNO)
-            Cmd.ExecuteNonQuery()
+            Try
+                Cmd.ExecuteNonQuery()
+            Catch
+                Cmd.Dispose()
+                myConnection.Close()
+                Throw
+            End Try
             Cmd.Dispose()
         End If
 
@@ -848,6 +854,7 @@ Public Class MeetDataAccess
         data_Adapter = New MySqlDataAdapter(sqlstr, myConnection)
         data_Set = New DataSet
         data_Adapter.Fill(data_Set, "matchplayer")
+        myConnection.Close()
         ' The caller receives the rows in a table named "matchplayer" with the columns SCORE, TMID
         ' and PLAYERNO.
         get_Source = data_Set
