@@ -13,6 +13,7 @@ Public Class DialogJLBS
         'Execute UPDATE Statement s to modify the NewDB database 
         Dim i As Integer, SQLUPDATE As String, SUM5 As String, YCHASTOK As String
         Dim strSqlupdate As OleDb.OleDbCommand
+        Try
         ' Row 0 is the header, so saving starts at row 1, as loading fills rows 1 onward.
         For i = 1 To Grid1.Rows - 1
 
@@ -36,7 +37,9 @@ Public Class DialogJLBS
             strSqlupdate.ExecuteNonQuery()
         Next
         strSqlupdate = Nothing
+        Finally
         Connection.Close()
+        End Try
 
         DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -64,6 +67,7 @@ Public Class DialogJLBS
             Dim Connection As OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName)
             Dim SalesOrdersDS As DataSet = New DataSet()
             Connection.Open()
+            Try
             ' Marker order here is item, group, type, while the UPDATE matches item, type, group;
             ' keep each parameter list in step with its own SQL.
             SQLSELECT_1 = "Select * from ЧАСТОК where " & Chr(91) & "ЧАСТОК" & Chr(93) & "=? AND " & Chr(91) & "ВИДСПОРТА" & Chr(93) & "=? AND " & Chr(91) & "ПОРОДА" & Chr(93) & "=?"
@@ -72,7 +76,9 @@ Public Class DialogJLBS
             SalesOrdersCMD.SelectCommand.Parameters.AddWithValue("?", GROUPCHECK)
             SalesOrdersCMD.SelectCommand.Parameters.AddWithValue("?", ITEMCHECKTYPE)
             SalesOrdersCMD.Fill(SalesOrdersDS, "ЧАСТОК")
+            Finally
             Connection.Close()
+            End Try
 
             I = SalesOrdersDS.Tables("ЧАСТОК").Rows.Count - 1
 
@@ -141,7 +147,7 @@ Public Class DialogJLBS
                     MsgBox("Некорректный вид спорта !!! Обратитесь к поставщику.", MsgBoxStyle.Critical, "ВНИМАНИЕ")
                     VID = ""
                 End Try
-                Grid1.AddItem(IdToName(ITEMCHECK_ID) & ": " & VID & ": " & IIf(KT.Length >= 1, KT(0), "") & vbTab & IIf(KT.Length >= 2, KT(1), "") & vbTab & IIf(KT.Length >= 3, KT(2), "") & vbTab & IIf(KT.Length >= 4, KT(3) & ": " & ITEMCHECK_ID, ""), True)
+                Grid1.AddItem(IdToName(ITEMCHECK_ID) & vbTab & VID & vbTab & IIf(KT.Length >= 1, KT(0), "") & vbTab & IIf(KT.Length >= 2, KT(1), "") & vbTab & IIf(KT.Length >= 3, KT(2), "") & vbTab & IIf(KT.Length >= 4, KT(3), "") & vbTab & ITEMCHECK_ID, True)
                 ' J + 1 skips the header row.
                 Grid1.Cell(J + 1, 0).Text = J + 1
             Next J
