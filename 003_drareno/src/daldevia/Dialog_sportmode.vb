@@ -34,7 +34,7 @@ Public Class Dialog_sportmode
         '如果配置文件有此变量，则优先
         Dim s_file As Object = Application.StartupPath & "\system.INI"
         ProUnitItemNEW = GetINI("size", "ProUnitItem", "", s_file)
-        If ProUnitItemNEW = True Then
+        If CStr(ProUnitItemNEW) = "full" Then
             Me.RadioButtonT.Checked = True
         Else
             Me.RadioButtonNT.Checked = True
