@@ -68,7 +68,7 @@ Public Class Error_Box
             i = ds.Tables("v10").Rows.Count - 1
 
             ' k runs from 0 to i, so Value stays within Maximum.
-            ProgressBar1.Maximum = i
+            ProgressBar1.Maximum = Math.Max(i, 0)
             ProgressBar1.Value = 0
             Label1.Text = "正在检查 记录..."
             ProgressBar1.Visible = True
@@ -155,16 +155,16 @@ Public Class Error_Box
 
                 End If
 
+                ' Lets pending messages run so a Cancel click can set fortemp while the loop is
+                ' running. Without it the flag would only be seen after the loop ends.
+                My.Application.DoEvents()
+
                 ' The flag is checked once per record, so a cancel stops the run after the current
                 ' record has been reported.
                 If fortemp = True Then
                     MsgBox("检查程序在操作员要求取消时停止.)", MsgBoxStyle.Information, "提示")
                     Exit For
                 End If
-
-                ' Lets pending messages run so a Cancel click can set fortemp while the loop is
-                ' running. Without it the flag would only be seen after the loop ends.
-                My.Application.DoEvents()
             Next
 
             ProgressBar1.Visible = False
@@ -174,13 +174,14 @@ Public Class Error_Box
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Exclamation, "提示")
         End Try
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Cleared before each run so that an earlier cancel does not end the new run at once.
         fortemp = False
+        TextBox1.Text = ""
         finderr()
     End Sub
 End Class
