@@ -83,6 +83,7 @@ Partial Public Class Etiming
             New System.Data.OleDb.OleDbDataAdapter("select projy_id from Project_info where projy_name=?", adocnn)
             adoadt.SelectCommand.Parameters.AddWithValue("?", qnname)
 
+            Try
             adoadt.Fill(myset, "Toda")
 
             If myset.Tables("Toda").Rows.Count > 0 Then
@@ -186,11 +187,11 @@ Partial Public Class Etiming
                             agID = 3
                         End If
 
-                        itemGroup = itemGroup.Replace("大", "")
-                        itemGroup = itemGroup.Replace("中", "")
-                        itemGroup = itemGroup.Replace("小", "")
+                        Dim groupName As String = itemGroup.Replace("大", "")
+                        groupName = groupName.Replace("中", "")
+                        groupName = groupName.Replace("小", "")
 
-                        projyGroup_id = jinru.Get_groupID(itemGroup)
+                        projyGroup_id = jinru.Get_groupID(groupName)
 
                         jinru.write_preplanmatch(MEID, projyGroup_id, agID, eventid, qnID)
 
@@ -200,7 +201,9 @@ Partial Public Class Etiming
 
                 End If
             End If
+            Finally
             adocnn.Close()
+            End Try
 
         End If
 
