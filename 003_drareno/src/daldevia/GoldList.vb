@@ -17,9 +17,10 @@ Public Class GoldList
         Dim objexcdata As New DataSet
         Dim objdata As New DataSet
         cn.Open()
+        Try
         Dim oleda As New OleDbDataAdapter("select * from 替代", cn)
         oleda.Fill(objexcdata, "替代")
-        Dim sql As String = " DROP TABLE 金牌榜"
+        Dim sql As String = " DELETE FROM 金牌榜"
         Dim cmd As OleDbCommand = New OleDbCommand(sql, cn)
         cmd.ExecuteNonQuery()
         ProgressBar1.Visible = True
@@ -74,7 +75,9 @@ Public Class GoldList
             cmd.ExecuteNonQuery()
         Next
         ProgressBar1.Visible = False
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         cn = Nothing
         ShowGoldList(ComboBox1.Text)
         Grid1.Visible = True
@@ -348,6 +351,7 @@ Public Class GoldList
                 Shell("Notepad Readme.txt", AppWinStyle.MinimizedFocus)
             End If
         End If
+        Grid1.Column(0).Width = 20
     End Sub
 
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
