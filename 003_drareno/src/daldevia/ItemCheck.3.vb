@@ -24,6 +24,7 @@ Partial Public Class ItemCheck
         ' The Jet 4.0 OleDb provider only loads in a 32-bit process.
         conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
         conn.Open()
+        Try
         da = New OleDbDataAdapter("SELECT COUNT (id_termo) FROM termo WHERE name=? AND WorkNormsGroup=?", conn)
         da.SelectCommand.Parameters.AddWithValue("@name", termoitem)
         da.SelectCommand.Parameters.AddWithValue("@group", termogroup)
@@ -49,6 +50,7 @@ Partial Public Class ItemCheck
             da.SelectCommand.Parameters.AddWithValue("@name", id_group)
             ' "kol" already exists in ds, so Fill appends to that table instead of replacing it.
             da.Fill(ds, "kol")
+            conn_setting_xml.Close()
             kolvotermo = ds.Tables("kol").Rows.Count
             If kolvotermo > 0 Then
                 idterm = ds.Tables("kol").Rows(0).Item(0)
@@ -170,9 +172,9 @@ Partial Public Class ItemCheck
                         termo_table_parts1 = Replace(termo_table_parts1, "{&термогруп&}", termogroup, 1)
                         termo_table_parts1 = Replace(termo_table_parts1, "{&термонаим&}", termoitem, 1)
                         termo_table_parts1 = Replace(termo_table_parts1, "{&термовидрабнорм&}", termoitemtype, 1)
-                        ' doljnost must contain "от". Otherwise Left gets length -1 and throws.
-                        termo_table_parts1 = Replace(termo_table_parts1, "{&DateVsia&}", Microsoft.VisualBasic.Left(doljnost, InStr(doljnost, "от") - 1), 1)
-                        termo_table_parts1 = Replace(termo_table_parts1, "{&DateLast&}", Microsoft.VisualBasic.Right(doljnost, doljnost.Length - InStr(doljnost, "от")), 1)
+                        ' doljnost holds the two dates either side of "от". Without it, the first is empty.
+                        termo_table_parts1 = Replace(termo_table_parts1, "{&DateVsia&}", Microsoft.VisualBasic.Left(doljnost, Math.Max(InStr(doljnost, "от") - 1, 0)), 1)
+                        termo_table_parts1 = Replace(termo_table_parts1, "{&DateLast&}", Microsoft.VisualBasic.Right(doljnost, doljnost.Length - InStr(doljnost, "от") - Math.Sign(InStr(doljnost, "от"))), 1)
 
                         termo_table_parts1 = Replace(termo_table_parts1, "{&ФоФ_1&}", fio, 1)
                         termo_table_parts1 = Replace(termo_table_parts1, "{&Исполнитель&}", fio, 1)
@@ -268,7 +270,7 @@ Partial Public Class ItemCheck
                         ' Default block heights: a 75 px title plus seven 25 px rows, 250 px in
                         ' all.
                         summ_pixels = 75
-                        Grid1.AddItem(" " & termogroup & " " & termoitem & termoitemtype & " Для " & Microsoft.VisualBasic.Left(doljnost, InStr(doljnost, "от") - 1) & " " & Microsoft.VisualBasic.Right(doljnost, doljnost.Length - InStr(doljnost, "от")) & " ", True)
+                        Grid1.AddItem(" " & termogroup & " " & termoitem & termoitemtype & " Для " & Microsoft.VisualBasic.Left(doljnost, Math.Max(InStr(doljnost, "от") - 1, 0)) & " " & Microsoft.VisualBasic.Right(doljnost, doljnost.Length - InStr(doljnost, "от") - Math.Sign(InStr(doljnost, "от"))) & " ", True)
 
                         me3 = me3 + 1
                         Grid1.Cell(me3, 1).Alignment = FlexCell.AlignmentEnum.GeneralCenter
@@ -335,10 +337,10 @@ Partial Public Class ItemCheck
 
                         'проверяем влезает ли таблица на страницу
                         my_pixels_page = my_pixels_page + summ_pixels
-                        ' This divides by the bare block height, unlike the template branch, but
-                        ' km still subtracts 25 per block. summ_pixels is at least 250 here, so
+                        ' This divides by the block height plus the 25 px spacer, as in the
+                        ' template branch. summ_pixels is at least 250 here, so
                         ' there is no division by zero.
-                        my_list = all_A4_px \ summ_pixels
+                        my_list = all_A4_px \ (summ_pixels + 25)
                         If my_list > 1 Then
                             km = (all_A4_px - (summ_pixels + 25) * my_list) \ (my_list - 1)
                             If my_pixels_page + summ_pixels <= all_A4_px Then
@@ -376,6 +378,9 @@ Partial Public Class ItemCheck
         Else
             MsgBox("Получи инфу о стоиости работ в других таблицах!", MsgBoxStyle.Information, "Внимание")
         End If
+        Finally
+            conn.Close()
+        End Try
     End Sub
 End Class
 End Namespace
