@@ -15,11 +15,14 @@ Partial Public Class ItemCheck
         cnadox = New System.Data.OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbpath)
         Dim ds As New DataSet()
         cnadox.Open()
-        ' Any "]" is removed from the name so it stays inside one bracketed table name.
-        Dim myDataAdapter As New System.Data.OleDb.OleDbDataAdapter("Select * From [" & Replace(Nitem, "]", "") & "] ", cnadox)
-        myDataAdapter.Fill(ds, "T1")
-        ncol = ds.Tables("T1").Rows.Count  '行数
-        cnadox.Close()
+        Try
+            ' Any "]" is removed from the name so it stays inside one bracketed table name.
+            Dim myDataAdapter As New System.Data.OleDb.OleDbDataAdapter("Select * From [" & Replace(Nitem, "]", "") & "] ", cnadox)
+            myDataAdapter.Fill(ds, "T1")
+            ncol = ds.Tables("T1").Rows.Count  '行数
+        Finally
+            cnadox.Close()
+        End Try
         Dim gs As String
         ' Only the first record is read. An empty table throws here, and a null field cannot be
         ' converted to String.
