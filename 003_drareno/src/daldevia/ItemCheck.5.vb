@@ -92,13 +92,13 @@ Partial Public Class ItemCheck
                 End If
             Next
         End If
-        str = Replace(str, Chr(13), vbCrLf)
+        str = Replace(Replace(str, vbCrLf, Chr(13)), Chr(13), vbCrLf)
         Return str
     End Function
     Private Function getcellmer(ByVal S_row As Integer, ByVal L_row As Integer, ByVal gridname As FlexCell.Grid) As String
         Dim str As String
         Dim mstr As String
-        str = "×"
+        str = "×" + Chr(255)
         ' Each merged block is written as "firstRow,firstCol,lastRow,lastCol" plus Chr(255), e.g.
         ' "2,1,3,4" + Chr(255). The whole string ends with one more Chr(255), so a grid with no
         ' merges yields Chr(255) alone.
@@ -119,7 +119,7 @@ Partial Public Class ItemCheck
         Next
         str = str + Chr(255)
 
-        Return Replace(str, "×", "")
+        Return Replace(str, "×" + Chr(255), "")
     End Function
 
     Private Function getcellstr(ByVal S_row As Integer, ByVal L_row As Integer, ByVal gridname As FlexCell.Grid) As String
@@ -135,7 +135,7 @@ Partial Public Class ItemCheck
                 [cstr] = gridname.Cell(Row_i, Col_i).FontName + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).FontSize) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).FontBold) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).FontItalic) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).FontStrikeout) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).FontUnderline) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Alignment)
                 str2 = CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.Left)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.Top)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.Right)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.Bottom)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.DiagonalDown)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.DiagonalUp)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.InsideHorizontal)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).Border(FlexCell.EdgeEnum.InsideVertical)) + Chr(252) + CStr(gridname.Cell(Row_i, Col_i).WrapText) + Chr(252)
                 If gridname.Cell(Row_i, Col_i).Text <> "" Then
-                    str = gridname.Cell(Row_i, Col_i).Text + Chr(253) + [cstr] + Chr(253) + str2
+                    str = gridname.Cell(Row_i, Col_i).Text + Chr(252) + [cstr] + Chr(252) + str2
                 Else
                     str = Chr(253) + str2
                 End If
@@ -144,8 +144,8 @@ Partial Public Class ItemCheck
             rstr = rstr + Chr(255)
         Next
         str = rstr + Chr(255)
-        ' Every Chr(253) is removed here, so the returned string never contains one.
-        str = Replace(str, Chr(253), "", 1, -1, CompareMethod.Binary)
+        ' Every Chr(253) gains a Chr(252) after it here, so a border-only cell's borders start at entry 1.
+        str = Replace(str, Chr(253), Chr(253) + Chr(252), 1, -1, CompareMethod.Binary)
 
         Return str
     End Function
