@@ -79,13 +79,15 @@ Partial Public Class ItemProgamList
             sqlct = "select a*,b*,c*,d*,e* from ÏîÄ¿Ë÷Òý±í where Ë÷Òý=?" & " and ÏîÄ¿·Ö×é=?" & " and ÏîÄ¿Ãû³Æ=?" & " order by E ASC"
             ds.Clear()
             conn.Open()
-
+            Try
             oda = New OleDbDataAdapter(sqlct, conn)
             oda.SelectCommand.Parameters.AddWithValue("?", Item_type)
             oda.SelectCommand.Parameters.AddWithValue("?", Item_group)
             oda.SelectCommand.Parameters.AddWithValue("?", Item_name)
             oda.Fill(ds, "ÏîÄ¿Ë÷Òý±í")
+            Finally
             conn.Close()
+            End Try
             Dim item_rows As Integer
             ' This is the last row index, not the count: 12 rows give 11, and an empty result
             ' gives -1, which skips all output below.
@@ -264,7 +266,7 @@ Partial Public Class ItemProgamList
                                 End If
                             End If
                             If ItemAname = True And InStr(pro_type, "²ÎÈü") <= 0 Then '²»²¹³äÏîÄ¿Ãû³Æ
-                                value_t_type = value_t_type & ";" & ModuleMain.IdToName(CType(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1), String)) '½«Ñ§ºÅÊä³ö³ÉÐÕÃû
+                                value_t_type = value_t_type & ";" & If(IsDBNull(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1)), "", ModuleMain.IdToName(CType(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1), String))) '½«Ñ§ºÅÊä³ö³ÉÐÕÃû
                             End If
                         End If
                         If ItemAUnit = True Or InStr(pro_type, "²ÎÈü") > 0 Then   '²»²¹³äÏîÄ¿µ¥Î»
@@ -599,7 +601,7 @@ Partial Public Class ItemProgamList
                                 End If
                             End If
                             If ItemAname = True And InStr(pro_type, "²ÎÈü") <= 0 Then '²»²¹³äÏîÄ¿Ãû³Æ
-                                value_t_type = value_t_type & ";" & ModuleMain.IdToName(CType(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1), String)) '½«Ñ§ºÅÊä³ö³ÉÐÕÃû
+                                value_t_type = value_t_type & ";" & If(IsDBNull(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1)), "", ModuleMain.IdToName(CType(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1), String))) '½«Ñ§ºÅÊä³ö³ÉÐÕÃû
                             End If
                         End If
                         If ItemAUnit = True Or InStr(pro_type, "²ÎÈü") > 0 Then '²»²¹³äÏîÄ¿µ¥Î»
@@ -923,7 +925,7 @@ Partial Public Class ItemProgamList
                         End If
                         If ItemAname = True And InStr(pro_type, "²ÎÈü") <= 0 Then   '²»²¹³äÏîÄ¿Ãû³Æ
                             CellObj = WsObj.Cells(Now_row, j)
-                            CellObj.PutValue(ModuleMain.IdToName(CType(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1), String)))  'Ñ§ºÅ×ª»¯Îª±íÕÖÐÕÃû
+                            CellObj.PutValue(If(IsDBNull(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1)), "", ModuleMain.IdToName(CType(ds.Tables("ÏîÄ¿Ë÷Òý±í").Rows(t).Item(1), String))))  'Ñ§ºÅ×ª»¯Îª±íÕÖÐÕÃû
                             CellObj.SetStyle(BodyStyle)
                             j = j + 1
                         End If
