@@ -71,6 +71,7 @@ Namespace daldevia
                 Dim strSQL As String = "SELECT * FROM TemplateTable where Item_type=? AND Item_group=? and Item_name=? Order By 道次"
                 DSet.Clear()
                 OleDbCon.Open()
+                Try
                 DAdapter = New OleDbDataAdapter(strSQL, OleDbCon)
                 DAdapter.SelectCommand.Parameters.AddWithValue("@Item_type", Item_type)
                 DAdapter.SelectCommand.Parameters.AddWithValue("@Item_group", Item_group)
@@ -80,7 +81,9 @@ Namespace daldevia
                 ' IdToName into the name, and 2 into the member row; 5 is the heat label and 6 the
                 ' lane.
                 DAdapter.Fill(DSet, "TemplateTable")
+                Finally
                 OleDbCon.Close()
+                End Try
                 ' rcount is the last row index: one less than the entry count, and -1 when the
                 ' query returns nothing.
                 rcount = DSet.Tables("TemplateTable").Rows.Count - 1
@@ -98,6 +101,7 @@ Namespace daldevia
                 Dim RNumber, bb As Integer
                 Dim vat() As String
                 Dim k, j As Integer
+                Dim tableWidth As Aspose.Words.Tables.PreferredWidth = Nothing
                 ' With no rows, nothing at all is written for this event, not even the title line.
                 If rcount >= 0 Then
                     '发第一组
@@ -171,7 +175,7 @@ Namespace daldevia
                                 unit_Head = True
                                 oWordApplic.StartTable()
                                 oWordApplic.ParagraphFormat.Alignment = 0
-                                Aspose.Words.Tables.PreferredWidth.FromPercent(100)
+                                tableWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100)
                                 oWordApplic.CellFormat.Borders.LineStyle = Aspose.Words.LineStyle.None
                                 oWordApplic.RowFormat.Height = 20.2
                             End If
@@ -268,7 +272,7 @@ Namespace daldevia
                                     End If
                                 End If
                                 If ItemAname = True And InStr(pro_type, "单人") <= 0 Then
-                                    userName = userName & vbTab & IdToName(DSet.Tables("TemplateTable").Rows(i).Item(1))
+                                    userName = userName & vbTab & If(IsDBNull(DSet.Tables("TemplateTable").Rows(i).Item(1)), "", IdToName(DSet.Tables("TemplateTable").Rows(i).Item(1)))
                                 End If
 
                             End If
@@ -390,7 +394,7 @@ Namespace daldevia
                                     End If
                                     ' The table is closed only when the heat changes or at the
                                     ' last row, so the wrapped blocks of one heat share one table.
-                                    oWordApplic.EndTable()
+                                    oWordApplic.EndTable().PreferredWidth = tableWidth
 
                                 Else
                                     ' Same heat, but the block already holds RNumber lanes. The
@@ -579,7 +583,7 @@ Namespace daldevia
                                     Now_line = Now_line + 1
                                     oWordApplic.EndRow()
                                 End If
-                                oWordApplic.EndTable()
+                                oWordApplic.EndTable().PreferredWidth = tableWidth
                             End If
 
                         Next
@@ -679,7 +683,7 @@ Namespace daldevia
                                     End If
                                 End If
                                 If ItemAname = True And InStr(pro_type, "单人") <= 0 Then
-                                    userName = userName & vbTab & IdToName(DSet.Tables("TemplateTable").Rows(i).Item(1))
+                                    userName = userName & vbTab & If(IsDBNull(DSet.Tables("TemplateTable").Rows(i).Item(1)), "", IdToName(DSet.Tables("TemplateTable").Rows(i).Item(1)))
                                 End If
                             End If
                             If ItemAUnit = True Or InStr(pro_type, "单人") > 0 Then
@@ -1031,7 +1035,7 @@ Namespace daldevia
                                 unit_Head = True
                                 oWordApplic.StartTable()
                                 oWordApplic.ParagraphFormat.Alignment = 0
-                                Aspose.Words.Tables.PreferredWidth.FromPercent(100)
+                                tableWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100)
                                 oWordApplic.CellFormat.Borders.LineStyle = Aspose.Words.LineStyle.None
                                 oWordApplic.RowFormat.Height = 20.2
                                 ' The column labels repeat once for each of the bb entries that
@@ -1127,7 +1131,7 @@ Namespace daldevia
                                 oWordApplic.Font.Size = BodyFontSize
                                 oWordApplic.Font.Name = BodyFont
                                 oWordApplic.Bold = False
-                                oWordApplic.Write(IdToName(DSet.Tables("TemplateTable").Rows(i).Item(1)))
+                                oWordApplic.Write(If(IsDBNull(DSet.Tables("TemplateTable").Rows(i).Item(1)), "", IdToName(DSet.Tables("TemplateTable").Rows(i).Item(1))))
                                 td_num = td_num + 1
                             End If
                             If ItemAUnit = True Or InStr(pro_type, "单人") > 0 Then
@@ -1138,7 +1142,7 @@ Namespace daldevia
                                 oWordApplic.Font.Size = BodyFontSize
                                 oWordApplic.Font.Name = BodyFont
                                 oWordApplic.Bold = False
-                                oWordApplic.Write(DSet.Tables("TemplateTable").Rows(i).Item(2))
+                                oWordApplic.Write(IIf(IsDBNull(DSet.Tables("TemplateTable").Rows(i).Item(2)), "", DSet.Tables("TemplateTable").Rows(i).Item(2)))
                                 td_num = td_num + 1
                             End If
                             If i < rcount Then
@@ -1159,7 +1163,7 @@ Namespace daldevia
                                     td_num = 0
                                     Now_line = Now_line + 1
                                     oWordApplic.EndRow()
-                                    oWordApplic.EndTable()
+                                    oWordApplic.EndTable().PreferredWidth = tableWidth
                                 Else
                                     ' Each entry adds exactly tehs_num cells and RNumber is a
                                     ' multiple of it. A row therefore ends after bb entries, and
@@ -1180,7 +1184,7 @@ Namespace daldevia
                                 td_num = 0
                                 Now_line = Now_line + 1
                                 oWordApplic.EndRow()
-                                oWordApplic.EndTable()
+                                oWordApplic.EndTable().PreferredWidth = tableWidth
                             End If
                         Next
                     End If
