@@ -86,10 +86,7 @@ Partial Public Class SpcmsMain
             sexepmd = sexepmd & Myst(4876) & getsexgroup(Myst(4970), NGroupName) & Myst(6336)
         End If
         If CheckBoxHw.Enabled = True And CheckBoxHw.Checked = True Then
-            ' The Hw fragment is added only when CheckBoxWoman is also checked and enabled.
-            If CheckBoxWoman.Enabled = True And CheckBoxWoman.Checked = True Then
-                sexepmd = sexepmd & Myst(4876) & getsexgroup(Myst(4978), NGroupName) & Myst(6336)
-            End If
+            sexepmd = sexepmd & Myst(4876) & getsexgroup(Myst(4978), NGroupName) & Myst(6336)
         End If
 
         sexepmd = sexepmd & Myst(5160)
@@ -193,9 +190,9 @@ Partial Public Class SpcmsMain
             Next
 
             Dim tmpalu As String
-            ' The first data row seeds the comparison only when there are at least three data rows
-            ' (rowsn+4 to rowsn+6); otherwise an empty string is used.
-            If Grid1.Rows > rowsn + 6 Then
+            ' The first data row (rowsn+4) seeds the comparison when it exists; otherwise an
+            ' empty string is used.
+            If Grid1.Rows > rowsn + 4 Then
                 tmpalu = Grid1.Cell(rowsn + 4, 1).Text
             Else
                 tmpalu = ""
@@ -296,6 +293,8 @@ Partial Public Class SpcmsMain
             Grid1.Selection.Borders(EdgeEnum.Bottom) = LineStyleEnum.Thin
             Grid1.Selection.Borders(EdgeEnum.InsideVertical) = LineStyleEnum.Thin
             Grid1.Selection.Borders(EdgeEnum.InsideHorizontal) = LineStyleEnum.Thin
+        Else
+            LCaneserConnection.Close()
         End If
 
     End Sub
