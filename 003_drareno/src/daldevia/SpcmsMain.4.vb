@@ -429,9 +429,8 @@ Namespace daldevia
             For btr = 0 To atr
                 If Not IsDBNull(ds.Tables("myuser").Rows(btr)(0)) Then
                     by = ds.Tables("myuser").Rows(btr)(0) & "、"
+                    als = als & (by)
                 End If
-
-                als = als & (by)
             Next btr
             If als = "" Then
                 als = "团体名单尚未输入。"
