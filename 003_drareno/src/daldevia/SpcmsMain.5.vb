@@ -25,6 +25,7 @@ Partial Public Class SpcmsMain
         Dim OleDbConnection1 As New OleDbConnection(ModuleMain.provider & ModuleMain.OpenFileName)
         Dim DataSet1 As New DataSet
         OleDbConnection1.Open()
+        Try
         ' Doubling "]" keeps the group name inside the bracketed table name, so a name containing
         ' "]" still selects its own 项目表 table.
         Dim OleDbDataAdapter1 As New OleDbDataAdapter("SELECT [姓名] FROM [" & Replace(groupname, "]", "]]") & "项目表] order by single asc", OleDbConnection1)
@@ -35,8 +36,8 @@ Partial Public Class SpcmsMain
         For i = 0 To DataSet1.Tables("table0").Rows.Count - 1
             If Not IsDBNull(DataSet1.Tables("table0").Rows(i).Item(0)) Then
                 itemname = DataSet1.Tables("table0").Rows(i).Item(0) & Chr(32)
+                mynameall = mynameall & itemname
             End If
-            mynameall = mynameall & itemname
         Next
         ' No rows, or only null names, gives "未创建"; otherwise names are space-separated with "无"
         ' appended, so rows A and B give "A B 无".
@@ -46,7 +47,9 @@ Partial Public Class SpcmsMain
             mynameall = mynameall & "无"
             mynameall = mynameall.Replace("无 ", "无")
         End If
+        Finally
         OleDbConnection1.Close()
+        End Try
         OleDbConnection1 = Nothing
         Return mynameall
     End Function
