@@ -36,6 +36,7 @@ Public Class Unit_pastern
             cellvalue1 = Grid1.Cell(i, 2).Text
             myConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + ModuleMain.OpenFileName)
             myConnection.Open()
+            Try
             sql = "select pastern_body from single_sports_unit_pastern where pastern_head=?"
             rs_temp = New OleDbDataAdapter(sql, myConnection)
             rs_temp.SelectCommand.Parameters.AddWithValue("@pastern_head", cellvalue)
@@ -71,7 +72,9 @@ Public Class Unit_pastern
                 cmd1.Parameters.AddWithValue("@pastern_head", cellvalue)
                 cmd1.ExecuteNonQuery()
             End If
+            Finally
             myConnection.Close()
+            End Try
         Next
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
