@@ -63,10 +63,12 @@ Public Class data_Dialog
 
         myDataSet1 = New DataSet
 
-        myDataAdapter1.Fill(myDataSet1, "referee")
-
-        ' Update reopens the closed connection by itself when saving.
-        myconnerm.Close()
+        Try
+            myDataAdapter1.Fill(myDataSet1, "referee")
+        Finally
+            ' Update reopens the closed connection by itself when saving.
+            myconnerm.Close()
+        End Try
 
         Grid_referee.AllowUserSort = True
         Grid_referee.DisplayFocusRect = False
