@@ -151,8 +151,8 @@ Partial Public Class netserver
         Else
             ' When no row matches the full name, the name is split at "[" and looked up again. A
             ' failure in either lookup returns text starting with "ERROR!" instead of a format.
-            itemname2 = Microsoft.VisualBasic.Left(ItemName, InStr(Iname, "[") - 1)
-            Gname2 = Microsoft.VisualBasic.Right(ItemName, Len(Iname) - InStr(Iname, "["))
+            itemname2 = Microsoft.VisualBasic.Left(Iname, Math.Max(InStr(Iname, "[") - 1, 0))
+            Gname2 = Microsoft.VisualBasic.Right(Iname, Len(Iname) - InStr(Iname, "["))
             cona.Open()
             oda = New OleDbDataAdapter("select 成绩格式,对应查询表,对应工作表 from 项目设置表 where 项目名=? and 组别=?", cona)
             oda.SelectCommand.Parameters.AddWithValue("?", itemname2)
@@ -208,6 +208,7 @@ Partial Public Class netserver
         Dim conb As OleDbConnection = New OleDbConnection("PROVIDER=Microsoft.Jet.OLEDB.4.0; DATA SOURCE=" & fileName)
         Dim DsADD As DataSet = New DataSet
         conb.Open()
+        Try
         oda = New System.Data.OleDb.OleDbDataAdapter("select distinct 项目名 from 项目设置表  where 组别 like ?", conb)
         oda.SelectCommand.Parameters.AddWithValue("?", Trim(groupname))
         oda.Fill(DsADD, "Item")
@@ -233,7 +234,7 @@ Partial Public Class netserver
                     odb1.Fill(Dsadd1, "Item")
                     conc1.Close()
                     For i1 = 0 To Dsadd1.Tables("Item").Rows.Count - 1
-                        ItemList = ItemList & vbTab & DsADD.Tables("Item").Rows(i)(0) + "[" + Dsadd1.Tables("Item").Rows(i1)(2)
+                        ItemList = ItemList & vbTab & DsADD.Tables("Item").Rows(i)(0) + "[" + Dsadd1.Tables("Item").Rows(i1)(0)
                     Next
                     Dsadd1.Dispose()
                     odb1.Dispose()
@@ -241,7 +242,9 @@ Partial Public Class netserver
             End If
 
         Next
-        conb.Close()
+        Finally
+            conb.Close()
+        End Try
         conb = Nothing
 
         Return ItemList
@@ -260,7 +263,7 @@ Partial Public Class netserver
         Dim conb As OleDbConnection = New OleDbConnection("PROVIDER=Microsoft.Jet.OLEDB.4.0; DATA SOURCE=" & OpenFileName)
         Dim DsADD As DataSet = New DataSet
         conb.Open()
-        oda = New System.Data.OleDb.OleDbDataAdapter("select  distinct iif(组别 like'正柜正组 ',  groupname,   iname) from 项目设置表  where iname = ? and 组别 =? order by groupname", conb)
+        oda = New System.Data.OleDb.OleDbDataAdapter("select  distinct iif(组别 like'正柜正组 ',  groupname,   iname) from 项目设置表  where iname = ? and 组别 =? order by iif(组别 like'正柜正组 ',  groupname,   iname)", conb)
         oda.SelectCommand.Parameters.AddWithValue("?", Iname.Trim)
         oda.SelectCommand.Parameters.AddWithValue("?", Gname.Trim)
         oda.Fill(DsADD, "Item")
