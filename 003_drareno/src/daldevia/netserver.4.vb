@@ -33,6 +33,7 @@ Partial Public Class netserver
         Dim newCon As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(connstring & ModuleMain.OpenFileName)
         Dim ds As New System.Data.DataSet
         newCon.Open()
+        Try
 
         sqlstr1 = "select gname,iname,itype,open,goal,gametime,userbet1,userbet2,userbet3,bt From gamelist where iname=? and gname=? and itype=? order by ID asc"
         dtLoad = New System.Data.OleDb.OleDbDataAdapter(sqlstr1, newCon)
@@ -92,12 +93,14 @@ Partial Public Class netserver
                 userbet2get = ds.Tables("gamelist").Rows(x).Item(7)
             End If
 
-            userbet3get = ds.Tables("gamelist").Rows(x).Item(8)
+            If IsDBNull(ds.Tables("gamelist").Rows(x).Item(8)) Then userbet3get = "" Else userbet3get = ds.Tables("gamelist").Rows(x).Item(8)
             LoadAllGameList = LoadAllGameList & vbCr & gnameget & vbCr & inameget & vbCr & itypeget & vbCr & openget & vbCr & goalget & vbCr & gametimeget & vbCr & userbet1get & vbCr & userbet2get & vbCr & userbet3get
 
         Next
+        Finally
         newCon.Close()
         newCon = Nothing
+        End Try
 
     End Function
 
@@ -113,6 +116,7 @@ Partial Public Class netserver
         Dim newCon As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection(connstring & ModuleMain.OpenFileName)
         Dim ds As New System.Data.DataSet
         newCon.Open()
+        Try
 
         sqlstr1 = "select gname,iname,itype,open,goal,gametime,userbet1 From gamelist where iname=? and gname=? and itype=? and hteam=? order by ID asc"
         dtLoad = New System.Data.OleDb.OleDbDataAdapter(sqlstr1, newCon)
@@ -153,14 +157,16 @@ Partial Public Class netserver
                 goalget = ds.Tables("gamelist").Rows(x).Item(4)
             End If
 
-            gametimeget = ds.Tables("gamelist").Rows(x).Item(5)
+            If IsDBNull(ds.Tables("gamelist").Rows(x).Item(5)) Then gametimeget = "" Else gametimeget = ds.Tables("gamelist").Rows(x).Item(5)
 
             LoadGameList = LoadGameList & vbCr & gnameget & vbCr & inameget & vbCr & itypeget & vbCr & openget & vbCr & goalget & vbCr & gametimeget
 
 
         Next
+        Finally
         newCon.Close()
         newCon = Nothing
+        End Try
     End Function
 
     ''' <summary>
@@ -213,6 +219,7 @@ Partial Public Class netserver
 
                         ' The connection is opened and closed once per record.
                         myConn.Open()
+                        Try
                         objdel = New System.Data.OleDb.OleDbCommand(sqlstr, myConn)
                         ' OleDb binds "?" by position, so the order must be amount, id, var, min,
                         ' skipping the same empty fields as the where clause. Example:
@@ -226,7 +233,9 @@ Partial Public Class netserver
                         End If
                         objdel.ExecuteNonQuery()
                         objdel = Nothing
+                        Finally
                         myConn.Close()
+                        End Try
                     End If
 
 
