@@ -43,11 +43,12 @@ Public Class SetHDW
         Dim i As Integer
         Dim startDate, endDate As Date
         oleconn.Open()
+        Try
         oleda = New OleDb.OleDbDataAdapter("select 起始地址,终止地址 from 辅助点设置表", oleconn)
         oleda.Fill(oleds, "辅助点设置表")
         i = oleds.Tables("辅助点设置表").Rows.Count
         ' Only the first saved row is used, and both dates must be non-null to offer restoring it.
-        If i > 0 And IsDBNull(oleds.Tables("辅助点设置表").Rows(0).Item(0)) = False And IsDBNull(oleds.Tables("辅助点设置表").Rows(0).Item(1)) = False Then
+        If i > 0 AndAlso IsDBNull(oleds.Tables("辅助点设置表").Rows(0).Item(0)) = False AndAlso IsDBNull(oleds.Tables("辅助点设置表").Rows(0).Item(1)) = False Then
             startDate = oleds.Tables("辅助点设置表").Rows(0).Item(0)
             endDate = oleds.Tables("辅助点设置表").Rows(0).Item(1)
             ' Stored without the +1, so adding it to Date1 reproduces the saved end date.
@@ -66,7 +67,9 @@ Public Class SetHDW
             olddatenum = 3
         End If
 
-        oleconn.Close()
+        Finally
+            oleconn.Close()
+        End Try
 
         Me.Date1.Text = startDate
         Me.Date2.Text = DateAdd(DateInterval.Day, olddatenum, startDate)
@@ -74,7 +77,7 @@ Public Class SetHDW
 
     Private Sub Date1_ValueChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Date1.ValueChanged
         If RadioButton2.Checked Then
-            If olddatenum > 0 Then
+            If olddatenum >= 0 Then
                 ' Keeps the restored span fixed while the start date moves.
                 Me.Date2.Text = DateAdd(DateInterval.Day, olddatenum, Me.Date1.Text)
             End If
