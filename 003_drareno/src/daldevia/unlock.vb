@@ -33,8 +33,8 @@ Public Class unlock
                 rand = New Random(y)
             End If
 
-            ' Gives 1 to 61, clamped to CodeArray's last index.
-            x = rand.Next(61) + 1
+            ' Gives 0 to CodeArray's last index, clamped to that index.
+            x = rand.Next(CodeArray.Length)
             If x > CodeArray.Length - 1 Then
                 x = CodeArray.Length - 1
             End If
@@ -84,6 +84,8 @@ Public Class unlock
         Dim img As Image = Image.FromStream(ms, True)
         Me.PictureBox1.Image = img
         g.Dispose()
+        font.Dispose()
+        brush.Dispose()
         image.Dispose()
 
 
