@@ -171,7 +171,7 @@ Public Class AllItemFS
                 Grid2.Cell(1, row_col * 2 + 4).Text = ChrW(22) & ChrW(46) & ChrW(22) & ChrW(46) & ChrW(20116) & ChrW(30474) & ChrW(20998) & ChrW(25968)
                 Grid2.Cell(1, row_col * 2 + 5).Text = "成绩"
 
-                Grid2.Column(row_col * 2 + 5).Width = 80
+                Grid2.Column(row_col * 2 + 4).Width = 80
                 Grid2.Column(row_col * 2 + 5).Width = 50
                 Cnn_Str16.Open()
                 For x_row = 2 To Grid2.Rows - 1
@@ -433,8 +433,8 @@ Public Class AllItemFS
                 Cmd_B16.Parameters.AddWithValue("@p3", ModuleMain.AllItem_Name)
                 Cmd_B16.Parameters.AddWithValue("@p4", ModuleMain.GroupName)
                 Cmd_B16.Parameters.AddWithValue("@p5", Grid2.Cell(i_row, 3).Text)
-                Cmd_B16.Parameters.AddWithValue("@p6", Grid2.Cell(i_row, Grid2.Cols - 2).Text)
-                Cmd_B16.Parameters.AddWithValue("@p7", ModuleKey_Convert.get_cj_num(Grid2.Cell(i_row, Grid2.Cols - 1).Text))
+                Cmd_B16.Parameters.AddWithValue("@p6", ModuleKey_Convert.get_cj_num(Grid2.Cell(i_row, Grid2.Cols - 2).Text))
+                Cmd_B16.Parameters.AddWithValue("@p7", Grid2.Cell(i_row, Grid2.Cols - 1).Text)
                 Cmd_B16.ExecuteNonQuery()
             Else
 
@@ -604,7 +604,7 @@ Public Class AllItemFS
     End Sub
     Private Sub ComboBoxBz_SelectedIndexChanged(sender As System.Object, e As System.EventArgs) Handles ComboBoxBz.SelectedIndexChanged
         If Scoring_formula = ChrW(22) & ChrW(46) & ChrW(22) & ChrW(46) & ChrW(20116) & ChrW(30474) & ChrW(20998) & ChrW(25968) Then
-            Dim INI_Path As String = Application.StartupPath & "\SCORING.INI"
+            Dim INI_Path As String = Application.StartupPath & "\ini\Scoring.Ini"
             ModuleMain.WriteINI("scoring", "加分标准", ComboBoxBz.Text, INI_Path)
         End If
     End Sub
