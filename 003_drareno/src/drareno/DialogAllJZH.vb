@@ -143,7 +143,7 @@ Public Class DialogAllJZH
 
         Dim da As New OleDbDataAdapter(cmd, cn)
         da.SelectCommand.Parameters.AddWithValue("?", unit_name)
-        da.SelectCommand.Parameters.AddWithValue("?", "*" & DrawItem1 & tmp_str1 & "*")
+        da.SelectCommand.Parameters.AddWithValue("?", "%" & DrawItem1 & tmp_str1 & "%")
         da.Fill(ds, "aa")
 
         ' An empty result gives -1, so the loop below does not run.
@@ -235,8 +235,8 @@ Public Class DialogAllJZH
             For i = 0 To i3
                 ' Pairs where either column is null are skipped and get no total.
                 If Not IsDBNull(ds.Tables("aa").Rows(i).Item(0)) And Not IsDBNull(ds.Tables("aa").Rows(i).Item(1)) Then
-                    str1 = ds.Tables("aa").Rows(i).Item(0)
-                    str11 = ds.Tables("aa").Rows(i).Item(1)
+                    str1 = ds.Tables("aa").Rows(i).Item(1)
+                    str11 = ds.Tables("aa").Rows(i).Item(0)
 
                     tmp_sum_score = get_score(str1, str11)
 
@@ -356,7 +356,7 @@ Public Class DialogAllJZH
             Dim str1 As String
             str1 = ds4.Tables("ccc").Rows(i).Item(0)
 
-            cmd = "select * from CJ where sl=? AND xlfz = False AND rzzt=True ORDER BY sj ASC, ID ASC"
+            cmd = "select gr_name, group_name, score from [Uuu] where group_name=? ORDER BY score DESC"
 
             ' On the first unit there is no "bbb" table yet, and the exception from clearing it is
             ' swallowed. Later units need this clear, or Fill would add their rows to those of the
