@@ -92,6 +92,7 @@ Public Class DialogCard
                 Form_goon.Dispose()
                 Process.Start(Application.StartupPath + "\" + ComboBoxGroup.Text + "-证书整理.doc")
             Catch ex As Exception
+                Form_goon.Dispose()
                 MsgBox(ex.Message, MsgBoxStyle.Information, "提示：")
             End Try
 
@@ -145,15 +146,15 @@ Public Class DialogCard
                 ' The template is reloaded for each record so that replacements never carry over
                 ' between athletes.
                 Doc_face = New Aspose.Words.Document(browsefile)
-                ' Matching ignores case and does not need whole words. A placeholder that differs
+                ' Matching ignores case, except for "Regunit", and does not need whole words. A placeholder that differs
                 ' only in case from another, or appears inside another, is used up by whichever
                 ' Replace runs first, so keep this order. CStr throws on a DBNull in any column
                 ' except 6.
                 Doc_face.Range.Replace("xingming", CStr(Ds.Tables("器材购买").Rows(i)(0)), False, False)
                 If IsDBNull(Ds.Tables("器材购买").Rows(i)(6)) Then '代表单位 为null 时候
-                    Doc_face.Range.Replace("Regunit", "", False, False)
+                    Doc_face.Range.Replace("Regunit", "", True, False)
                 Else
-                    Doc_face.Range.Replace("Regunit", CStr(Ds.Tables("器材购买").Rows(i)(6)), False, False)
+                    Doc_face.Range.Replace("Regunit", CStr(Ds.Tables("器材购买").Rows(i)(6)), True, False)
                 End If
                 Doc_face.Range.Replace("zhuanyiname", CStr(Ds.Tables("器材购买").Rows(i)(1)), False, False)
                 Doc_face.Range.Replace("MingCheng", CStr(Ds.Tables("器材购买").Rows(i)(4)), False, False)
@@ -239,7 +240,8 @@ Public Class DialogCard
                 Rename(str2, str1)
             Catch ex As Exception
             End Try
-
+        Else
+            i.Dispose()
         End If
 
     End Sub
@@ -272,6 +274,7 @@ Public Class DialogCard
         Connect.Open()
         Da = New OleDb.OleDbDataAdapter("select DISTINCT [使用单位] from 器材购买", Connect)
         Da.Fill(Ds, "器材购买")
+        Connect.Close()
         Dim one As String = ""
         For i As Integer = 0 To Ds.Tables("器材购买").Rows.Count - 1
             If Not IsDBNull(Ds.Tables("器材购买").Rows(i)(0)) Then
