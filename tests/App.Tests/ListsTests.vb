@@ -250,13 +250,16 @@ Public Class ListsTests
     End Sub
 
     ' The counter binding (DialogJLBS, for the event picked on the check-in window): its Load lists the
-    ' event's 计数器 rows; OK writes the edited subtitles back to the rows of that event, type and group.
+    ' event's 计数器 rows; OK writes each row's edited subtitles back to that row (its 项目) of the event, type
+    ' and group.
     <Fact>
     Public Sub CounterBindingWritesTheSubtitlesBack()
         Dim meet = NewMeet()
         Exec(meet, "insert into au (name, id) values (?, ?)", "张三", "7")
         Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "甲@乙", "7", "预赛", "一ΦΨ*&跑", "B-接力", "甲组")
         Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "丁", "7", "预赛", "一ΦΨ*&跑", "B-接力", "乙组")
+        Exec(meet, "insert into au (name, id) values (?, ?)", "李四", "8")
+        Exec(meet, "insert into 计数器 (分标题, 项目, 类型, c3, 组别, 小分组) values (?, ?, ?, ?, ?, ?)", "戊", "8", "预赛", "一ΦΨ*&跳", "B-接力", "甲组")
         Using check = DefaultForm(Of ItemCheck)()
             check.ComboBoxGroup.Text = "甲组"
             check.ComboBoxItem.Text = "B-接力"
@@ -268,10 +271,10 @@ Public Class ListsTests
                 f.OK_Button.PerformClick()
             End Using
         End Using
-        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & meet), da As New OleDb.OleDbDataAdapter("select 小分组, 分标题 from 计数器 order by 小分组", cn)
+        Using cn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & meet), da As New OleDb.OleDbDataAdapter("select 小分组, 项目, 分标题 from 计数器 order by 小分组, 项目", cn)
             Dim t As New DataTable
             da.Fill(t)
-            Assert.Equal({"乙组=丁", "甲组=甲@乙@丙@"}, t.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & "=" & r(1)))
+            Assert.Equal({"乙组7=丁", "甲组7=甲@乙@丙@", "甲组8=戊@@@"}, t.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & r(1) & "=" & r(2)))
         End Using
     End Sub
 

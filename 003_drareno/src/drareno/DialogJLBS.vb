@@ -13,15 +13,16 @@ Public Class DialogJLBS
         conn.Open()
         Dim str1 As String
         Dim str2 As String
+        Try
         ' Row 0 is the header, so data starts at row 1.
         For i = 1 To Grid1.Rows - 1
             ' The four subtitle columns are joined with "@". For example, "a", "", "c", "" becomes
             ' "a@@c@".
             str1 = Grid1.Cell(i, 3).Text + "@" + Grid1.Cell(i, 4).Text + "@" + Grid1.Cell(i, 5).Text + "@" + Grid1.Cell(i, 6).Text
             If str1 = "" Then
-                str2 = "UPDATE 计数器 set 项目=? where 组别=? and 类型=? and 小分组=?"
+                str2 = "UPDATE 计数器 set 项目=? where 组别=? and 类型=? and 小分组=? and 项目=?"
             Else
-                str2 = "UPDATE 计数器 set 分标题=?,项目=? where 组别=? and 类型=? and 小分组=?"
+                str2 = "UPDATE 计数器 set 分标题=?,项目=? where 组别=? and 类型=? and 小分组=? and 项目=?"
             End If
 
             cmd = New OleDbCommand(str2, conn)
@@ -34,10 +35,13 @@ Public Class DialogJLBS
             cmd.Parameters.AddWithValue("@组别", Itemname)
             cmd.Parameters.AddWithValue("@类型", ItemTypename)
             cmd.Parameters.AddWithValue("@小分组", groupname)
+            cmd.Parameters.AddWithValue("@项目2", Grid1.Cell(i, 7).Text)
             cmd.ExecuteNonQuery()
         Next
         cmd = Nothing
+        Finally
         conn.Close()
+        End Try
 
         Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
@@ -73,6 +77,7 @@ Public Class DialogJLBS
             Dim conn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + OpenFileName)
             Dim ds As New DataSet()
 
+            Try
             conn.Open()
             filestr = "select * from  计数器 where 组别=? and 小分组=? and 类型=?"
             Dim gnd As New OleDbDataAdapter(filestr, conn)
@@ -81,7 +86,9 @@ Public Class DialogJLBS
             gnd.SelectCommand.Parameters.AddWithValue("@类型", ItemTypename)
             gnd.Fill(ds, "telAdd")
 
+            Finally
             conn.Close()
+            End Try
             ' With no matching rows this is -1, and the fill loop never runs.
             filenumrow = ds.Tables("telAdd").Rows.Count - 1
 
