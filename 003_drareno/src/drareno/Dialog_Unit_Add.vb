@@ -52,6 +52,7 @@ Public Class Dialog_Unit_Add
             End If
 
             cnn.Open()
+            Try
             ' In this mode the unit table has an extra group column after the name. Otherwise the
             ' insert has one value fewer, and Load keeps the group box disabled.
             If ProUnitItem = True Then
@@ -68,8 +69,9 @@ Public Class Dialog_Unit_Add
                 cmd.Parameters.AddWithValue("?", UnitName)
             End If
             cmd.ExecuteNonQuery()
-
+            Finally
             cnn.Close()
+            End Try
             cnn = Nothing
             DialogResult = DialogResult.OK
             Me.Close()
@@ -79,12 +81,19 @@ Public Class Dialog_Unit_Add
         '批量导入
         Dim StartNo As Integer
         Dim LastNo As Integer
+        If Not IsNumeric(TextBoxStart.Text) Then
+            If TextBoxStart.Text <> "" Then MsgBox("起止号码只能是数字", MsgBoxStyle.Critical, "警告")
+            TextBoxStart.Select()
+            Exit Sub
+        End If
         StartNo = CInt(TextBoxStart.Text)
         If IsNumeric(TextBoxLast.Text) Then
             LastNo = CInt(TextBoxLast.Text)
         Else
             MsgBox("起止号码只能是数字", MsgBoxStyle.Critical, "警告")
             LastNo = 1
+            TextBoxLast.Select()
+            Exit Sub
         End If
         If TextBoxStart.Text = "" Then
             TextBoxStart.Select()
@@ -117,6 +126,7 @@ Public Class Dialog_Unit_Add
         Dim UnitAdd As Integer = 0
         ' One connection is held open for the whole batch and closed after the loop.
         cnn.Open()
+        Try
         For i = StartNo To LastNo
             UnitID = i
             Dim UnitIDNum2, IDnum As Integer
@@ -131,7 +141,9 @@ Public Class Dialog_Unit_Add
             ' The number in the name advances only when a row is actually inserted, so it can
             ' drift from the ID. For example, with N1 "A", N2 "1" and N3 "B", the names are "A1B",
             ' "A2B", and so on.
-            UnitName = TextBoxN1.Text & (CInt(TextBoxN2.Text) + UnitAdd) & TextBoxN3.Text
+            Dim NameNo As Integer = 0
+            If TextBoxN2.Text <> "" Then NameNo = CInt(TextBoxN2.Text)
+            UnitName = TextBoxN1.Text & (NameNo + UnitAdd) & TextBoxN3.Text
             '避免特殊字符
             If InStr(UnitName, "'", CompareMethod.Binary) > 0 Then
                 MsgBox("不允许有非法字符！", MsgBoxStyle.Critical, "警告")
@@ -164,8 +176,9 @@ Public Class Dialog_Unit_Add
                 cmd.ExecuteNonQuery()
             End If
         Next
-
+        Finally
         cnn.Close()
+        End Try
         cnn = Nothing
         DialogResult = DialogResult.OK
         Me.Close()
@@ -213,7 +226,9 @@ Public Class Dialog_Unit_Add
             TextBoxNum.Text = 1
         ElseIf IsDBNull(SpcmsMain.Grid1.Cell(SpcmsMain.Grid1.Rows - 2, 2).Text) = False Then
             If SpcmsMain.Grid1.Cell(SpcmsMain.Grid1.Rows - 2, 2).Text <> "" Then
-                TextBoxNum.Text = Int(SpcmsMain.Grid1.Cell(SpcmsMain.Grid1.Rows - 2, 2).Text) + 1
+                If IsNumeric(SpcmsMain.Grid1.Cell(SpcmsMain.Grid1.Rows - 2, 2).Text) Then
+                    TextBoxNum.Text = Int(SpcmsMain.Grid1.Cell(SpcmsMain.Grid1.Rows - 2, 2).Text) + 1
+                End If
 
             End If
         End If
