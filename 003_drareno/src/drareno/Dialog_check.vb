@@ -44,7 +44,7 @@ Public Class Dialog_check
             ' The list is loaded once per dialog, so later changes to it need a reopen.
             all_mpp_itme = ModuleMain.head_mpp_sports()
 
-            strPath = Application.StartupPath & "\print.ini"
+            strPath = Application.StartupPath & "\build\print.ini"
             sizename = ModuleMain.GetINI("print", "PaperKind", "", strPath)
             w_size = ModuleMain.GetINI("print", "PaperWidth", 827, strPath)
             h_size = ModuleMain.GetINI("print", "PaperHeight", 1169, strPath)
@@ -52,7 +52,7 @@ Public Class Dialog_check
             top_m = ModuleMain.GetINI("print", "场次页脚边距", 3, strPath)
             left_m = ModuleMain.GetINI("print", "场次左页边距", 2.5, strPath)
             right_m = ModuleMain.GetINI("print", "场员右页边距", 2.5, strPath)
-            printwidth = ModuleMain.GetINI("print", "列印倍数", 1, strPath)
+            printwidth = ModuleMain.GetINI("print", "列印倍数", 1, Application.StartupPath & "\print.ini")
             head_m = ModuleMain.GetINI("print", "场次统计页眉", "", strPath)
             foot_m = ModuleMain.GetINI("print", "场次统计页脚", "", strPath)
 
@@ -135,6 +135,7 @@ Public Class Dialog_check
         Dim conn11 As New OleDbConnection(ModuleMain.ConnStr1 & ModuleMain.OpenFileName)
         Dim ds11 As New DataSet
         conn11.Open()
+        Try
 
         '获取规则
         isql1 = "select [运动会道次分布表].*  from [运动会道次分布表] where [项目名称]=? and [团体名称]=?"
@@ -161,6 +162,7 @@ Public Class Dialog_check
             Dim cmd2 As New OleDbDataAdapter(isql1, conn22)
             cmd2.SelectCommand.Parameters.AddWithValue("?", "%" & ss_name & "%" & ss_shenji)
             cmd2.Fill(ds11, "Table1")
+            conn22.Close()
             all_row = ds11.Tables("Table1").Rows.Count
             If all_row > 0 Then
                 new_Itemplay = ds11.Tables("Table1").Rows(0).Item(0)
@@ -215,7 +217,9 @@ Public Class Dialog_check
 
         ' Both queries on this connection are done. Everything after this works on the filled
         ' DataSet and the build database.
+        Finally
         conn11.Close()
+        End Try
         ' This is the last row index, not a count, and it is -1 when the query returned nothing.
         all_row = ds11.Tables.Item("Table2").Rows.Count - 1
         Grid1.Column(0).Width = 20
@@ -809,6 +813,7 @@ Public Class Dialog_check
                                 Grid1.Row(all_score_row).Height = 25
                                 all_height = all_height + 25
                                 all_height = all_height + 25
+                                page_height = page_height + 25
                                 all2_row = all_A4_px \ all_height
                                 If all2_row > 1 Then
                                     i_1 = (all_A4_px - all_height * all2_row) \ (all2_row - 1)
@@ -817,7 +822,7 @@ Public Class Dialog_check
 
                                         Grid1.AddItem("续下页", True)
                                         all_score_row = all_score_row + 1
-                                        Grid1.Row(all_score_row).Height = 25
+                                        Grid1.Row(all_score_row).Height = 25 + i_1
                                         page_height = page_height + 25 + i_1
 
                                     Else
@@ -1274,7 +1279,7 @@ Public Class Dialog_check
                         Grid1.AddItem("备注", True)
                         all_score_row = all_score_row + 1
                         Grid1.Row(all_score_row).Height = 25
-                        Grid1.Range(all_score_row, 1, all_score_row, 9).Merge()
+                        Grid1.Range(all_score_row, 1, all_score_row, 10).Merge()
 
                     Else
                         Grid1.Cols = 7
