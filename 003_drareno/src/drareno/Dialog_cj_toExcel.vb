@@ -146,9 +146,12 @@ Public Class Dialog_cj_toExcel
                     Dim Mysheet As Worksheet = myWorkbook.Worksheets(Group_index)
                     ' The sheet name is the item name with the round words removed.
                     Dim Name As String = Items(Item_index).Replace("预赛", "")
-                    Name = Name.Replace("决赛", "")
-                    Name = Name.Replace("复赛", "")
                     Name = Name.Replace("半决赛", "")
+                    Name = Name.Replace("复赛", "")
+                    Name = Name.Replace("决赛", "")
+                    For Each Sheet_Used As Worksheet In myWorkbook.Worksheets
+                        If String.Compare(Sheet_Used.Name, Name, True) = 0 Then Name = Items(Item_index)
+                    Next
                     Mysheet.Name = Name
                     Dim Allsex = getsex(Items(Item_index))
                     Dim BigGroup = getBigGroup(Items(Item_index))
@@ -304,9 +307,9 @@ Public Class Dialog_cj_toExcel
                             Mysheet.Cells.Merge(item_num, 3, Max_InGroup_nums, 1)
                         End If
                         ' Each ItemGroup row takes as many sheet rows as its tallest block. If
-                        ' every block returns no rows, Max_InGroup_nums stays 0 and item_num does
-                        ' not move, so the next ItemGroup row is written over the same sheet row.
-                        item_num += Max_InGroup_nums
+                        ' every block returns no rows, the ItemGroup row still takes one sheet
+                        ' row.
+                        item_num += Math.Max(Max_InGroup_nums, 1)
                     Next
                     Group_index += 1
                     ' '***************************************************************************处理 总结数据循环完毕
@@ -319,10 +322,10 @@ Public Class Dialog_cj_toExcel
         myWorkbook.Save(OutPut_Files, SaveFormat.Excel97To2003)
         MP.Close()
         Dim yesorno As Integer = MsgBox("导出完毕，是否打开文件？", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "操作提示")
-        ' 6 is the Yes result of MsgBox. Quoting the path keeps a name with spaces as one
-        ' argument.
+        ' 6 is the Yes result of MsgBox. The file opens in the program associated with
+        ' its type.
         If yesorno = 6 Then
-            Shell("notepad " & Chr(34) & OutPut_Files & Chr(34), AppWinStyle.MinimizedFocus)
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(OutPut_Files) With {.UseShellExecute = True})
         Else
             MsgBox("文件保存在：" & vbCrLf & OutPut_Files, MsgBoxStyle.Information, "操作提示")
         End If
@@ -388,9 +391,12 @@ Public Class Dialog_cj_toExcel
                     If myWorkbook.Worksheets.Count <= Group_index Then myWorkbook.Worksheets.Add()
                     Dim Mysheet As Worksheet = myWorkbook.Worksheets(Group_index)
                     Dim Name As String = Items(Item_index).Replace("预赛", "")
-                    Name = Name.Replace("决赛", "")
-                    Name = Name.Replace("复赛", "")
                     Name = Name.Replace("半决赛", "")
+                    Name = Name.Replace("复赛", "")
+                    Name = Name.Replace("决赛", "")
+                    For Each Sheet_Used As Worksheet In myWorkbook.Worksheets
+                        If String.Compare(Sheet_Used.Name, Name, True) = 0 Then Name = Items(Item_index)
+                    Next
                     Mysheet.Name = Name
                     Dim Allsex = getsex(Items(Item_index))
                     Dim BigGroup = getBigGroup(Items(Item_index))
@@ -504,7 +510,7 @@ Public Class Dialog_cj_toExcel
         MP.Close()
         Dim yesorno As Integer = MsgBox("导出完毕，是否打开文件？", MsgBoxStyle.YesNo + MsgBoxStyle.Information, "操作提示")
         If yesorno = 6 Then
-            Shell("notepad " & Chr(34) & OutPut_Files & Chr(34), AppWinStyle.MinimizedFocus)
+            System.Diagnostics.Process.Start(New System.Diagnostics.ProcessStartInfo(OutPut_Files) With {.UseShellExecute = True})
         Else
             MsgBox("文件保存在：" & vbCrLf & OutPut_Files, MsgBoxStyle.Information, "操作提示")
         End If
