@@ -30,7 +30,7 @@ Public Class Dialog_sportmode
 
     Private Sub Dialog_sportmode_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim mypath As String = Application.StartupPath & "\setting.ini"
-        ProUnitItemNEW = CBool(GetINI("Setting", "ProUnitItemNEW", "", mypath))
+        ProUnitItemNEW = CBool(GetINI("Setting", "ProUnitItemNEW", "False", mypath))
 
         ' One radio button is always checked here, so OK always saves a definite choice.
         If ProUnitItemNEW Then
