@@ -262,8 +262,8 @@ Public Class SetupDialogTests
     End Sub
 
     ' Add and remove rounds: opened as the main window opens it, the dialog offers the meet's groups and
-    ' their events with their rounds; 计分 to 排名 adds the ranking and points-entry rounds; 计分 to 积分
-    ' removes the points-entry round with its results.
+    ' their events with their rounds; 计分 to 排名 adds the ranking and points-entry rounds, and another
+    ' event's rounds stay as they are; 计分 to 积分 removes the points-entry round with its results.
     <Fact>
     Public Sub RoundsAreAddedAndRemoved()
         Dim change = Sub(oldsc As String, sc As String)
@@ -278,13 +278,15 @@ Public Class SetupDialogTests
         Exec(file, "insert into [group] (item, male, female, malefemale) values (?, ?, ?, ?)", "甲组", True, False, False)
         Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲男组", "跳远", "计分", 1)
         Exec(file, "insert into item (itemgroup, item, sc, Columnwidth) values (?, ?, ?, ?)", "甲男组", "跳远", "赛程", "1")
+        Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "乙男组", "跳高", "计分", 2)
         Using f As New EditSaiCheng
             f.Show()
             Assert.Equal({"甲男组", "跳远", "计分"}, {f.ComboBoxGroup.Text, f.ComboBoxItem.Text, f.ComboBoxItemType.Text})
             f.ComboBoxItemType.Text = "排名"
             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         End Using
-        Assert.Equal({"排名", "积分", "积分输入", "赛程"}, Rows(file, "select sc from item order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal({"排名", "积分", "积分输入", "赛程"}, Rows(file, "select sc from item where item = '跳远' order by sc").Cast(Of DataRow).Select(Function(r) CStr(r(0))))
+        Assert.Equal({"乙男组", "跳高", "计分"}, Rows(file, "select itemgroup, item, sc from item where rowid = 2")(0).ItemArray.Select(Function(v) CStr(v)))
 
         file = NewMeet()
         Exec(file, "insert into item (itemgroup, item, sc, rowid) values (?, ?, ?, ?)", "甲组", "跳远", "计分", 1)

@@ -32,6 +32,7 @@ Public Class EditSaiCheng
         dsg2 = New DataSet
 
         oleconG.Open()
+        Try
 
         ' is_QN is True only when LoadListItemtype found the item in QN_Sports.mdb and not in the
         ' main database.
@@ -49,7 +50,7 @@ Public Class EditSaiCheng
             itemname = Strings.Left(ComboBoxItem.Text, vIndex - 1)
             newitemname = Strings.Right(ComboBoxItem.Text, ComboBoxItem.Text.Length - vIndex)
             oleconQN.Open()
-            sqlstring = "update item set sc='" & SqlQuote(ComboBoxItemType.Text) & "',  item ='" & SqlQuote(itemname) & "',itemname='" & SqlQuote(newitemname) & "' where itemgroup='xxxxxxxxxxxxxxxxxxxxx'"
+            sqlstring = "update item set sc='" & SqlQuote(ComboBoxItemType.Text) & "',  item ='" & SqlQuote(itemname) & "',itemname='" & SqlQuote(newitemname) & "' where item='" & SqlQuote(itemname) & "' and itemname='" & SqlQuote(newitemname) & "'"
             Dim oleamdQN = New OleDb.OleDbCommand(sqlstring, oleconQN)
             oleamdQN.ExecuteNonQuery()
             oleamdQN.Dispose()
@@ -58,18 +59,18 @@ Public Class EditSaiCheng
 
         If oldsc = "积分" Then
             If ComboBoxItemType.Text = "积分输入" Then
-                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "'"
+                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             Else
-                sqlstring = "update item set sc='" & "计分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "'"
+                sqlstring = "update item set sc='" & "计分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             End If
 
             oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
             oleamdg.ExecuteNonQuery()
         ElseIf oldsc = "积分输入" Then
             If ComboBoxItemType.Text = "积分" Then
-                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "'"
+                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             Else
-                sqlstring = "update item set sc='" & "计分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "'"
+                sqlstring = "update item set sc='" & "计分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & SqlQuote(oldsc) & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             End If
 
             oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
@@ -77,41 +78,41 @@ Public Class EditSaiCheng
         ElseIf oldsc = "计分" Then
             ' Rows are first set to 积分 so the next statement, which filters on sc = 积分, picks them
             ' up; swapping the two statements would leave them at 积分.
-            sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "计分" & "'"
+            sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "计分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
             oleamdg.ExecuteNonQuery()
             If ComboBoxItemType.Text = "积分输入" Then
-                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "'"
+                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
                 oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
                 oleamdg.ExecuteNonQuery()
             ElseIf ComboBoxItemType.Text = "积分" Then
-                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "'"
+                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
                 oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
                 oleamdg.ExecuteNonQuery()
             End If
         ElseIf oldsc = "排名" Then
-            sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "排名" & "'"
+            sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "排名" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
             oleamdg.ExecuteNonQuery()
             If ComboBoxItemType.Text = "积分输入" Then
-                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "'"
+                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
                 oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
                 oleamdg.ExecuteNonQuery()
             ElseIf ComboBoxItemType.Text = "积分" Then
-                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "'"
+                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
                 oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
                 oleamdg.ExecuteNonQuery()
             End If
         ElseIf oldsc = "晋级" Then
-            sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "晋级" & "'"
+            sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "晋级" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
             oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
             oleamdg.ExecuteNonQuery()
             If ComboBoxItemType.Text = "积分输入" Then
-                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "'"
+                sqlstring = "update item set sc='" & "积分输入" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
                 oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
                 oleamdg.ExecuteNonQuery()
             ElseIf ComboBoxItemType.Text = "积分" Then
-                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "'"
+                sqlstring = "update item set sc='" & "积分" & "',  item ='" & SqlQuote(ComboBoxItem.Text) & "',itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "' where sc='" & "积分" & "' and item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'"
                 oleamdg = New OleDb.OleDbCommand(sqlstring, oleconG)
                 oleamdg.ExecuteNonQuery()
             End If
@@ -243,8 +244,10 @@ Public Class EditSaiCheng
             End If
         End If
 
-        oleamdg = Nothing
-        oleconG.Close()
+        Finally
+            oleamdg = Nothing
+            oleconG.Close()
+        End Try
         ' Keeps oldsc equal to what is now stored, so the next change in the same dialog starts
         ' from the new type.
         oldsc = ComboBoxItemType.Text
@@ -469,6 +472,7 @@ Public Class EditSaiCheng
                 oleadag = New OleDb.OleDbDataAdapter("select sc from item where item='" & SqlQuote(ComboBoxItem.Text) & "' and itemgroup='" & SqlQuote(Trim(ComboBoxGroup.Text)) & "'", oleconG)
                 oleadag.Fill(dsg, "item")
                 ItemSC = ""
+                is_QN = False
                 If dsg.Tables("item").Rows.Count > 0 Then
                     If IsDBNull(dsg.Tables("item").Rows(0).Item(0)) Then
                         MsgBox("项目赛程属性不存在,请重新添加项目再试!", MsgBoxStyle.Critical, "注意")
@@ -514,6 +518,9 @@ Public Class EditSaiCheng
             ' Every failure here ends in this message, including text with no backslash and a
             ' missing QN_Sports.mdb.
             MsgBox("项目赛程属性不存在,请重新添加项目再试!", MsgBoxStyle.Critical, "注意")
+        Finally
+            If oleconG IsNot Nothing Then oleconG.Close()
+            If oleconQN IsNot Nothing Then oleconQN.Close()
         End Try
     End Sub
 
