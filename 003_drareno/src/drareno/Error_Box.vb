@@ -50,9 +50,9 @@ Public Class Error_Box
             oleDbDataAdapter1 = New OleDb.OleDbDataAdapter(sqlStr, cn)
             oleDbDataAdapter1.Fill(dataset1, "hetText")
             rc = dataset1.Tables("hetText").Rows.Count - 1
-            ' With no hetText rows, Maximum becomes -1. The ProgressBar rejects that, and the
-            ' catch ends the run silently.
-            ProgressBar1.Maximum = rc
+            ' With no hetText rows, rc is -1. Maximum is kept at 0 or more, and the loop below
+            ' then runs no rows.
+            ProgressBar1.Maximum = Math.Max(rc, 0)
             ProgressBar1.Value = 0
             Label1.Text = "数据处理中，请不要离开"
             ProgressBar1.Visible = True
@@ -117,12 +117,12 @@ Public Class Error_Box
                     TextBox1.Refresh()
                 End If
 
+                ' DoEvents lets a Cancel click run and set fortemp between rows.
+                My.Application.DoEvents()
                 If fortemp Then
                     MsgBox("已经中断处理", MsgBoxStyle.Information, "提示")
                     Exit For
                 End If
-                ' DoEvents lets a Cancel click run and set fortemp between rows.
-                My.Application.DoEvents()
 
             Next
             ProgressBar1.Visible = False
@@ -131,13 +131,14 @@ Public Class Error_Box
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, "提示")
         End Try
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         ' Clears any earlier cancel so a new run is not stopped at once.
         fortemp = False
+        TextBox1.Text = ""
         finderr()
     End Sub
 End Class
