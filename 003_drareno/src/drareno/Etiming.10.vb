@@ -97,6 +97,7 @@ Partial Public Class Etiming
                         ' Append mode starts empty here because any existing file was deleted
                         ' above. Encoding.UTF8 writes a byte-order mark at the start.
                         Dim sw As New StreamWriter(fname, True, System.Text.Encoding.UTF8)
+                        Try
                         Dim name1 As String = sheetName & sheetName1
 
                         Dim name5 As String = sheetName2
@@ -150,7 +151,9 @@ Partial Public Class Etiming
                             sw.WriteLine(name1 & "," & temp & "," & stemp & "," & sexS & "," & t_item & "," & t_place & "," & name5 & "," & t_time)
 
                         Next
-                        sw.Close()
+                        Finally
+                            sw.Close()
+                        End Try
                         Panel2.Visible = False
                     End If
                 End If
@@ -225,6 +228,7 @@ Partial Public Class Etiming
                 '20101122
 
                 ConnSrc.Open()
+                Try
                 ' bno and sporta are compared while still empty, so bn is 1 when either cell 1 or
                 ' cell 2 is non-empty, and 0 otherwise. That single value is written as the lane
                 ' of every row.
@@ -232,6 +236,7 @@ Partial Public Class Etiming
                     bn = bn + 1
                 End If
 
+                If Ri > ProgressBar1.Maximum Then ProgressBar1.Maximum = Ri
                 ProgressBar1.Value = Ri
                 bno = Grid3.Cell(Ri, 1).Text
                 sporta = Grid3.Cell(Ri, 2).Text
@@ -340,7 +345,9 @@ Partial Public Class Etiming
                     End If
 
                 End If
-                ConnSrc.Close()
+                Finally
+                    ConnSrc.Close()
+                End Try
 
 
                 ' The format follows the extension taken above. Only an exact ".xls" gives the
@@ -352,6 +359,7 @@ Partial Public Class Etiming
                 End If
             End If
 
+            Panel2.Visible = False
             MsgBox("已经将名单表保存在: " & fname, MsgBoxStyle.Information, "提示")
         End If
 
