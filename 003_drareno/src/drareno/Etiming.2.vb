@@ -64,6 +64,7 @@ Partial Public Class Etiming
 
             '打开数据库
             myConnection1.Open()
+            Try
 
             '循环写入各分数字的累加项目
             strData = Application.StartupPath + "\tmp\Yct.mdb"
@@ -102,7 +103,7 @@ Partial Public Class Etiming
                     If Dataset1.Tables("DATA").Rows.Count < 1 Then
                         '写入记录
                         '保存到数据库
-                        sqlstr = "INSERT INTO daofang(组别,姓名,项目标识,项目名,子项目名,审定,时间) VALUES(?,?,?,?)"
+                        sqlstr = "INSERT INTO daofang(组别,项目标识,项目名,合成项目名) VALUES(?,?,?,?)"
                         objCmd = New OleDbCommand(sqlstr, myConnection1)
                         objCmd.Parameters.AddWithValue("@p1", GID)
                         objCmd.Parameters.AddWithValue("@p2", thisItemTable)
@@ -126,7 +127,7 @@ Partial Public Class Etiming
                     If Dataset1.Tables("DATA").Rows.Count < 1 Then
                         '写入记录
                         '保存到数据库
-                        sqlstr = "INSERT INTO daofang(组别,姓名,项目标识,项目名,子项目名,审定,时间) VALUES(?,?,?,?)"
+                        sqlstr = "INSERT INTO daofang(组别,项目标识,项目名,合成项目名) VALUES(?,?,?,?)"
                         objCmd = New OleDbCommand(sqlstr, myConnection1)
                         objCmd.Parameters.AddWithValue("@p1", GID)
                         objCmd.Parameters.AddWithValue("@p2", thisItemTable)
@@ -148,6 +149,7 @@ Partial Public Class Etiming
 
                     '打开数据库
                     myConnection2.Open()
+                    Try
 
                     '查找写入的子项目
                     DataAdapter1 = New OleDbDataAdapter("SELECT * FROM s1 WHERE 合成项目名=?", myConnection2)
@@ -155,9 +157,11 @@ Partial Public Class Etiming
                     mydataset.Clear()
                     DataAdapter1.Fill(mydataset, "S1")
 
+                    Finally
                     ' The sub-item rows stay in mydataset, so the temp database is closed before
                     ' the loop over them.
                     myConnection2.Close()
+                    End Try
 
                     ' A foul item with no sub-items in S1 adds no record at all.
                     For rs1 = 0 To mydataset.Tables("S1").Rows.Count - 1
@@ -177,15 +181,14 @@ Partial Public Class Etiming
 
                         If Dataset1.Tables("DATA").Rows.Count < 1 Then
 
-                            sqlstr = "INSERT INTO daofang(组别,姓名,项目标识,项目名,子项目名,审定,时间) VALUES(?,?,?,?,?,?)"
+                            sqlstr = "INSERT INTO daofang(组别,项目标识,项目名,合成项目名,子项目名) VALUES(?,?,?,?,?)"
 
                             objCmd = New OleDbCommand(sqlstr, myConnection1)
                             objCmd.Parameters.AddWithValue("@p1", GID)
                             objCmd.Parameters.AddWithValue("@p2", thisItemTable)
                             objCmd.Parameters.AddWithValue("@p3", strItemField)
                             objCmd.Parameters.AddWithValue("@p4", objName)
-                            objCmd.Parameters.AddWithValue("@p5", CStr(subItemId))
-                            objCmd.Parameters.AddWithValue("@p6", CStr(mydataset.Tables("S1").Rows(rs1)(1)))
+                            objCmd.Parameters.AddWithValue("@p5", CStr(mydataset.Tables("S1").Rows(rs1)(1)))
                             objCmd.ExecuteNonQuery()
 
                         End If
@@ -198,8 +201,10 @@ Partial Public Class Etiming
 
             objCmd = Nothing
 
+            Finally
             '关闭数据库
             myConnection1.Close()
+            End Try
 
         Else
             ' The main database holds no scoring items, so nothing is written.
