@@ -28,6 +28,7 @@ Partial Public Class Etiming
             Dim myconnn As New OleDbConnection(mrodefunc.dbprovider & dbname)
             Dim RS2 As New DataSet
             myconnn.Open()
+            Try
 
             Dim ss As OleDbCommand
             Dim UPsqls As Boolean = False
@@ -202,7 +203,9 @@ Partial Public Class Etiming
             Next
 
             ss = Nothing
+            Finally
             myconnn.Close()
+            End Try
 
         Else
             MsgBox(lcs(565), MsgBoxStyle.Critical + MsgBoxStyle.DefaultButton1, lcs(512))
