@@ -44,7 +44,7 @@ Partial Public Class Etiming
         conn1.Open()
         Dim odapter1 As New OleDb.OleDbDataAdapter(SQL1, conn1)
         odapter1.Fill(oledbdata1, My.Resources.strtmp1806)
-        If oledbdata1.Tables(My.Resources.strtmp1806).Rows.Count > 1 Then
+        If oledbdata1.Tables(My.Resources.strtmp1806).Rows.Count > 0 Then
             Dim conn1ac As New OleDb.OleDbConnection(My.Resources.strtmp1444 & dbname)
             conn1ac.Open()
 
@@ -64,6 +64,8 @@ Partial Public Class Etiming
                 Catch ex As Exception
                     aunum = 0
                     MsgBox(My.Resources.strtmp189356, MsgBoxStyle.Critical, My.Resources.strtmp376)
+                    conn1ac.Close()
+                    conn1.Close()
                     Exit Sub
                 End Try
 
@@ -127,6 +129,7 @@ Partial Public Class Etiming
             Dim sql1ac As String
             Dim cmd As OleDb.OleDbCommand
             conn1ac.Open()
+            Try
 
             ProgressBar1.Maximum = oledbdata.Tables(My.Resources.strtmp186832).Rows.Count - 1
 
@@ -147,7 +150,9 @@ Partial Public Class Etiming
                 End If
             Next
             cmd = Nothing
+            Finally
             conn1ac.Close()
+            End Try
         Else
             MsgBox(My.Resources.strtmp186682, MsgBoxStyle.Critical, My.Resources.strtmp376)
         End If
