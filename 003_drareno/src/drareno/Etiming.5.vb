@@ -39,6 +39,7 @@ Partial Public Class Etiming
             Dim flag2 As Boolean
 
             tjoledb.Open()
+            Try
             flag2 = False
             Dim saveauid As Integer
             ProgressBar1.Maximum = tjds02.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(186832)).Rows.Count - 1
@@ -124,10 +125,10 @@ Partial Public Class Etiming
                                 tjdata.Fill(tjds1, DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806))
 
                                 If tjds1.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806)).Rows.Count > 0 Then
-                                    comeout += 1
-                                    If comeout > 5 Then
+                                    If comeout >= 5 Then
                                         Exit For
                                     End If
+                                    comeout += 1
 
                                     djgo = djgo & DyyVDbaRvM1YfIq9il.KX0HrYNeb(2732) & tjds1.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806)).Rows(0).Item(0) & DyyVDbaRvM1YfIq9il.KX0HrYNeb(2774) & tjds1.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806)).Rows(0).Item(1) & DyyVDbaRvM1YfIq9il.KX0HrYNeb(4062) & tjds1.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806)).Rows(0).Item(2)
                                     If IsDBNull(tjds1.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806)).Rows(0).Item(3)) Then
@@ -153,7 +154,9 @@ Partial Public Class Etiming
                 End If
             Next uno
             cmd = Nothing
+            Finally
             tjoledb.Close()
+            End Try
         Else
             MsgBox(DyyVDbaRvM1YfIq9il.KX0HrYNeb(186682), 16, DyyVDbaRvM1YfIq9il.KX0HrYNeb(376))
         End If
@@ -177,6 +180,7 @@ Partial Public Class Etiming
         tjstr = DyyVDbaRvM1YfIq9il.KX0HrYNeb(191218) & ModuleMain.Sportifo & DyyVDbaRvM1YfIq9il.KX0HrYNeb(3920)
         tjdata = New OleDbDataAdapter(tjstr, tjoledb)
         tjdata.Fill(tjds, DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806))
+        tjoledb.Close()
         If tjds.Tables(DyyVDbaRvM1YfIq9il.KX0HrYNeb(1806)).Rows.Count < 1 Then
             Return -1
         End If
