@@ -21,10 +21,10 @@ Partial Public Class Etiming
         If ds.Tables("time_record").Rows.Count < 1 Then
             maxid = 0
         Else
-            If IsDBNull(ds.Tables("time_record").Rows(0).Item(1)) Then
+            If IsDBNull(ds.Tables("time_record").Rows(0).Item(0)) Then
                 maxid = 0
             Else
-                maxid = ds.Tables("time_record").Rows(0).Item(1) + 1
+                maxid = ds.Tables("time_record").Rows(0).Item(0) + 1
             End If
 
         End If
@@ -36,10 +36,12 @@ Partial Public Class Etiming
         da.Fill(ds, "record_onetable")
         If IsDBNull(ds.Tables("record_onetable").Rows(0).Item(0)) Or IsDBNull(ds.Tables("record_onetable").Rows(0).Item(1)) Then
             MsgBox("", MsgBoxStyle.Critical, "")
+            con.Close()
+            cn.Close()
             Return False
         End If
-        Dim endtime As String = Format(CDate(ds.Tables("record_onetable").Rows(0).Item(0)), "yyyy/mm/dd hh:nn:ss")
-        Dim starttime As String = Format(CDate(ds.Tables("record_onetable").Rows(0).Item(1)), "yyyy/mm/dd hh:nn:ss")
+        Dim endtime As String = Format(CDate(ds.Tables("record_onetable").Rows(0).Item(0)), "yyyy/MM/dd HH:mm:ss")
+        Dim starttime As String = Format(CDate(ds.Tables("record_onetable").Rows(0).Item(1)), "yyyy/MM/dd HH:mm:ss")
         ds.Clear()
 
         sql = "select min(datetime) from record_onetable where auto_check_good < 2"
@@ -73,7 +75,7 @@ Partial Public Class Etiming
         sql_sportname = ModuleMain.Sportifo
         sportcd = ModuleMain.SportCD
 
-        sql = "insert into time_record (id,game_name,start_time,end_time,sportcd) values " & "(" & maxid & ",'" & sql_sportname & "'" & "," & endtime & "'" & "," & starttime & "'" & "," & sportcd & "')"
+        sql = "insert into time_record (id,game_name,start_time,end_time,sportcd) values " & "(" & maxid & ",'" & sql_sportname & "'" & ",'" & Replace(endtime, "'", "''") & "'" & ",'" & Replace(starttime, "'", "''") & "'" & ",'" & sportcd & "')"
         Dim com As OleDb.OleDbCommand = New OleDb.OleDbCommand(sql, con)
         com.ExecuteNonQuery()
         Dim creatGamesql As String
@@ -104,8 +106,9 @@ Partial Public Class Etiming
         cn.Open()
         da = New OleDb.OleDbDataAdapter("select max(id) from time_record", cn)
         da.Fill(ds, "time_record")
+        cn.Close()
         x = ds.Tables("time_record").Rows.Count - 1
-        If x > 0 Then
+        If x >= 0 Then
             Dim Cols As Boolean = IsDBNull(ds.Tables("time_record").Rows(0).Item(0))
             If (Cols = True) Then
                 MsgBox("", MsgBoxStyle.Critical, "")
@@ -168,6 +171,7 @@ Partial Public Class Etiming
             Dim oledbdata1ac As New DataSet
             Dim cmd As OleDbCommand
             conn1ac.Open()
+            Try
             ProgressBar1.Maximum = oledbdata.Tables("Unit").Rows.Count - 1
             For i As Integer = 0 To oledbdata.Tables("Unit").Rows.Count - 1
                 ProgressBar1.Value = i
@@ -186,7 +190,9 @@ Partial Public Class Etiming
                     cmd.ExecuteNonQuery()
                 End If
             Next
+            Finally
             conn1ac.Close()
+            End Try
         Else
             MsgBox("没有参赛单位，不合并！", MsgBoxStyle.Critical, myname)
         End If
