@@ -76,6 +76,7 @@ Partial Public Class Etiming
             Dim DsItemsinfo As New DataSet
             Ditems = New DataSet
             CnnDB.Open()
+            Try
 
             Ditems.Clear()
             Itinp = True
@@ -96,6 +97,7 @@ Partial Public Class Etiming
                 If MaxItemCount = vbYes Then
                     objExConnection = New OleDbConnection(LNG.ReadMsg(1444) & OpenFileName)
                     objExConnection.Open()
+                    Try
                     Dim StrWrite As String
                     If classs = 0 Then
                         Sexstring = LNG.ReadMsg(2436)
@@ -114,7 +116,10 @@ Partial Public Class Etiming
                         objExecute.ExecuteNonQuery()
                         objExecute.Dispose()
                     Next
-                    objExConnection.Close()
+                    Finally
+                        If objExecute IsNot Nothing Then objExecute.Dispose()
+                        objExConnection.Close()
+                    End Try
                     GroupName = group
                     ItemName = Item_name
                     ItemSequence = ItemType
@@ -126,7 +131,9 @@ Partial Public Class Etiming
                 End If
             End If
 
-            CnnDB.Close()
+            Finally
+                CnnDB.Close()
+            End Try
 
         End If
     End Sub
