@@ -50,9 +50,10 @@ Partial Public Class Etiming
         strSQL1 = "select Score," & Nowgroup & ",GCode,Grp from T_GameResult where " & TName & "<>-1 and " & strSort & " and " & sGroup & " order by Score"
         ds = New DataSet
         conn.Open()
+        Try
         da = New OleDbDataAdapter(strSQL1, conn)
         da.Fill(ds, "查询")
-        If ds.Tables("查询").Rows.Count > 1 Then
+        If ds.Tables("查询").Rows.Count > 0 Then
             conn1 = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbname)
             Dim j As Integer
             Dim group As String
@@ -88,13 +89,12 @@ Partial Public Class Etiming
                     strSQL1 = "update " & Item & " set m_is_huojiang=1 where GID=" & GID & " and SortNo=? and bear_sex=" & sex & " and " & allItem & " and Grp=" & grp & " and Childname <>'' and Childname is not null and Prop=" & prop & " and m_LayerNo=" & Layer & " and group_name=? and GCode=?"
                 End If
                 ds1 = New DataSet
-                da = New OleDbDataAdapter(strSQL1, conn1)
-                da.SelectCommand.Parameters.AddWithValue("@SortNo", If(sort, ""))
-                da.SelectCommand.Parameters.AddWithValue("@group_name", If(group, ""))
-                da.SelectCommand.Parameters.AddWithValue("@GCode", If(GCode, ""))
+                cmd = New OleDbCommand(strSQL1, conn1)
+                cmd.Parameters.AddWithValue("@SortNo", If(sort, ""))
+                cmd.Parameters.AddWithValue("@group_name", If(group, ""))
+                cmd.Parameters.AddWithValue("@GCode", If(GCode, ""))
                 ds1.Clear()
-                da.Fill(ds1, "查询")
-                If ds1.Tables("查询").Rows.Count < 1 Then
+                If cmd.ExecuteNonQuery() < 1 Then
                     strSQL2 = "insert into T_SportScore(GID,bear_sex,SortNo,Prop,BodyNo,allnum,allItem,m_LayerNo,Grp,matchGroNo,m_Score,group_name,GCode)"
                     If allItem = "" Then
                         strSQL2 = strSQL2 & " values(" & GID & "," & sex & ",?," & prop & ",?," & allnum & ",''," & Layer & "," & grp & "," & Ggrp & "," & m & ",?,?)"
@@ -117,7 +117,10 @@ Partial Public Class Etiming
         Else
             fpdb_writespotrscoreItem = False
         End If
-        conn.Close()
+        Finally
+            If conn1 IsNot Nothing Then conn1.Close()
+            conn.Close()
+        End Try
     End Function
 
     Private Sub Grid1_ButtonClick(ByVal Sender As Object, ByVal e As FlexCell.Grid.ButtonClickEventArgs) Handles Grid1.ButtonClick
