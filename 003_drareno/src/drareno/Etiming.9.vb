@@ -125,7 +125,7 @@ Partial Public Class Etiming
         sfile.Title = "±£´æExcel°æ±¾Ê×¾öÆõ±í"
         sfile.InitialDirectory = FileDBPath
         sfile.FileName = Sportifo & ".xls"
-        sfile.Filter = "EXCEL(*.xls)|.xls"
+        sfile.Filter = "EXCEL(*.xls)|*.xls"
         Savemsg = sfile.ShowDialog(Me)
         Savename = sfile.FileName
         ' Export goes ahead only when the dialog returned OK with a non-empty name.
@@ -199,6 +199,7 @@ Partial Public Class Etiming
             Dim Itemname4 As String = ""
             Dim teamcount As Integer = 0
             conn.Open()
+            Try
             ' Grid row 0 is the header, so Maximum = Rows - 1 keeps Value = i within range.
             ProgressBar1.Maximum = Grid3.Rows - 1
             ProgressBar1.Value = 0
@@ -321,7 +322,9 @@ Partial Public Class Etiming
                 End If
 
             Next
+            Finally
             conn.Close()
+            End Try
             Panel2.Visible = False
             Dim str_ty As String
             str_ty = Strings.Right(outfile, 4)
