@@ -12,8 +12,8 @@ Public Class FindAS
         ' If no option is checked, all bounds stay 0 and only cell (0,0) is tested.
         If RadioAll.Checked = True Then                 '搜索整个表单
 
-            r1 = SpcmsMain.Grid1.Selection.FirstRow + 1
-            c1 = SpcmsMain.Grid1.Selection.FirstCol
+            r1 = 1
+            c1 = 1
             r2 = SpcmsMain.Grid1.Rows - 1
             c2 = SpcmsMain.Grid1.Cols - 1
 
