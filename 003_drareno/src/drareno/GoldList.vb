@@ -20,6 +20,7 @@ Public Class GoldList
         Dim Records1 As New DataSet
         Dim Records2 As New DataSet
         DBCon1.Open()
+        Try
 
         Dim ServerCommand As OleDbDataAdapter
         ServerCommand = New OleDbDataAdapter("select * from Team", DBCon1)
@@ -93,7 +94,9 @@ Public Class GoldList
         Next
         ProgressBar1.Visible = False
 
-        DBCon1.Close()
+        Finally
+            DBCon1.Close()
+        End Try
         DBCon1 = Nothing
         Goldlist(ComboBox1.Text)
         Grid1.Visible = True
@@ -379,6 +382,7 @@ gline2:
                 Call Shell("write.exe http://www.vendor.example/registry.htm", AppWinStyle.MinimizedFocus)
             End If
         End If
+        Grid1.Column(0).Width = 20
 
     End Sub
 
