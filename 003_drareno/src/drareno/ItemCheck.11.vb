@@ -152,7 +152,12 @@ Partial Public Class ItemCheck
         ' is kept per tab name.
         Dim dataAdapterExistingData As OleDbDataAdapter = New OleDbDataAdapter("SELECT select_value FROM form_model WHERE name=?", conn)
         dataAdapterExistingData.SelectCommand.Parameters.AddWithValue("?", table_name)
-        dataAdapterExistingData.Fill(modelSet, "form_model")
+        Try
+            dataAdapterExistingData.Fill(modelSet, "form_model")
+        Catch
+            conn.Close()
+            Throw
+        End Try
         Dim sqlValues As String()
         Dim s_num As Integer = modelSet.Tables("form_model").Rows.Count
         If s_num > 0 Then
