@@ -108,17 +108,22 @@ Partial Public Class ItemCheck
         conn.Open()
         ' The row count of the table named by ItemName decides between updating and inserting.
         Dim myOleDbDataAdapter = New OleDb.OleDbDataAdapter("select *  from [" & ItemName & "]", conn)
-        myOleDbDataAdapter.Fill(ds, "tables")
+        Try
+            myOleDbDataAdapter.Fill(ds, "tables")
+        Catch
+            conn.Close()
+            Throw
+        End Try
         Dim ds_Count As Integer '记录特定表中记录数
         ds_Count = ds.Tables("tables").Rows.Count
         Dim sql_str As String
         Dim sql_values As String()
         ' OleDb matches "?" placeholders by position, not by name. Each value array must list its
-        ' values in the same order as the placeholders in its statement. The update has ten values
-        ' and the insert has eleven.
+        ' values in the same order as the placeholders in its statement. The update and the insert
+        ' each have eleven values.
         If ds_Count > 0 Then
-            sql_str = "Update [" & ItemNameA & "] set c1new=?,c2new=?,c2width=?,c3new=?,c3width=?,c4new=?,c4width=?,c5new=?,c5width=? where ItemName=?"
-            sql_values = New String() {strcol, r1cellstr, r1cellmer, strrow2, r2cellstr, r2cellmer, strrow3, r3cellstr, r3cellmer, ItemNameA}
+            sql_str = "Update [" & ItemNameA & "] set c1new=?,c1width=?,c2new=?,c2width=?,c3new=?,c3width=?,c4new=?,c4width=?,c5new=?,c5width=? where ItemName=?"
+            sql_values = New String() {strcol, strrow, r1cellstr, r1cellmer, strrow2, r2cellstr, r2cellmer, strrow3, r3cellstr, r3cellmer, ItemNameA}
         Else
             sql_str = "Insert into [模板] (ItemName,c1new,c1width,c2new,c2width,c3new,c3width,c4new,c4width,c5new,c5width) values(?,?,?,?,?,?,?,?,?,?,?)"
             sql_values = New String() {ItemNameA, strcol, strrow, r1cellstr, r1cellmer, strrow2, r2cellstr, r2cellmer, strrow3, r3cellstr, r3cellmer}
@@ -182,7 +187,12 @@ Partial Public Class ItemCheck
                 Dim ds As New DataSet
                 conn.Open()
                 Dim myOleDbDataAdapter = New OleDb.OleDbDataAdapter("select *  from [" & ItemName & "]", conn)
-                myOleDbDataAdapter.Fill(ds, "tables")
+                Try
+                    myOleDbDataAdapter.Fill(ds, "tables")
+                Catch
+                    conn.Close()
+                    Throw
+                End Try
                 ' The rows are already copied into the DataSet, so the connection can be closed
                 ' before the count is checked.
                 conn.Close()
