@@ -16,7 +16,7 @@ Partial Public Class ItemCheck
         ' mismatch message and Grid2 is left as it is.
         If InStr(Grid1.Cell(1, 1).Text, "荣誉证") > 0 Then
             If InStr(Grid1.Cell(2, 1).Text, "居里") > 0 Then
-                tablewidthstr = "|"
+                tablewidthstr = "|#@$3**@$"
                 For iii = 1 To Grid1.Cols - 1
                     tablewidthstr = tablewidthstr & "|" & Grid1.Column(iii).Width
                 Next
@@ -78,7 +78,7 @@ Partial Public Class ItemCheck
                 bbb = bbb & "|"
                 bbb = Replace(bbb, "|#@$3**@$|", "")
 
-                tablehightstr = "|"
+                tablehightstr = "|#@$3**@$"
                 ' Heights are taken from row 1 up to tarow. They cover the title rows as well as
                 ' the first block, matching the rows Grid2 gets below.
                 For iii = 1 To tarow
