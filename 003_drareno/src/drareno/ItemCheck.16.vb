@@ -124,7 +124,7 @@ Partial Public Class ItemCheck
                     str2 = gridname.Selection.FirstRow & "," & gridname.Selection.FirstCol & "," & gridname.Selection.LastRow & "," & gridname.Selection.LastCol & "^"
                     ' An entry is appended only when "^" followed by it is not already present.
                     ' Every cell of one merged area yields the same range.
-                    If InStr(str, "^" & str2) < 1 Then
+                    If InStr("^" & str, "^" & str2) < 1 Then
                         str = str & str2
                     End If
                 End If
@@ -158,7 +158,7 @@ Partial Public Class ItemCheck
             Next j
             str1 = str1 & "^"
         Next i
-        getcellstr = Replace(str1 & "^", "|^", "")
+        getcellstr = Replace(str1, "|^", "^")
     End Function
 
     Private Sub Grid2_Click(ByVal Sender As Object, ByVal e As System.EventArgs) Handles Grid2.Click
