@@ -42,6 +42,7 @@ Partial Public Class ItemCheck
                 ConnItem = New OleDb.OleDbConnection("Provider=Microsoft.Jet.Oledb.4.0;Data Source=" & IniFile)
                 DetailData = New DataSet
                 Call ConnItem.Open()
+                Try
                 ' Rows are counted first so an empty template gets its own message instead of a
                 ' DELETE that removes nothing.
                 read = New OleDb.OleDbDataAdapter("select * from item_columnwidth where 项目=?", ConnItem)
@@ -69,7 +70,9 @@ Partial Public Class ItemCheck
                 End If
                 ' Reached after both the delete branch and the empty-template branch, including a
                 ' caught delete failure.
+                Finally
                 ConnItem.Close()
+                End Try
             End If
         Else
             MsgBox("没有选择要删除的 模板。", MsgBoxStyle.Information, "删除模板")
