@@ -63,6 +63,7 @@ Partial Public Class ItemCheck
         cn = New OleDb.OleDbConnection(strcn & ModuleMain.OpenFileName)
         ds = New DataSet()
         cn.Open()
+        Try
         da = New OleDb.OleDbDataAdapter(strsql & Trim(ComboBoxGroup.Text) & "')", cn)
         da.Fill(ds, tb)
 
@@ -81,9 +82,12 @@ Partial Public Class ItemCheck
                     cn1 = New OleDb.OleDbConnection(strcn & path_mf)
                     ds1 = New DataSet()
                     cn1.Open()
+                    Try
                     da1 = New OleDb.OleDbDataAdapter(stritemid + ds.Tables(tb).Rows(ij).Item(0) + strID, cn1)
                     da1.Fill(ds1, tb1)
+                    Finally
                     cn1.Close()
+                    End Try
                     For i = 0 To ds1.Tables(tb1).Rows.Count - 1
                         ComboBoxItem.Items.Add(ds.Tables(tb).Rows(ij).Item(0) + ". " + ds1.Tables(tb1).Rows(i).Item(2))
                     Next
@@ -92,7 +96,9 @@ Partial Public Class ItemCheck
                 End If
             End If
         Next
+        Finally
         cn.Close()
+        End Try
         cn = Nothing
         If ComboBoxItem.Items.Count > 0 Then ComboBoxItem.Text = ComboBoxItem.Items(0)
     End Sub
@@ -104,6 +110,7 @@ Partial Public Class ItemCheck
         Dim dsm As DataSet = New DataSet()
 
         cnm.Open()
+        Try
         dam = New OleDb.OleDbDataAdapter(stritemsex & ComboBoxItem.Text & strgroupex & Trim(ComboBoxGroup.Text) & "')", cnm)
         dam.Fill(dsm, tb)
         ComboBoxItemType.Items.Clear()
@@ -111,8 +118,9 @@ Partial Public Class ItemCheck
 
             ComboBoxItemType.Items.Add(dsm.Tables(tb).Rows(i).Item(0))
         Next
-
+        Finally
         cnm.Close()
+        End Try
         cnm = Nothing
         If ComboBoxItemType.Items.Count > 0 Then
             ComboBoxItemType.Text = ComboBoxItemType.Items(0)
