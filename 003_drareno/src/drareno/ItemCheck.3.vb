@@ -78,8 +78,8 @@ Partial Public Class ItemCheck
     Private Function ts_numForm(ByVal str1 As String) As Integer
         Dim s_Path As String = Application.StartupPath & "\db\sports.mdb" '数据文件
         Dim rowcount As Integer '行数
+        Dim THEcn As OleDbConnection = Nothing
         Try
-            Dim THEcn As OleDbConnection
             Dim THEda As OleDbDataAdapter
             Dim THEds As DataSet
             THEcn = New OleDbConnection("provider=microsoft.jet.oledb.4.0; data source=" & s_Path)
@@ -100,6 +100,8 @@ Partial Public Class ItemCheck
             THEcn = Nothing
         Catch ex As Exception
             rowcount = 4
+        Finally
+            If THEcn IsNot Nothing Then THEcn.Dispose()
         End Try
         Return rowcount
     End Function
