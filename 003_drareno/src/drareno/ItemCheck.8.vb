@@ -56,6 +56,7 @@ Partial Public Class ItemCheck
             ' This fills the same "exir" table, which is still empty here. So Rows(0) can only be
             ' the fallback row.
             dataAdapter.Fill(dataSet, "exir")
+            connectionn.Close()
             i = dataSet.Tables("exir").Rows.Count
             If (i > 0) Then
                 score = dataSet.Tables("exir").Rows(0).Item(0)
@@ -370,7 +371,7 @@ Partial Public Class ItemCheck
                         ' total. It feeds the same page-fill rule as the template branch.
                         aktar = aktar + hauteur_ligne
                         Dim nbr_fois As Integer
-                        nbr_fois = all_A4_px \ (hauteur_ligne)
+                        nbr_fois = all_A4_px \ (hauteur_ligne + 25)
                         If (nbr_fois > 1) Then
                             Dim hez As Integer = 0
                             hez = (all_A4_px - ((hauteur_ligne + 25) * nbr_fois)) \ (nbr_fois - 1)
@@ -407,6 +408,7 @@ fin:
             Grid1.AutoRedraw = True
             Grid1.Refresh()
         Else
+            connection.Close()
             MsgBox("عذرا: ليست لديه مشاركة " & "", MsgBoxStyle.Information, "تنبيه")
         End If
         Me.t.Abort()
