@@ -34,10 +34,13 @@ Partial Public Class Itemprocess
                     End If
                 End If
                 objCon.Open()
-                Dim cmd1 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
-                cmd1.ExecuteNonQuery()
-                cmd1 = Nothing
-                objCon.Close()
+                Try
+                    Dim cmd1 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
+                    cmd1.ExecuteNonQuery()
+                    cmd1 = Nothing
+                Finally
+                    objCon.Close()
+                End Try
             End If
         ElseIf ItemType = EncodedText.StringTable.GetText(6494) Then
             If Trim(Grid1.Cell(i_r, 4).Text) <> "" And Trim(Grid1.Cell(i_r, 5).Text) <> EncodedText.StringTable.GetText(135710) Then
@@ -49,13 +52,16 @@ Partial Public Class Itemprocess
                     strSQL1 = EncodedText.StringTable.GetText(174030) & s & EncodedText.StringTable.GetText(174100) & tx & EncodedText.StringTable.GetText(51944) & ItemName & EncodedText.StringTable.GetText(5922) & GroupName & EncodedText.StringTable.GetText(5960) & ItemSequence & EncodedText.StringTable.GetText(700)
                 End If
                 objCon.Open()
-                Dim cmd3 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
-                cmd3.ExecuteNonQuery()
-                cmd3 = Nothing
-                objCon.Close()
+                Try
+                    Dim cmd3 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
+                    cmd3.ExecuteNonQuery()
+                    cmd3 = Nothing
+                Finally
+                    objCon.Close()
+                End Try
             End If
         ElseIf ItemType = EncodedText.StringTable.GetText(6506) Or ItemType = EncodedText.StringTable.GetText(6518) Then
-            If Trim(Grid1.Cell(i_r, 5).Text) <> "" And Trim(Grid1.Cell(i_r, 5).Text) <> EncodedText.StringTable.GetText(135710) Then
+            If Trim(Grid1.Cell(i_r, 2).Text) <> "" And Trim(Grid1.Cell(i_r, 5).Text) <> EncodedText.StringTable.GetText(135710) Then
                 tx = Trim(Grid1.Cell(i_r, 2).Text)
                 If Trim(Grid1.Cell(i_r, 5).Text) = "" Then
                     strSQL1 = EncodedText.StringTable.GetText(174224) & tx & EncodedText.StringTable.GetText(51944) & ItemName & EncodedText.StringTable.GetText(5922) & GroupName & EncodedText.StringTable.GetText(5960) & ItemSequence & EncodedText.StringTable.GetText(700)
@@ -64,10 +70,13 @@ Partial Public Class Itemprocess
                     strSQL1 = EncodedText.StringTable.GetText(174030) & s & EncodedText.StringTable.GetText(160196) & tx & EncodedText.StringTable.GetText(51944) & ItemName & EncodedText.StringTable.GetText(5922) & GroupName & EncodedText.StringTable.GetText(5960) & ItemSequence & EncodedText.StringTable.GetText(700)
                 End If
                 objCon.Open()
-                Dim cmd4 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
-                cmd4.ExecuteNonQuery()
-                cmd4 = Nothing
-                objCon.Close()
+                Try
+                    Dim cmd4 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
+                    cmd4.ExecuteNonQuery()
+                    cmd4 = Nothing
+                Finally
+                    objCon.Close()
+                End Try
             End If
         End If
     End Sub
@@ -202,7 +211,6 @@ Partial Public Class Itemprocess
             Dim FileName As String = aFile
             Grid1.AutoRedraw = False
             Grid1.ExportToExcel(FileName, True, True)
-            Grid1.Selection.DeleteByRow()
             Grid1.AutoRedraw = True
         End If
         Grid1.Column(0).Width = 20
