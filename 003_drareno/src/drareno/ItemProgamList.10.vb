@@ -67,6 +67,7 @@ Partial Public Class ItemProgamList
 
         Me.oWordApplic.Font.Bold = isbold
         conAssess.Open()
+        Try
         Dim PersonNumber As Integer
         Dim datalistA As String, datalistB As String
         strsql = "select * from UserInfo order by SchoolName ,ClassName,Sex desc  ,No "
@@ -210,7 +211,7 @@ Partial Public Class ItemProgamList
                                 Me.oWordApplic.Font.Size = BodyFontSize
                                 Me.oWordApplic.Font.Name = BodyFont
                                 Me.oWordApplic.Bold = isbold
-                                Me.oWordApplic.Write("男女分组排列")
+                                Me.oWordApplic.Write("编号")
                                 Me.oWordApplic.InsertCell()
                                 Me.oWordApplic.CellFormat.WrapText = False
                                 Me.oWordApplic.CellFormat.VerticalAlignment = Aspose.Words.Tables.CellVerticalAlignment.Center
@@ -277,7 +278,7 @@ Partial Public Class ItemProgamList
                                 Me.oWordApplic.Font.Size = BodyFontSize
                                 Me.oWordApplic.Font.Name = BodyFont
                                 Me.oWordApplic.Bold = isbold
-                                Me.oWordApplic.Write("男女分组排列")
+                                Me.oWordApplic.Write("编号")
                                 Me.oWordApplic.InsertCell()
                                 Me.oWordApplic.CellFormat.WrapText = False
                                 Me.oWordApplic.CellFormat.VerticalAlignment = Aspose.Words.Tables.CellVerticalAlignment.Center
@@ -395,7 +396,7 @@ Partial Public Class ItemProgamList
 
                         I4 = 0
                         Me.oWordApplic.EndRow()
-                        Me.oWordApplic.EndTable()
+                        Me.oWordApplic.EndTable().PreferredWidth = PreferredWidth.FromPercent(100)
                     End If
 
                     ' Setting I4 = 0 above makes this check skip the table that was just closed on
@@ -412,7 +413,7 @@ Partial Public Class ItemProgamList
 
                         I4 = 0
                         Me.oWordApplic.EndRow()
-                        Me.oWordApplic.EndTable()
+                        Me.oWordApplic.EndTable().PreferredWidth = PreferredWidth.FromPercent(100)
 
                     Else
                         ' A full row is ended here while the table stays open for the next
@@ -432,7 +433,9 @@ Partial Public Class ItemProgamList
         Next
         ' Empties every table in the DataSet before the connection is closed.
         dsAssess.Clear()
-        conAssess.Close()
+        Finally
+            conAssess.Close()
+        End Try
 
 End Sub
 

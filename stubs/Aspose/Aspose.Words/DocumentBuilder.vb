@@ -100,10 +100,13 @@ Namespace Aspose.Words
             para = Nothing
         End Sub
 
-        Public Sub EndTable()
+        ''' <summary>Ends the table; the table returned takes a preferred width.</summary>
+        Public Function EndTable() As Table
             EndRow()
+            Dim ended As New Table(table)
             table = Nothing
-        End Sub
+            Return ended
+        End Function
 
         ''' <summary>Moves to the end of the body's last paragraph.</summary>
         Public Sub MoveToDocumentEnd()

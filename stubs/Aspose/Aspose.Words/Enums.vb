@@ -47,11 +47,30 @@ Namespace Aspose.Words.Tables
         Bottom
     End Enum
 
-    ''' <summary>A preferred table width; the program only makes one and drops it, so it sets nothing.</summary>
+    ''' <summary>A preferred width in percent of the page.</summary>
     Public NotInheritable Class PreferredWidth
+        Friend Percent As Double
+
         Public Shared Function FromPercent(percent As Double) As PreferredWidth
-            Return New PreferredWidth()
+            Return New PreferredWidth() With {.Percent = percent}
         End Function
+    End Class
+
+    ''' <summary>A table that EndTable ended; setting its preferred width sets the table's width.</summary>
+    Public Class Table
+        Private ReadOnly x As NPOI.XWPF.UserModel.XWPFTable
+
+        Friend Sub New(x As NPOI.XWPF.UserModel.XWPFTable)
+            Me.x = x
+        End Sub
+
+        Public WriteOnly Property PreferredWidth As PreferredWidth
+            Set(value As PreferredWidth)
+                If x Is Nothing Then Return
+                ' NPOI writes this as a percentage width, which OOXML gives in fiftieths of a percent.
+                x.Width = CInt(value.Percent * 50)
+            End Set
+        End Property
     End Class
 
 End Namespace
