@@ -51,6 +51,7 @@ Partial Public Class ItemProgamList
         '列项目表 
 
         DSBossConn.Open() '打开数据库
+        Try
         ' Each distinct LB value becomes SerName. It is matched against Xm to find teams and
         ' against BXLX to find athletes.
         strXmmc = ("select DISTINCT LB from xmlb")
@@ -93,6 +94,7 @@ Partial Public Class ItemProgamList
             ' kmListCount, so it stays within range.
             If kmListCount > 0 Then ProgressBar1.Maximum = kmListCount
             For chamCount = 0 To kmListCount
+                SerName = DSBossDataSet.Tables("xmlb").Rows(i).Item(0)
 
                 ProgressBar1.Value = chamCount
                 ' Lets the progress bar repaint and queued form events run while the document is
@@ -178,7 +180,7 @@ Partial Public Class ItemProgamList
                                 oWordApplic.Font.Size = BodyFontSize
                                 oWordApplic.Font.Name = BodyFont
                                 oWordApplic.Bold = isbold
-                                oWordApplic.Write("男子")
+                                oWordApplic.Write("编号")
                                 oWordApplic.InsertCell()
                                 oWordApplic.CellFormat.WrapText = False
                                 oWordApplic.CellFormat.VerticalAlignment = Aspose.Words.Tables.CellVerticalAlignment.Center
@@ -249,7 +251,7 @@ Partial Public Class ItemProgamList
                                 oWordApplic.Font.Size = BodyFontSize
                                 oWordApplic.Font.Name = BodyFont
                                 oWordApplic.Bold = isbold
-                                oWordApplic.Write("男子")
+                                oWordApplic.Write("编号")
                                 oWordApplic.InsertCell()
                                 oWordApplic.CellFormat.WrapText = False
                                 oWordApplic.CellFormat.VerticalAlignment = Aspose.Words.Tables.CellVerticalAlignment.Center
@@ -335,8 +337,8 @@ Partial Public Class ItemProgamList
                     If Abcformat < CDbl(strCount) Then
                         strBsCode = DSBossDataSet.Tables("ft").Rows(Abcformat + 1).Item(2)
                         CheckPlacestr = DSBossDataSet.Tables("ft").Rows(Abcformat).Item(2)
-                        ' The next pass of the team loop binds this overwritten value as BXLX, not
-                        ' the category read at the top of the outer loop.
+                        ' The team loop restores the category read at the top of the outer loop
+                        ' before it binds BXLX for the next team.
                         SerName = DSBossDataSet.Tables("ft").Rows(Abcformat + 1).Item(4)
                     ElseIf CDbl(strCount) >= 0 And Abcformat = CDbl(strCount) Then
 
@@ -354,7 +356,7 @@ Partial Public Class ItemProgamList
                         ' table a second time.
                         x = 0
                         oWordApplic.EndRow()
-                        oWordApplic.EndTable()
+                        oWordApplic.EndTable().PreferredWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100)
 
                     End If
                     ' The group ends partway through a row, so the row is padded and the table
@@ -368,7 +370,7 @@ Partial Public Class ItemProgamList
                         Next
                         x = 0
                         oWordApplic.EndRow()
-                        oWordApplic.EndTable()
+                        oWordApplic.EndTable().PreferredWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100)
                     Else
                         ' The row is full, so the next athlete starts a new row in the same table.
                         If x >= ByCells Then
@@ -383,7 +385,9 @@ Partial Public Class ItemProgamList
         ' Clearing the data set leaves empty tables behind, which is why the Clear calls above no
         ' longer fail on a later call.
         DSBossDataSet.Clear()
+        Finally
         DSBossConn.Close()
+        End Try
     End Sub
 End Class
 End Namespace
