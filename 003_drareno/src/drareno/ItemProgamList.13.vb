@@ -38,6 +38,7 @@ Partial Public Class ItemProgamList
         Dim Fz() As String = Split(allgroupnames(), ",")
         '-----------获取性别、类型分组成绩----
         conn2.Open()
+        Try
         Dim commspl As OleDbCommand
         Dim Sqlstr As String
         ' Both tables must exist in the opened database, or the drop raises an exception before
@@ -201,7 +202,9 @@ Partial Public Class ItemProgamList
             Next
         End If
 
-
+        Finally
+            conn2.Close()
+        End Try
     End Sub
 
     ''' <summary>
@@ -272,7 +275,7 @@ Partial Public Class ItemProgamList
         Dim sqlText_File As String
         Dim conn0 As OleDbConnection = New OleDbConnection(ConnectionForAccess & ModuleMain.OpenFileName)
         Dim ds As DataSet = New DataSet
-        sqlText_File = "SELECT * FROM Group                 WHERE Fz_name=? AND Item=? AND Item_name=? AND LiBie = ?"
+        sqlText_File = "SELECT * FROM [Group]                 WHERE Fz_name=? AND Item=? AND Item_name=? AND LiBie = ?"
         ds.Clear()
 
         conn0.Open()
@@ -332,10 +335,10 @@ Partial Public Class ItemProgamList
         dataAdapter2.SelectCommand.Parameters.AddWithValue("@Item_name", If(Item_name, ""))
         dataAdapter2.Fill(adecProgram, "Group                 ")
         cn1.Close()
-        ' deTemp is the row count minus 1. The first Max_num is used only with three or more rows;
-        ' with two rows, deTemp is 1 and the result is 8.
+        ' deTemp is the row count minus 1. The first Max_num is used whenever a row matches;
+        ' with no rows, deTemp is -1 and the result is 8.
         deTemp = adecProgram.Tables("Group                 ").Rows.Count - 1
-        If deTemp > 1 Then
+        If deTemp >= 0 Then
             TempNum = Int(adecProgram.Tables("Group                 ").Rows(0).Item(0))
         Else
             TempNum = 8
