@@ -75,12 +75,15 @@ Partial Public Class ItemProgamList
             Dim sql1 As String = "select * from Item_program  where Item_type=? and  Item_group=? and  Item_name=? order by  Program_num asc "
             D_set1.Clear()
             mycon1.Open()
+            Try
             Dim mydata1 As New OleDbDataAdapter(sql1, mycon1)
             mydata1.SelectCommand.Parameters.AddWithValue("@Item_type", Item_type)
             mydata1.SelectCommand.Parameters.AddWithValue("@Item_group", Item_group)
             mydata1.SelectCommand.Parameters.AddWithValue("@Item_name", Item_name)
             mydata1.Fill(D_set1, "View_Item_Grouplist")
+            Finally
             mycon1.Close()
+            End Try
             ' i is the zero-based index of the last row, not the count. With no rows it is -1, and
             ' the whole block below is skipped without writing a heading. Example: 9 entries give
             ' i = 8.
@@ -301,7 +304,7 @@ Partial Public Class ItemProgamList
                         ' Units are shown for every "信息" event even when ItemAUnit is off. A null
                         ' unit becomes an empty cell.
                         If ItemAUnit Or InStr(pro_type, "信息") > 0 Then
-                            UnitStr = UnitStr & "，" & IIf(IsDBNull(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)), "", CStr(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)))
+                            UnitStr = UnitStr & "，" & If(IsDBNull(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)), "", CStr(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)))
                         End If
 
                         ' This looks ahead one row to tell whether the group ends here. A null
@@ -421,7 +424,7 @@ Partial Public Class ItemProgamList
                                     Now_line = Now_line + 1
                                     oWordApplic.EndRow()
                                 End If
-                                oWordApplic.EndTable()
+                                oWordApplic.EndTable().PreferredWidth = PreferredWidth.FromPercent(100)
 
                             Else
                                 ' The block is full but the group goes on. The rows are written
@@ -613,7 +616,7 @@ Partial Public Class ItemProgamList
                                 Now_line = Now_line + 1
                                 oWordApplic.EndRow()
                             End If
-                            oWordApplic.EndTable()
+                            oWordApplic.EndTable().PreferredWidth = PreferredWidth.FromPercent(100)
                         End If
                     Next
                 ElseIf RadioStyle2.Checked Then
@@ -799,7 +802,7 @@ Partial Public Class ItemProgamList
                         End If
 
                         If ItemAUnit Or InStr(pro_type, "信息") > 0 Then
-                            UnitStr = UnitStr & "，" & IIf(IsDBNull(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)), "", CStr(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)))
+                            UnitStr = UnitStr & "，" & If(IsDBNull(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)), "", CStr(D_set1.Tables("View_Item_Grouplist").Rows(J).Item(2)))
                         End If
 
                         If J < i Then
@@ -1297,7 +1300,7 @@ Partial Public Class ItemProgamList
                                 ab = 0
                                 Now_line = Now_line + 1
                                 oWordApplic.EndRow()
-                                oWordApplic.EndTable()
+                                oWordApplic.EndTable().PreferredWidth = PreferredWidth.FromPercent(100)
                             Else
                                 ' The row is full, so it is ended without closing the table. Later
                                 ' entries of the same group continue on a new row.
@@ -1318,7 +1321,7 @@ Partial Public Class ItemProgamList
                             ab = 0
                             Now_line = Now_line + 1
                             oWordApplic.EndRow()
-                            oWordApplic.EndTable()
+                            oWordApplic.EndTable().PreferredWidth = PreferredWidth.FromPercent(100)
                         End If
 
                     Next
