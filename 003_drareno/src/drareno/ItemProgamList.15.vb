@@ -102,9 +102,12 @@ Partial Public Class ItemProgamList
             st2 = peldafen_cnstr(133458) & Item_type & peldafen_cnstr(5922) & Item_group & peldafen_cnstr(51944) & Item_name & peldafen_cnstr(132984)
             ds.Clear()
             myconn.Open()
-            datatable = New System.Data.OleDb.OleDbDataAdapter(st2, myconn)
-            datatable.Fill(ds, peldafen_cnstr(132652))
-            myconn.Close()
+            Try
+                datatable = New System.Data.OleDb.OleDbDataAdapter(st2, myconn)
+                datatable.Fill(ds, peldafen_cnstr(132652))
+            Finally
+                myconn.Close()
+            End Try
 
             zz = ds.Tables(peldafen_cnstr(132652)).Rows.Count - 1  '实际人数
             preTeam = ""
@@ -259,7 +262,7 @@ Partial Public Class ItemProgamList
                                 End If
                             End If
                             If ItemAname = True And InStr(pro_type, peldafen_cnstr(62212)) <= 0 Then
-                                st3 = st3 & peldafen_cnstr(706) & IdToName(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1))
+                                st3 = st3 & peldafen_cnstr(706) & If(IsDBNull(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1)), "", IdToName(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1)))
                             End If
                         End If
 
@@ -700,7 +703,7 @@ Partial Public Class ItemProgamList
                                 End If
                             End If
                             If ItemAname = True And InStr(pro_type, peldafen_cnstr(62212)) <= 0 Then
-                                st3 = st3 & peldafen_cnstr(706) & IdToName(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1))
+                                st3 = st3 & peldafen_cnstr(706) & If(IsDBNull(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1)), "", IdToName(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1)))
                             End If
                         End If
 
@@ -1089,7 +1092,7 @@ Partial Public Class ItemProgamList
 
                         If ItemAname = True And InStr(pro_type, peldafen_cnstr(62212)) <= 0 Then
                             Now_Icells = Now_Isheet.Cells(Now_row, colsch)
-                            Now_Icells.PutValue(IdToName(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1)))
+                            Now_Icells.PutValue(If(IsDBNull(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1)), "", IdToName(ds.Tables(peldafen_cnstr(132652)).Rows(z)(1))))
                             Now_Icells.SetStyle(Now_style)
                             colsch = colsch + 1
                         End If
