@@ -64,6 +64,7 @@ Partial Public Class ItemProgamList
             ' The export runs off the UI thread, so the form is not blocked while the file is
             ' written.
             t = New System.Threading.Thread(AddressOf toexcel)
+            t.SetApartmentState(System.Threading.ApartmentState.STA)
             t.Start()
         End If
 
@@ -144,9 +145,9 @@ Partial Public Class ItemProgamList
 
             OutPut_Files = SfD_open.FileName
             RichTextBox1.Text = "生成" + SfD_open.FileName + "中"
-            ' This takes the last four characters as the file type, e.g. "list.doc" gives ".doc".
-            ' Anything other than ".xls" goes to makeword.
-            output_files_length = Microsoft.VisualBasic.Right(OutPut_Files, 4)
+            ' This takes the file extension as the file type, e.g. "list.doc" gives ".doc".
+            ' Anything other than ".xls" or ".xlsx" goes to makeword.
+            output_files_length = Path.GetExtension(OutPut_Files)
             RichTextBox1.AppendText("需导出的文件类型:" + output_files_length + "中")
             ' An existing target file is deleted first. If that fails, the screen returns to its
             ' starting state and the export stops.
@@ -218,14 +219,14 @@ Partial Public Class ItemProgamList
     ''' mirrors this one.
     ''' </summary>
     Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
-        If (CheckBox3.Checked = True Or CheckBox4.Checked = True) Then
+        If CheckBox3.Checked = True Then
             CheckBoxNN.Checked = False
             RadioStyle3.Enabled = True
         End If
     End Sub
 
     Private Sub CheckBox4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox4.CheckedChanged
-        If (CheckBox3.Checked = True Or CheckBox4.Checked = True) Then
+        If CheckBox4.Checked = True Then
             CheckBoxNN.Checked = False
             RadioStyle3.Enabled = True
         End If
