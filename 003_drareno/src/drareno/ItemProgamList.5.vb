@@ -75,6 +75,7 @@ Partial Public Class ItemProgamList
         ClassNames = Split(allgroupnames, ",") '将所有组名称写入数组,准备用组顺序号来定位
 
         conn1.Open()
+        Try
         ' The added column copies SportItem_Code so that the query below can sort on it within
         ' each round.
         sql = "alter table tbSportItemName_delete add SportItem_SequenceNum number"
@@ -93,7 +94,7 @@ Partial Public Class ItemProgamList
         j = ds1.Tables("tbSportItemName_delete").Rows.Count - 1
 
         GroupName0 = "" : sTermCode0 = ""
-        If j > 0 Then
+        If j >= 0 Then
             If IsDBNull(ds1.Tables("tbSportItemName_delete").Rows(0).Item(7)) Then
                 GroupName = ""
             Else
@@ -143,7 +144,7 @@ Partial Public Class ItemProgamList
                 sTermCode = ds1.Tables("tbSportItemName_delete").Rows(i).Item(8)
                 ' A term code containing "-" cuts the group name before the first "组", so "甲组"
                 ' becomes "甲" before it is passed to LQMC.
-                If InStr(sTermCode, "-") > 0 Then
+                If InStr(sTermCode, "-") > 0 AndAlso InStr(rGroupName, "组") > 0 Then
                     sGroupCode = Strings.Left(rGroupName, InStr(rGroupName, "组") - 1)
                 Else
                     sGroupCode = rGroupName
@@ -205,6 +206,9 @@ Partial Public Class ItemProgamList
                 End If
             Next
         End If
+        Finally
+            conn1.Close()
+        End Try
 
     End Sub
 End Class
