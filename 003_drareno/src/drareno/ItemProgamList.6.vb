@@ -123,7 +123,7 @@ Partial Public Class ItemProgamList
                         wsworksheet.Cells.SetColumnWidth(j, 7)
                     End If
                 Else
-                    If (j + 1) \ 2 = (j + 1) / 2 Then
+                    If (j + 1) \ 3 = (j + 1) / 3 And j <> 0 Then
                         wsworksheet.Cells.SetColumnWidth(j, 15)
                     Else
                         wsworksheet.Cells.SetColumnWidth(j, 7)
@@ -158,12 +158,13 @@ Partial Public Class ItemProgamList
         '---标题头
         top = top + 1
         objConn.Open()
+        Try
         ' [all$] names the worksheet "all" in the source workbook, as read by the ACE provider.
-        sSql = "select count(自定义1) from [all$]  "
+        sSql = "select distinct LEFT (项目编号,1) from [all$] where 项目编号 is not null"
         Dim adpCount As New OleDbDataAdapter(sSql, objConn)
         adpCount.Fill(ds, "bb")
-        ' An aggregate query with no GROUP BY returns exactly one row, so NumCol is 0 and the item
-        ' loop below runs once per unit.
+        ' One row per distinct item code, so the item loop below runs once per item code for
+        ' each unit.
         NumCol = ds.Tables("bb").Rows.Count - 1
 
         group = ""
@@ -270,12 +271,12 @@ Partial Public Class ItemProgamList
                             Do Until rs + 1 > colum
                                 telao = wsworksheet.Cells(top, rs)
                                 telao.PutValue("序号")
-                                rs = rs + 1
                                 If rs = 0 Then
                                     telao.SetStyle(bstyle5)
                                 Else
                                     telao.SetStyle(bstyle4)
                                 End If
+                                rs = rs + 1
 
                                 telao = wsworksheet.Cells(top, rs)
                                 telao.PutValue("姓名")
@@ -311,12 +312,12 @@ Partial Public Class ItemProgamList
                             Do Until rs + 1 > colum
                                 telao = wsworksheet.Cells(top, rs)
                                 telao.PutValue("序号")
-                                rs = rs + 1
                                 If rs = 0 Then
                                     telao.SetStyle(bstyle5)
                                 Else
                                     telao.SetStyle(bstyle4)
                                 End If
+                                rs = rs + 1
                                 telao = wsworksheet.Cells(top, rs)
                                 telao.PutValue("姓名")
                                 telao.SetStyle(bstyle3)
@@ -399,7 +400,9 @@ Partial Public Class ItemProgamList
             Next
         Next y
         ds.Clear()
+        Finally
         objConn.Close()
+        End Try
     End Sub
 End Class
 End Namespace
