@@ -120,7 +120,7 @@ Partial Public Class ItemProgamList
                         sheet.Cells.SetColumnWidth(ppp, 7)
                     End If
                 Else
-                    If (ppp + 1) \ 2 = (ppp + 1) / 2 Then
+                    If (ppp + 1) \ 3 = (ppp + 1) / 3 And ppp <> 0 Then
                         sheet.Cells.SetColumnWidth(ppp, 15)
                     Else
                         sheet.Cells.SetColumnWidth(ppp, 7)
@@ -154,6 +154,7 @@ Partial Public Class ItemProgamList
 
 
         conn.Open()
+        Try
         Dim t_sql, Coach_Text, Y_list As String
         ' Mixed-sex and team events are left out. Rows are ordered by sex so divisions of the same
         ' sex print together.
@@ -219,12 +220,12 @@ Partial Public Class ItemProgamList
                 Label14.Text = "计算: " & Y_list & As_Locotion
                 Label14.Refresh()
                 ' Ordering by group then order applies only when sorting by group in CheckBoxSex
-                ' mode. Otherwise rows are ordered by the text length of itemorder, so "9" comes
-                ' before "10".
+                ' mode. Otherwise rows are ordered by the text length of itemorder, then by itemorder,
+                ' so "9" comes before "10".
                 If Me.CheckBoxSex.Checked = True And BSort.Text = "组:" Then
                     t_sql = "SELECT itemgroup,itemorder,sex  FROM ItemList where item=? and sex=? Order BY itemgroup,itemorder"
                 Else
-                    t_sql = "SELECT itemgroup,itemorder,sex  FROM ItemList where item=? and sex=? Order By LEN(itemorder+'')"
+                    t_sql = "SELECT itemgroup,itemorder,sex  FROM ItemList where item=? and sex=? Order By LEN(itemorder+''),itemorder"
                 End If
                 oleAdapt = New OleDbDataAdapter(t_sql, conn)
                 oleAdapt.SelectCommand.Parameters.AddWithValue("@item", Y_list)
@@ -280,7 +281,7 @@ Partial Public Class ItemProgamList
                                 rosult = sheet.Cells(rowInde, ppp)
                                 rosult.PutValue("组:")
                                 ppp = ppp + 1
-                                If ppp = 0 Then
+                                If ppp = 1 Then
                                     rosult.SetStyle(StlHe_noline)
                                 Else
                                     rosult.SetStyle(stlDataCenterwrapHead_leftline)
@@ -321,7 +322,7 @@ Partial Public Class ItemProgamList
                                 rosult = sheet.Cells(rowInde, ppp)
                                 rosult.PutValue("组:")
                                 ppp = ppp + 1
-                                If ppp = 0 Then
+                                If ppp = 1 Then
                                     rosult.SetStyle(StlHe_noline)
                                 Else
                                     rosult.SetStyle(stlDataCenterwrapHead_leftline)
@@ -405,7 +406,9 @@ Partial Public Class ItemProgamList
         Next
         ' Releases the loaded rows once the sheet is built.
         ds.Clear()
+        Finally
         conn.Close()
+        End Try
 
     End Sub
 End Class
