@@ -342,7 +342,8 @@ Public Class ListsTests
     ' The program book in Word, with its Load's defaults (the leader's column on, the entry list in timetable
     ' order): the number list heads each unit's block with its athletes' numbers (UserInfo read by position:
     ' No first, SchoolName last), the entry list heads each ItemProgam group (read by position) and the
-    ' timetable lists the races by day and start time; then the same book in Excel.
+    ' timetable lists the races by day and start time, each table under its category (an empty one is filled
+    ' in as ذكور) and header row; then the same book in Excel.
     <Fact>
     Public Sub ProgramBookInWordListsNumbersAndTimetable()
         Dim meet = NewMeet()
@@ -376,7 +377,8 @@ Public Class ListsTests
             Dim d = New NPOI.XWPF.UserModel.XWPFDocument(s)
             Dim text = String.Join("|", d.BodyElements.Select(Function(x) If(TypeOf x Is NPOI.XWPF.UserModel.XWPFTable, CType(x, NPOI.XWPF.UserModel.XWPFTable).Text, CType(x, NPOI.XWPF.UserModel.XWPFParagraph).Text)))
             Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中   7", "7号选手1个项目成绩：", String.Join(vbTab, {"一中", "男", "初一", "100米"}), "", "项目：" & ModuleMain.Sportifo & "分类编排表组别1：径赛（第一天甲组", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
-                                              "موعد السباق  ..  第一天  09:00", String.Join(vbTab, {"1", "径赛", "甲组", "1", "100", "1", "", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
+                                              "موعد السباق  ..  第一天  09:00", "ذكور", String.Join(vbTab, {"السباق", "نوع", "الفئة", "رقم", "مرحلة", "المجموعة ", "المسافة", "الجائزة"}),
+                                              String.Join(vbTab, {"1", "径赛", "甲组", "1", "100 م", "1", "ذكور", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
         End Using
     End Sub
 

@@ -44,8 +44,9 @@ Partial Public Class ItemProgamList
         oWordApplic.Writeln(Sportifo & "قائمة بأوقات السباقات")
         cn.Open()
         Dim sqltext As String
+        Try
         'removesextempty
-        sqltext = "Update TimeList set TimeList.SexP = 'ذكور' WHERE TimeList.SexP=Null  "
+        sqltext = "Update TimeList set TimeList.SexP = 'ذكور' WHERE TimeList.SexP Is Null  "
         cmd = New OleDbCommand(sqltext, cn)
         cmd.ExecuteNonQuery()
         ' Rows whose TimeList column is Null are deleted from the database itself before reading,
@@ -64,7 +65,9 @@ Partial Public Class ItemProgamList
         DataAdapter.Fill(ds, "TimeList,Programe")
         ' All rows are now in memory, so the connection is closed before the slow document
         ' building starts.
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         ' n is the last row index. On an empty result it is -1, the loop does not run, and only
         ' the title is written.
         n = ds.Tables("TimeList,Programe").Rows.Count - 1
@@ -76,8 +79,8 @@ Partial Public Class ItemProgamList
         bb = ""
         m = ""
         ' Seeds the first row's day, time and category. m and kk start as "", so the first row
-        ' gets a time heading only if its time (item 7) is non-empty. It gets a category table
-        ' only if its category (item 8) is non-empty.
+        ' gets a time heading only if its time (item 7) is non-empty. It always gets a category
+        ' table.
         If n >= 0 Then
             If IsDBNull(ds.Tables("TimeList,Programe").Rows(0).Item(3)) = True Then
                 dayno = ""
@@ -124,7 +127,7 @@ Partial Public Class ItemProgamList
             ' Only the first two characters of the category are compared. Categories that differ
             ' only after their second character share one table under the first one's heading.
             ' Left on "" gives "", so two empty categories count as equal.
-            If Microsoft.VisualBasic.Left(bb, 2) <> Microsoft.VisualBasic.Left(kk, 2) Then
+            If d = 0 Or m <> t1 Or Microsoft.VisualBasic.Left(bb, 2) <> Microsoft.VisualBasic.Left(kk, 2) Then
 
                 oWordApplic.RowFormat.Height = 22
                 oWordApplic.Font.Size = TitleFontsize
@@ -358,18 +361,18 @@ Partial Public Class ItemProgamList
                 ' These close conditions mirror the heading checks at the top of the loop. The
                 ' table is ended before the next heading paragraph is written.
                 If m <> t1 Then
-                    oWordApplic.EndTable()
+                    oWordApplic.EndTable().PreferredWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100.0)
 
                 Else
                     If Microsoft.VisualBasic.Left(bb, 2) <> Microsoft.VisualBasic.Left(kk, 2) Then
-                        oWordApplic.EndTable()
+                        oWordApplic.EndTable().PreferredWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100.0)
 
                     End If
                 End If
 
             Else
                 ' On the last row the open table is always closed.
-                oWordApplic.EndTable()
+                oWordApplic.EndTable().PreferredWidth = Aspose.Words.Tables.PreferredWidth.FromPercent(100.0)
             End If
         Next
 
