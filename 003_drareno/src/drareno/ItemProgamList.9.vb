@@ -119,6 +119,7 @@ Partial Public Class ItemProgamList
 
         Row = 1
         cn.Open()
+        Try
         SqlStr = "DROP TABLE IF EXISTS  INVENTARIO_PREFECTOS_TEMP"
         Dim command As New OleDbCommand(SqlStr, cn)
         command.ExecuteNonQuery()
@@ -138,7 +139,9 @@ Partial Public Class ItemProgamList
         Dim da As OleDbDataAdapter = New OleDbDataAdapter(SqlStr, cn)
 
         da.Fill(DataSet1, "Athlete")
-        cn.Close()
+        Finally
+            cn.Close()
+        End Try
         ' LastRow is -1 for an empty result, so the loop never runs and only the title is written.
         LastRow = DataSet1.Tables("Athlete").Rows.Count - 1
         RowFieldCode = ""
