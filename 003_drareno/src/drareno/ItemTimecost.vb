@@ -26,13 +26,15 @@ Public Class ItemTimecost
                 Dim cnn As OleDbConnection
                 Dim cmd As OleDbCommand
                 cnn = New OleDbConnection(provider & OpenFileName)
+                Try
                 cnn.Open()
                 For i = 1 To Grid1.Rows - 1
 
                     G_name = Grid1.Cell(i, 1).Text
                     I_name = Grid1.Cell(i, 2).Text
                     ' The Integer assignment converts the cell text. CellChange keeps edited
-                    ' column 6 cells numeric, but a blank cell throws InvalidCastException here.
+                    ' column 6 cells numeric, and a blank cell is skipped as it has no value.
+                    If Grid1.Cell(i, 6).Text = "" Then Continue For
                     I_type = Grid1.Cell(i, 6).Text
                     I_type_str = Grid1.Cell(i, 3).Text
                     ' OleDb binds the ? marks by position and ignores the parameter names, so the
@@ -46,7 +48,9 @@ Public Class ItemTimecost
                     cmd.ExecuteNonQuery()
                 Next
                 cmd = Nothing
-                cnn.Close()
+                Finally
+                    cnn.Close()
+                End Try
             End If
             DialogResult = Windows.Forms.DialogResult.OK
             Close()
@@ -57,6 +61,7 @@ Public Class ItemTimecost
             Dim I_type As String
             cnn = New OleDbConnection(provider & OpenFileName)
             cnn.Open()
+            Try
             For i = 1 To Grid1.Rows - 1
                 G_name = Grid1.Cell(i, 1).Text
                 I_name = Grid1.Cell(i, 2).Text
@@ -71,7 +76,9 @@ Public Class ItemTimecost
                 cmd.ExecuteNonQuery()
             Next
             cmd = Nothing
+            Finally
             cnn.Close()
+            End Try
             Label1.Text = "选择物品编号或名称（双击选择该单元）计算其所需的时间："
             Label2.Text = "双击物品所在新单元格可指定该物品的作业时间："
             ' Setting Rows to 1 keeps only the header row, so AddItem appends after it.
@@ -96,6 +103,7 @@ Public Class ItemTimecost
             Dim da As OleDbDataAdapter
             Dim rownum As Integer
             cnn1 = New OleDbConnection(provider & TemplateDbFilenam)
+            Try
             cnn.Open()
             ds = New DataSet
             sql = "select * from T_Timecost"
@@ -115,7 +123,7 @@ Public Class ItemTimecost
                 If mark = "or" Then
                     '此时读取第一个括号内的字符串，并将其合成一个'或‘的字符串
                     b1 = Microsoft.VisualBasic.Left(I_name, InStr(I_name, "or") - 1)
-                    b2 = Microsoft.VisualBasic.Right(I_name, Len(I_name) - InStr(I_name, "or"))
+                    b2 = Microsoft.VisualBasic.Right(I_name, Len(I_name) - InStr(I_name, "or") - 1)
                     Dim ds2 As DataSet
                     Dim countnum As Integer
                     '第一步查询是否存在该组物品
@@ -180,10 +188,10 @@ Public Class ItemTimecost
                     End If
                     cnn1.Close()
                 Else
-                    ' Column 8 is read outside the Try, so a null or text value there is not
+                    ' Column 8 is read inside the Try, so a null or text value there is
                     ' caught by the message below.
-                    usenum = ds.Tables("T_Timecost").Rows(i_ud).Item(8)
                     Try
+                        usenum = ds.Tables("T_Timecost").Rows(i_ud).Item(8)
                         itemnum = Int(ds.Tables("T_Timecost").Rows(i_ud).Item(4))
                         allnum = Int(ds.Tables("T_Timecost").Rows(i_ud).Item(6))
                         If Not IsNumeric(ds.Tables("T_Timecost").Rows(i_ud).Item(7)) Then
@@ -217,7 +225,10 @@ Public Class ItemTimecost
             da.Dispose()
             ds.Dispose()
             cmd = Nothing
-            cnn.Close()
+            Finally
+                cnn.Close()
+                cnn1.Close()
+            End Try
             Label1.Text = "选择物品编号或名称（双击选择该单元）计算其所需的时间："
             Label2.Text = "点击'确定'使修改生效，默认的工作小时数为8h（点击'取消'放弃修改)："
             OK_Button.Text = "确定"
@@ -239,8 +250,8 @@ Public Class ItemTimecost
         Dim I_type As Integer = 0
         Dim j, i, itemnum2 As Integer
         Dim G_name, I_name As String
-        ' The OK button carries the cancel caption until the template pass sets it back.
-        OK_Button.Text = "取消"
+        ' The OK button carries the confirm caption, which the template pass sets again.
+        OK_Button.Text = "确定"
         Label1.Text = "所有未设置的物品还有只能选择一个I_type的物品："
         Label2.Text = "所有未设置的物品还有只能选择一个I_type的物品："
         Dim i1 As Integer
@@ -251,6 +262,7 @@ Public Class ItemTimecost
         Dim sq_str As String
         sq_str = "select * from T_Timecost  group by G_name,i_Item,I_name"
         cnn.Open()
+        Try
         ds = New DataSet
         da = New OleDbDataAdapter(sq_str, cnn)
         da.Fill(ds, "T_Timecost")
@@ -327,7 +339,9 @@ Public Class ItemTimecost
                 Grid1.Cell(i, 6).Text = cellnum
             End If
         Next
-        cnn.Close()
+        Finally
+            cnn.Close()
+        End Try
         load_ok = 1
     End Sub
 
@@ -424,7 +438,9 @@ Public Class ItemTimecost
                 End If
             ElseIf col1 = 5 And row1 > 0 Then
                 If IsNumeric(Grid1.Cell(row1, col1).Text) Then
+                    load_ok = 0
                     Grid1.Cell(row1, col1).Text = CInt(Grid1.Cell(row1, col1).Text)
+                    load_ok = 1
                     Dim isnewtimecost, ismintimecost As Integer
                     Dim instruments, itemname, itemtype, timecost As String
                     isnewtimecost = CInt(Grid1.Cell(row1, col1).Text)
