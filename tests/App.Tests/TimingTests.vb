@@ -172,6 +172,19 @@ Public Class TimingTests
         f.Dispose()
     End Sub
 
+    ' The event picker that referee_Dialog opens (Item_Dialog) leaves out the events of item_type's type 1;
+    ' with no event left, it says so.
+    <Fact>
+    Public Sub EventPickerSaysWhenNoEventIsLeft()
+        Dim meet = NewMeet()
+        Exec(meet, "INSERT INTO item_type (item_id) VALUES (1)")
+        FormDriver.Said.Clear()
+        Using f As New Item_Dialog
+            FormDriver.Answering(DialogResult.OK, Sub() f.Show())
+        End Using
+        Assert.Equal({"没有新增的 项目"}, FormDriver.Said)
+    End Sub
+
     ' The venue list that referee_Dialog's 设置场地名称 link opens: a renamed venue is saved.
     <Fact>
     Public Sub VenueRenamedInTheListIsSaved()

@@ -31,6 +31,7 @@ Public Class Item_Dialog
             Dim oleDbcmd As OleDbCommand
             myOleDbConnection.ConnectionString = "provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName
             myOleDbConnection.Open()
+            Try
 
             ' The order table is named from the referee and venue joined by an underscore; its
             ' first order_id names the table the ticked items go into.
@@ -52,13 +53,12 @@ Public Class Item_Dialog
                     ' row, so nothing is written.
                     If order_id <> "" And order_name <> "" Then
                         dataset.Clear()
-                        oleDbAdapter = New OleDb.OleDbDataAdapter("Select name from [item] where item_id = ? and name = ?", myOleDbConnection)
-                        oleDbAdapter.SelectCommand.Parameters.AddWithValue("@item_id", order_id)
+                        oleDbAdapter = New OleDb.OleDbDataAdapter("Select name from [" & order_id & "] where name = ?", myOleDbConnection)
                         oleDbAdapter.SelectCommand.Parameters.AddWithValue("@name", order_name)
                         dataset = New DataSet
                         oleDbAdapter.Fill(dataset, "name")
                         max_row = dataset.Tables("name").Rows.Count
-                        ' A row is inserted only when [item] has no row with this item_id and
+                        ' A row is inserted only when the order table has no row with this
                         ' name, so ticking an item twice adds it once.
                         If max_row < 1 Then
                             Dim sql As String = "INSERT INTO [" & order_id & "](name) Values(?)"
@@ -72,7 +72,9 @@ Public Class Item_Dialog
             oleDbcmd = Nothing
             dataset = Nothing
             oleDbAdapter = Nothing
+            Finally
             myOleDbConnection.Close()
+            End Try
         End If
         ' OK is returned even when the referee or venue list was empty, so the result does not
         ' tell whether rows were added.
@@ -115,20 +117,21 @@ Public Class Item_Dialog
         Dim myOleDbConnection As OleDb.OleDbConnection = New OleDb.OleDbConnection
         myOleDbConnection.ConnectionString = "provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName
         myOleDbConnection.Open()
+        Try
 
         Dim oleDbAdapter As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter("select item_id from [item_type] where item_id =1", myOleDbConnection)
         Dim dataset As DataSet = New DataSet
         oleDbAdapter.Fill(dataset, "Table")
         max_row = dataset.Tables("Table").Rows.Count
         For iteration = 0 To max_row - 1
-            change_item = change_item & "select name from [item] where fieldtype= 1 and item_id in(" & dataset.Tables("Table").Rows(iteration).Item(0)
+            change_item = change_item & If(iteration > 0, ",", "") & dataset.Tables("Table").Rows(iteration).Item(0)
         Next
         change_item = Replace(change_item, ")(", "")
         dataset.Clear()
 
         ' If item_type gave no rows, the text is still the bare prefix, so every item is listed.
         If change_item <> "" And change_item <> "select name from [item] where fieldtype= 1 and item_id in(" Then
-            insert_sql = "Select item_id,name from [item] Where item_id not in(" & change_item & ")"
+            insert_sql = "Select item_id,name from [item] Where item_id not in(" & change_item & "))"
         Else
             insert_sql = "Select item_id,name from [item]"
         End If
@@ -149,7 +152,9 @@ Public Class Item_Dialog
         End If
         dataset = Nothing
         oleDbAdapter = Nothing
+        Finally
         myOleDbConnection.Close()
+        End Try
     End Sub
 
     ''' <summary>
