@@ -129,7 +129,7 @@ Public Class Item_list
                 End If
                 Xm = time_view.Grid1.Cell(time_view.Now_ROW, 1).Text
                 oldreftime = loadreferee(Xm)
-                Soldreftime = loadreferee(Xm)
+                Soldreftime = loadplace(Xm)
                 Smtime = time_view.Grid1.Cell(time_view.Now_ROW, 4).Text
 
                 ' Compares against every other row with the same date text. Only the first and
@@ -299,7 +299,7 @@ Public Class Item_list
 
         Dim myconn As New OleDb.OleDbConnection("provider=microsoft.jet.oledb.4.0;data source=" & OpenFileName + "")
         Dim strSQL As String = _
-     "SELECT 按日期,按具体时间,类型,[Item_Type],时间段数量,费用 FROM [订单总表] WHERE [按日期]=? AND 顾客性质=? AND 类型 = ? And Item_Type=?"
+     "SELECT 按日期,按具体时间,类型,[Item_Type],时间段数量,费用 FROM [订单总表] WHERE [按日期]=? AND 顾客性质=? AND 类型 = ? And [具体时间]=?"
         myconn.Open()
         Dim ds As New DataSet
         Dim da As OleDb.OleDbDataAdapter
@@ -402,7 +402,7 @@ Public Class Item_list
         myconn3.Close()
         Dim rc3 As Integer = ds3.Tables("百度").Rows.Count
         If rc3 > 0 Then
-            Return ds3.Tables("百度").Rows(0).Item(1)
+            Return ds3.Tables("百度").Rows(0).Item(0)
         Else
             Return ""
         End If
@@ -487,7 +487,7 @@ check_left:
                         Exit Do
                     End If
                 Catch ex As Exception
-
+                    Exit Do
                 End Try
             Loop
         Else
@@ -1027,15 +1027,15 @@ check_left:
         Dim Item_NO As String
         Try
             If InStr(Item_name, "场") > 0 And InStr(Item_name, "@") > 0 Then
-                Item_num = Item_name.Item_name("@") + 1
+                Item_num = InStr(Item_name, "@")
                 Item_NO = Microsoft.VisualBasic.Right(Item_name, Item_name.Length - Item_num)
             Else
                 If InStr(Item_name, "场") > 0 And InStr(Item_name, "（") > 0 Then
-                    Item_num = Item_name.Item_name("（") + 1
+                    Item_num = InStr(Item_name, "（")
                     Item_NO = Microsoft.VisualBasic.Right(Item_name, Item_name.Length - Item_num)
                 Else
                     If InStr(Item_name, "场") > 0 And InStr(Item_name, "行") > 0 Then
-                        Item_num = Item_name.Item_name("行") + 1
+                        Item_num = InStr(Item_name, "行")
                         Item_NO = Microsoft.VisualBasic.Right(Item_name, Item_name.Length - Item_num)
                     Else
                         Item_NO = Item_name
