@@ -55,14 +55,14 @@ Namespace drareno
                         ' Column 7 is stored only when Check_Num_strs is set and the row has a
                         ' value there. Otherwise the shorter column list is used.
                         If Check_Num_strs = "" Then
-                            sSQLCmd = "insert into ItemMC(bz,orgcode,scbz,lqmc) values(?,?,?,?,?)"
+                            sSQLCmd = "insert into ItemMC(bz,orgcode,scbz,zblx,lqmc) values(?,?,?,?,?)"
                             sqlValues = New Object() {vr, vs, ItemName, GroupName, ItemSequence}
                         Else
                             If Grid1.Cell(j, 7).Text = "" Then
-                                sSQLCmd = "insert into ItemMC(bz,orgcode,scbz,lqmc) values(?,?,?,?,?)"
+                                sSQLCmd = "insert into ItemMC(bz,orgcode,scbz,zblx,lqmc) values(?,?,?,?,?)"
                                 sqlValues = New Object() {vr, vs, ItemName, GroupName, ItemSequence}
                             Else
-                                sSQLCmd = "insert into ItemMC(bz,orgcode,bzs,scbz,lqmc) values(?,?,?,?,?,?)"
+                                sSQLCmd = "insert into ItemMC(bz,bzs,orgcode,scbz,zblx,lqmc) values(?,?,?,?,?,?)"
                                 sqlValues = New Object() {vr, Grid1.Cell(j, 7).Text, vs, ItemName, GroupName, ItemSequence}
                             End If
                         End If
@@ -80,7 +80,7 @@ Namespace drareno
 
                         vx = Trim(Grid1.Cell(j, 2).Text)
                         vr = Trim(Grid1.Cell(j, 6).Text)
-                        sSQLCmd = "insert into ItemMC(bz,orgcode,scbz,lqmc) values(?,?,?,?,?)"
+                        sSQLCmd = "insert into ItemMC(bz,orgcode,scbz,zblx,lqmc) values(?,?,?,?,?)"
                         OleDbConnection1.Open()
                         CmdTem = NewOleDbCommand(sSQLCmd, OleDbConnection1, vr, vx, ItemName, GroupName, ItemSequence)
                         CmdTem.ExecuteNonQuery()
@@ -118,7 +118,7 @@ Namespace drareno
             For i = 0 To dataArray.Length - 1
                 Debug.Write(CStr(i) & "-" & dataArray(i) & "/")
                 If dataArray(i) <> "" Then
-                    If ItemSequence = dataArray(i) Then
+                    If ItemSequence = dataArray(i) And i < dataArray.Length - 1 Then
                         TempVal = dataArray(i + 1)  '取得配置项中的下一个配置项
                     End If
                 End If
@@ -191,6 +191,7 @@ Namespace drareno
 
                 If delrowflag = True Then
                     OleDbConnection1.Open()
+                    Try
 
                     If ItemSequence = "MCode" And Promotion1 <> "不提取" Then
                         If ItemPXFS = "MCode" Then
@@ -287,18 +288,18 @@ Namespace drareno
                     For j = 0 To CInt(DataRowCount - 1)
                         If IsDBNull(myDataSet.Tables("itemtem").Rows(j)(0)) Then
                             If IsDBNull(myDataSet.Tables("itemtem").Rows(j)(3)) Then
-                                sqlstr2 = "insert into peldafenitemtem(bz, lymc1, lymc2, orgcode, lqmc, scbz, zblx,itemname) values(?,?,?,?,?,?)"
+                                sqlstr2 = "insert into peldafenitemtem(lymc1, lymc2, orgcode, zblx, itemname, lqmc) values(?,?,?,?,?,?)"
                                 sqlValues = New Object() {myDataSet.Tables("itemtem").Rows(j)(1), myDataSet.Tables("itemtem").Rows(j)(2), myDataSet.Tables("itemtem").Rows(j)(4), GroupName, ItemName, TempVal}
                             Else
-                                sqlstr2 = "insert into peldafenitemtem(bz, lymc1, lymc2, lymc3,orgcode, lqmc, scbz, zblx,itemname) values(?,?,?,?,?,?,?)"
+                                sqlstr2 = "insert into peldafenitemtem(lymc1, lymc2, lymc3,orgcode, zblx, itemname, lqmc) values(?,?,?,?,?,?,?)"
                                 sqlValues = New Object() {myDataSet.Tables("itemtem").Rows(j)(1), myDataSet.Tables("itemtem").Rows(j)(2), myDataSet.Tables("itemtem").Rows(j)(3), myDataSet.Tables("itemtem").Rows(j)(4), GroupName, ItemName, TempVal}
                             End If
                         Else
                             If IsDBNull(myDataSet.Tables("itemtem").Rows(j)(3)) Then
-                                sqlstr2 = "insert into peldafenitemtem(bz,lymc1, lymc2, orgcode, lqmc, scbz, zblx,itemname,bzs) values(?,?,?,?,?,?,?)"
+                                sqlstr2 = "insert into peldafenitemtem(bz,lymc1, lymc2, orgcode, zblx, itemname, lqmc) values(?,?,?,?,?,?,?)"
                                 sqlValues = New Object() {myDataSet.Tables("itemtem").Rows(j)(0), myDataSet.Tables("itemtem").Rows(j)(1), myDataSet.Tables("itemtem").Rows(j)(2), myDataSet.Tables("itemtem").Rows(j)(4), GroupName, ItemName, TempVal}
                             Else
-                                sqlstr2 = "insert into peldafenitemtem(bz, lymc1, lymc2, lymc3,orgcode, lqmc, scbz, zblx,itemname,bzs) values(?,?,?,?,?,?,?,?)"
+                                sqlstr2 = "insert into peldafenitemtem(bz, lymc1, lymc2, lymc3,orgcode, zblx, itemname, lqmc) values(?,?,?,?,?,?,?,?)"
                                 sqlValues = New Object() {myDataSet.Tables("itemtem").Rows(j)(0), myDataSet.Tables("itemtem").Rows(j)(1), myDataSet.Tables("itemtem").Rows(j)(2), myDataSet.Tables("itemtem").Rows(j)(3), myDataSet.Tables("itemtem").Rows(j)(4), GroupName, ItemName, TempVal}
                             End If
                         End If
@@ -307,7 +308,9 @@ Namespace drareno
                         CmdTem.ExecuteNonQuery()
 
                     Next j
+                    Finally
                     OleDbConnection1.Close()
+                    End Try
                     ' This receives one more than the number of copied rows; for example, 6 copied
                     ' rows pass 7.
                     PeldaFenTemSet(ItemSequence, TempVal, CInt(DataRowCount + 1))
