@@ -142,6 +142,7 @@ Partial Public Class Itemprocess
             ' each entry of the list is checked against its own stored record.
             If ModuleMain.ItemRecord = "" Then
                 tmpconn.Open()
+                Try
                 If tmpc <> "" Then
                     tmpsql = "select * from class where ProjectName=? and GroupAllName=? and  SportsType=?"
                     tmpffbdb = New System.Data.OleDb.OleDbDataAdapter(tmpsql, tmpconn)
@@ -152,14 +153,14 @@ Partial Public Class Itemprocess
                     cc = mmDS.Tables("classtable").Rows.Count
 
                     If cc < 1 Then
-                        yfz = "insert into class (ProjectName,GroupAllName,SportsType,BJ_ID,BJ_JBID,cj,cjfs ," & _
-                        "sfjljl,sfbjjl,jlfs,jlid,lrsj,gsf,BSXZ,mysql,ItemSeq) values(" & _
+                        yfz = "insert into class (ProjectName,GroupAllName,SportsType,BJ_ID,BJ_JBID,cj," & _
+                        "lrsj,gsf,mysql) values(" & _
                         "?,?,?,?,?," & _
                         "?,?,?,?)"
 
                         tmpczcl = New System.Data.OleDb.OleDbCommand(yfz, tmpconn)
                         AddTextParameters(tmpczcl, tmprg3, tmprg1, Sport_Type, ModuleMain.IdToName(tmpbjz1), tmpj, _
-                        ModuleKey_Convert.dec_cj_num(ModuleMain.ItemSJGS, tmpc, False), Format(Now, "YYYY-MM-DD HH:MM:SS"), Sportifo, intsj1)
+                        ModuleKey_Convert.dec_cj_num(ModuleMain.ItemSJGS, tmpc, False), Format(Now, "yyyy-MM-dd HH:mm:ss"), Sportifo, intsj1)
                         tmpczcl.ExecuteNonQuery()
                     Else
 
@@ -168,7 +169,7 @@ Partial Public Class Itemprocess
                         " where ProjectName=? and GroupAllName=? and  SportsType=?"
                         updjbcl = New System.Data.OleDb.OleDbCommand(yfz, tmpconn)
                         AddTextParameters(updjbcl, IdToName(tmpbjz1), tmpj, ModuleKey_Convert.dec_cj_num(ModuleMain.ItemSJGS, tmpc, False), _
-                        Format(Now, "YYYY-MM-DD HH:MM:SS"), Sportifo, intsj1, tmprg3, tmprg1, Sport_Type)
+                        Format(Now, "yyyy-MM-dd HH:mm:ss"), Sportifo, intsj1, tmprg3, tmprg1, Sport_Type)
                         updjbcl.ExecuteNonQuery()
                     End If
                     ' Fill appends to an existing table, so both tables are emptied here;
@@ -176,7 +177,9 @@ Partial Public Class Itemprocess
                     mmDS.Tables("classtable").Clear()
                     mmDS.Clear()
                 End If
+                Finally
                 tmpconn.Close()
+                End Try
 
             Else
 
@@ -198,20 +201,21 @@ Partial Public Class Itemprocess
                             ' copied back through the insert or update below.
                             If JLCL(tmpc, czsx, IIf(ItemPXFS = "1", True, False)) Then
                                 tmpconn.Open()
+                                Try
                                 tmpsql = "select * from class where ProjectName=? and GroupAllName=? and BJ_JBID=?"
                                 tmpffbdb = New System.Data.OleDb.OleDbDataAdapter(tmpsql, tmpconn)
                                 AddTextParameters(tmpffbdb.SelectCommand, tmprg3, tmpzb, tmpyqcz(dd))
                                 tmpffbdb.Fill(mmDS, "classtable")
                                 cc = mmDS.Tables("classtable").Rows.Count
                                 If cc < 1 Then
-                                    yfz = "insert into class (ProjectName,GroupAllName,SportsType,BJ_ID,BJ_JBID,cj,cjfs ," + _
-                                    "sfjljl,sfbjjl,jlfs,jlid,lrsj,gsf,BSXZ,mysql,ItemSeq) values(" + _
+                                    yfz = "insert into class (ProjectName,GroupAllName,SportsType,BJ_ID,BJ_JBID,cj," + _
+                                    "lrsj,gsf,mysql) values(" + _
                                     "?,?,?,?,?," + _
                                     "?,?,?,?)"
 
                                     tmpczcl = New System.Data.OleDb.OleDbCommand(yfz, tmpconn)
                                     AddTextParameters(tmpczcl, tmprg3, tmpzb, tmpyqcz(dd), ModuleMain.IdToName(tmpbjz1), tmpj, _
-                                    ModuleKey_Convert.dec_cj_num(ModuleMain.ItemSJGS, tmpc, False), Format(Now, "YYYY-MM-DD HH:MM:SS"), Sportifo, tmpyqzy(dd))
+                                    ModuleKey_Convert.dec_cj_num(ModuleMain.ItemSJGS, tmpc, False), Format(Now, "yyyy-MM-dd HH:mm:ss"), Sportifo, tmpyqzy(dd))
                                     tmpczcl.ExecuteNonQuery()
                                 Else
 
@@ -221,13 +225,16 @@ Partial Public Class Itemprocess
                                     " where ProjectName=? and GroupAllName=? and BJ_JBID=?"
                                     czclMyCommand = New System.Data.OleDb.OleDbCommand(yfz, tmpconn)
                                     AddTextParameters(czclMyCommand, IdToName(tmpbjz1), tmpj, ModuleKey_Convert.dec_cj_num(ModuleMain.ItemSJGS, tmpc, False), _
-                                    Format(Now, "YYYY-MM-DD HH:MM:SS"), Sportifo, tmpyqzy(dd), tmprg3, tmpzb, tmpyqcz(dd))
+                                    Format(Now, "yyyy-MM-dd HH:mm:ss"), Sportifo, tmpyqzy(dd), tmprg3, tmpzb, tmpyqcz(dd))
                                     czclMyCommand.ExecuteNonQuery()
                                 End If
                                 mmDS.Tables("classtable").Clear()
+                                Finally
                                 tmpconn.Close()
+                                End Try
                             Else
                                 tmpconn.Open()
+                                Try
                                 tmpsql = "select * from class where ProjectName=? and GroupAllName=? and BJ_JBID=?"
                                 tmpffbdb = New System.Data.OleDb.OleDbDataAdapter(tmpsql, tmpconn)
                                 AddTextParameters(tmpffbdb.SelectCommand, tmprg3, tmpzb, tmpyqcz(dd))
@@ -236,7 +243,9 @@ Partial Public Class Itemprocess
                                 ' With no matching rows this is -1, and the loop below does not
                                 ' run.
                                 tmpzy = (mmDS.Tables("classtable2").Rows.Count - 1)
+                                Finally
                                 tmpconn.Close()
+                                End Try
 
                                 For bb = 0 To tmpzy
 
@@ -273,14 +282,15 @@ Partial Public Class Itemprocess
                                     End If
 
                                     tmpconn.Open()
+                                    Try
                                     tmpsql = "select * from class where ProjectName=? and GroupAllName=? and ItemSeq=?"
                                     tmpffbdb = New System.Data.OleDb.OleDbDataAdapter(tmpsql, tmpconn)
                                     AddTextParameters(tmpffbdb.SelectCommand, tmprg3, tmpzb, tmpyqcz(dd))
                                     tmpffbdb.Fill(mmDS, "classtable")
                                     cc = mmDS.Tables("classtable").Rows.Count
                                     If cc < 1 Then
-                                        yfz = "insert into class (ProjectName,GroupAllName,SportsType,BJ_ID,BJ_JBID,cj,cjfs ," & _
-                                        "sfjljl,sfbjjl,jlfs,jlid,lrsj,gsf,BSXZ,mysql,ItemSeq) values(" & _
+                                        yfz = "insert into class (ProjectName,GroupAllName,SportsType,BJ_ID,BJ_JBID,cj," & _
+                                        "lrsj,gsf,mysql) values(" & _
                                         "?,?,?,?,?," & _
                                         "?,?,?,?)"
 
@@ -292,7 +302,7 @@ Partial Public Class Itemprocess
 
                                         yfz = "update class set BJ_ID =?,BJ_JBID=?,cj=?" & _
                                         ",lrsj=?,gsf=?,mysql=?" & _
-                                        " where ProjectName=? and GroupAllName=? and  SportsType=?"
+                                        " where ProjectName=? and GroupAllName=? and  ItemSeq=?"
                                         addmyCommand = New System.Data.OleDb.OleDbCommand(yfz, tmpconn)
                                         AddTextParameters(addmyCommand, tmprg1, tmprg2, ModuleKey_Convert.keyGridpress(mmDS.Tables("classtable2").Rows(bb).Item(6), ModuleMain.ItemSJGS, False), _
                                         tmpcz, tmpmx, intsj1, tmprg3, tmpzb, tmpyqcz(dd))
@@ -301,10 +311,13 @@ Partial Public Class Itemprocess
                                     ' Emptied on each pass so the next Fill and its Rows.Count
                                     ' reflect only the next lookup.
                                     mmDS.Tables("classtable").Clear()
+                                    Finally
                                     tmpconn.Close()
+                                    End Try
 
 
                                 Next
+                                mmDS.Tables("classtable2").Clear()
                             End If
                         End If
                     Next
