@@ -115,11 +115,12 @@ Partial Public Class Itemprocess
 
         conn.Open()
         ' Parameters follow the "?" order: item name, group name, then the numeric item sequence.
-        MyDatacommand = New OleDb.OleDbDataAdapter("SELECT GROUPS.SEQUENCE,NAME,BH FROM GROUPS,ITEMS WHERE ITEMS.GROUPID=GROUPS.CODE AND ITEMS.NAME=? AND GROUPS.NAME=? and iTEMS.SEQUENCE=? ORDER BY BH ASC", conn)
+        MyDatacommand = New OleDb.OleDbDataAdapter("SELECT GROUPS.SEQUENCE,GROUPS.NAME,BH FROM GROUPS,ITEMS WHERE ITEMS.GROUPID=GROUPS.CODE AND ITEMS.NAME=? AND GROUPS.NAME=? and iTEMS.SEQUENCE=? ORDER BY BH ASC", conn)
         MyDatacommand.SelectCommand.Parameters.AddWithValue("?", ItemName)
         MyDatacommand.SelectCommand.Parameters.AddWithValue("?", GroupName)
         MyDatacommand.SelectCommand.Parameters.AddWithValue("?", Val(ItemSequence))
         MyDatacommand.Fill(mydata, "Sportifr")
+        conn.Close()
         j = mydata.Tables("Sportifr").Rows.Count - 1
         Dim xbh As String
         Dim wz As String
@@ -158,7 +159,7 @@ Partial Public Class Itemprocess
 
             builder.Writeln(xbh)
             builder.ParagraphFormat.Alignment = Aspose.Words.ParagraphAlignment.Right
-            builder.Writeln(Format(Now(), "yyyy-MM-dd hh:mm:ss") + "   ")
+            builder.Writeln(Format(Now(), "yyyy-MM-dd HH:mm:ss") + "   ")
         Next
 
         ' A failed save or launch is shown to the user and does not end the program.
@@ -215,6 +216,9 @@ Partial Public Class Itemprocess
         strsex = getsex(GroupName)
         Check_Num_strs = ""
         Check_Cj_strs = ""
+        Check_Num_Add = ""
+        Check_Cj_Add = ""
+        If ComboBox_C_Num.Text = "" Then Exit Sub
 
         ' A mixed-sex group cannot be matched by series, so the lists are cleared and the user is
         ' told to set the sex.
