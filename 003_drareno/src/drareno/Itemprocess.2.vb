@@ -184,6 +184,7 @@ Partial Public Class Itemprocess
         Catch ex As Exception
             MsgBox("遇到错误", MsgBoxStyle.Information, "提示")
             Me.Close()
+            Exit Sub
         End Try
 
         Me.Text = "项目数据录入 - " & OpenFileName
@@ -207,7 +208,7 @@ Partial Public Class Itemprocess
     ''' </summary>
     Private Sub bzlist()
         Dim dm As String = Application.StartupPath & "\Database\Database.mdb"
-        Dim cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Password="";Data Source=" & dm)
+        Dim cn As OleDbConnection = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Password="""";Data Source=" & dm)
         Dim ds As DataSet = New DataSet
         Dim ad As OleDbDataAdapter
         Dim konggeShu As Integer
