@@ -48,6 +48,7 @@ Partial Public Class Itemprocess
         Dim MSYZArray As String()
         Dim tmpMS_32 As String
         Dim tmpMS_30 As String
+        Dim tmpMS_25 As String
         Dim tmpMS_20 As String
         Dim tmpMS_15 As String
         Dim tmpMS_10 As String
@@ -69,6 +70,7 @@ Partial Public Class Itemprocess
             ' Clear B first, so it stays empty whenever the grid is not refilled.
             Thisgrade.B = ""
             If sexstr = VB.sex_1 Or sexstr = VB.sex_2 Then
+              Try
                 myset1 = New DataSet
                 conn.Open()
                 cjhead1 = VB.cj_head1 & sexstr & VB.cj_head2 & ItemName & VB.cj_head3 & str1 & VB.cj_head4
@@ -199,7 +201,14 @@ Partial Public Class Itemprocess
                     If IsDBNull(myset1.Tables(VB.table).Rows(0)(4)) Then
                         tmp1_25 = ""
                     Else
-                        tmp1_25 = keyGridpress(myset1.Tables(VB.table).Rows(0)(4), ItemSJGS, True)
+                        If InStr(myset1.Tables(VB.table).Rows(0)(4), KeyChar1) > 0 Or _
+                        InStr(myset1.Tables(VB.table).Rows(0)(4), KeyChar2) > 0 Then
+                            tmpMS_25 = get_cj_num(myset1.Tables(VB.table).Rows(0)(4))
+                            tmpMS_25 = dec_cj_num(ItemSJGS, tmpMS_25, True)
+                        Else
+                            tmpMS_25 = myset1.Tables(VB.table).Rows(0)(4)
+                        End If
+                        tmp1_25 = keyGridpress(tmpMS_25, ItemSJGS, True)
                     End If
                     If IsDBNull(myset1.Tables(VB.table).Rows(0)(5)) Then
                         tmp1_20 = ""
@@ -251,6 +260,10 @@ Partial Public Class Itemprocess
                     Thisgrade.A = ms_32 & VB.table_jgadd & ms_30 & VB.table_jgadd & ms_25 & VB.table_jgadd & ms_20 & VB.table_jgadd & ms_15 & VB.table_jgadd & ms_10
                     Thisgrade.B = tmp1_32 & VB.table_jgadd & tmp1_30 & VB.table_jgadd & tmp1_25 & VB.table_jgadd & tmp1_20 & VB.table_jgadd & tmp1_15 & VB.table_jgadd & tmp1_10
                 End If
+              Finally
+                conn.Close()
+                If conn2 IsNot Nothing Then conn2.Close()
+              End Try
             End If
         End If
     End Sub
