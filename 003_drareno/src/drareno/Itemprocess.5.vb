@@ -100,9 +100,9 @@ Partial Public Class Itemprocess
             '******************处理每一个类型限制的情况
             For i1 = 0 To count - 1
                 '****************以下是判断项目是在“全部记录”项中还是在其它集合中
-                If InStr(ItemNameall, "「" & ds.Tables("TABLE").Rows(i1)(0) & "「") < 1 Then
-                    ComboBoxJL.Items.Add(ds.Tables("TABLE").Rows(i1)(0), False)
-                    ItemNameall = ItemNameall & ds.Tables("TABLE").Rows(i1)(0) & "「"
+                If InStr(ItemNameall, "「" & ds.Tables("TABLE").Rows(i1)(3) & "「") < 1 Then
+                    ComboBoxJL.Items.Add(ds.Tables("TABLE").Rows(i1)(3), False)
+                    ItemNameall = ItemNameall & ds.Tables("TABLE").Rows(i1)(3) & "「"
                 End If
             Next
             '*******************设置默认的选择
