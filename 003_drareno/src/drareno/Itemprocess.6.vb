@@ -116,8 +116,8 @@ Partial Public Class Itemprocess
                     If ToolStripProgressBar1.Value < ToolStripProgressBar1.Maximum Then
                         ToolStripProgressBar1.Value += 1
                     End If
-                    Grid1.Cell(drow, 5).CellType = FlexCell.CellTypeEnum.flexCellTypeTextBox
                     drow += 1
+                    Grid1.Cell(drow, 5).CellType = FlexCell.CellTypeEnum.flexCellTypeTextBox
                     If CheckBoxline.Checked Then
                         ' drow has already been moved to the row just added, so the borders go on
                         ' that athlete's row.
