@@ -35,6 +35,7 @@ Partial Public Class Itemprocess
         p = 0
         j = 0
         conn.Open()
+        Try
         Selectstr = "select * from " + ModuleMain.GroupName + "_" + ModuleMain.ItemName + "_" + WhItemSc + " order by athlerno"
 
         ' The heat size starts at SportPD lanes; the listed item types may switch it to SportWD.
@@ -82,7 +83,7 @@ Partial Public Class Itemprocess
                 Temcount = Int(allnum / TempRow)
             End If
         End If
-        Selectstr = "select count(*)as Type_Sum from " + ModuleMain.ItemName + "_" + ModuleMain.GroupName + "_" + WhItemSc + ""
+        Selectstr = "select count(*)as Type_Sum from " + ModuleMain.GroupName + "_" + ModuleMain.ItemName + "_" + WhItemSc + ""
 
         oleDbCommand2 = New OleDbCommand(Selectstr, conn)
         oleDbCommand2.ExecuteNonQuery()
@@ -103,7 +104,7 @@ Partial Public Class Itemprocess
                 ' The last heat may be short, so stop once the rows run out.
                 If i <= ds.Tables("Textcopy").Rows.Count - 1 Then
                     TemDisc = ds.Tables("Textcopy").Rows(i).Item(0)
-                    Selectstr = "INSERT INTO TEM values(" + Trim(sqlstr) + "," + CStr(CheckFlag) + ",'" + TemDisc
+                    Selectstr = "INSERT INTO TEM values('" + Trim(sqlstr) + "'," + CStr(CheckFlag) + ",'" + TemDisc + "')"
                     oleDbCommand2 = New OleDbCommand(Selectstr, conn)
                     oleDbCommand2.ExecuteNonQuery()
                 Else
@@ -112,7 +113,9 @@ Partial Public Class Itemprocess
             Next
         Next p
         ds = Nothing
+        Finally
         conn.Close()
+        End Try
         conn = Nothing
 
         Dim Answer As Integer

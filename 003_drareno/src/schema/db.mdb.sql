@@ -160,7 +160,7 @@ CREATE TABLE "tbl2" ("PROGRAMENAME" TEXT, "code" TEXT, "programenum" TEXT, "item
 CREATE TABLE "tbSportItemName_delete" ("Temp1" TEXT, "SportItem_RoundNum" TEXT, "SportItem_Code" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT);
 CREATE TABLE "Team" ("GoldM" INTEGER, "GoldF" INTEGER, "Team" TEXT, "Sex" TEXT, "Type" TEXT, "Bz" TEXT);
 CREATE TABLE "TeamCatchScores" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT, "SportsGroupName" TEXT, "DataName" TEXT, "TeamScore" DOUBLE);
-CREATE TABLE "TEM" ("c0" TEXT, "c1" TEXT);
+CREATE TABLE "TEM" ("c0" TEXT, "c1" TEXT, "c2" TEXT);
 CREATE TABLE "time_itable" ("ID" INTEGER PRIMARY KEY AUTOINCREMENT);
 CREATE TABLE "time_record" ("id" TEXT, "end_time" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT);
 CREATE TABLE "TimeList" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "TimeFrom" TEXT, "SexP" TEXT, "c9" TEXT, "ProgScatherNo" TEXT, "TimeList" TEXT);
