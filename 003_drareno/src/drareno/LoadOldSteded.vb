@@ -8,12 +8,15 @@ Public Class LoadOldSteded
     'Access (Jet 4.0) 连接串前缀: strOLEDB & 数据库文件
     Private Const strOLEDB As String = ConnStr1
 
+    Private loadFailed As Boolean
+
     ''' <summary>
-    ''' Errors are reported inside LoadOtherDB and never reach here, so the dialog closes with OK
-    ''' whether or not anything was imported.
+    ''' Errors are reported inside LoadOtherDB, and the dialog closes with OK only when the
+    ''' import did not fail.
     ''' </summary>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Call LoadOtherDB(oldfilename, True, True)
+        If loadFailed Then Exit Sub
 
         Me.DialogResult = DialogResult.OK
         Me.Close()
@@ -26,18 +29,21 @@ Public Class LoadOldSteded
     Private Sub LoadOtherDB(ByVal LoadFilename As String, ByVal LoadRec As Boolean, ByVal loadsc As Boolean)
         Dim strSQL As String
         Dim objadp As OleDbDataAdapter
+        Dim targetDB As OleDb.OleDbConnection = Nothing
+        Dim sourcDB As OleDb.OleDbConnection = Nothing
+        loadFailed = False
         Try
 
             If LoadFilename <> "" Then
 
-                Dim targetDB As New OleDb.OleDbConnection(strOLEDB & LoadFilename)    '原始
+                targetDB = New OleDb.OleDbConnection(strOLEDB & LoadFilename)    '原始
                 Dim targetDS As New DataSet
 
 
                 targetDB.Open()
 
 
-                Dim sourcDB As New OleDb.OleDbConnection(strOLEDB & OpenFileName)
+                sourcDB = New OleDb.OleDbConnection(strOLEDB & OpenFileName)
                 sourcDB.Open()
                 Dim xx As OleDbCommand
                 ' The three base tables are emptied first so the copies below replace their rows
@@ -170,13 +176,13 @@ Public Class LoadOldSteded
                     targetDB.Close()
 
                     ' columncount now holds the last row index, so the check below needs at least
-                    ' two rows. With 3 rows it is 2 and row 0 is tested; with one row ItemName_LF
+                    ' one row. With 3 rows it is 2 and row 0 is tested; with no rows ItemName_LF
                     ' keeps SYSItemName_LF.
                     columncount = targetDS.Tables("ProfessionalGradeNewName").Rows.Count - 1
 
                     ItemName_LF = SYSItemName_LF
 
-                    If columncount > 0 Then
+                    If columncount >= 0 Then
                         ' True when the value starts with CR LF or is a lone LF. A null here
                         ' throws into the general error message.
                         Dim FirstCharacter As String = Strings.Left(CStr(targetDS.Tables("ProfessionalGradeNewName").Rows(0).Item(0)), 2)
@@ -193,7 +199,11 @@ Public Class LoadOldSteded
                 OK_Button.Enabled = False
             End If
         Catch ex As Exception
+            loadFailed = True
             MsgBox(ex.Message, MsgBoxStyle.Information, "系统提示！")
+        Finally
+            If sourcDB IsNot Nothing Then sourcDB.Close()
+            If targetDB IsNot Nothing Then targetDB.Close()
         End Try
     End Sub
 
@@ -206,6 +216,7 @@ Public Class LoadOldSteded
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Dim DBtext As String
         Dim yyy As Integer
+        Dim losourcDB As OleDb.OleDbConnection = Nothing
 
         Try
             Dim ao As New OpenFileDialog()
@@ -220,7 +231,7 @@ Public Class LoadOldSteded
                 ' The current database cannot be its own import source.
                 If OpenFileName <> DBtext Then
                     oldfilename = DBtext
-                    Dim losourcDB As New OleDb.OleDbConnection(strOLEDB & oldfilename)
+                    losourcDB = New OleDb.OleDbConnection(strOLEDB & oldfilename)
                     Dim sourcDS As New DataSet
                     losourcDB.Open()
                     Dim sourcadp As OleDbDataAdapter = New OleDbDataAdapter("SELECT * FROM 标准资料配置表", losourcDB)
@@ -249,7 +260,11 @@ Public Class LoadOldSteded
             End If
         Catch ex As Exception
             ' Any failure opening or reading the file ends here with this message.
+            oldfilename = ""
+            OK_Button.Enabled = False
             MsgBox("文件名称不可以有特殊字符，选择其他文件:", MsgBoxStyle.Information, "系统提示！")
+        Finally
+            If losourcDB IsNot Nothing Then losourcDB.Close()
         End Try
     End Sub
 
@@ -300,8 +315,9 @@ Public Class LoadOldSteded
         If ComboBox1.Text <> "" Then
             If System.IO.File.Exists(dbname) Then
                 ' Only base tables are replaced here; the dialog closes with OK only when the file
-                ' exists.
+                ' exists and the import does not fail.
                 LoadOtherDB(dbname, False, False)
+                If loadFailed Then Exit Sub
                 Me.DialogResult = DialogResult.OK
                 Me.Close()
             Else
