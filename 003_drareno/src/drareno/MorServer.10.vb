@@ -13,6 +13,7 @@ Partial Public Class MorServer
         Dim myconn1 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
         Dim myds1 As New System.Data.DataSet
         myconn1.Open()
+        Try
         Dim get_data_sql As String = "select team1,team2,iresult,ihalfdpl,id,id2 from sp_game " & "where gtype=? and iname=? and itype=? order by gdate ,gtime "
         Dim myda As OleDbDataAdapter = New OleDbDataAdapter(get_data_sql, myconn1)
         ' OLE DB binds "?" by position, so these three must stay in the order of the where clause.
@@ -35,7 +36,11 @@ Partial Public Class MorServer
                 ' The first team is shown only while the match has no result. Once iresult holds
                 ' text, team1 is left blank.
                 If iwork = "" Then
-                    team1 = myds1.Tables("myds").Rows(i).Item("team1")
+                    If IsDBNull(myds1.Tables("myds").Rows(i).Item("team1")) Then
+                        team1 = ""
+                    Else
+                        team1 = myds1.Tables("myds").Rows(i).Item("team1")
+                    End If
                 Else
                     team1 = ""
                 End If
@@ -86,8 +91,10 @@ Partial Public Class MorServer
         Else
             mystring = ""
         End If
-        myconn1.Close()
         Return mystring
+        Finally
+            myconn1.Close()
+        End Try
     End Function
     '--------历史赛事------------------------
     Private Function LoadAllGameList(ByVal Gname As String, ByVal Iname As String, ByVal Itype As String) As String
@@ -96,8 +103,9 @@ Partial Public Class MorServer
         Dim myconn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
         Dim myds As New System.Data.DataSet
         myconn.Open()
+        Try
 
-        Dim get_data_sql As String = "select gtype,gdate ,gtime, team1,team2,iremark1,iremark2,iresult,ihalfdpl from sp_game_his " & "where iname=? and gtype=? and itype=?"
+        Dim get_data_sql As String = "select gdate ,gtime, team1,team2,iname,iremark1,iremark2,iresult,ihalfdpl from sp_game_his " & "where iname=? and gtype=? and itype=?"
         ' This value depends only on the arguments, so it is looked up once rather than per row.
         Dim cjid As String = ModuleMain.Get_ItemCJGS(Iname, Gname)
         Dim myda As OleDbDataAdapter = New OleDbDataAdapter(get_data_sql, myconn)
@@ -152,14 +160,20 @@ Partial Public Class MorServer
             Else
                 iresult = myds.Tables("myds").Rows(i).Item(7)
             End If
-            ihalf = myds.Tables("myds").Rows(i).Item(8)
+            If IsDBNull(myds.Tables("myds").Rows(i).Item(8)) Then
+                ihalf = ""
+            Else
+                ihalf = myds.Tables("myds").Rows(i).Item(8)
+            End If
             ' Values must not contain "*" or "<cig>", since the record is delimited only by these
             ' and nothing here escapes them.
             mystring = mystring & "<cig>" & gcdate & "*" & gctime & "*" & team1 & "*" & team2 & "*" & m_num & "*" & iremark1 & "*" & iremark2 & "*" & iresult & "*" & ihalf
         Next
-        myconn.Close()
-        myconn = Nothing
         Return mystring
+        Finally
+            myconn.Close()
+            myconn = Nothing
+        End Try
     End Function
     '--------今日赛事------------------------
     Private Function LoadGameList(ByVal Gname As String, ByVal Iname As String, ByVal Itype As String, ByVal Team As String) As String
@@ -168,6 +182,7 @@ Partial Public Class MorServer
         Dim myconn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
         Dim myds As New System.Data.DataSet
         myconn.Open()
+        Try
         Dim get_data_sql As String = "select gdate ,gtime, team1,team2,iname,team from sp_game " & _
          "where iname=? and gtype=? and itype=? and team=? order by gdate ,gtime"
         Dim cjid As String = ModuleMain.Get_ItemCJGS(Iname, Gname)
@@ -210,9 +225,11 @@ Partial Public Class MorServer
             Tname = myds.Tables("myds").Rows(i).Item(5)
             mystring = mystring & "<cig>" & gcdate & "*" & gctime & "*" & team1 & "*" & team2 & "*" & remark1 & "*" & Tname
         Next
-        myconn.Close()
-        myconn = Nothing
         Return mystring
+        Finally
+            myconn.Close()
+            myconn = Nothing
+        End Try
     End Function
 
 End Class
