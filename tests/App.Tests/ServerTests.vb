@@ -154,6 +154,17 @@ Public Class ServerTests
         End Using
     End Sub
 
+    ' The top-score feed: a level whose game lacks a team or a score is not sent, and with no other level
+    ' the feed answers that there is none.
+    <Fact>
+    Public Sub TopScoreWithNoCompleteGameAnswersNone()
+        Dim meet = MeetFile.NewMeet()
+        MeetFile.Exec(meet, "insert into toplevel (Level, c1) values ('1', 'Red')")
+        Using f As New MorServer()
+            Assert.Equal("eeeeeeeeee", Run(f, "load_top_Score"))
+        End Using
+    End Sub
+
     ' The result-entry page's list: today's games of one team, in date/time order.
     <Fact>
     Public Sub ResultEntryPageListsTheTeamsGames()

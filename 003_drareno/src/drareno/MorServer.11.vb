@@ -146,6 +146,7 @@ Partial Public Class MorServer
         LevelDs = "select * from toplevel order by Level desc"
         oleda = New OleDbDataAdapter(LevelDs, oleconn)
         oleda.Fill(ds, "itemcj")
+        oleconn.Close()
         If ds.Tables("itemcj").Rows.Count = 0 Then
             Return "eeeeeeeeee"
         End If
@@ -191,6 +192,7 @@ Partial Public Class MorServer
         ' Once every usable row has been sent, the list resets to "#" and the search starts again
         ' from the highest level.
         If bGot = False Then
+            If hsSendGame = "#" Then Return "eeeeeeeeee"
             hsSendGame = "#"
             Return load_top_Score()
         End If
@@ -262,7 +264,7 @@ Partial Public Class MorServer
                 ' before the process dialog opens.
                 If num < k Then '有未保存的话
                     j = MsgBox("有未保存的开赔，要继续下注么", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "提示")
-                    If Not (j = vbYes) Then   '阻止了开盘
+                    If j = vbYes Then   '继续开盘
                         ProessMode = False
                         Itemprocess.Visible = False
                         Try
