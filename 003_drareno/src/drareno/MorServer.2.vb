@@ -143,6 +143,7 @@ Partial Public Class MorServer
         Dim img As Image
         Dim ms = New IO.MemoryStream()
         generator.Save(ms, Aspose.BarCode.BarCodeImageFormat.Jpeg)
+        ms.Position = 0
         img = Image.FromStream(ms)
         Clipboard.SetImage(img)
 
@@ -215,6 +216,7 @@ Partial Public Class MorServer
         p.StartInfo.CreateNoWindow = True
         result = ""
         p.Start()
+        p.StandardInput.Close()
         result = p.StandardOutput.ReadToEnd
         p.Close()
         p.Dispose()
