@@ -29,8 +29,11 @@ Partial Public Class MorServer
         newStream.Close()
         ' Only reading the reply is caught; connect or send errors reach the caller.
         Try
-            Dim sr As New StreamReader(httpRequest.GetResponse().GetResponseStream())
-            returnString = sr.ReadToEnd()
+            Using response As WebResponse = httpRequest.GetResponse()
+                Using sr As New StreamReader(response.GetResponseStream())
+                    returnString = sr.ReadToEnd()
+                End Using
+            End Using
 
         Catch exception As Exception
 
