@@ -26,7 +26,7 @@ Partial Public Class MorServer
                 Dim receivedBytes() As Byte = New [Byte](1024) {}
 
                 Dim num As Integer = sockets.Receive(receivedBytes, receivedBytes.Length, 0)
-                buffer = Encoding.ASCII.GetString(receivedBytes)
+                buffer = Encoding.ASCII.GetString(receivedBytes, 0, num)
                 If buffer = "" Then
                     sockets.Close()
                     Return
@@ -87,6 +87,8 @@ Partial Public Class MorServer
                     If requestedFile = "" Then
                         SendHeader(protocol, "", FileLength, GetNewServerDate(199026), sockets)
                         SendData(errorMessage, sockets)
+                        sockets.Close()
+                        Exit Sub
                     End If
                 End If
 
@@ -171,10 +173,15 @@ Partial Public Class MorServer
                         Dim getteam As String = load_group()
                         If InStr(getteam, GetNewServerDate(706)) > 0 Then
                             Dim teamlist() As String = getteam.Split("#"c)
-                            Dim returnmsg As String = GetNewServerDate(200090) & teamlist(Gr_n) & GetNewServerDate(200128) & Load_allUnitFs(teamlist(Gr_n))
+                            Dim idx As Integer
+                            SyncLock randObj
+                                If Gr_n < 0 Or Gr_n >= teamlist.Length Then Gr_n = 0
+                                idx = Gr_n
+                                Gr_n = Gr_n + 1
+                                If Gr_n >= teamlist.Length Then Gr_n = 0
+                            End SyncLock
+                            Dim returnmsg As String = GetNewServerDate(200090) & teamlist(idx) & GetNewServerDate(200128) & Load_allUnitFs(teamlist(idx))
                             sendmessage(returnmsg, sockets)
-                            Gr_n = Gr_n + 1
-                            If Gr_n >= teamlist.Length Then Gr_n = 0
                         ElseIf getteam <> GetNewServerDate(706) And getteam <> "" Then
                             Dim returnmsg As String = GetNewServerDate(200090) & getteam & GetNewServerDate(200128) & Load_allUnitFs(getteam)
                             sendmessage(returnmsg, sockets)
@@ -340,7 +347,7 @@ Partial Public Class MorServer
                             inputstr = inputstr.Replace(GetNewServerDate(201214), GetNewServerDate(4560))
                             inputstr = inputstr.Replace(GetNewServerDate(201240), GetNewServerDate(4560))
                             Dim str As String() = inputstr.Split("|"c)
-                            If inputstr.Length >= 4 Then
+                            If str.Length >= 7 Then
 
                                 Dim _gameid As String = str(0)
                                 Dim _username As String = str(1)
@@ -351,13 +358,13 @@ Partial Public Class MorServer
                                 Dim _peachequite As String = Trim(str(6))
 
                                 Dim readmsg As String = System.IO.File.ReadAllText(fileName.Replace(GetNewServerDate(201090), GetNewServerDate(201260)))
-                                Dim edtext As String = GetNewServerDate(201292) & _gameid & GetNewServerDate(201412)
-                                edtext = edtext & GetNewServerDate(201420) & _username & GetNewServerDate(201412)
-                                edtext = edtext & GetNewServerDate(201544) & _theid & GetNewServerDate(201412)
-                                edtext = edtext & GetNewServerDate(201664) & _validate & GetNewServerDate(201412)
-                                edtext = edtext & GetNewServerDate(201784) & _bet & GetNewServerDate(201412)
-                                edtext = edtext & GetNewServerDate(201896) & _favourite & GetNewServerDate(201412)
-                                edtext = edtext & GetNewServerDate(202016) & _peachequite & GetNewServerDate(201412)
+                                Dim edtext As String = GetNewServerDate(201292) & WebUtility.HtmlEncode(_gameid) & GetNewServerDate(201412)
+                                edtext = edtext & GetNewServerDate(201420) & WebUtility.HtmlEncode(_username) & GetNewServerDate(201412)
+                                edtext = edtext & GetNewServerDate(201544) & WebUtility.HtmlEncode(_theid) & GetNewServerDate(201412)
+                                edtext = edtext & GetNewServerDate(201664) & WebUtility.HtmlEncode(_validate) & GetNewServerDate(201412)
+                                edtext = edtext & GetNewServerDate(201784) & WebUtility.HtmlEncode(_bet) & GetNewServerDate(201412)
+                                edtext = edtext & GetNewServerDate(201896) & WebUtility.HtmlEncode(_favourite) & GetNewServerDate(201412)
+                                edtext = edtext & GetNewServerDate(202016) & WebUtility.HtmlEncode(_peachequite) & GetNewServerDate(201412)
                                 Dim c As Double
                                 Dim c2 As String, c3 As String
                                 c = InStr(readmsg, GetNewServerDate(202140))
@@ -440,6 +447,7 @@ Partial Public Class MorServer
                 End If
                 sockets.Close()
                 Monitor.Enter(randObj)
+                Try
                 Dim writers As New StreamWriter(GetNewServerDate(202694), True)
                 writers.WriteLine(Date.Now.ToString)
                 writers.WriteLine(GetNewServerDate(202718), remoteID)
@@ -449,7 +457,9 @@ Partial Public Class MorServer
                 writers.WriteLine(GetNewServerDate(202794), FileLength)
                 writers.Flush()
                 writers.Close()
+                Finally
                 Monitor.Exit(randObj)
+                End Try
             End If
 
         Catch ex As Exception
