@@ -142,9 +142,8 @@ Partial Public Class MorServer
             ' it again.
             ds.Clear()
         Else
-            ' When the user name has no "-", InStr returns 0, the length becomes -1, and
-            ' Strings.Left throws.
-            Dim LeftStr As String = Strings.Left(ItemName, InStr(UserInfoArray(1), "-") - 1)
+            ' When the user name has no "-", the whole name is used as the prefix.
+            Dim LeftStr As String = If(InStr(UserInfoArray(1), "-") > 0, Strings.Left(UserInfoArray(1), InStr(UserInfoArray(1), "-") - 1), UserInfoArray(1))
             Dim RightStr As String = Microsoft.VisualBasic.Right(ItemName, Len(ItemName) - InStr(ItemName, "-"))
             odDr = New OleDbDataAdapter("select * from 排名表 where 用户名='" & Replace(LeftStr, "'", "''") & "' and 用户分组=" & Val(UserInfoArray(0)) & "", conn)
             odDr.Fill(ds, "bbs")
@@ -156,6 +155,7 @@ Partial Public Class MorServer
             End If
             ds.Clear()
         End If
+        conn.Close()
         gameinfo = getcj(UserInfoArray(0), UserInfoArray(1), UserInfoArray(2))
         ' Callers get "#" rather than an empty string when there are no results.
         If gameinfo = "" Then
@@ -190,7 +190,7 @@ Partial Public Class MorServer
             ItemLQMC = ds.Tables("bbs").Rows(0).Item(0)
             ds.Clear()
         Else
-            Dim LeftStr As String = Strings.Left(ItemName, InStr(UserInfoArray(1), "-") - 1)
+            Dim LeftStr As String = If(InStr(UserInfoArray(1), "-") > 0, Strings.Left(UserInfoArray(1), InStr(UserInfoArray(1), "-") - 1), UserInfoArray(1))
             Dim RightStr As String = Microsoft.VisualBasic.Right(ItemName, Len(ItemName) - InStr(ItemName, "-"))
             odDr = New OleDbDataAdapter("select * from 排名表 where 用户名='" & Replace(LeftStr, "'", "''") & "' and 用户分组=" & Val(UserInfoArray(0)) & "", conn)
             odDr.Fill(ds, "bbs")
@@ -200,6 +200,7 @@ Partial Public Class MorServer
             End If
             ds.Clear()
         End If
+        conn.Close()
         gameinfo = getJZ(UserInfoArray(0), UserInfoArray(1), UserInfoArray(2))
         If gameinfo = "" Then
             gameinfo = "#"
