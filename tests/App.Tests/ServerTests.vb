@@ -165,6 +165,16 @@ Public Class ServerTests
         End Using
     End Sub
 
+    ' The time-setting page lists each play time of gameTime.
+    <Fact>
+    Public Sub TimeSetPageListsThePlayTimes()
+        Dim meet = MeetFile.NewMeet()
+        MeetFile.Exec(meet, "insert into gameTime (datemonth, dateweek, dateday, playTime) values ('1', '2', '3', '4')")
+        Using f As New MorServer()
+            Assert.Equal("<item id='' >----請選擇時間----</item>1,2,3,4,<br>", Run(f, "getItemTimeSet"))
+        End Using
+    End Sub
+
     ' The result-entry page's list: today's games of one team, in date/time order.
     <Fact>
     Public Sub ResultEntryPageListsTheTeamsGames()

@@ -126,7 +126,7 @@ Partial Public Class MorServer
                 matchs = NewServerDataSet.Tables("Table").Rows(i).Item(3)
             End If
 
-            If IsDBNull(NewServerDataSet.Tables("Table").Rows(i).Item(4)) Then
+            If NewServerDataSet.Tables("Table").Columns.Count <= 4 OrElse IsDBNull(NewServerDataSet.Tables("Table").Rows(i).Item(4)) Then
                 slt = ""
             Else
                 slt = NewServerDataSet.Tables("Table").Rows(i).Item(4)
@@ -282,6 +282,7 @@ Partial Public Class MorServer
 
             If Not d2 = "" Then
                 tmp = d2.Split("@")
+                strNewTaskSql = ""
                 If tmp.Length >= 4 Then
 
                     If Not tmp(3) = "" Then
@@ -304,12 +305,21 @@ Partial Public Class MorServer
                     End If
                 End If
 
-                MyConnection.Open()
-                Dim MycommandSave As New System.Data.OleDb.OleDbCommand(strNewTaskSql, MyConnection)
-                MycommandSave.ExecuteNonQuery()
+                If Not strNewTaskSql = "" Then
+                    MyConnection.Open()
+                    Dim MycommandSave As New System.Data.OleDb.OleDbCommand(strNewTaskSql, MyConnection)
+                    Try
+                        MycommandSave.ExecuteNonQuery()
+                    Catch
+                        MyConnection.Close()
+                        pro.Close()
+                        pro.Dispose()
+                        Throw
+                    End Try
 
-                MycommandSave = Nothing
-                MyConnection.Close()
+                    MycommandSave = Nothing
+                    MyConnection.Close()
+                End If
 
 
             End If
