@@ -62,10 +62,10 @@ Partial Public Class MorServer
             oSamplesCmd.Fill(ds, "list")
 
             oSampleCount = 0
-            ' Each row's item value is added as a number and the total comes back as text, e.g.
-            ' rows holding 2 and 3 return "5"; no matching rows return "0".
+            ' Each matching row counts as one and the total comes back as text, e.g.
+            ' two rows return "2"; no matching rows return "0".
             For i = 0 To ds.Tables("list").Rows.Count - 1
-                oSampleCount = oSampleCount + ds.Tables("list").Rows(i).Item(0)
+                oSampleCount = oSampleCount + 1
             Next
 
             oSamplesConn.Close()
@@ -186,7 +186,7 @@ Partial Public Class MorServer
 
         Dim tmpString As String
 
-        TmpStr = "SELECT itemtext FROM unityn WHERE groupname= '" & Gname & Uname & "'"
+        TmpStr = ""
 
         ' The rule columns are read by position: 0 object, 1 category, 2 rule, 3 value, 4 password
         ' flag.
@@ -224,7 +224,7 @@ Partial Public Class MorServer
                 End If
 
                 If Not (IsDBNull(ds.Tables("list").Rows(i).Item(3))) Then
-                    tmpString = CType(ds.Tables("list").Rows(i).Item(3).GetKey("，", ","), String)
+                    tmpString = CType(ds.Tables("list").Rows(i).Item(3), String).Replace("，", ",")
                 Else
 
                     tmpString = ""
@@ -454,6 +454,7 @@ Partial Public Class MorServer
                 oSamplesConn = Nothing
             Else
 
+                oSamplesConn.Close()
                 strSampleText = "没有相关数据"
 
             End If
