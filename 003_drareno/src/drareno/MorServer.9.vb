@@ -12,13 +12,16 @@ Partial Public Class MorServer
         Dim Js As String
 
         Conn.Open()
+        Try
         da = New OleDbDataAdapter("" & Iname.Trim & "" & Gname.Trim & "", Conn)
         da.Fill(ds, "")
         Js = ""
         For i = 0 To ds.Tables("").Rows.Count - 1
             Js = Js & "" & ds.Tables("").Rows(i).Item(0)
         Next
+        Finally
         Conn.Close()
+        End Try
         Conn = Nothing
         If InStr(Js, "") > 0 Then Js = ""
         LoadListItemtype = Js
@@ -46,6 +49,7 @@ Partial Public Class MorServer
         Dim TTeam As String
         Dim RadStr As String
         Conn.Open()
+        Try
         sTemp = "" & Iname.Trim & "" & Gname.Trim & "" & Itype.Trim & ""
         da = New OleDbDataAdapter(sTemp, Conn)
         da.Fill(ds, "")
@@ -59,7 +63,9 @@ Partial Public Class MorServer
             End If
         Next
         TTeam = TTeam.Replace("", "")
+        Finally
         Conn.Close()
+        End Try
         Conn = Nothing
         LoadAllTeam = TTeam
     End Function
@@ -84,6 +90,7 @@ Partial Public Class MorServer
         Dim Conn As New OleDbConnection(ConnStr1 & ModuleMain.OpenFileName)
 
         Conn.Open()
+        Try
         L9 = "" & Iname & "" & Gname & "" & Itype & ""
 
         CjGs = ModuleMain.Get_ItemCJGS(Iname, Gname)
@@ -125,7 +132,11 @@ Partial Public Class MorServer
                 k2 = CStr(ds.Tables("").Rows(i).Item(5))
             End If
             If Itype = "" Or Itype = "" Or Itype = "" Then
-                k3 = CStr(rise(Gname, Iname, Itype, CStr(ds.Tables("").Rows(i).Item(1))))
+                If IsDBNull(ds.Tables("").Rows(i).Item(1)) = True Then
+                    k3 = ""
+                Else
+                    k3 = CStr(rise(Gname, Iname, Itype, CStr(ds.Tables("").Rows(i).Item(1))))
+                End If
             Else
                 If IsDBNull(ds.Tables("").Rows(i).Item(6)) = True Then
                     k3 = ""
@@ -146,7 +157,9 @@ Partial Public Class MorServer
             End If
             Js = Js & "" & Gtime & "" & ID & "" & team1 & "" & team2 & "" & k1 & "" & k2 & "" & k3 & "" & k4 & "" & k5
         Next
+        Finally
         Conn.Close()
+        End Try
         Conn = Nothing
         LoadResultList = Js
     End Function
@@ -165,6 +178,7 @@ Partial Public Class MorServer
         Dim DB2 As String
         Dim HomewaterA As String
         Conn.Open()
+        Try
         L9 = "" & gname & "" & iname & "" & itype & ""
         da = New OleDbDataAdapter(L9, Conn)
         da.Fill(ds, "")
@@ -238,7 +252,9 @@ Partial Public Class MorServer
         Else
             show_webMatchPro = ""
         End If
+        Finally
         Conn.Close()
+        End Try
 
     End Function
 End Class
