@@ -43,6 +43,7 @@ Public Class SetHDW
         Dim MyConn2 As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName)
         Dim MyDs2 As New DataSet
         MyConn2.Open()
+        Try
         Dim MyCmd2 As New OleDbDataAdapter("SELECT * FROM 1_hdw", MyConn2)
         MyCmd2.Fill(MyDs2, "1_hdw")
         Dim word_1 As Integer = MyDs2.Tables.Item("1_hdw").Rows.Count
@@ -64,7 +65,9 @@ Public Class SetHDW
             RadioButton1.Enabled = False
             olddatenum = 3
         End If
-        MyConn2.Close()
+        Finally
+            MyConn2.Close()
+        End Try
 
         Date1.Text = start
         ' Date1's change handler may already set Date2, but it only does so while RadioButton2 is
@@ -74,8 +77,8 @@ Public Class SetHDW
 
     Private Sub Date1_ValueChanged(sender As System.Object, e As System.EventArgs) Handles Date1.ValueChanged
         If RadioButton2.Checked Then
-            ' A saved range on a single day gives 0, and Date2 is then left where it is.
-            If olddatenum > 0 Then
+            ' A saved range on a single day gives 0, and Date2 then moves to the same day as Date1.
+            If olddatenum >= 0 Then
                 Date2.Text = DateAdd(DateInterval.Day, olddatenum, CType(Date1.Text, Date))
             End If
         Else
