@@ -36,6 +36,7 @@ Public Class SetItem
     Dim myCommand5 As System.Data.OleDb.OleDbCommand
     Dim myConnection4 As New System.Data.OleDb.OleDbConnection(OleDBHead & OpenFileName)
     myConnection4.Open()
+    Try
     myAccessB = "SELECT * FROM 分组"
     myDataSet = New DataSet
     myDataAdapter = New System.Data.OleDb.OleDbDataAdapter(myAccessB, myConnection4)
@@ -145,8 +146,9 @@ Public Class SetItem
         myCommand5.ExecuteNonQuery()
       End If
     Next
-
-    myConnection4.Close()
+    Finally
+      myConnection4.Close()
+    End Try
 
     MsgBox("修改完成！", MsgBoxStyle.Exclamation, "系统提示")
     Me.DialogResult = DialogResult.OK
