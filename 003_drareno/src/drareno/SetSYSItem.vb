@@ -13,6 +13,9 @@ Public Class SetSYSItem
         ' Commits the cell still being edited into the bound DataSet; without it, the last typed
         ' value is not saved.
         Grid1.EndCurrentEdit()
+        If myDataAdapter Is Nothing Then
+            Exit Sub
+        End If
 
         Dim pPagerow As Integer
         Dim pPageCols As Integer
@@ -75,12 +78,15 @@ Public Class SetSYSItem
                 myDataSet = New DataSet
 
                 msconn.Open()
-                ' Because of SELECT *, the grid column numbers used below (1 to 12) follow the
-                ' table's column order. Reordering the table's columns breaks the headers, widths,
-                ' lists and checks.
-                myDataAdapter = New OleDbDataAdapter("SELECT * FROM setsysitem order by sno ", msconn)
-                myDataAdapter.Fill(myDataSet, "setsysitem")
-                msconn.Close()
+                Try
+                    ' Because of SELECT *, the grid column numbers used below (1 to 12) follow the
+                    ' table's column order. Reordering the table's columns breaks the headers, widths,
+                    ' lists and checks.
+                    myDataAdapter = New OleDbDataAdapter("SELECT * FROM setsysitem order by sno ", msconn)
+                    myDataAdapter.Fill(myDataSet, "setsysitem")
+                Finally
+                    msconn.Close()
+                End Try
 
                 Grid1.NullText = ""
                 Grid1.AllowUserSort = True
@@ -163,8 +169,7 @@ Public Class SetSYSItem
                 Grid1.ComboBox(6).Items.Clear()
                 With Grid1.ComboBox(6).Items
                     .Add("A4纸")
-                    .Add("
-|A3纸")
+                    .Add("A3纸")
                 End With
 
                 Grid1.Column(9).CellType = CellTypeEnum.ComboBox
@@ -201,7 +206,7 @@ Public Class SetSYSItem
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, MsgBoxStyle.Critical, APP_NAME)
         End Try
     End Sub
 
