@@ -67,6 +67,7 @@ Partial Public Class SpcmsMain
         Dim strSql As String
         Dim prefixsex As String = ""
         con.Open()
+        Try
         If CheckBoxMan.Enabled = True And CheckBoxMan.Checked = True Then
             prefixsex = prefixsex & "('" & getsexgroup(manstring, NGroupName) & "')"
         End If
@@ -74,9 +75,7 @@ Partial Public Class SpcmsMain
             prefixsex = prefixsex & "('" & getsexgroup(womanstring, NGroupName) & "')"
         End If
         If CheckBoxHw.Enabled = True And CheckBoxHw.Checked = True Then
-            If CheckBoxWoman.Enabled = True And CheckBoxWoman.Checked = True Then
-                prefixsex = prefixsex & "('" & getsexgroup(hwString, NGroupName) & "')"
-            End If
+            prefixsex = prefixsex & "('" & getsexgroup(hwString, NGroupName) & "')"
         End If
         prefixsex = prefixsex & "Order By order1 desc"
         prefixsex = Replace(prefixsex, ")(", ",")
@@ -212,7 +211,7 @@ Partial Public Class SpcmsMain
 
             ' === 自动合并相同组别，相同名次的选手 ===
             Dim ratio1 As String
-            If Grid1.Rows > rowsn + 6 Then
+            If Grid1.Rows > rowsn + 4 Then
                 ratio1 = Grid1.Cell(rowsn + 4, 1).Text
             Else
                 ratio1 = ""
@@ -310,6 +309,9 @@ Partial Public Class SpcmsMain
         End If
 
 
+        Finally
+            con.Close()
+        End Try
     End Sub
 
 
