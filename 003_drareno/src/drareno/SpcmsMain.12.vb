@@ -172,7 +172,7 @@ Partial Public Class SpcmsMain
                 For j = 1 To groupnum
                     ' The entrant name and group are embedded with single quotes doubled, so an
                     ' apostrophe does not end the SQL literal.
-                    selectcomm = "SELECT * from 项目成绩 where  Unitname='" & Replace(CStr(sportgroup.Tables("myinfo").Rows(i).Item(0)), "'", "''") & "' AND report='" & Replace(gensuigs, "'", "''") & "' AND item" & vbCr & j
+                    selectcomm = "SELECT * from 项目成绩 where  Unitname='" & Replace(CStr(sportgroup.Tables("myinfo").Rows(i).Item(0)), "'", "''") & "' AND report='" & Replace(gensuigs, "'", "''") & "' AND item=" & j
                     gensuigamename = Get_ItemCJGS(sportgroup.Tables("myinfo").Rows(i).Item(0), gensuigs)
                     MySqlDataAdapter = New OleDb.OleDbDataAdapter(selectcomm, OpenFileConnection)
                     MySqlDataAdapter.Fill(sportgroup, "mydetail")
@@ -348,6 +348,8 @@ Partial Public Class SpcmsMain
             Grid1.Selection.Borders(EdgeEnum.InsideHorizontal) = LineStyleEnum.Thin
             Grid1.Selection.Borders(EdgeEnum.InsideVertical) = LineStyleEnum.Thin
 
+        Else
+            OpenFileConnection.Close()
         End If
 
     End Sub
