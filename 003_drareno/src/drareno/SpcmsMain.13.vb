@@ -21,9 +21,12 @@ Partial Public Class SpcmsMain
         DS = New DataSet
         Dim strunthis = "SELECT 成绩 FROM " & Iname & "_" & Gname & ""
         DC.Open()
-        DA = New OleDbDataAdapter(strunthis, DC)
-        DA.Fill(DS, "t")
-        DC.Close()
+        Try
+            DA = New OleDbDataAdapter(strunthis, DC)
+            DA.Fill(DS, "t")
+        Finally
+            DC.Close()
+        End Try
         getallcjnum = DS.Tables("t").Rows.Count '总记录数
         DS.Dispose()
         DA.Dispose()
@@ -149,6 +152,7 @@ Partial Public Class SpcmsMain
                         preSex = ""
                     Else
                         preCategory = DS.Tables("ItemList").Rows(i)(4)
+                        preSex = ""
                         If Not IsDBNull(DS.Tables("ItemList").Rows(i)(6)) Then
                             preSex = DS.Tables("ItemList").Rows(i)(6)
                         End If
@@ -183,7 +187,7 @@ Partial Public Class SpcmsMain
                     End If
 
                     If preSex <> curSex Then
-                        .Cell(currow, 2).Alignment = CType(8, AlignmentEnum)
+                        .Cell(startrows, 2).Alignment = CType(8, AlignmentEnum)
                         ' A one-row run is not merged. A run starts on the row after the previous
                         ' run ended.
                         If Not (startrows = stoprows) Then
@@ -196,7 +200,7 @@ Partial Public Class SpcmsMain
 
 
                     If preCategory <> curCategory Then
-                        .Cell(currow, 1).Alignment = CType(8, AlignmentEnum)
+                        .Cell(catStartRows, 1).Alignment = CType(8, AlignmentEnum)
                         If Not (catStartRows = catStopRows) Then
                             Grid1.Range(catStartRows, 1, catStopRows, 1).Merge()
 
@@ -249,20 +253,19 @@ Partial Public Class SpcmsMain
             ToolStripButtonToExcel.Enabled = True
             StatusStrip.Items(0).Text = "插入一份空白赛程表"
 
-            ' When check_num() is false the dialog is not shown, and its DialogResult from any
-            ' earlier showing decides whether the chain continues. The same applies to
-            ' SetItemGroup below.
+            Dim numResult As Windows.Forms.DialogResult = Windows.Forms.DialogResult.None
             If check_num() Then
-                SetNumForm.ShowDialog()
+                numResult = SetNumForm.ShowDialog()
             End If
-            If SetNumForm.DialogResult = Windows.Forms.DialogResult.OK Then
+            If numResult = Windows.Forms.DialogResult.OK Then
 
                 Dim nametest As String = ""
+                Dim groupResult As Windows.Forms.DialogResult = Windows.Forms.DialogResult.None
                 If isnull_Result(nametest) Then
 
-                    SetItemGroup.ShowDialog()
+                    groupResult = SetItemGroup.ShowDialog()
                 End If
-                If SetItemGroup.DialogResult = Windows.Forms.DialogResult.OK Then
+                If groupResult = Windows.Forms.DialogResult.OK Then
                     time_view.ShowDialog()
                     If time_view.DialogResult = Windows.Forms.DialogResult.OK Then
                         Dim sname As String
