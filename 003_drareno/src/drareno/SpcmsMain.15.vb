@@ -69,8 +69,11 @@ Partial Public Class SpcmsMain
             myDataAdapter = New OleDbDataAdapter(selectCommand)
             ' The DataTable is always named after NowTable, even when the query reads
             ' Sample_testing or 综合项目样品. SetDataBinding below finds it by that same name.
-            myDataAdapter.Fill(myDataSet, NowTable)
-            sqlcon.Close()
+            Try
+                myDataAdapter.Fill(myDataSet, NowTable)
+            Finally
+                sqlcon.Close()
+            End Try
             Grid1.AllowUserSort = True
             Grid1.DisplayFocusRect = True
             Grid1.ExtendLastCol = True
@@ -254,8 +257,11 @@ Partial Public Class SpcmsMain
                 Else
                     ConnectionBasic.Open()
                     DataAdapterBasic = New OleDbDataAdapter("select * from 赛华用户", ConnectionBasic)
-                    DataAdapterBasic.Fill(DataSetBasic, "赛华用户")
-                    ConnectionBasic.Close()
+                    Try
+                        DataAdapterBasic.Fill(DataSetBasic, "赛华用户")
+                    Finally
+                        ConnectionBasic.Close()
+                    End Try
                     ConnectionBasic = Nothing
 
                     ' Loading this view empties the group filter list.
@@ -346,7 +352,12 @@ Partial Public Class SpcmsMain
                         Dim DataSetperiod As New DataSet
                         Connectionperiod.Open()
                         Dim DataAdapterperiod As New OleDbDataAdapter("select * from 监测计划", Connectionperiod)
-                        DataAdapterperiod.Fill(DataSetperiod, "监测计划")
+                        Try
+                            DataAdapterperiod.Fill(DataSetperiod, "监测计划")
+                        Catch
+                            Connectionperiod.Close()
+                            Throw
+                        End Try
 
                         ' An empty 监测计划 table aborts the whole load. It shows the message, closes
                         ' this connection, runs Rwin and SUBFZGL, and exits before the final
