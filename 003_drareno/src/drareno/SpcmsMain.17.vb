@@ -189,6 +189,7 @@ Partial Public Class SpcmsMain
         dim myCommand As OleDbCommand
         dim sqlstr as string ="select ID," & nametitle & "," & typesTitle & " from " & FzglTable & " where " & TimecostsTitle  & " is null"
         myConnection.Open()
+    Try
     	myAdapter = new OleDbDataAdapter(sqlstr,myConnection)
       	myAdapter.Fill(mydataset,"mystring")     
       	i = mydataset.Tables("mystring").Rows.Count
@@ -208,6 +209,7 @@ Partial Public Class SpcmsMain
 			   Dim types_1 As String = mydataset.Tables("mystring").Rows(k).Item(2)
 			   Dim index_1 as integer = mydataset.Tables("mystring").Rows(k).Item(0)
       	       sqlstr ="Update " & ModuleMain.FzglTable & " set " &TimecostsTitle  & " = " &gettimecost(names_1,types_1)& " where ID=" & index_1
+      	       myCommand.Dispose()
       	       myCommand = new OleDbCommand(sqlstr, myConnection)
                myCommand.ExecuteNonQuery
              next
@@ -217,7 +219,9 @@ Partial Public Class SpcmsMain
     End If
     myAdapter.Dispose()
     mydataset.Dispose()
+    Finally
     myConnection.Close()
+    End Try
     End sub 
 	Private Sub LinkLabel4_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel4.LinkClicked
 		Rwin
@@ -294,7 +298,7 @@ Partial Public Class SpcmsMain
 		Dim DbExcelFile As string
 		Dim myDialog As New SaveFileDialog
 		' Column 0 is hidden so it is not written to the Excel file. It is set back to width 20
-		' only on the registered path.
+		' when the method ends.
 		Grid1.Column(0).Width = 0
 		myDialog.InitialDirectory = System.IO.Directory.GetCurrentDirectory()
 		myDialog.Filter = excel_filter1
@@ -318,6 +322,7 @@ Partial Public Class SpcmsMain
 				Shell(excel_version, AppWinStyle.MinimizedFocus)
 			End If
 		End if
+		Grid1.Column(0).Width = 20
 	End Sub
 	
     Private Sub LinkLabel9_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel9.LinkClicked
@@ -400,6 +405,7 @@ Partial Public Class SpcmsMain
 	  Dim myDataset As New DataSet
 	  myConnection.Open()
 	  myAdapter = new OleDbDataAdapter(SqlStr, myConnection)
+	  Try
 	  myAdapter.Fill(myDataSet, "mystring")
 	  aCount	= myDataSet.Tables("mystring").Rows.Count()
 	  If aCount >= 1 Then 
@@ -412,13 +418,14 @@ Partial Public Class SpcmsMain
 			   Return True
 			 End If 
 	  Else
-	    	 ' count(*) always returns one row, so this branch returns True whenever the query
-	    	 ' succeeds.
+	    	 ' count(*) returns one row holding the number of events, which is read as the
+	    	 ' count.
 	    	 SqlStr =  "SELECT count(*) FROM " & FzglTable
 	    	 myDataSet.Clear()
+             myAdapter.Dispose()
              myAdapter = new OleDbDataAdapter(SqlStr, myConnection)
-   			 myAdapter.Fill(myDataSet, "mystring")
-			 aCount	= myDataSet.Tables("mystring").Rows.Count()
+   			 myAdapter.Fill(myDataSet, "mycount")
+			 aCount	= myDataSet.Tables("mycount").Rows(0).Item(0)
 	   	If aCount <1 Then 
 	   		MsgBox(ex34, MsgBoxStyle.Information , Msg_sTitle)
 	   		Return false
@@ -426,16 +433,21 @@ Partial Public Class SpcmsMain
 	   	  return true
 	   end if
 	  End If
+	  Finally
+	  myAdapter.Dispose()
+	  myDataset.Dispose()
+	  myConnection.Close()
+	  End Try
  end function
 	private Sub LinkLabel15_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles LinkLabel15.LinkClicked
 		showlabel(3)
 		Dim fieldEmp As String = "Select *  from " & GroupsTable
 		dim ematype as integer 
-		If isnull_Result(fieldEMp) Then SetItemGroup.ShowDialog()
+		Dim groupResult As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+		If isnull_Result(fieldEMp) Then groupResult = SetItemGroup.ShowDialog()
 		
-		' The dialog result is read even when the groups query did not open the dialog, so it
-		' reflects the last time SetItemGroup was shown. 6 is Yes.
-		If Not errproess And SetItemGroup.DialogResult = System.Windows.Forms.DialogResult.OK Then
+		' 6 is Yes.
+		If Not errproess And groupResult = System.Windows.Forms.DialogResult.OK Then
 			ematype = MsgBox(ex35 , MsgBoxStyle.Question + MsgBoxStyle.YesNo , Msg_sTitle)
 			If ematype = 6 Then     time_view.ShowDialog()
 		End If
