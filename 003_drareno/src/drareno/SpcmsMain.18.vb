@@ -156,6 +156,7 @@ Partial Public Class SpcmsMain
             GR_F_FindAS.RadioSel.Checked = True
         End If
         GR_F_FindAS.ShowDialog()
+        GR_F_FindAS.Dispose()
     End Sub
     Private Sub findToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles findToolStripMenuItem.Click
         Call FindAser()
