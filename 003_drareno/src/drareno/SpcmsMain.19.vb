@@ -321,8 +321,9 @@ Partial Public Class SpcmsMain
     Private Sub Label32_Click(sender As Object, e As EventArgs) Handles Label_22.Click
         Dim SQL As String = "select * from rST_Group"
         ' The group dialog opens only when isnull_Result reports true for the group table query.
-        If isnull_Result(SQL) Then SetItemGroup.ShowDialog()
-        If Not errproess And SetItemGroup.DialogResult = DialogResult.OK Then
+        Dim groupResult As System.Windows.Forms.DialogResult = System.Windows.Forms.DialogResult.None
+        If isnull_Result(SQL) Then groupResult = SetItemGroup.ShowDialog()
+        If Not errproess And groupResult = System.Windows.Forms.DialogResult.OK Then
             Dim YorN As Integer = MsgBox("环境设置为男女一组：需要重新制谱（共享浏览报名文件数据）吗？", MsgBoxStyle.YesNo + MsgBoxStyle.Question, msgboxstart)
             ' 6 is the Yes result of MsgBox.
             If YorN = 6 Then
