@@ -29,14 +29,16 @@ Partial Public Class ItemCheck
         Dim itemconnect As New OleDbConnection(linkstr)
         Dim item_ds As New DataSet
         itemconnect.Open()
-
+        Try
         Dim itemda As New OleDbDataAdapter("select * from Tables where TableName=?", itemconnect)
         ' OLE DB binds "?" by position, so the parameter name plays no part in matching.
         itemda.SelectCommand.Parameters.AddWithValue("TableName", Nitem)
         itemda.Fill(item_ds, "Tables")
         itemlen = item_ds.Tables("Tables").Rows.Count
+        Finally
         ' The DataSet keeps the rows after the connection closes.
         itemconnect.Close()
+        End Try
 
         ' Needs at least one matching row or this throws; only the first row is read, and columns
         ' 2 to 5 must hold strings.
