@@ -51,7 +51,7 @@ Partial Public Class netserver
             ItemLQMC = ds.Tables("app").Rows(0).Item(0)
             ds.Clear()
         Else
-            Dim GName As String = Strings.Left(ItemName, InStr(SplitString(1), "vs") - 1)
+            Dim GName As String = If(InStr(SplitString(1), "vs") > 0, Strings.Left(SplitString(1), InStr(SplitString(1), "vs") - 1), SplitString(1))
             Dim GName1 As String = Strings.Right(ItemName, Len(ItemName) - InStr(ItemName, "vs"))
             Adp = New OleDbDataAdapter("Select ScheduleID from Game_Schedule where Schedule='" & Replace(GName, "'", "''") & "' and Gname='" & Replace(SplitString(0), "'", "''") & "'", cn)
             Adp.Fill(ds, "app")
@@ -61,6 +61,7 @@ Partial Public Class netserver
             End If
             ds.Clear()
         End If
+        cn.Close()
 
         ' This must run after ItemLQMC is assigned, because getJZ reads it in its LQMC filter.
         sitem2 = getJZ(SplitString(0), SplitString(1), SplitString(2))

@@ -98,8 +98,8 @@ Partial Public Class netserver
             ItemLQMC = ds.Tables("shuju").Rows(0).Item(0)
             ds.Clear()
         Else
-            ' If the string given to InStr has no "_", the length is -1 and Left throws.
-            itemTable = Microsoft.VisualBasic.Left(ItemName, InStr(ms(1), "_", CompareMethod.Binary) - 1)
+            ' When the item has no "_", the whole item is the table name.
+            itemTable = If(InStr(ms(1), "_", CompareMethod.Binary) > 0, Microsoft.VisualBasic.Left(ms(1), InStr(ms(1), "_", CompareMethod.Binary) - 1), ms(1))
             itemnum = Microsoft.VisualBasic.Right(ItemName, Microsoft.VisualBasic.Len(ItemName) - InStr(ItemName, "_", CompareMethod.Binary))
             dataadapter = New OleDbDataAdapter("select * from " + tableIdentifier(accesscon, itemTable) + " where number=?", accesscon)
             dataadapter.SelectCommand.Parameters.AddWithValue("number", ms(0))
@@ -110,6 +110,7 @@ Partial Public Class netserver
             End If
             ds.Clear()
         End If
+        accesscon.Close()
         loadgameCg = MorServer.getcj(ms(0), ms(1), ms(2))
         ' An empty result is answered with the fixed code "10JRC201".
         If loadgameCg = "" Then
