@@ -33,6 +33,7 @@ Public Class Unit_pastern
             unit2 = Grid1.Cell(i, 2).Text
             thisconn = New OleDbConnection("Provider=Microsoft.jet.oledb.4.0;Data Source=" & OpenFileName)
             thisconn.Open()
+            Try
             ' Checking for an existing row first keeps one "part" row per unit, so a second
             ' confirm updates instead of inserting again.
             sql = "select part from part where unit=?"
@@ -66,7 +67,9 @@ Public Class Unit_pastern
                 xcmd.Parameters.AddWithValue("@unit", unit1)
                 xcmd.ExecuteNonQuery()
             End If
+            Finally
             thisconn.Close()
+            End Try
         Next i
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

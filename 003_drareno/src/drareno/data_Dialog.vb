@@ -60,9 +60,12 @@ Public Class data_Dialog
         myDataSet1 = New DataSet()
         ' The DataTable is always named "team", whatever table_name is; binding and saving look it
         ' up by that name.
-        myDataAdapter1.Fill(myDataSet1, "team")
+        Try
+            myDataAdapter1.Fill(myDataSet1, "team")
+        Finally
+            olecon.Close()
+        End Try
 
-        olecon.Close()
         Grid_referee.AllowUserSort = True
         Grid_referee.DisplayFocusRect = False ' Make the cursor invisible.
         Grid_referee.ExtendLastCol = True
