@@ -511,12 +511,11 @@ Partial Public Class SpcmsMain
         UnitName = ""
         AllUnits = ""
         For i = 0 To m_ds.Tables(ConvertString(1806)).Rows.Count - 1
-            ' A NULL in the first column leaves UnitName holding the previous row's text, which is
-            ' appended again.
+            ' A NULL in the first column adds nothing.
             If Not IsDBNull(m_ds.Tables(ConvertString(1806)).Rows(i).Item(0)) Then
                 UnitName = m_ds.Tables(ConvertString(1806)).Rows(i).Item(0) & ConvertString(55026)
+                AllUnits = AllUnits & UnitName
             End If
-            AllUnits = AllUnits & UnitName
         Next
 
         If AllUnits = "" Then
@@ -548,6 +547,7 @@ Partial Public Class SpcmsMain
         Dim objDataAdaptor As OleDbDataAdapter
         Dim ItemName As String
         myConnection.Open()
+        Try
 
         ' Quotes are doubled for the same reason as in all_unit.
         objDataAdaptor = New OleDbDataAdapter(ConvertString(2484) & Replace(groupname, "'", "''") & ConvertString(55094), myConnection)
@@ -557,13 +557,11 @@ Partial Public Class SpcmsMain
         AllName = ""
         For i = 0 To m_ds.Tables(ConvertString(1806)).Rows.Count - 1
 
-            ' As in all_unit, a NULL row repeats the previous item name.
+            ' As in all_unit, a NULL row adds nothing.
             If Not IsDBNull(m_ds.Tables(ConvertString(1806)).Rows(i).Item(0)) Then
                 ItemName = m_ds.Tables(ConvertString(1806)).Rows(i).Item(0) & ConvertString(55026)
+                AllName = AllName & ItemName
             End If
-
-
-            AllName = AllName & ItemName
         Next
 
         If AllName = "" Then
@@ -573,7 +571,9 @@ Partial Public Class SpcmsMain
             AllName = AllName.Replace(ConvertString(55086), ConvertString(55080))
         End If
 
-        myConnection.Close()
+        Finally
+            myConnection.Close()
+        End Try
         myConnection = Nothing
 
         Return AllName

@@ -41,9 +41,8 @@ Public Class unlock
                 r = New Random(num)
             End If
 
-            ' Next(61) gives 0 to 60, so index runs 1 to 61; arr holds 62 entries, so index stays
-            ' in range.
-            Dim index As Integer = r.Next(61) + 1
+            ' Next(arr.Length) gives 0 to arr's last index.
+            Dim index As Integer = r.Next(arr.Length)
 
             If index > arr.Length - 1 Then
                 index = arr.Length - 1
@@ -106,6 +105,8 @@ Public Class unlock
 
 
         Grp.Dispose()
+        textFont.Dispose()
+        myBrush.Dispose()
         theImage.Dispose()
     End Sub
 
