@@ -33,14 +33,6 @@ Partial Public Class Itemprocess
                         End If
                     End If
                 End If
-                objCon.Open()
-                Try
-                    Dim cmd1 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
-                    cmd1.ExecuteNonQuery()
-                    cmd1 = Nothing
-                Finally
-                    objCon.Close()
-                End Try
             End If
         ElseIf ItemType = EncodedText.StringTable.GetText(6494) Then
             If Trim(Grid1.Cell(i_r, 4).Text) <> "" And Trim(Grid1.Cell(i_r, 5).Text) <> EncodedText.StringTable.GetText(135710) Then
@@ -51,14 +43,6 @@ Partial Public Class Itemprocess
                     s = get_cj_num(Trim(Grid1.Cell(i_r, 5).Text))
                     strSQL1 = EncodedText.StringTable.GetText(174030) & s & EncodedText.StringTable.GetText(174100) & tx & EncodedText.StringTable.GetText(51944) & ItemName & EncodedText.StringTable.GetText(5922) & GroupName & EncodedText.StringTable.GetText(5960) & ItemSequence & EncodedText.StringTable.GetText(700)
                 End If
-                objCon.Open()
-                Try
-                    Dim cmd3 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
-                    cmd3.ExecuteNonQuery()
-                    cmd3 = Nothing
-                Finally
-                    objCon.Close()
-                End Try
             End If
         ElseIf ItemType = EncodedText.StringTable.GetText(6506) Or ItemType = EncodedText.StringTable.GetText(6518) Then
             If Trim(Grid1.Cell(i_r, 2).Text) <> "" And Trim(Grid1.Cell(i_r, 5).Text) <> EncodedText.StringTable.GetText(135710) Then
@@ -69,15 +53,18 @@ Partial Public Class Itemprocess
                     s = get_cj_num(Trim(Grid1.Cell(i_r, 5).Text))
                     strSQL1 = EncodedText.StringTable.GetText(174030) & s & EncodedText.StringTable.GetText(160196) & tx & EncodedText.StringTable.GetText(51944) & ItemName & EncodedText.StringTable.GetText(5922) & GroupName & EncodedText.StringTable.GetText(5960) & ItemSequence & EncodedText.StringTable.GetText(700)
                 End If
-                objCon.Open()
-                Try
-                    Dim cmd4 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
-                    cmd4.ExecuteNonQuery()
-                    cmd4 = Nothing
-                Finally
-                    objCon.Close()
-                End Try
             End If
+        End If
+        ' Each branch above builds at most one statement, which is run here.
+        If strSQL1 <> "" Then
+            objCon.Open()
+            Try
+                Dim cmd1 As OleDb.OleDbCommand = New OleDb.OleDbCommand(strSQL1, objCon)
+                cmd1.ExecuteNonQuery()
+                cmd1 = Nothing
+            Finally
+                objCon.Close()
+            End Try
         End If
     End Sub
 
