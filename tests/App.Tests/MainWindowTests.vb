@@ -220,6 +220,42 @@ Public Class MainWindowTests
         Assert.Equal("02", Rows(file, "select id from unit").Cast(Of DataRow)().Single()(0))
     End Sub
 
+    ' Units grid: a unit renamed to the name of another unit is refused and keeps its own name.
+    <Fact>
+    Public Sub UnitRenamedToAnotherUnitsNameKeepsItsName()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into unit (id, unitname) values ('01', '一中')")
+        Exec(file, "insert into unit (id, unitname) values ('02', '二中')")
+        Exec(file, "insert into UnitData (ucode, UnitName) values ('1', '一中')")
+        ModuleMain.ProUnitItem = False
+        Try
+            m.FormUNLock()
+            m.dwglToolStripMenuItem.PerformClick()
+            m.Grid1.Cell(1, 3).SetFocus()
+            Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+            m.Grid1.Cell(1, 3).Text = "二中"
+            FormDriver.Said.Clear()
+            Answering(DialogResult.No, Sub() m.Grid1.Cell(2, 3).SetFocus())
+        Finally
+            ModuleMain.ProUnitItem = True
+        End Try
+        Assert.Contains("本表格已存在此人", FormDriver.Said)
+        Assert.Equal("一中", m.Grid1.Cell(1, 3).Text)
+    End Sub
+
+    ' With units kept per group, a unit renamed in one group keeps its name in the other group's entries.
+    <Fact>
+    Public Sub UnitRenamedInAGroupKeepsItsNameInTheOthers()
+        Dim m = Main()
+        Dim file = NewMeet()
+        Exec(file, "insert into ItemData (Ucode, UNAME, gname) values ('一中', '一中', '甲组')")
+        Exec(file, "insert into ItemData (Ucode, UNAME, gname) values ('一中', '一中', '乙组')")
+        Run(m, "replace_Unit_TABLE", "一中", "实验一中", "甲组")
+        Assert.Equal("实验一中", Rows(file, "select Ucode from ItemData where gname = '甲组'")(0)(0))
+        Assert.Equal("一中", Rows(file, "select Ucode from ItemData where gname = '乙组'")(0)(0))
+    End Sub
+
     ' Add button on the units view: the unit dialog follows the last code shown, and the unit it adds
     ' shows in the view, once in unit and once in dw.
     <Fact>

@@ -259,6 +259,7 @@ Partial Public Class SpcmsMain
                                             Grid1.Cell(rows, 9).Text = sc
                                             savegrid1(False)
                                         End If
+                                        edit_scname.Dispose()
                                     Else
                                         ' Declining the prompt restores the old unit without
                                         ' saving.
@@ -305,30 +306,30 @@ Partial Public Class SpcmsMain
                                 ' names are both non-empty and differ.
                                 If uname <> uname_u And uname_u <> "" And uname <> "" Then
                                     ' With ProUnitItem set, a name counts as a duplicate only if
-                                    ' it appears in column 4 of another row with the same column 7
-                                    ' value. Otherwise, any other row with that name in column 4
+                                    ' it appears in column 3 of another row with the same column 7
+                                    ' value. Otherwise, any other row with that name in column 3
                                     ' counts.
                                     If ProUnitItem Then
                                         Dim i As Integer
                                         For i = rows - 1 To 1 Step -1
-                                            If Grid1.Cell(i, 4).Text = uname_u And Grid1.Cell(i, 7).Text = gname Then
+                                            If Grid1.Cell(i, 3).Text = uname_u And Grid1.Cell(i, 7).Text = gname Then
                                                 chongfu = True
                                             End If
                                         Next
                                         For i = rows + 1 To Grid1.Rows - 1
-                                            If Grid1.Cell(i, 4).Text = uname_u And Grid1.Cell(i, 7).Text = gname Then
+                                            If Grid1.Cell(i, 3).Text = uname_u And Grid1.Cell(i, 7).Text = gname Then
                                                 chongfu = True
                                             End If
                                         Next
                                     Else
                                         Dim i As Integer
                                         For i = rows - 1 To 1 Step -1
-                                            If Grid1.Cell(i, 4).Text = uname_u Then
+                                            If Grid1.Cell(i, 3).Text = uname_u Then
                                                 chongfu = True
                                             End If
                                         Next
                                         For i = rows + 1 To Grid1.Rows - 1
-                                            If Grid1.Cell(i, 4).Text = uname_u Then
+                                            If Grid1.Cell(i, 3).Text = uname_u Then
                                                 chongfu = True
                                             End If
                                         Next
