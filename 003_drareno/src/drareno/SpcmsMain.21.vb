@@ -84,9 +84,9 @@ Partial Public Class SpcmsMain
         cmd.ExecuteNonQuery()
 
         If ProUnitItem Then
-            ' In Jet SQL, AND binds tighter than OR, so the group filter applies only to the UNAME
-            ' test and not to the Ucode test.
-            sql = "update ItemData set Ucode=? where Ucode=? or UNAME=? and gname=?"
+            ' In Jet SQL, AND binds tighter than OR, so the OR is bracketed for the group filter to
+            ' apply to both the Ucode and the UNAME tests.
+            sql = "update ItemData set Ucode=? where (Ucode=? or UNAME=?) and gname=?"
         Else
             sql = "update ItemData set Ucode=? where Ucode=? or UNAME=?"
         End If
@@ -159,7 +159,7 @@ Partial Public Class SpcmsMain
             For j = 0 To i
                 pkid = ds.Tables("temp").Rows(j).Item("PKid")
                 Units = ds.Tables("temp").Rows(j).Item("Groups")
-                unitA = Units.Replace(old_Iname + ",", new_Iname + ",")
+                unitA = ("," + Units).Replace("," + old_Iname + ",", "," + new_Iname + ",").Substring(1)
 
                 sql = "update ItemData set Groups=? where PKid=?"
                 cmd = New OleDbCommand(sql, ADOXConnection)
@@ -183,8 +183,8 @@ Partial Public Class SpcmsMain
 
             For j = 0 To i
                 pkid = ds.Tables("temp").Rows(j).Item("PKid")
-                Units = ds.Tables("temp").Rows(j).Item("Groups")
-                unitA = Units.Replace(old_Iname + ",", new_Iname + ",")
+                Units = ds.Tables("temp").Rows(j).Item("Grade")
+                unitA = ("," + Units).Replace("," + old_Iname + ",", "," + new_Iname + ",").Substring(1)
 
                 sql = "update ItemData set Grade=? where PKid=?"
                 cmd = New OleDbCommand(sql, ADOXConnection)
@@ -225,10 +225,10 @@ Partial Public Class SpcmsMain
             ' Rows with a null ITEM3 are left unchanged.
             If Not IsDBNull(ds.Tables("temp").Rows(i).Item("ITEM3")) Then
                 pkid2 = ds.Tables("temp").Rows(i).Item("PKid")
-                ' A comma is appended so the last entry can match ",old,". For example, "X,A"
-                ' becomes "X,A,", then "X,C,", and the trim below gives "X,C".
-                ITEM3 = ds.Tables("temp").Rows(i).Item("ITEM3") & ","
-                ITEM3 = ITEM3.Replace("," + old_Iname + ",", "," + new_Iname + ",")
+                ' Commas are added at both ends so the first and last entries can match ",old,". For
+                ' example, "X,A" becomes ",X,A,", then "X,C,", and the trim below gives "X,C".
+                ITEM3 = "," & ds.Tables("temp").Rows(i).Item("ITEM3") & ","
+                ITEM3 = ITEM3.Replace("," + old_Iname + ",", "," + new_Iname + ",").Substring(1)
 
                 ' The trailing comma is removed only when the value is longer than 2 characters.
                 If ITEM3.Length > 2 And Strings.Right(ITEM3, 1) = "," Then ITEM3 = Strings.Left(ITEM3, ITEM3.Length - 1)
@@ -345,6 +345,7 @@ Partial Public Class SpcmsMain
             DataAdapter = New OleDbDataAdapter("SELECT PermanentArea FROM UnitData where ucode=?", ADOXConnection)
             DataAdapter.SelectCommand.Parameters.AddWithValue("@ucode", id)
             DataAdapter.Fill(DataSet, "unittable")
+            ADOXConnection.Close()
             Dim cu As String = ""
             If DataSet.Tables("unittable").Rows.Count > 0 Then
                 If IsDBNull(DataSet.Tables("unittable").Rows(0).Item("PermanentArea")) Then
