@@ -1,10 +1,15 @@
-' Stands in for the ADODB COM library (Connection, Recordset, Fields, Field, SchemaEnum): a schema rowset of the tables in the SQLite file, read through the Jet stand-in (stubs/Jet).
+' Stands in for the ADODB COM library (Connection, Recordset, Fields, Field, SchemaEnum, ObjectStateEnum): a schema rowset of the tables in the SQLite file, read through the Jet stand-in (stubs/Jet).
 Imports System.Data.OleDb
 
 Namespace Global.ADODB
 
     Public Enum SchemaEnum
         adSchemaTables = 20
+    End Enum
+
+    Public Enum ObjectStateEnum
+        adStateClosed = 0
+        adStateOpen = 1
     End Enum
 
     Public Class Connection
@@ -25,6 +30,12 @@ Namespace Global.ADODB
             _conn.Close()
             _conn = Nothing
         End Sub
+
+        Public ReadOnly Property State As Integer
+            Get
+                Return If(_conn IsNot Nothing AndAlso _conn.State = ConnectionState.Open, ObjectStateEnum.adStateOpen, ObjectStateEnum.adStateClosed)
+            End Get
+        End Property
     End Class
 
     Public Class Recordset

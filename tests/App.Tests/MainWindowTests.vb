@@ -84,6 +84,14 @@ Public Class MainWindowTests
         Dim ini = Shipped("sportinfo20.ini")
         Try
             OpenCloseReopen(m, file)
+            ' A meet from before jimforexcel and itemprop gets them on its first open, and opens again later.
+            Dim older = NewMeet()
+            Exec(older, "drop table jimforexcel")
+            Exec(older, "drop table itemprop")
+            OpenCloseReopen(m, older)
+            m.CloseDb.PerformClick()
+            Answering(DialogResult.OK, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(New ToolStripMenuItem(older))))
+            Assert.Equal(older, ModuleMain.OpenFileName)
         Finally
             IO.File.Delete(ini)
         End Try

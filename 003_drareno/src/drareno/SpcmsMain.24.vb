@@ -267,41 +267,47 @@ Partial Public Class SpcmsMain
                                     dbCMD.Dispose()
                                 End If
                                 ds.Clear()
-                                ' The reads of jimforexcel and itemprop and the seating update all
-                                ' expect those tables to exist. They run before the table scan
-                                ' that creates missing tables, so a file lacking one of them ends
-                                ' in the Catch below.
-                                adpt = New OleDbDataAdapter("select * from jimforexcel", cnn)
-                                adpt.Fill(ds, "jimforexcel")
-                                a = ds.Tables("jimforexcel").Columns.Count
-                                ' A jimforexcel with fewer than 19 columns gets CharOps.
-                                If a < 19 Then
-                                    SQL25 = "alter table jimforexcel add column CharOps Bit"
-                                    dbCMD = New OleDbCommand(SQL25, cnn)
+                                ' The reads of jimforexcel and itemprop and the seating update each
+                                ' run only when that table exists. A missing table is created by
+                                ' the table scan below.
+                                If TableExists(cnn, "jimforexcel") Then
+                                    adpt = New OleDbDataAdapter("select * from jimforexcel", cnn)
+                                    adpt.Fill(ds, "jimforexcel")
+                                    a = ds.Tables("jimforexcel").Columns.Count
+                                    ' A jimforexcel without CharOps gets it.
+                                    If Not ds.Tables("jimforexcel").Columns.Contains("CharOps") Then
+                                        SQL25 = "alter table jimforexcel add column CharOps Bit"
+                                        dbCMD = New OleDbCommand(SQL25, cnn)
+                                        dbCMD.ExecuteNonQuery()
+                                        dbCMD.Dispose()
+                                    End If
+                                End If
+                                ds.Clear()
+                                ' Runs on every open that finds seating and resets the flag on
+                                ' every seating row. Jet stores false as 0 in the INTEGER column
+                                ' created below.
+                                If TableExists(cnn, "seating") Then
+                                    SQL25 = "update seating set Faceregaeld = false"
                                     dbCMD = New OleDbCommand(SQL25, cnn)
                                     dbCMD.ExecuteNonQuery()
                                     dbCMD.Dispose()
                                 End If
-                                ds.Clear()
-                                ' Runs on every open and resets the flag on every seating row. Jet
-                                ' stores false as 0 in the INTEGER column created below.
-                                SQL25 = "update seating set Faceregaeld = false"
-                                dbCMD = New OleDbCommand(SQL25, cnn)
-                                dbCMD.ExecuteNonQuery()
-                                dbCMD.Dispose()
 
-                                adpt = New OleDbDataAdapter("select * from itemprop order by 项目类别, 项目序号, 项目名称", cnn)
-                                adpt.Fill(ds, "itemprop")
+                                a = -1
+                                If TableExists(cnn, "itemprop") Then
+                                    adpt = New OleDbDataAdapter("select * from itemprop order by 项目类别, 项目序号, 项目名称", cnn)
+                                    adpt.Fill(ds, "itemprop")
+                                    a = ds.Tables("itemprop").Rows.Count - 1
+                                End If
                                 ' cnn is closed here so the ADODB connection below opens the file
                                 ' on its own.
                                 cnn.Close()
-                                a = ds.Tables("itemprop").Rows.Count - 1
                                 ItemName_LF = SYSItemName_LF
                                 ' a is the last row index, so the first item's prefix is checked
-                                ' only when itemprop has at least two rows. With one row a = 0,
+                                ' whenever itemprop has at least one row. With no rows a = -1,
                                 ' and ItemName_LF keeps SYSItemName_LF. The INI value read earlier
                                 ' is always replaced here.
-                                If a > 0 Then
+                                If a >= 0 Then
                                     ' Takes the first two characters of column 0 in the first row
                                     ' of the sorted result, so the ORDER BY decides which item is
                                     ' tested.
@@ -430,7 +436,7 @@ Partial Public Class SpcmsMain
 
                                 If exists4 = False Then  '预留给以后新建表
                                     cnn.Open()
-                                    SQL25 = "CREATE TABLE itemprop (NNNN1 TEXT(5) ,"
+                                    SQL25 = "CREATE TABLE itemprop (项目类别 TEXT(50), 项目序号 TEXT(50), 项目名称 TEXT(50), NNNN1 TEXT(5) ,"
                                     SQL25 = SQL25 & " IID TEXT(20) ,"
                                     SQL25 = SQL25 & " INME TEXT(50) ,"
                                     SQL25 = SQL25 & " ILTM TEXT(10) ,"
@@ -508,16 +514,16 @@ Partial Public Class SpcmsMain
                                     dbCMD.ExecuteNonQuery()
                                     SQL25 = ""
                                     dbCMD = New OleDbCommand(SQL25, cnn)
-                                    dbCMD.ExecuteNonQuery()
+                                    If SQL25 <> "" Then dbCMD.ExecuteNonQuery()
                                     SQL25 = ""
                                     dbCMD = New OleDbCommand(SQL25, cnn)
-                                    dbCMD.ExecuteNonQuery()
+                                    If SQL25 <> "" Then dbCMD.ExecuteNonQuery()
                                     SQL25 = ""
                                     dbCMD = New OleDbCommand(SQL25, cnn)
-                                    dbCMD.ExecuteNonQuery()
+                                    If SQL25 <> "" Then dbCMD.ExecuteNonQuery()
                                     SQL25 = ""
                                     dbCMD = New OleDbCommand(SQL25, cnn)
-                                    dbCMD.ExecuteNonQuery()
+                                    If SQL25 <> "" Then dbCMD.ExecuteNonQuery()
                                     dbCMD.Dispose()
                                     cnn.Close()
                                 End If
@@ -552,6 +558,8 @@ Partial Public Class SpcmsMain
             Catch e As Exception
                 ' Any exception closes the file from the program's side and locks the form.
                 ' Columns and tables already added to the database are not removed.
+                If cnn IsNot Nothing Then cnn.Close()
+                If ado_conn IsNot Nothing AndAlso ado_conn.State <> ADODB.ObjectStateEnum.adStateClosed Then ado_conn.Close()
                 OpenFileName = ""
                 FormLock()
                 MsgBox(XML_Read(21888), MsgBoxStyle.Critical, XML_Read(20044))
@@ -559,6 +567,11 @@ Partial Public Class SpcmsMain
         End If
 
     End Sub
+
+    Private Function TableExists(ByVal conn As OleDbConnection, ByVal tableName As String) As Boolean
+        Dim schema As DataTable = conn.GetOleDbSchemaTable(OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, tableName, "TABLE"})
+        Return schema.Rows.Count > 0
+    End Function
 
 End Class
 End Namespace
