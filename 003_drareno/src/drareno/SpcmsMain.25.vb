@@ -88,11 +88,12 @@ Partial Public Class SpcmsMain
 
 #Region "运动员"
     Private Sub ComboBox2_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
+        Dim myconn As OleDbConnection = Nothing
         Try
             If ComboBox2.Text = DecToStr(21970) Then
 
             Else
-                Dim myconn As New OleDbConnection(DecToStr(1444) & OpenFileName)
+                myconn = New OleDbConnection(DecToStr(1444) & OpenFileName)
                 Dim mydatau As New DataSet
                 myconn.Open()
                 Dim myda As New OleDbDataAdapter(DecToStr(2826) & Trim(ComboBox2.Text) & DecToStr(53744), myconn)
@@ -112,6 +113,7 @@ Partial Public Class SpcmsMain
                 myconn = Nothing
             End If
         Catch ex As Exception
+            If myconn IsNot Nothing Then myconn.Close()
             MsgBox(DecToStr(21982) & Err.Number & DecToStr(21994), MsgBoxStyle.Critical, DecToStr(376))
         End Try
     End Sub
@@ -119,6 +121,7 @@ Partial Public Class SpcmsMain
     Private Sub ComboBox3_SelectedIndexChanged(sender As Object, e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
         Dim myconn As New OleDbConnection(DecToStr(1444) & OpenFileName)
         Dim mydatau As New DataSet
+        Try
         myconn.Open()
         Dim myda As New OleDbDataAdapter(DecToStr(2826) & Trim(ComboBox3.Text) & DecToStr(53744), myconn)
         myda.Fill(mydatau, DecToStr(1806))
@@ -135,6 +138,10 @@ Partial Public Class SpcmsMain
         Next
         myconn.Close()
         myconn = Nothing
+        Catch ex As Exception
+            myconn.Close()
+            MsgBox(DecToStr(21982) & Err.Number & DecToStr(21994), MsgBoxStyle.Critical, DecToStr(376))
+        End Try
     End Sub
 #End Region
 
