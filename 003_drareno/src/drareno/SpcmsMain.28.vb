@@ -94,10 +94,10 @@ Partial Public Class SpcmsMain
         If gr = "" Then
             all_groupnames = "选择代表队"
         Else
-            ' Here only the final "|" is dropped and the "Orders" suffix stays. For example,
-            ' "A<bg>|B<mgsbg>|" becomes "A<bg>|B<mgsbg>Orders".
+            ' Here the final "|" is dropped together with the "Orders" suffix. For example,
+            ' "A<bg>|B<mgsbg>|" becomes "A<bg>|B<mgsbg>".
             all_groupnames = gr & "Orders"
-            all_groupnames = all_groupnames.Replace("|Orders", "Orders")
+            all_groupnames = all_groupnames.Replace("|Orders", "")
         End If
         conn.Close()
         conn = Nothing
