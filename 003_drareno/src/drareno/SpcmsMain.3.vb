@@ -64,13 +64,14 @@ Partial Public Class SpcmsMain
         nNew = Val(GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(538)))
         strMenu = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & nNew)
         nCount = 0
+        intThisNdx = MaxRFiles + 1
         ' Each pass advances before comparing, so after MaxRFiles passes every slot has been
         ' checked, with the head slot checked last.
         While nCount < MaxRFiles
             nNew = IIf(nNew + 1 < MaxRFiles, nNew + 1, 0)
             strMenu = GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & nNew)
             ' There is no early exit, so when several slots hold the same name the last one
-            ' checked wins. The result stays 0 when nothing matches.
+            ' checked wins. The result stays above MaxRFiles when nothing matches.
             If strMenu = strFile Then
                 intThisNdx = nNew
             End If
