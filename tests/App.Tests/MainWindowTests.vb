@@ -167,6 +167,15 @@ Public Class MainWindowTests
         Answering(DialogResult.Yes, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(m.MenuStrip1.DropDownItems(1))))
         Assert.DoesNotContain(newer, m.MenuStrip1.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text))
         Assert.Equal(older, m.MenuStrip1.DropDownItems(0).Text)
+        ' Six meets in five slots wrap the list; the third newest gone, the other four keep their order.
+        DeleteSetting("CJSlotGameSet", "CJSlotOptionInit3")
+        Dim six = Enumerable.Range(1, 6).Select(Function(i) NewMeet()).ToArray()
+        For Each f In six
+            m.FilesTomenu(f)
+        Next
+        IO.File.Delete(six(3))
+        Answering(DialogResult.Yes, Sub() Run(m, "MenuStrip1_DropDownItemClicked", m.MenuStrip1, New ToolStripItemClickedEventArgs(m.MenuStrip1.DropDownItems(2))))
+        Assert.Equal({six(5), six(4), six(2), six(1)}, m.MenuStrip1.DropDownItems.Cast(Of ToolStripItem)().Select(Function(i) i.Text).ToArray())
     End Sub
 
     ' Welcome's open link: Welcome steps aside for the main window's open dialog and comes back when

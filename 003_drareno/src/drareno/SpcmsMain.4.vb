@@ -28,6 +28,7 @@ Partial Public Class SpcmsMain
         Dim RecentTop As Integer
 
         CurrTop = InRegFiles(strFiles)
+        If CurrTop > MaxRFiles Then Exit Sub
         ' Val gives 0 when FileTop is missing or not numeric.
         RecentTop = Val(GetSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), "0"))
         TempNo = 0
@@ -38,7 +39,7 @@ Partial Public Class SpcmsMain
             SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20738), (I & ""))
             SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & CurrTop, "")
         Else
-            I = IIf(RecentTop + 1 < MaxRFiles, CurrTop + 1, 0)
+            I = IIf(CurrTop + 1 < MaxRFiles, CurrTop + 1, 0)
             If I = RecentTop Then 'if all files where deleted then move up
                 SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & CurrTop, "")
             Else
@@ -51,7 +52,7 @@ Partial Public Class SpcmsMain
                     ' slot or FileTop is met.
                     Do While Temp < MaxRFiles
                         SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & J, Address)
-                        TempNo = IIf(RecentTop + 1 < MaxRFiles, I + 1, 0)
+                        TempNo = IIf(I + 1 < MaxRFiles, I + 1, 0)
                         If TempNo = RecentTop Then
                             SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & I, "")
                             Exit Sub
@@ -61,8 +62,8 @@ Partial Public Class SpcmsMain
                                 SaveSetting(A_Name, S_Name, vJiGl01UUJfXfNWas3.DyyVDbaRvM1YfIq9il.KX0HrYNeb(20760) & I, "")
                                 Exit Sub
                             Else
-                                I = IIf(RecentTop + 1 < MaxRFiles, I + 1, 0)
-                                J = IIf(RecentTop + 1 < MaxRFiles, J + 1, 0)
+                                I = IIf(I + 1 < MaxRFiles, I + 1, 0)
+                                J = IIf(J + 1 < MaxRFiles, J + 1, 0)
                             End If
                         End If
                         Temp += 1
