@@ -136,6 +136,7 @@ Partial Public Class SpcmsMain
                 ComboBox2.Text = ComboBox2.Items(0)
             End If
         Catch ex As Exception
+            If conn IsNot Nothing Then conn.Dispose()
             vb.MsgBox("载入数据时发生错误，错误代码:" & Err.Number & "", MsgBoxStyle.Critical, "消息")
         End Try
     End Sub
@@ -162,6 +163,7 @@ Partial Public Class SpcmsMain
                 ComboBox3.Text = ComboBox3.Items(0)
             End If
         Catch ex As Exception
+            If conn IsNot Nothing Then conn.Dispose()
             vb.MsgBox("载入数据时发生错误，错误代码:" & Err.Number & "", vb.MsgBoxStyle.Critical, "消息")
         End Try
     End Sub
@@ -281,8 +283,8 @@ Partial Public Class SpcmsMain
             Grid1.Row(1).Height = 120
             Grid1.AddItem("", True)
             Grid1.Cell(2, 1).Text = "姓名"
-            Grid1.Cell(2, 2).Text = "性别"
-            Grid1.Cell(2, 3).Text = "编号"
+            Grid1.Cell(2, 2).Text = "编号"
+            Grid1.Cell(2, 3).Text = "性别"
             Grid1.Cell(2, 4).Text = "所在单位"
             Grid1.Cell(2, 5).Text = "竞赛组"
 
@@ -342,6 +344,7 @@ Partial Public Class SpcmsMain
 
             helpme("", "和性别空白的所有行删除", "也可以隐藏该列不予显示")
         Catch ex As Exception
+            If conn IsNot Nothing Then conn.Dispose()
             vb.MsgBox("载入数据时发生错误，错误代码:" & Err.Number & "", vb.MsgBoxStyle.Critical, "消息")
         End Try
     End Sub
