@@ -131,8 +131,11 @@ Public Class Unit_pastern
             rs_temp = New OleDbDataAdapter(sql, myConnection)
             rs_temp.SelectCommand.Parameters.AddWithValue("@pastern_head", unitname)
             ds_temp = New DataSet
-            rs_temp.Fill(ds_temp, "Info")
-            myConnection.Close()
+            Try
+                rs_temp.Fill(ds_temp, "Info")
+            Finally
+                myConnection.Close()
+            End Try
             rc = ds_temp.Tables("Info").Rows.Count
 
             If rc > 0 Then

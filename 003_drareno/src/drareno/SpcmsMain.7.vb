@@ -47,9 +47,12 @@ Partial Public Class SpcmsMain
             Dim conn1 As OleDb.OleDbConnection = New OleDb.OleDbConnection(DBC_for & OpenFileName)
             Dim thedst As DataSet = New DataSet
             conn1.Open()
-            Dim win_command As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from spda order by ids", conn1)
-            win_command.Fill(thedst, "myin")
-            conn1.Close()
+            Try
+                Dim win_command As OleDb.OleDbDataAdapter = New OleDb.OleDbDataAdapter("select * from spda order by ids", conn1)
+                win_command.Fill(thedst, "myin")
+            Finally
+                conn1.Close()
+            End Try
             conn1 = Nothing
 
             Grid1.AddItem(Sportifo & "商品价格档案", True)
@@ -173,8 +176,11 @@ Partial Public Class SpcmsMain
             ' "%box%", a substring match. An empty unitname becomes "%%", which matches every row.
             win_command.SelectCommand.Parameters.AddWithValue("?", "%" & unitname & "%")
             Dim thedst As DataSet = New DataSet
-            win_command.Fill(thedst, "myin")
-            conn1.Close()
+            Try
+                win_command.Fill(thedst, "myin")
+            Finally
+                conn1.Close()
+            End Try
             number_list = thedst.Tables("myin").Rows.Count
             If number_list > 0 Then
                 If Not (IsDBNull(thedst.Tables("myin").Rows(0).Item(0))) Then

@@ -110,8 +110,11 @@ Public Class Unit_pastern
             Dim da As New OleDbDataAdapter(sql, thisconn)
             da.SelectCommand.Parameters.AddWithValue("@unit", unitname)
             Dim ds As New DataSet
-            da.Fill(ds, "class")
-            thisconn.Close()
+            Try
+                da.Fill(ds, "class")
+            Finally
+                thisconn.Close()
+            End Try
             i = ds.Tables("class").Rows.Count
             If i > 0 Then
                 ' Only the first matching row is read; a null division comes back as "".
