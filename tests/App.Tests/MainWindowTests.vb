@@ -609,12 +609,18 @@ Public Class MainWindowTests
         For Each it In {"100米", "跳远", "铅球"}
             Exec(file, "insert into itemck (itemname, itemorder) values (?, ?)", it, "1")
         Next
+        ' A student with a score in the first event, which stands in that event's column of the student's row.
+        Exec(file, "insert into baseinfo (id, name, isDelete, specialfields) values ('S1', '男', 0, '0')")
+        Exec(file, "insert into stuitemck values ('12', 'S1', '男', '100米')")
         ' No sex chosen: its query is not well formed (sexField and the group name without "=").
         m.CheckBoxManJ.Checked = False : m.CheckBoxWomanJ.Checked = False : m.CheckBoxHHJ.Checked = False
         m.ComboBox3.Text = "一中"
         Answering(DialogResult.OK, Sub() Run(m, "Button5_Click", m.Button5, EventArgs.Empty))
         Assert.Equal(3 + 3, m.Grid1.Cols)
         Assert.Equal("一中体检表", m.Grid1.Cell(1, 1).Text)
+        Dim student = Enumerable.Range(1, m.Grid1.Rows - 1).First(Function(r) m.Grid1.Cell(r, 1).Text = "S1")
+        Dim event1 = Enumerable.Range(3, 3).First(Function(c) m.Grid1.Cell(student - 1, c).Text = "100米")
+        Assert.Equal("12", m.Grid1.Cell(student, event1).Text)
     End Sub
 
     ' The results overview and the grade report are refused when unregistered: the notice, then the

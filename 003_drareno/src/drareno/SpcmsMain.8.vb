@@ -39,6 +39,7 @@ Partial Public Class SpcmsMain
         Dim itemfalse As String
         Dim procItemJcount As Integer
         Dim schemaConn As OleDbConnection
+        Try
         If ProUnitItem Then
             strunit = "select distinct itemname from unititemck where unitname=?"
         Else
@@ -88,6 +89,7 @@ Partial Public Class SpcmsMain
                     Exit For
                 End If
             Next
+            schemaConn.Close()
 
             Grid1.AddItem("种类", True)
             If RadioButton1.Checked Then
@@ -180,6 +182,7 @@ Partial Public Class SpcmsMain
             dataadapt.Fill(dataset, "table1")
         End If
         ' k is -1 when no student matched. The totals and rank rows are still added.
+        If dataset.Tables("table1") Is Nothing Then dataset.Tables.Add("table1")
         k = dataset.Tables("table1").Rows.Count - 1
 
 
@@ -223,9 +226,9 @@ Partial Public Class SpcmsMain
                 sone = "select pingfenvalue from stuitemck where stuid=? and sex=? and itemname=?"
 
                 dataadapt = New OleDbDataAdapter(sone, sConn)
-                dataadapt.SelectCommand.Parameters.AddWithValue("@stuid", Trim(Grid1.Cell(myRow + 3, j + 2).Text))
+                dataadapt.SelectCommand.Parameters.AddWithValue("@stuid", CStr(dataset.Tables("table1").Rows(j1).Item(0)))
                 dataadapt.SelectCommand.Parameters.AddWithValue("@sex", sname)
-                dataadapt.SelectCommand.Parameters.AddWithValue("@itemname", CStr(dataset.Tables("table1").Rows(j1).Item(0)))
+                dataadapt.SelectCommand.Parameters.AddWithValue("@itemname", Trim(Grid1.Cell(myRow + 3, j + 2).Text))
                 dataadapt.Fill(dataset1, "table")
 
                 kk = dataset1.Tables("table").Rows.Count - 1
@@ -247,7 +250,9 @@ Partial Public Class SpcmsMain
             Next j
         Next j1
         ' Everything below works only from the grid text.
-        sConn.Close()
+        Finally
+            sConn.Close()
+        End Try
 
         Grid1.AddItem("统计人数", True)
         Grid1.Range(Grid1.Rows - 1, 1, Grid1.Rows - 1, 2).Merge()
