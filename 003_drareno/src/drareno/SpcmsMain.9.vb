@@ -93,6 +93,7 @@ Partial Public Class SpcmsMain
             objconn2.Open()
             ' Only user tables are listed, so a query or system object named Part does not count.
             Dim objtable2 As Data.DataTable = objconn2.GetOleDbSchemaTable(Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+            objconn2.Close()
             Dim thave2 As Boolean = False
 
             For Each objrow2 As DataRow In objtable2.Rows
@@ -127,10 +128,9 @@ Partial Public Class SpcmsMain
 
             If RadioButton1.Checked = True Then Grid1.AddItem("单位名称" & vbTab & "组别", True) Else Grid1.AddItem("组别" & vbTab & "单位名称", True)
 
-            ' These headers take column 0 of the first commrows + 1 rows of 考生名单, so that table
-            ' must hold at least that many rows.
+            ' These headers are the distinct event codes followed by the summary columns.
             For j = 0 To commrows
-                Grid1.Cell(k + 3, j + 3).Text = dsrs2.Tables("rs3").Rows(j).Item(0)
+                Grid1.Cell(k + 3, j + 3).Text = colheaders3(j)
 
             Next
             Grid1.Range(k + 3, 1, k + 3, Grid1.Cols - 1).SelectCells()
@@ -176,7 +176,7 @@ Partial Public Class SpcmsMain
             If CheckBoxManJ.Enabled = True And CheckBoxManJ.Checked = True Then k88objComm = k88objComm & "男子报名表,"
             If CheckBoxWomanJ.Enabled = True And CheckBoxWomanJ.Checked = True Then k88objComm = k88objComm & "女子报名表,"
             If CheckBoxHHJ.Enabled = True And CheckBoxHHJ.Checked = True Then k88objComm = k88objComm & "混合接力,"
-            k88objComm = Replace(k88objComm, "*,", "")
+            k88objComm = Replace(k88objComm, "*,", "").TrimEnd(","c) & " "
             sql3 = "select * from " & k88objComm & "order by 项目代号 asc,组别 asc,参赛单位 asc"
             daso2 = New OleDbDataAdapter(sql3, cn)
             daso2.Fill(dsrs2, "rs4")
@@ -200,7 +200,7 @@ Partial Public Class SpcmsMain
             End If
             sqlText3 = dsrs2.Tables("rs4").Rows(i).Item(1)
 
-            For j = 1 To n5
+            For j = 1 To commrows + 1
                 rs3sum = 0
                 ' The column name comes from the grid header and is bracketed; the entrant name is
                 ' passed as a parameter.
@@ -230,7 +230,7 @@ Partial Public Class SpcmsMain
         Grid1.Cell(Grid1.Rows - 1, 1).Alignment = AlignmentEnum.CenterCenter
 
         valuechoice = 0
-        For o = 1 To n5
+        For o = 1 To commrows + 1
             valuechoice = 0
 
             ' Sums entrant rows from k + 4, the first row under the code header, down to the row
@@ -248,10 +248,10 @@ Partial Public Class SpcmsMain
 
         ' Rank is 1 plus the number of columns with a strictly greater total, so ties share a rank
         ' and the next rank is skipped. Example: totals 8, 12, 8 give 2, 1, 2.
-        For o = 1 To n5
+        For o = 1 To commrows + 1
             iswrong = 1
             commonvalue = Grid1.Cell(Grid1.Rows - 2, o + 2).Text
-            For tk = 1 To n5
+            For tk = 1 To commrows + 1
                 valuechoice = Grid1.Cell(Grid1.Rows - 2, tk + 2).Text
 
                 If valuechoice > commonvalue Then iswrong = iswrong + 1
@@ -318,7 +318,7 @@ Partial Public Class SpcmsMain
                     For i = 0 To ComboBox3.Items.Count - 1
                         ' Each unit gets the current last row, so its block is appended under the
                         ' previous one.
-                        If ComboBox3.Items(i) <> dalistN1 And ComboBox3.Text <> dalistN3 Then UnitNums(Grid1.Rows - 1, ComboBox3.Items(i))
+                        If ComboBox3.Items(i) <> dalistN1 And ComboBox3.Items(i) <> dalistN3 Then UnitNums(Grid1.Rows - 1, ComboBox3.Items(i))
 
                     Next
                 End If
