@@ -7,6 +7,7 @@ Namespace Global.System.Data.OleDb
 
     Public NotInheritable Class OleDbSchemaGuid
         Public Shared ReadOnly Tables As New Guid("c8b52229-5cf3-11ce-ade5-00aa0044773d")
+        Public Shared ReadOnly Columns As New Guid("c8b52214-5cf3-11ce-ade5-00aa0044773d")
     End Class
 
     Public NotInheritable Class OleDbException
@@ -103,8 +104,10 @@ Namespace Global.System.Data.OleDb
             Return New OleDbCommand("", Me)
         End Function
 
-        ' OleDbSchemaGuid.Tables with restrictions {catalog, schema, table name, table type}.
+        ' OleDbSchemaGuid.Tables with restrictions {catalog, schema, table name, table type}, or
+        ' OleDbSchemaGuid.Columns with restrictions {catalog, schema, table name, column name}.
         Public Function GetOleDbSchemaTable(schema As Guid, restrictions As Object()) As DataTable
+            If schema = OleDbSchemaGuid.Columns Then Return ColumnsSchema(restrictions)
             If schema <> OleDbSchemaGuid.Tables Then Throw New NotSupportedException()
             If Inner Is Nothing Then Throw New InvalidOperationException("The connection is closed.")
             Dim result As New DataTable("Tables")
@@ -129,6 +132,25 @@ Namespace Global.System.Data.OleDb
                     End While
                 End Using
             End Using
+            Return result
+        End Function
+
+        Private Function ColumnsSchema(restrictions As Object()) As DataTable
+            Dim result As New DataTable("Columns")
+            For Each col In {"TABLE_CATALOG", "TABLE_SCHEMA", "TABLE_NAME", "COLUMN_NAME"}
+                result.Columns.Add(col, GetType(String))
+            Next
+            Dim wantColumn = If(restrictions IsNot Nothing AndAlso restrictions.Length > 3, restrictions(3), Nothing)
+            For Each table As DataRow In GetOleDbSchemaTable(OleDbSchemaGuid.Tables, {Nothing, Nothing, If(restrictions IsNot Nothing AndAlso restrictions.Length > 2, restrictions(2), Nothing)}).Rows
+                Using cmd As New SqliteCommand("pragma table_info(""" & CStr(table("TABLE_NAME")).Replace("""", """""") & """)", Inner)
+                    Using r = cmd.ExecuteReader()
+                        While r.Read()
+                            If wantColumn IsNot Nothing AndAlso Not String.Equals(CStr(wantColumn), r.GetString(1), StringComparison.OrdinalIgnoreCase) Then Continue While
+                            result.Rows.Add(DBNull.Value, DBNull.Value, table("TABLE_NAME"), r.GetString(1))
+                        End While
+                    End Using
+                End Using
+            Next
             Return result
         End Function
 

@@ -125,6 +125,10 @@ Public Class MainWindowTests
         FormDriver.TypedFile = file
         Try
             Answering(DialogResult.OK, Sub() m.OpenToolStripMenuItem.PerformClick())
+            Assert.Equal(file, ModuleMain.OpenFileName)
+            ' Opened again, with the columns that the first open added already there.
+            ModuleMain.OpenFileName = ""
+            Answering(DialogResult.OK, Sub() m.OpenToolStripMenuItem.PerformClick())
         Finally
             FormDriver.TypedFile = Nothing
             IO.File.Delete(ini)

@@ -16,6 +16,7 @@ Partial Public Class SpcmsMain
     ''' </summary>
     Sub Openfile_Click()
         Dim RecordStr As String
+        Dim objConn As OleDbConnection = Nothing
         Try
 
 
@@ -60,12 +61,15 @@ Partial Public Class SpcmsMain
                     ' continue.
                     OpenFileName = recordOpen
 
-                    Dim objConn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & recordOpen)
+                    objConn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & recordOpen)
                     Dim Dset As New DataSet
                     objConn.Open()
                     ' The column order in this SELECT matters, because the values are read by
                     ' position as Item(0) to Item(7).
-                    Dim DA As New OleDbDataAdapter("SELECT Sportifo,flock,Password,SportType,sportcd,sportpd,sportwd,SportJFFS from sportifo", objConn)
+                    Dim DA As New OleDbDataAdapter("SELECT Sportifo,flock,Password," & _
+                        If(HasColumn(objConn, "sportifo", "SportType"), "SportType", "Null AS SportType") & "," & _
+                        If(HasColumn(objConn, "sportifo", "SportCD"), "sportcd", "Null AS sportcd") & ",sportpd,sportwd," & _
+                        If(HasColumn(objConn, "sportifo", "SportJFFS"), "SportJFFS", "Null AS SportJFFS") & " from sportifo", objConn)
                     DA.Fill(Dset, "sportifo")
                     objConn.Close()
                     Dim m_row As Integer
@@ -212,7 +216,7 @@ Partial Public Class SpcmsMain
                         g2 = False
                         Dim ksi As Integer
                         For ksi = 0 To m_index - 1
-                            If Dset.Tables("Item_UNIT").Columns(ksi).ColumnName = "JBXZhuCeJCZhengJianHao" Then
+                            If Dset.Tables("Item_UNIT").Columns(ksi).ColumnName = "Reg_UserCode" Then
                                 g2 = True
                                 Exit For
                             End If
@@ -319,7 +323,7 @@ Partial Public Class SpcmsMain
                         DA.Fill(Dset, "usercms")
                         m_index = Dset.Tables("usercms").Columns.Count
 
-                        If m_index < 13 Then
+                        If Not Dset.Tables("usercms").Columns.Contains("BegMD") Then
 
                             Dim itemstr As String
                             itemstr = "ALTER TABLE usercms ADD COLUMN  BegMD datetime "
@@ -330,7 +334,7 @@ Partial Public Class SpcmsMain
 
                         End If
 
-                        If m_index < 14 Then
+                        If Not Dset.Tables("usercms").Columns.Contains("EndMD") Then
 
                             Dim itemstr As String
                             itemstr = "ALTER TABLE usercms ADD COLUMN  EndMD datetime "
@@ -442,10 +446,12 @@ Partial Public Class SpcmsMain
 
                         Dset.Clear()
 
-                        RecordStr = "ALTER TABLE std_limit ADD COLUMN MasterScore TEXT(254)"
-                        Dim itemcmd0 As New OleDbCommand(RecordStr, objConn)
-                        itemcmd0.ExecuteNonQuery()
-                        itemcmd0.Dispose()
+                        If Not HasColumn(objConn, "std_limit", "MasterScore") Then
+                            RecordStr = "ALTER TABLE std_limit ADD COLUMN MasterScore TEXT(254)"
+                            Dim itemcmd0 As New OleDbCommand(RecordStr, objConn)
+                            itemcmd0.ExecuteNonQuery()
+                            itemcmd0.Dispose()
+                        End If
 
 
                         DA = New OleDbDataAdapter("select * from std_limit", objConn)
@@ -453,9 +459,9 @@ Partial Public Class SpcmsMain
                         objConn.Close()
                         m_row = Dset.Tables("std_limit").Rows.Count - 1
                         ItemName_LF = SYSItemName_LF
-                        ' m_row > 0 requires at least two std_limit rows. With fewer rows,
+                        ' m_row >= 0 requires at least one std_limit row. With none,
                         ' ItemName_LF keeps the value of SYSItemName_LF.
-                        If m_row > 0 Then
+                        If m_row >= 0 Then
                             Dim tcd As String
                             ' Only the first two characters of the first column of the first row
                             ' are checked. A prefix of "51", "52" or "53" sets ItemName_LF to
@@ -740,7 +746,7 @@ Partial Public Class SpcmsMain
                             DA = New OleDbDataAdapter(str, objConn)
                             DA.Fill(Dset, "std_limit")
                             m_row = Dset.Tables("std_limit").Rows.Count - 1
-                            If m_row > 0 Then
+                            If m_row >= 0 Then
 
                                 Dim mpp As New Mpross()
                                 mpp.Show(Me)
@@ -828,12 +834,23 @@ Partial Public Class SpcmsMain
         Catch ex As Exception
             ' Any exception anywhere above leaves no meet open and the form locked, including a
             ' failed ALTER or CREATE partway through an upgrade.
+            If objConn IsNot Nothing Then objConn.Dispose()
             OpenFileName = ""
             FormLock()
             MsgBox(ex.Message, MsgBoxStyle.Critical, "系统提示")
 
         End Try
     End Sub
+
+    Private Function HasColumn(ByVal conn As OleDbConnection, ByVal tableName As String, ByVal columnName As String) As Boolean
+        Dim cols As DataTable = conn.GetOleDbSchemaTable(OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, tableName, Nothing})
+        For Each r As DataRow In cols.Rows
+            If String.Compare(CStr(r("COLUMN_NAME")), columnName, True) = 0 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
 
 End Class
