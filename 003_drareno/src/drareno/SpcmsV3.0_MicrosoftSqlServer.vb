@@ -175,8 +175,11 @@ Partial Public Class SpcmsMain
                         ItemDS.Clear()
                     Else
                         MsgBox("没有该项目基础代码，请进行项目名称代码对照表维护。", MsgBoxStyle.Critical Or MsgBoxStyle.OkOnly, "系统提示")
+                        itembase_conn.Close()
+                        Return
                     End If
                 End If
+                itembase_conn.Close()
 
                 ' autocourse is cleared just before ItemClass opens.
                 autocourse = False
@@ -269,7 +272,7 @@ Partial Public Class SpcmsMain
                                     Dim age_w2 As Integer
                                     ' Each field contains "加", so Split returns at least two parts
                                     ' and index 1 always exists. Text that is not a number falls
-                                    ' back to 10 or 16, but age_w2 falls back to 10.
+                                    ' back to 10 for a minimum or 16 for a maximum.
                                     ages_m = Split(age_arr(1), "加")
                                     ages_w = Split(age_arr(2), "加")
                                     If IsNumeric(ages_m(0)) Then
@@ -290,7 +293,7 @@ Partial Public Class SpcmsMain
                                     If IsNumeric(ages_w(1)) Then
                                         age_w2 = CInt(ages_w(1))
                                     Else
-                                        age_w2 = 10
+                                        age_w2 = 16
                                     End If
                                     age_form.Num1.Value = age_m1
                                     age_form.Num2.Value = age_m2
