@@ -255,10 +255,14 @@ Public Class SetupDialogTests
             f.OK_Button.PerformClick()
         End Using
         Assert.Equal("40#25#20#15#10#5", Rows(file, "select TeamScore from [甲组]")(0)(0))
+        ' A second OK updates the stored scale.
         Using f As New Teamgrade With {.TGroupName = "甲组"}
             f.Show()
             Assert.Equal("40", f.MaskedTextBox1.Text)
+            f.MaskedTextBox2.Text = "35"
+            f.OK_Button.PerformClick()
         End Using
+        Assert.Equal("40#35#20#15#10#5", Rows(file, "select TeamScore from [甲组]")(0)(0))
     End Sub
 
     ' Add and remove rounds: opened as the main window opens it, the dialog offers the meet's groups and

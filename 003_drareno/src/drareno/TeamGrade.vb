@@ -14,7 +14,7 @@ Public Class Teamgrade
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim IsRooms As Integer
         Dim TmpStrFields As String = ""
-        Dim cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName)
+        Using cn As New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName)
         Dim ds As New DataSet
         Dim sqlScoresRecorder = "SELECT * FROM [" & TGroupName & "]"
         cn.Open()
@@ -65,10 +65,11 @@ Public Class Teamgrade
             ocmdInertJ.ExecuteNonQuery()
         Else
             '更新数据
-            Dim sqlInst1 = "UPDATE SET TeamGrade='" & TmpStrFields & "' FROM [" & TGroupName & "]"
+            Dim sqlInst1 = "UPDATE [" & TGroupName & "] SET TeamScore='" & TmpStrFields & "'"
             Dim ocmdInertJ As New OleDbCommand(sqlInst1, cn)
             ocmdInertJ.ExecuteNonQuery()
         End If
+        End Using
         ' Reached only if the write did not throw, so OK means the scale was stored.
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()
