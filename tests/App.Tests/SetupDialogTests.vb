@@ -198,6 +198,11 @@ Public Class SetupDialogTests
                 f.Grid1.Cell(1, 3).Text = "1.5"
                 f.OK_Button.PerformClick()
             End Using
+            ' Opened again, the unit shows its stored coefficients.
+            Using f As New UnitNumfw
+                f.Show()
+                Assert.Equal({"1.5", ""}, {f.Grid1.Cell(1, 3).Text, f.Grid1.Cell(1, 4).Text})
+            End Using
         Finally
             ModuleMain.ProUnitItem = True
         End Try

@@ -30,7 +30,7 @@ Public Class UnitNumfw
 
         If bExists = 0 Then
             '生成Unit中表
-            Dim CommT As String = "CREATE TABLE Unit(UnitCode VARCHAR,UnitName VARCHAR)"
+            Dim CommT As String = "CREATE TABLE Unit(UnitCode VARCHAR,UnitName VARCHAR,UnitNum1 VARCHAR,UnitNum2 VARCHAR)"
             conn2.Open()
             Dim CreTable As OleDbCommand = New OleDbCommand(CommT, conn2)
             CreTable.ExecuteNonQuery()
@@ -59,6 +59,7 @@ Public Class UnitNumfw
             ' stays open.
             If zfnamec = "" Then
                 MsgBox("分厂名称不能为空，请检查单元格名称输入！", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, "系统提示")
+                connw.Close()
                 Exit Sub
             End If
   
@@ -196,8 +197,8 @@ Public Class UnitNumfw
                     ds.Clear()
                     LMAdapter.Fill(ds, "Unit")
                     If ds.Tables("Unit").Rows.Count > 0 Then
-                        zfnum1 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)(0)), "", ds.Tables("Unit").Rows(0)(0))
-                        zfnum2 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)(1)), "", ds.Tables("Unit").Rows(0)(1))
+                        zfnum1 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)("UnitNum1")), "", ds.Tables("Unit").Rows(0)("UnitNum1"))
+                        zfnum2 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)("UnitNum2")), "", ds.Tables("Unit").Rows(0)("UnitNum2"))
                     End If
                 End If
                 Try
@@ -230,10 +231,12 @@ Public Class UnitNumfw
                     zfnum1 = ""
                     zfnum2 = ""
                     Dim j As Integer = 0
-                    ' The coefficients are reset only per code, not per unit, so a unit with no
-                    ' Unit row shows the values found for the previous unit of the same code.
+                    ' The coefficients are reset for each unit, so a unit with no Unit row
+                    ' shows blank values.
                     For j = 0 To rows4 - 1
                         zjhm = ds4.Tables("ProjItemList").Rows(j)(0)
+                        zfnum1 = ""
+                        zfnum2 = ""
                         If bExists <> 0 Then
                             strsql = "SELECT * FROM Unit WHERE UnitCode=? AND UnitName=?"
                             LMAdapter = New OleDbDataAdapter(strsql, connw)
@@ -242,8 +245,8 @@ Public Class UnitNumfw
                             ds.Clear()
                             LMAdapter.Fill(ds, "Unit")
                             If ds.Tables("Unit").Rows.Count > 0 Then
-                                zfnum1 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)(0)), "", ds.Tables("Unit").Rows(0)(0))
-                                zfnum2 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)(1)), "", ds.Tables("Unit").Rows(0)(1))
+                                zfnum1 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)("UnitNum1")), "", ds.Tables("Unit").Rows(0)("UnitNum1"))
+                                zfnum2 = IIf(IsDBNull(ds.Tables("Unit").Rows(0)("UnitNum2")), "", ds.Tables("Unit").Rows(0)("UnitNum2"))
                             End If
                         End If
                         Grid1.AddItem(ds2.Tables("ProjItemList").Rows(rowt)(0) + Chr(9) + zjhm + Chr(9) + zfnum1 + Chr(9) + zfnum2, True)
