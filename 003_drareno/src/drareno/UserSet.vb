@@ -59,12 +59,14 @@ Public Class UserSet
         Dim strCn As String = System.Windows.Forms.Application.StartupPath + "\sports.mdb"
 
         myConnection.ConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" + strCn
-        myConnection.Open()
-        myDataAdapter1 = New OleDbDataAdapter("select * from Users", myConnection)
-        myDataSet1 = New DataSet
-        myDataAdapter1.Fill(myDataSet1, "Users")
-
-        myConnection.Close()
+        Try
+            myConnection.Open()
+            myDataAdapter1 = New OleDbDataAdapter("select * from Users", myConnection)
+            myDataSet1 = New DataSet
+            myDataAdapter1.Fill(myDataSet1, "Users")
+        Finally
+            myConnection.Close()
+        End Try
 
         Grid_referee.AllowUserSort = True
         Grid_referee.DisplayFocusRect = False             'hide focus rectangle;2012.6.5
