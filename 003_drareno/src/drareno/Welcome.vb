@@ -112,8 +112,9 @@ Public Class Welcome
             Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
             i = i + 1
         End While
-        ' With no entries FirstFile stays empty, so clicking the placeholder does nothing.
+        ' With no entries FirstFile is cleared, so clicking the placeholder does nothing.
         If i = 0 Then
+            FirstFile = ""
             LinkLabelfilename1.Text = KX0HrYNeb(20772)
             LinkLabelfilename2.Visible = False
         ElseIf i = 1 Then
@@ -157,6 +158,7 @@ Public Class Welcome
     ''' </summary>
     Private Sub Openfiles(ByVal filename As String)
         If filename <> "" Then
+            Dim Conn As OleDb.OleDbConnection = Nothing
             Try
                 If System.IO.File.Exists(filename) Then
                     form_process_opened = False
@@ -174,7 +176,7 @@ Public Class Welcome
                         SpcmsMain.FormLock()
                         ' This is set before the password check and cleared again on any failure.
                         OpenFileName = filename
-                        Dim Conn As New OleDb.OleDbConnection(KX0HrYNeb(1444) & filename)
+                        Conn = New OleDb.OleDbConnection(KX0HrYNeb(1444) & filename)
                         Dim myDataAdapter As OleDb.OleDbDataAdapter
                         Dim myDataSet As New DataSet
                         Dim NumC As Integer
@@ -470,11 +472,10 @@ Public Class Welcome
                             myDataAdapter.Fill(myDataSet, "NT0")
                             Conn.Close()
                             ' ItemName_LF starts from SYSItemName_LF and is decided from the data
-                            ' only when NT0 has two or more rows. With one row the default is
-                            ' kept.
+                            ' whenever NT0 has at least one row.
                             NumC = myDataSet.Tables("NT0").Rows.Count - 1
                             ItemName_LF = SYSItemName_LF
-                            If NumC > 0 Then
+                            If NumC >= 0 Then
                                 Dim headStr As String = Strings.Left(myDataSet.Tables("NT0").Rows(0)(0), 2)
                                 If headStr = KX0HrYNeb(2442) Or headStr = KX0HrYNeb(2456) Or headStr = KX0HrYNeb(2464) Then
                                     ItemName_LF = True
@@ -671,10 +672,9 @@ Public Class Welcome
                                 myDataAdapter.Fill(myDataSet, "NT0")
 
                                 NumC = myDataSet.Tables("NT0").Rows.Count - 1
-                                ' NumC is Rows.Count - 1, so rows are rewritten only when there
-                                ' are at least two. With one row the loop is skipped, but the
-                                ' statement after it still runs.
-                                If NumC > 0 Then
+                                ' NumC is Rows.Count - 1, so rows are rewritten whenever there
+                                ' is at least one. The statement after the loop always runs.
+                                If NumC >= 0 Then
                                     Dim pb As New Mpross
                                     pb.Show(Me)
                                     pb.ProgressBar1.Maximum = NumC
@@ -744,6 +744,7 @@ Public Class Welcome
                     End If
                 End If
             Catch ex As Exception
+                If Conn IsNot Nothing Then Conn.Close()
                 OpenFileName = ""
                 SpcmsMain.FormLock()
                 MsgBox(KX0HrYNeb(53648), MsgBoxStyle.Critical, KX0HrYNeb(44598))
@@ -756,11 +757,12 @@ Public Class Welcome
         ' Returns the slot that holds strFile. The scan starts one past recentID and wraps, so
         ' recentID itself is checked last. For example, with MaxRFiles = 4 and recentID = 2 it
         ' checks slots 3, 0, 1, 2. If several slots match, the last one checked wins. If none
-        ' match the result is 0, the same as a match in slot 0.
+        ' match the result stays above MaxRFiles.
         Dim R_num As Integer = Val(GetSetting(A_Name, S_Name, KX0HrYNeb(20738), "0"))
         Dim Str1 As String
         Str1 = GetSetting(A_Name, S_Name, KX0HrYNeb(20760) & R_num, "")
         Dim i As Integer = 0
+        InRegFiles = MaxRFiles + 1
 
         While i < MaxRFiles
             R_num = IIf((R_num + 1 < MaxRFiles), R_num + 1, 0)
@@ -781,9 +783,9 @@ Public Class Welcome
         Dim next_num As Integer
         Dim Str1 As String
         Dim j As Integer
-        ' Every slot number below comes from InRegFiles, so a path not in the list is treated as
-        ' slot 0.
+        ' Every slot number below comes from InRegFiles; a path not in the list changes nothing.
         Dim delfilenumb As Integer = InRegFiles(strFiles)
+        If delfilenumb > MaxRFiles Then Exit Sub
         R_num = Val(GetSetting(A_Name, S_Name, KX0HrYNeb(20738), "0"))
         empty_next = 0
         ' When the most recent entry is deleted, recentID moves one slot forward (wrapping to 0)
@@ -794,7 +796,7 @@ Public Class Welcome
             SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & delfilenumb, "")
 
         Else
-            next_num = IIf((R_num + 1 < MaxRFiles), delfilenumb + 1, 0)
+            next_num = IIf((delfilenumb + 1 < MaxRFiles), delfilenumb + 1, 0)
             If next_num = R_num Then
                 SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & delfilenumb, "")
             Else
@@ -809,7 +811,7 @@ Public Class Welcome
                     While empty_num < MaxRFiles
 
                         SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & j, Str1)
-                        empty_next = IIf((R_num + 1 < MaxRFiles), next_num + 1, 0)
+                        empty_next = IIf((next_num + 1 < MaxRFiles), next_num + 1, 0)
                         If empty_next = R_num Then
                             SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & next_num, "")
                             Exit Sub
@@ -819,8 +821,8 @@ Public Class Welcome
                             SaveSetting(A_Name, S_Name, KX0HrYNeb(20760) & next_num, "")
                             Exit Sub
                         Else
-                            next_num = IIf((R_num + 1 < MaxRFiles), next_num + 1, 0)
-                            j = IIf((R_num + 1 < MaxRFiles), j + 1, 0)
+                            next_num = IIf((next_num + 1 < MaxRFiles), next_num + 1, 0)
+                            j = IIf((j + 1 < MaxRFiles), j + 1, 0)
 
                             empty_num = empty_num + 1
                         End If
