@@ -16,7 +16,7 @@ Public Class file_download
         Dim temp1 As String
         Dim temp As String = GetINI("setting", "filename", "", inifile)
         temp1 = GetINI("setting", "Password", "", inifile)
-        UpdataUrl = PostData(sportlink & "queryfile.aspx?filename=" & temp & "&password=" & temp1, "")
+        UpdataUrl = PostData(sportlink & "queryfile.aspx?filename=" & Uri.EscapeDataString(temp) & "&password=" & Uri.EscapeDataString(temp1), "")
         Dim fileurl As String
         files = UpdataUrl.Split(Convert.ToChar("^"))
         If files.Length > 1 Then
@@ -28,7 +28,7 @@ Public Class file_download
                 End If
                 Me.Close()
             Else
-                fileurl = sportlink & "uploadfile\Download.aspx?filename=" & files(0) & "&name=" & files(1)
+                fileurl = sportlink & "uploadfile\Download.aspx?filename=" & Uri.EscapeDataString(files(0)) & "&name=" & Uri.EscapeDataString(files(1))
                 filename = files(1) & ".exe"
                 Me.LabelName.Text = files(1)
                 DownLoadFiles(fileurl, filename)
@@ -66,6 +66,12 @@ Public Class file_download
     End Sub
     Private Sub DownloadDataCompleted(sender As Object, e As System.ComponentModel.AsyncCompletedEventArgs)
         Me.Hide()
+        If e.Cancelled OrElse e.Error IsNot Nothing Then
+            Downfilename = ""
+            MsgBox("文件下载失败！", MsgBoxStyle.Critical, sMsgTitle)
+            Me.Close()
+            Return
+        End If
         Dim t As Integer = CInt(MsgBox("文件下载成功，是否马上打开？", MsgBoxStyle.Information + MsgBoxStyle.YesNo, sMsgTitle))
         If t <> 6 Then
             Downfilename = ""
@@ -80,15 +86,16 @@ Public Class file_download
         Dim enc As New UTF8Encoding()
         Dim bys As Byte() = enc.GetBytes(data)
         request.ContentLength = bys.Length
-        Dim newStream As System.IO.Stream = request.GetRequestStream()
-        newStream.Write(bys, 0, bys.Length)
-        newStream.Close()
         Try
-            Dim sr As New IO.StreamReader(request.GetResponse().GetResponseStream())
-            Dim ss As String = sr.ReadToEnd()
-            request.Abort()
-            request = Nothing
-            Return ss
+            Dim newStream As System.IO.Stream = request.GetRequestStream()
+            newStream.Write(bys, 0, bys.Length)
+            newStream.Close()
+            Using resp As WebResponse = request.GetResponse(), sr As New IO.StreamReader(resp.GetResponseStream())
+                Dim ss As String = sr.ReadToEnd()
+                request.Abort()
+                request = Nothing
+                Return ss
+            End Using
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical, sMsgTitle)
             Return ""
