@@ -63,6 +63,7 @@ Partial Public Class ItemCheck
             MyData = New OleDbDataAdapter("select blanknum from [" & dh & "_cover] where groupname=?", MyConnection__)
             MyData.SelectCommand.Parameters.AddWithValue("@groupname", dh_)
             MyData.Fill(DS, "table1")
+            MyConnection__.Close()
             j = DS.Tables("table1").Rows.Count
 
             If j > 0 Then
@@ -457,6 +458,7 @@ Partial Public Class ItemCheck
             Grid1.AutoRedraw = True
             Grid1.Refresh()
         Else
+            MyConnection.Close()
             MsgBox("用这个打印模板必须是A4纸！", MsgBoxStyle.Information, "提示")
 
         End If
