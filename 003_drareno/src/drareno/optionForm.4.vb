@@ -151,6 +151,7 @@ Partial Public Class optionForm
             FileDBPath = GetINI("存储路径", "数据库目录", "", iniFile)
             FileOUTEXCEL = GetINI("存储路径", "输出表目录", "", iniFile)
             FileINEXCEL = GetINI("存储路径", "输入文件目录", "", iniFile)
+            FileBackPath = GetINI("存储路径", "备份文件目录", "", iniFile)
             PressYSDJ = GetINI("系统设置", "预选等级", "", iniFile)
             PressYSPJL = GetINI("系统设置", "预选破纪录", "", iniFile)
             ConJYLQ = GetINI("系统设置", "记录连贯", "开", iniFile) = "开"
@@ -176,7 +177,7 @@ Partial Public Class optionForm
             MsgBox("请检查接口设置对话框选择！", MsgBoxStyle.Information, "系统提示")
         End Try
         ' This block runs even if the block above failed, so it may use the earlier global paths.
-        ' FileBackPath is not reread in this method and keeps its current value.
+        ' FileBackPath is reread with the other folder paths above.
         Try
             makedir(FileDBPath)
             makedir(FileOUTEXCEL)
