@@ -275,12 +275,14 @@ Partial Public Class ExcelToItem
             Marshal.StructureToPtr(bi, BIptr, False)
             '获取选择文件夹路径  
             pIdl = CInt(SHBrowseForFolder(BIptr))
+            Marshal.DestroyStructure(BIptr, GetType(BROWSEINFO))
+            GC.KeepAlive(bi.lpfn)
 
             ' A zero result means the dialog was cancelled. The Finally block still frees BIptr.
             If pIdl = 0 Then
                 Exit Sub
             End If
-            Dim st As New StringBuilder(255)
+            Dim st As New StringBuilder(260)
             SHGetPathFromIDList(pIdl, st)
             sCurDir = st.ToString()
             TextBox7.Text = sCurDir

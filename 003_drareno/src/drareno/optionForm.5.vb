@@ -58,12 +58,14 @@ Partial Public Class optionForm
             BIptr = Marshal.AllocHGlobal(Marshal.SizeOf(BI))
             Marshal.StructureToPtr(BI, BIptr, False)
             pIdl = SHBrowseForFolder(BIptr)
+            Marshal.DestroyStructure(BIptr, GetType(BROWSEINFO))
+            GC.KeepAlive(BI.lpfn)
             ' Zero means the user cancelled. Nothing changes, and Finally still frees both
             ' buffers.
             If pIdl = 0 Then
                 Exit Sub
             End If
-            Dim dd As New System.Text.StringBuilder(255)
+            Dim dd As New System.Text.StringBuilder(260)
             SHGetPathFromIDList(pIdl, dd)
             chtr = dd.ToString
             TextBox1.Text = chtr
@@ -121,10 +123,12 @@ Partial Public Class optionForm
             BIptr = Marshal.AllocHGlobal(Marshal.SizeOf(BI))
             Marshal.StructureToPtr(BI, BIptr, False)
             pIdl = SHBrowseForFolder(BIptr)
+            Marshal.DestroyStructure(BIptr, GetType(BROWSEINFO))
+            GC.KeepAlive(BI.lpfn)
             If pIdl = 0 Then
                 Exit Sub
             End If
-            Dim dd As New System.Text.StringBuilder(255)
+            Dim dd As New System.Text.StringBuilder(260)
             SHGetPathFromIDList(pIdl, dd)
             chtr = dd.ToString
             TextBox2.Text = chtr
@@ -160,10 +164,12 @@ Partial Public Class optionForm
             BIptr = Marshal.AllocHGlobal(Marshal.SizeOf(BI))
             Marshal.StructureToPtr(BI, BIptr, False)
             pIdl = SHBrowseForFolder(BIptr)
+            Marshal.DestroyStructure(BIptr, GetType(BROWSEINFO))
+            GC.KeepAlive(BI.lpfn)
             If pIdl = 0 Then
                 Exit Sub
             End If
-            Dim dd As New System.Text.StringBuilder(255)
+            Dim dd As New System.Text.StringBuilder(260)
             SHGetPathFromIDList(pIdl, dd)
             chtr = dd.ToString
             TextBox3.Text = chtr
@@ -217,10 +223,12 @@ Partial Public Class optionForm
             BIptr = Marshal.AllocHGlobal(Marshal.SizeOf(BI))
             Marshal.StructureToPtr(BI, BIptr, False)
             pIdl = SHBrowseForFolder(BIptr)
+            Marshal.DestroyStructure(BIptr, GetType(BROWSEINFO))
+            GC.KeepAlive(BI.lpfn)
             If pIdl = 0 Then
                 Exit Sub
             End If
-            Dim dd As New System.Text.StringBuilder(255)
+            Dim dd As New System.Text.StringBuilder(260)
             SHGetPathFromIDList(pIdl, dd)
             chtr = dd.ToString
             TextBox4.Text = chtr
