@@ -34,6 +34,7 @@ Module recourd
         read.SelectCommand.Parameters.AddWithValue("分组", If(Recorgroup, ""))
         read.SelectCommand.Parameters.AddWithValue("体育类型", If(Sport_Type, ""))
         read.Fill(DetailData, "item")
+        ConnIniFile.Close()
         ' -1 when no row matches. Only the first row is used.
         R_row = DetailData.Tables("item").Rows.Count - 1
         If R_row >= 0 Then
@@ -53,10 +54,10 @@ Module recourd
                     ' Stored values containing ChrW(255) are passed through get_cj_num and
                     ' dec_cj_num before formatting. Other values are formatted as stored.
                     If InStr(cj_text_sr, ChrW(255)) > 0 Then
-                        Return Sport_Type & "】" & keyGridpress(dec_cj_num(ItemSJGS, get_cj_num(cj_text_sr), True), ItemSJGS, True)
+                        Return "【" & Sport_Type & "】" & keyGridpress(dec_cj_num(ItemSJGS, get_cj_num(cj_text_sr), True), ItemSJGS, True)
                     Else
 
-                        Return Sport_Type & "】" & keyGridpress(cj_text_sr, ItemSJGS, True)
+                        Return "【" & Sport_Type & "】" & keyGridpress(cj_text_sr, ItemSJGS, True)
                     End If
                 End If
 
@@ -124,7 +125,7 @@ Module recourd
 
         ConnIniFile.Open()
         read = New OleDb.OleDbDataAdapter(Sqltxt, ConnIniFile)
-        read.SelectCommand.Parameters.AddWithValue("记录", If(NowItem, ""))
+        read.SelectCommand.Parameters.AddWithValue("记录", If(JLJB, ""))
         read.SelectCommand.Parameters.AddWithValue("分组", If(sx_group, ""))
         read.Fill(DetailData, "jpname")
         ConnIniFile.Close()
@@ -165,7 +166,11 @@ Module recourd
         Else
             ' For example, "跳远(男子组)" gives gz "跳远" and zf "男子组)", with the closing parenthesis
             ' kept.
-            gz = Left(item_name, InStr(item_name, "(") - 1)
+            If InStr(item_name, "(") > 0 Then
+                gz = Left(item_name, InStr(item_name, "(") - 1)
+            Else
+                gz = item_name
+            End If
             zf = Right(item_name, Len(item_name) - InStr(item_name, "("))
             ConnItem.Open()
             Sqltxt = "select 数据格式 from 项目 where 项目=? and 分组=?"
