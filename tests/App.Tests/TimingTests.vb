@@ -169,6 +169,10 @@ Public Class TimingTests
         Assert.Equal(1, r.Count)
         Assert.Equal("皮卡", r(0)(0))
         Assert.Equal("男子组", r(0)(1))
+        ' Unticked again, the role's row is removed.
+        f.Grid1.Cell(1, 1).Text = "False"
+        Run(f, "Grid1_LostFocus", f.Grid1, EventArgs.Empty)
+        Assert.Empty(Rows(meet, "SELECT * FROM 【参赛裁判】"))
         f.Dispose()
     End Sub
 

@@ -222,6 +222,7 @@ Public Class referee_Dialog
             For i = 0 To records - 1
                 If Not IsDBNull(ds.Tables("表").Rows(i).Item(0)) Then ListBox_place.Items.Add(ds.Tables("表").Rows(i).Item(0))
             Next
+            sqllist.Close()
 
             ' Selecting the first venue raises ListBox_place_SelectedIndexChanged, which fills
             ' Grid2.
@@ -304,7 +305,7 @@ Public Class referee_Dialog
                         sql = sql & "," & ds.Tables("表").Rows(i).Item(0)
                     Next
                     sql = Replace(sql, ",,", "")
-                    psql = "delete * from 【裁判设置】 where id not in (" & strsql & ")"
+                    psql = "delete * from 【裁判设置】 where id not in (" & sql & ")"
                     objcommand = New System.Data.OleDb.OleDbCommand(psql, sqllist)
                     objcommand.ExecuteNonQuery()
                     If sql <> "," And sql <> "" Then
@@ -394,6 +395,7 @@ Public Class referee_Dialog
             ds = New System.Data.DataSet
             tableadapter.Fill(ds, "表")
             records = ds.Tables("表").Rows.Count
+            sqllist.Close()
 
             ' The loop starts at 1 so the header row is never overwritten.
             For i = 1 To Grid1.Rows - 1
@@ -464,29 +466,10 @@ Public Class referee_Dialog
                 Else
                     If Grid1.Cell(i, 1).Text = False Then
                         sql = "delete * from 【参赛裁判】 where 【裁判名称】=? and 【裁判身份】=?"
-                        tableadapter = New System.Data.OleDb.OleDbDataAdapter(sql, sqllist)
-                        tableadapter.SelectCommand.Parameters.AddWithValue("?", referee_name)
-                        tableadapter.SelectCommand.Parameters.AddWithValue("?", referee_id)
-                        ds.Clear()
-                        tableadapter.Fill(ds, "表2")
-                        rrec1 = ds.Tables("表2").Rows.Count
-                        If rrec1 > 0 Then
-                            strsql = ","
-                            For j = 0 To rrec1 - 1
-                                strsql = strsql & "," & ds.Tables("表2").Rows(j).Item(0)
-                            Next
-                            strsql = Replace(strsql, ",,", "")
-                            sql = "delete * from 【参赛裁判】 where 【裁判名称】=? and 【裁判身份】=?"
-                            objcommand = New System.Data.OleDb.OleDbCommand(sql, sqllist)
-                            objcommand.Parameters.AddWithValue("?", referee_name)
-                            objcommand.Parameters.AddWithValue("?", referee_id)
-                            objcommand.ExecuteNonQuery()
-                            If strsql <> "," And strsql <> "" Then
-                                sql = "delete * from 【参赛裁判】 where 【裁判名称】>151 and 【裁判名称】 not in (" & strsql & ")"
-                                objcommand = New System.Data.OleDb.OleDbCommand(sql, sqllist)
-                                objcommand.ExecuteNonQuery()
-                            End If
-                        End If
+                        objcommand = New System.Data.OleDb.OleDbCommand(sql, sqllist)
+                        objcommand.Parameters.AddWithValue("?", referee_name)
+                        objcommand.Parameters.AddWithValue("?", referee_id)
+                        objcommand.ExecuteNonQuery()
                     End If
                 End If
             Next
@@ -537,7 +520,7 @@ Public Class referee_Dialog
             rrec = ds.Tables("表").Rows.Count
             If rrec > 0 Then
                 For j = 0 To rrec - 1
-                    tableadapter = New System.Data.OleDb.OleDbDataAdapter("Select item_01id from 【比赛通知】 where EnableArrangeReferee=TRUE and referee = " & ds.Tables("表").Rows(j).Item(0) & "", sqllist)
+                    tableadapter = New System.Data.OleDb.OleDbDataAdapter("Select id, item_01id from 【比赛通知】 where EnableArrangeReferee=TRUE and referee = " & ds.Tables("表").Rows(j).Item(0) & "", sqllist)
                     ds2 = New System.Data.DataSet
                     tableadapter.Fill(ds2, "表2")
                     records = ds2.Tables("表2").Rows.Count
@@ -590,7 +573,7 @@ Public Class referee_Dialog
             For i = 1 To Grid2.Rows - 1
                 If Grid2.Cell(i, 2).Text = ChrW(&H2612) Then
                     ' The id is concatenated without quotes, so column 1 must hold a number.
-                    sql = "delete * from [比赛通知] where [id]=" & Grid2.Cell(i, 1).Text
+                    sql = "delete * from 【比赛通知】 where [id]=" & Grid2.Cell(i, 1).Text
                     objcommand = New System.Data.OleDb.OleDbCommand(sql, sqllist)
                     objcommand.ExecuteNonQuery()
                 End If

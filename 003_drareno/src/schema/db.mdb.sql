@@ -187,7 +187,7 @@ CREATE TABLE "xmlb" ("LB" TEXT, "Xm" TEXT, "xmje" TEXT, "BXLX" TEXT, "JBDWMC" TE
 CREATE TABLE "zctrack" ("zcnum" TEXT, "zctrack1" TEXT, "zctrack2" TEXT, "zctrack3" TEXT, "memo" TEXT);
 CREATE TABLE "【参赛裁判】" ("【裁判名称】" TEXT, "【裁判身份】" TEXT);
 CREATE TABLE "【场地名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "【场地名称】" TEXT);
-CREATE TABLE "【比赛通知】" ("item_01id" TEXT, "EnableArrangeReferee" BOOLEAN, "referee" TEXT, "表" TEXT);
+CREATE TABLE "【比赛通知】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "item_01id" TEXT, "EnableArrangeReferee" BOOLEAN, "referee" TEXT, "表" TEXT);
 CREATE TABLE "【裁判名称】" ("id" INTEGER PRIMARY KEY AUTOINCREMENT, "name" TEXT, "场地名称" TEXT);
 CREATE TABLE "【裁判设置】" ("id" INTEGER, "name" TEXT, "description" TEXT, "name_index" INTEGER, "description_index" INTEGER, "bl_havengotgroups" BOOLEAN);
 CREATE TABLE "事件信息表" ("opentime" TEXT, "c1" TEXT, "c2" TEXT);
