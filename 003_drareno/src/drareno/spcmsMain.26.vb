@@ -366,14 +366,15 @@ Partial Public Class SpcmsMain
         DDTC.Dispose()
         Dset.Dispose()
         If kk1 > 0 Then
-            Dim frmm2 As New unlock
-            frmm2.Label1.Text = msg
-            frmm2.ShowDialog()
-            If frmm2.DialogResult <> Windows.Forms.DialogResult.OK Then
-                Return False
-            Else
-                Return True
-            End If
+            Using frmm2 As New unlock
+                frmm2.Label1.Text = msg
+                frmm2.ShowDialog()
+                If frmm2.DialogResult <> Windows.Forms.DialogResult.OK Then
+                    Return False
+                Else
+                    Return True
+                End If
+            End Using
         End If
         Return True
     End Function
