@@ -118,7 +118,7 @@ Public Class TimingTests
         Next
     End Sub
 
-    ' time_process's date link opens SetHDW and stores the range it shows (Mono's dialogs lose the
+    ' time_process's date link opens SetHDW and stores the range it shows in place of the old one (Mono's dialogs lose the
     ' pickers' text on closing unless SetHDW makes their handles again).
     <Fact>
     Public Sub DateLinkStoresTheRangeSetHDWShows()
@@ -129,8 +129,8 @@ Public Class TimingTests
         tp.Show()
         FormDriver.Answering(DialogResult.OK, Sub() Run(tp, "LinkLabel1_LinkClicked", tp.LinkLabel1, New LinkLabelLinkClickedEventArgs(Nothing)))
         Dim stored = Rows(meet, "SELECT stime, etime FROM gxsj")
-        Assert.Equal(2, stored.Count)
-        Assert.Equal(#2026-05-03#, CDate(stored(1)(1)))
+        Assert.Equal(1, stored.Count)
+        Assert.Equal(#2026-05-03#, CDate(stored(0)(1)))
         tp.Dispose()
     End Sub
 

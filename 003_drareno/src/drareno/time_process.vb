@@ -31,7 +31,7 @@ Public Class time_process
     End Sub
     ''' <summary>
     ''' Accepts "HH:MM" with the colon at position 3 and exactly two characters on each side, hours
-    ''' 0 to 24 and minutes 0 to 61. For example, "09:30" returns True, while "9:30" returns False
+    ''' 0 to 24 and minutes 0 to 59, with hour 24 only as "24:00". For example, "09:30" returns True, while "9:30" returns False
     ''' because its colon is at position 2.
     ''' </summary>
     Private Function checktime(ByVal timestr As String) As Boolean
@@ -52,12 +52,13 @@ Public Class time_process
                 If min.Length <> 2 Then
                     Return False
                 Else
-                    hrint = Int(hr)
-                    minint = Int(min)
-                    If hrint > 24 Then
+                    If Not Integer.TryParse(hr, hrint) OrElse Not Integer.TryParse(min, minint) Then
+                        Return False
+                    End If
+                    If hrint > 24 OrElse (hrint = 24 AndAlso minint > 0) Then
                         Return False
                     Else
-                        If minint > 61 Then
+                        If minint > 59 Then
                             Return False
                         Else
                             Return True
@@ -166,7 +167,7 @@ Public Class time_process
             If ir > 0 Then
                 Me.Ostarttime.Text = ds.Tables("ITSTIME").Rows(0).Item(0)
             Else
-                Me.Ostarttime.Text = "0:00"
+                Me.Ostarttime.Text = "00:00"
             End If
             ds.Clear()
             da = New OleDbDataAdapter("select time from oending", iconn)
@@ -314,7 +315,7 @@ Public Class time_process
                 Dim ir As Integer = ds.Tables("ITDATE").Rows.Count
                 ' If gxsj has no row, or either column is null, nothing is written here, yet the
                 ' dialog is still ended with OK below.
-                If ir > 0 And Not IsDBNull(ds.Tables("ITDATE").Rows(0).Item(0)) And Not IsDBNull(ds.Tables("ITDATE").Rows(0).Item(1)) Then
+                If ir > 0 AndAlso Not IsDBNull(ds.Tables("ITDATE").Rows(0).Item(0)) AndAlso Not IsDBNull(ds.Tables("ITDATE").Rows(0).Item(1)) Then
                     Dim sourcestime As String
                     Dim sourceetime As String
                     sourcestime = CDate(ds.Tables("ITDATE").Rows(0).Item(0))
@@ -323,10 +324,13 @@ Public Class time_process
                     da = Nothing
                     DateS1 = SetHDW.Date1.Text
                     DateS2 = SetHDW.Date2.Text
-                    ' On this path the old gxsj row is not deleted. The old start is read first so
-                    ' the shift rows can be built from it.
-                    Dim scstr As String = "insert into gxsj values(?,?)"
+                    ' The old start was read first so the shift rows can be built from it; the
+                    ' old gxsj row is then replaced.
+                    Dim scstr As String = "delete from gxsj"
                     Dim mycom As New OleDbCommand(scstr, iconn)
+                    mycom.ExecuteNonQuery()
+                    scstr = "insert into gxsj values(?,?)"
+                    mycom = New OleDbCommand(scstr, iconn)
                     mycom.Parameters.AddWithValue("?", DateS1)
                     mycom.Parameters.AddWithValue("?", DateS2)
                     mycom.ExecuteNonQuery()
