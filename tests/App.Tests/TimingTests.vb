@@ -355,6 +355,10 @@ Public Class TimingTests
         Assert.Equal("2026-05-02", g.Cell(2, 4).Text)
         Assert.Equal({"08:00", "08:30", "11:00", "11:30", "13:30", "14:00", "17:30"}, {5, 6, 11, 12, 13, 14, 21}.Select(Function(c) g.Cell(0, c).Text).ToArray())
         Assert.Equal(900, tv.CanUseTime)
+        ' Built again from the full grid saved on the last close, it keeps one row per event and day.
+        g.SaveFile(Exe & "\数据2.txt")
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "grid_start"))
+        Assert.Equal(3, g.Rows)
     End Sub
 
     <Fact>
@@ -449,6 +453,7 @@ Public Class TimingTests
         Dim tv = Timetable(meet)
         FormDriver.Answering(DialogResult.Yes, Sub() Run(tv, "ButtonAuto_Click", Nothing, EventArgs.Empty))
         Assert.Equal(0, Rows(meet, "SELECT * FROM time_itable").Count)
+        Assert.Equal(3, tv.Grid1.Rows)
 
         Dim saved = Exe & "\excel\" & MD5.MD5CODE(meet, 16) & "\run_time.xls"
         FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Button1_Click", Nothing, EventArgs.Empty))

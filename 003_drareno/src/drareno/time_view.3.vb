@@ -33,6 +33,8 @@ Partial Public Class time_view
         Else
             MsgBox("数据文件丢失，请重新选择活动项目！", MsgBoxStyle.Critical, "提示")
         End If
+        ' Only the header row is kept; the event rows are added again below.
+        Me.Grid1.Rows = 1
         Me.Grid1.Locked = False '设计时 指定整个 Grid 锁定在代码中无效
 
         Me.Grid1.BackColor1 = Color.FromArgb(255, 255, 255)
