@@ -210,14 +210,17 @@ Partial Public Class time_view
                 da.SelectCommand.Parameters.AddWithValue("@item", stritem)
                 da.SelectCommand.Parameters.AddWithValue("@type", stritemtype1)
                 da.Fill(ds, "jieguoa")
+                myconn2.Close()
+                myconn2.Dispose()
+                da.Dispose()
                 ii = ds.Tables("jieguoa").Rows.Count
                 If ii > 0 Then
                     Labelgroup.Text = stritemgroup
                     LabelItem.Text = stritem
                     LabelType.Text = stritemtype1
                     LabelAunum.Text = ""
-                    If Not IsDBNull(ds.Tables("jieguoa").Rows(0).Item(0)) Then LabelAunum.Text = "男" & ds.Tables("jieguoa").Rows(0).Item(0) & "人"
-                    If Not IsDBNull(ds.Tables("jieguoa").Rows(0).Item(1)) Then LabelAunum.Text = LabelAunum.Text & ds.Tables("jieguoa").Rows(0).Item(1) & "人"
+                    If Not IsDBNull(ds.Tables("jieguoa").Rows(0).Item(3)) Then LabelAunum.Text = "男" & ds.Tables("jieguoa").Rows(0).Item(3) & "人"
+                    If Not IsDBNull(ds.Tables("jieguoa").Rows(0).Item(4)) Then LabelAunum.Text = LabelAunum.Text & ds.Tables("jieguoa").Rows(0).Item(4) & "人"
                     ' Minutes used is end minus start, for example "10:15" (615) minus "09:30"
                     ' (570) gives 45.
                     LabelTcost.Text = "时间消耗:" & getm(now_endtimg(Now_ROW, Now_COL)) - getm(Grid1.Cell(0, Now_COL).Text) & "分钟"
@@ -268,9 +271,9 @@ Partial Public Class time_view
                 Next j
             ElseIf cell_date = date2 And timecomp(Grid1.Cell(0, Now_COL).Text, endtime) = False Then
                 MsgBox("时间超出范围！", MsgBoxStyle.Information, "系统")
-                For j = 5 To Grid1.Cols - 1
-                    If timecomp(Grid1.Cell(0, j).Text, starttime) = False Or Grid1.Cell(0, j).Text = starttime Then
-                        Grid1.Cell(Now_ROW, 5).SetFocus()
+                For j = Grid1.Cols - 1 To 5 Step -1
+                    If timecomp(Grid1.Cell(0, j).Text, endtime) = True Then
+                        Grid1.Cell(Now_ROW, j).SetFocus()
                         Exit For
                     End If
                 Next j
