@@ -171,6 +171,7 @@ Partial Public Class time_view
         s_dataset = New DataSet
         da = New OleDbDataAdapter(sqlstring, conn)
         da.Fill(s_dataset, "data_table")
+        conn.Close()
         s_onecount = s_dataset.Tables("data_table").Rows.Count
         If s_onecount > 0 Then
             Return s_dataset.Tables("data_table").Rows(0).Item(1)
@@ -240,11 +241,13 @@ Partial Public Class time_view
         Next I
 
         If (can_move) Then
+            Dim sel_last_col As Integer = select_col2
             For I As Integer = select_row1 To select_row2
+                select_col2 = sel_last_col
                 If (select_col1 <> select_col2) Then
                     ' If the selection ends in an empty merged cell, select_col2 is pulled back to
-                    ' the nearest filled column. The field keeps that value for the later rows of
-                    ' the loop.
+                    ' the nearest filled column. Each row starts again from the selected end
+                    ' column.
                     If Grid1.Cell(I, select_col2).MergeCell And (Grid1.Cell(I, select_col2).Text = "") Then
                         For J As Integer = select_col2 To select_col1 Step -1
                             If (Grid1.Cell(I, J).Text <> "") Then
