@@ -69,23 +69,28 @@ Partial Public Class time_view
         Dim numdate As Integer = DateDiff(DateInterval.DayOfYear, date1, date2) - 0 + 1
         Dim PP As Integer
         ' First day: when timecomp(starttime, mendtime) holds, the rest of the morning and the
-        ' whole afternoon session are counted; otherwise only the afternoon from starttime.
+        ' whole afternoon session are counted; otherwise only the afternoon from the later of
+        ' starttime and ostarttime.
         If timecomp(starttime, mendtime) Then
             alltimer += timeSubtim(mendtime, starttime) '上午时间段
             alltimer += timeSubtim(oendtime, ostarttime) '中午时间段
         Else
-            If timecomp(starttime, oendtime) Then
+            If timecomp(starttime, ostarttime) Then
+                alltimer += timeSubtim(oendtime, ostarttime)
+            ElseIf timecomp(starttime, oendtime) Then
                 alltimer += timeSubtim(oendtime, starttime)
             End If
         End If
         ' Last day: when timecomp(ostarttime, endtime) holds, the whole morning and the afternoon
-        ' up to endtime are counted; otherwise only the morning up to endtime.
+        ' up to endtime are counted; otherwise only the morning up to the earlier of endtime and mendtime.
         If timecomp(ostarttime, endtime) Then
             alltimer += timeSubtim(mendtime, mstarttime) '上午时间段
             alltimer += timeSubtim(endtime, ostarttime) '中午时间段
         Else
             If timecomp(endtime, mendtime) Then
                 alltimer += timeSubtim(endtime, mstarttime)
+            Else
+                alltimer += timeSubtim(mendtime, mstarttime)
             End If
         End If
         ' PP is one full working day, both sessions.
