@@ -69,7 +69,7 @@ Partial Class unit_item_report
 		'ToExcel_Button
 		'
 		Me.ToExcel_Button.Anchor = System.Windows.Forms.AnchorStyles.None
-		Me.ToExcel_Button.DialogResult = System.Windows.Forms.DialogResult.Cancel
+		Me.ToExcel_Button.DialogResult = System.Windows.Forms.DialogResult.None
 		Me.ToExcel_Button.Image = My.Resources.Resources.excel
 		Me.ToExcel_Button.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
 		Me.ToExcel_Button.Location = New System.Drawing.Point(399, 3)
@@ -138,7 +138,7 @@ Partial Class unit_item_report
 		Me.AcceptButton = Me.OK_Button
 		Me.AutoScaleDimensions = New System.Drawing.SizeF(6!, 12!)
 		Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-		Me.CancelButton = Me.ToExcel_Button
+		Me.CancelButton = Me.OK_Button
 		Me.ClientSize = New System.Drawing.Size(636, 413)
 		Me.Controls.Add(Me.SplitContainer1)
 		Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
