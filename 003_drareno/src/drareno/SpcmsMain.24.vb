@@ -273,7 +273,6 @@ Partial Public Class SpcmsMain
                                 If TableExists(cnn, "jimforexcel") Then
                                     adpt = New OleDbDataAdapter("select * from jimforexcel", cnn)
                                     adpt.Fill(ds, "jimforexcel")
-                                    a = ds.Tables("jimforexcel").Columns.Count
                                     ' A jimforexcel without CharOps gets it.
                                     If Not ds.Tables("jimforexcel").Columns.Contains("CharOps") Then
                                         SQL25 = "alter table jimforexcel add column CharOps Bit"

@@ -426,13 +426,13 @@ Public Class referee_Dialog
     ''' twice adds no duplicates.
     ''' </summary>
     Private Sub saveselect()
-        Dim records, rrec, rrec1, i As Integer
+        Dim records, rrec, i As Integer
         Dim sqllist As System.Data.OleDb.OleDbConnection
         Dim tableadapter As System.Data.OleDb.OleDbDataAdapter
         Dim ds As System.Data.DataSet
         Dim referee_id As String
         Dim referee_name As String
-        Dim sql, strsql As String
+        Dim sql As String
         Dim objcommand As System.Data.OleDb.OleDbCommand
 
 
