@@ -6,7 +6,7 @@ Imports Xunit
 Imports drareno
 Imports drareno.ModuleMain
 
-' Reports, exports, registration and the event portal (issue 14), each through its form's own code,
+' Reports, exports, registration and the event portal, each through its form's own code,
 ' started as the unregistered program starts.
 Public Class ImportExportTests
     Public Sub New()
@@ -58,7 +58,7 @@ Public Class ImportExportTests
         Return l
     End Function
 
-    ' G3: showing the medal table resets the counts and lists the chosen type's teams, ranked; unregistered, its export is refused.
+    ' Showing the medal table resets the counts and lists the chosen type's teams, ranked; unregistered, its export is refused.
     <Fact>
     Public Sub GoldListListsTheTypesTeamsAndRefusesTheExport()
         Dim file = NewMeet()
@@ -82,7 +82,7 @@ Public Class ImportExportTests
         End Using
     End Sub
 
-    ' H1: the summary export writes a sheet per group: its units, and each unit's entrants under the place headings.
+    ' The summary export writes a sheet per group: its units, and each unit's entrants under the place headings.
     <Fact>
     Public Sub ResultsToExcelWritesTheGroupsSheet()
         Dim file = NewMeet()
@@ -113,7 +113,7 @@ Public Class ImportExportTests
         IO.File.Delete(xls)
     End Sub
 
-    ' B9 (b): unregistered, importing a whole folder of entry forms is refused and no import starts.
+    ' Unregistered, importing a whole folder of entry forms is refused and no import starts.
     <Fact>
     Public Sub ExcelFolderImportIsRefusedUnregistered()
         NewMeet()
@@ -219,7 +219,7 @@ Public Class ImportExportTests
         Return xls
     End Function
 
-    ' B10: athletes from Excel land in c_player with their group's events; importing them again updates the same row.
+    ' Athletes from Excel land in c_player with their group's events; importing them again updates the same row.
     <Fact>
     Public Sub AthletesAreImportedOnce()
         Dim file = NewMeet()
@@ -238,7 +238,7 @@ Public Class ImportExportTests
         Assert.Equal("张三|男子|一中|甲组|#跳远|Chinese|c1", String.Join("|", Rows(file, "select * from c_player").Cast(Of DataRow).Single().ItemArray))
     End Sub
 
-    ' B10: an athlete-event list from Excel lands in player: name, sex, unit, group, code, the joined events, type.
+    ' An athlete-event list from Excel lands in player: name, sex, unit, group, code, the joined events, type.
     <Fact>
     Public Sub AthleteEventListIsImported()
         Dim file = NewMeet()
@@ -253,7 +253,7 @@ Public Class ImportExportTests
         Assert.Equal("张三|男|一中|甲组|ID1|*100米*跳远|个人|田赛", String.Join("|", Rows(file, "select * from player")(0).ItemArray))
     End Sub
 
-    ' B9 (a): one unit's entry form: rows 0-3 its header fields (unit in column 1), row 4 the headings (count, registration,
+    ' One unit's entry form: rows 0-3 its header fields (unit in column 1), row 4 the headings (count, registration,
     ' then the events), a row per team below; the item on the second sheet. The check marks the rows whose events the
     ' meet holds; OK updates the stored row that it finds and inserts the others (a team without a count too), each
     ' value in the place its SQL binds it.
@@ -317,7 +317,7 @@ Public Class ImportExportTests
         End Using
     End Function
 
-    ' E6: athlete cards, photo mode: each athlete's card from the template, with the photo found beside the meet file.
+    ' Athlete cards, photo mode: each athlete's card from the template, with the photo found beside the meet file.
     <Fact>
     Public Sub AthleteCardsCarryTheirPhotos()
         Dim file = NewMeet()
@@ -346,7 +346,7 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ' B12: certificates, merge mode: each merge field of the template gets its own column of the athlete.
+    ' Certificates, merge mode: each merge field of the template gets its own column of the athlete.
     <Fact>
     Public Sub CertificatesAreMergedFromTheirColumns()
         Dim file = NewMeet()
@@ -366,7 +366,7 @@ Public Class ImportExportTests
         End Try
     End Sub
 
-    ' E6: batch result sheets: the individual template is merged with every placing within the chosen rank.
+    ' Batch result sheets: the individual template is merged with every placing within the chosen rank.
     <Fact>
     Public Sub ResultSheetsAreMergedForThePlacings()
         Dim file = NewMeet()

@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Xunit
 Imports drareno
 
-' The main window and the start (issue 15). The main window is the program's own default instance,
+' The main window and the start. The main window is the program's own default instance,
 ' never shown (its Load runs the start gates) and never closed (its Disposed ends the process): each
 ' test sets the state that the unregistered start leaves, opens a meet file made from the schema and
 ' drives the window's menu items and handlers.
@@ -343,7 +343,7 @@ Public Class MainWindowTests
         Assert.Equal("乙组", m.Grid1.Cell(1, 2).Text)
     End Sub
 
-    ' Rounds of a group (C2): the button in column 7 of the groups view opens the rounds dialog, and
+    ' Rounds of a group: the button in column 7 of the groups view opens the rounds dialog, and
     ' its 15 numbers go into the cell.
     <Fact>
     Public Sub GroupRoundsAreSetFromTheGroupsView()
@@ -539,7 +539,7 @@ Public Class MainWindowTests
         Assert.Equal("所有参赛队员一览表", m.LabelDQWZ.Text)
     End Sub
 
-    ' Entry check of an athletes row (B6): each unit in the list is looked up by its name; a unit
+    ' Entry check of an athletes row: each unit in the list is looked up by its name; a unit
     ' with no athletes in the group is reported, and no other.
     <Fact>
     Public Sub AthleteUnitsAreChecked()
@@ -747,7 +747,7 @@ Public Class MainWindowTests
         Assert.Equal(Not folders, m.SplitContainer.Panel1Collapsed)
     End Sub
 
-    ' A form whose designer reads My.Resources (issue 6) is made without error, with its image.
+    ' A form whose designer reads My.Resources is made without error, with its image.
     <Fact>
     Public Sub DesignerResourcesLoad()
         Using f As New ItemPass

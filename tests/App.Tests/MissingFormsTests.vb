@@ -4,7 +4,7 @@ Imports System.Reflection
 Imports Xunit
 Imports drareno
 
-' The forms that the program opens and that no file held (issue 8), each driven through its own
+' The forms that the program opens and that no file held, each driven through its own
 ' controls on a meet file made from the schema.
 Public Class MissingFormsTests
 

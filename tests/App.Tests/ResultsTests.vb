@@ -5,7 +5,7 @@ Imports System.Threading
 Imports Xunit
 Imports drareno
 
-' Issue 9: results entry (Itemprocess) and the dialogs it opens, on a meet made from the schema.
+' Results entry (Itemprocess) and the dialogs it opens, on a meet made from the schema.
 Public Class ResultsTests
     Implements IDisposable
 

@@ -6,7 +6,7 @@ Imports System.Text
 Imports Xunit
 Imports drareno
 
-' The LAN servers (issue 12): MorServer (the web server form, its pages and users) and daldevia's
+' The LAN servers: MorServer (the web server form, its pages and users) and daldevia's
 ' netserver (the TCP server on 2345 that replies on 2346). Everything talks to 127.0.0.1 only.
 ' StartButton_Click runs the licence check web_show, which posts to a web address only when
 ' Registry.dat beside the program holds a pass code; the unregistered start has none, so the

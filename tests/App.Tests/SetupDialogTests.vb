@@ -3,7 +3,7 @@ Imports System.IO
 Imports Xunit
 Imports drareno
 
-' The meet set-up dialogs (issue 13), each driven as the main window drives it, on a meet file made from
+' The meet set-up dialogs, each driven as the main window drives it, on a meet file made from
 ' the schema. Files the dialogs open beside the program (Application.StartupPath, under the test host the
 ' host's own folder) are placed there fresh from the test output and removed after each test.
 Public Class SetupDialogTests
@@ -517,7 +517,7 @@ Public Class SetupDialogTests
         Assert.Equal("88|达标", String.Join("|", Rows(db, "select 评分, 标识 from PESCOREGRAD_SCORE where 体育项目=? and 性别=?", "跳远", "男")(0).ItemArray))
     End Sub
 
-    ' D1: bib numbers, first step: each entry of the event gets the next number, padded to the length
+    ' Bib numbers, first step: each entry of the event gets the next number, padded to the length
     ' chosen (4 digits).
     <Fact>
     Public Sub BibNumbersAreGivenInOrder()

@@ -4,7 +4,7 @@ Imports System.Windows.Forms
 Imports drareno
 Imports Xunit
 
-' Issue 11: meet dates and session times, event durations, referees, scoring rule, weekly slots,
+' Meet dates and session times, event durations, referees, scoring rule, weekly slots,
 ' the timetable (time_view) and the timing database / results file (Etiming, ETimingSet).
 Public Class TimingTests
     Implements IDisposable
