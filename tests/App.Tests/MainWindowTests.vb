@@ -58,10 +58,10 @@ Public Class MainWindowTests
     <Fact>
     Public Sub PlainStartStopsAtTheFirstGate()
         Dim root = New DirectoryInfo(Path.GetDirectoryName(GetType(SpcmsMain).Assembly.Location))
-        While Not Directory.Exists(Path.Combine(root.FullName, "003_drareno"))
+        While Not Directory.Exists(Path.Combine(root.FullName, "drareno"))
             root = root.Parent
         End While
-        Dim appDir = Path.Combine(root.FullName, "003_drareno", "src", "bin", "Debug", "net48")
+        Dim appDir = Path.Combine(root.FullName, "drareno", "src", "bin", "Debug", "net48")
         Dim psi As New ProcessStartInfo("mono", "sports.exe") With {.WorkingDirectory = appDir, .UseShellExecute = False, .RedirectStandardError = True, .RedirectStandardOutput = True}
         Using p = Process.Start(psi)
             Dim err = p.StandardError.ReadToEndAsync()
