@@ -1,6 +1,6 @@
-' Stands in for the hidden-string holder VB that Itemprocess.4.vb (GeadeBList, installGread) reads, which is missing here.
+' Stands in for the hidden-string holder VB that Itemprocess.GradeStandards.vb (GeadeBList, installGread) reads, which is missing here.
 ' It decodes nothing and puts no plain text in the place of a hidden string: each member is a stable
-' token made from its own name ("V" & name). Itemprocess.4.vb reaches it through "Imports VB = Hidden_Itemprocess_VB".
+' token made from its own name ("V" & name). Itemprocess.GradeStandards.vb reaches it through "Imports VB = Hidden_Itemprocess_VB".
 Friend NotInheritable Class Hidden_Itemprocess_VB
     Public Const acc_path As String = "Vacc_path"
     Public Const cj_head1 As String = "Vcj_head1"

@@ -4,7 +4,7 @@ Imports VB = Hidden_Itemprocess_VB
 Namespace drareno
 Partial Public Class Itemprocess
     Inherits System.Windows.Forms.Form
-    ' 与 Itemprocess.5 相同：含 "+" 或 "-" 的成绩先经 get_cj_num、dec_cj_num 还原
+    ' 与 Itemprocess.RecordList 相同：含 "+" 或 "-" 的成绩先经 get_cj_num、dec_cj_num 还原
     Private Const KeyChar1 As String = "+"
     Private Const KeyChar2 As String = "-"
 

@@ -4,7 +4,7 @@ Namespace drareno
 Partial Public Class ItemProgamList
     Inherits System.Windows.Forms.Form
 
-    ' 未注册版超过 120 行时写在文末（与 ItemProgamList.13 的提示相同）
+    ' 未注册版超过 120 行时写在文末（与 ItemProgamList.EventArrangementDocument 的提示相同）
     Private Const strRetValue As String = "试用软件，打印名单数有限..."
 
     ''' <summary>
