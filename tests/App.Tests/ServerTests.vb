@@ -124,6 +124,24 @@ Public Class ServerTests
         Assert.Equal("你的WEB端的账号密码是: 127.0.0.1:8086/login.html", New ZXing.BarcodeReader().Decode(img).Text)
     End Sub
 
+    ' Saving results: each selected row's record "id@var@min@amount$" adds the amount to the matching
+    ' gamelist row of the meet file.
+    <Fact>
+    Public Sub MorServerSavesTheSelectedResultsToTheMeet()
+        Dim meet = MeetFile.NewMeet()
+        MeetFile.Exec(meet, "insert into gamelist (id, var, min, bet) values ('1', '90', '123', 5)")
+        Using f As New MorServer()
+            f.Show()
+            f.Grid1.Rows = 2
+            f.Grid1.Cols = 9
+            f.Grid1.Cell(1, 6).Text = "1@90@123@300$"
+            f.Grid1.Range(1, 1, 1, 1).SelectCells()
+            FormDriver.Answering(DialogResult.OK, Sub() Run(f, "ButtonSave_Click", f.ButtonSave, EventArgs.Empty))
+            Assert.Equal("ok", f.Grid1.Cell(1, 8).Text)
+        End Using
+        Assert.Equal(305.0, CDbl(Query(meet, "select bet from gamelist where id='1'")))
+    End Sub
+
     ' Log in: CheckUser("name@password") looks the user up in dat\mormsg.mdb and answers "user"+id,
     ' or "0000" for a wrong password.
     <Fact>

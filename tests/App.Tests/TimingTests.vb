@@ -212,10 +212,17 @@ Public Class TimingTests
         Next
         Exec(meet, "INSERT INTO 分组 (IA组别, IB项目, 成绩) VALUES ('A组','100米','个人赛')")
         Exec(meet, "INSERT INTO 报名 (个人成绩, 得分, ID组别, IE项目) VALUES ('9.8','3','A组','100米')")
+        Exec(meet, "INSERT INTO 分组 (IA组别, IB项目, 成绩) VALUES ('B''组','跳远','个人赛')")
         Dim f As New SetItem
         f.Show()
         Assert.Equal({"全部", "丙男组", "甲男组"}, f.ComboBoxGroup.Items.Cast(Of String)())
         Assert.Equal("100米", f.Grid1.Cell(1, 3).Text)
+        ' a typed group, quote and all, filters the list
+        f.ComboBoxGroup.Text = "B'组"
+        f.Button1.PerformClick()
+        Assert.Equal("跳远", f.Grid1.Cell(1, 3).Text)
+        f.ComboBoxGroup.Text = "全部"
+        f.Button1.PerformClick()
         ' a rule picked in column 4 is written at once
         f.Grid1.Cell(1, 4).Text = "原始得分"
         Dim changing = Activator.CreateInstance(GetType(FlexCell.Grid.CellChangingEventArgs), BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Object() {1, 4}, Nothing)

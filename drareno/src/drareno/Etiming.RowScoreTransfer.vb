@@ -111,7 +111,7 @@ Partial Public Class Etiming
                         Arg = Ditems.Tables(LNG.ReadMsg(1806)).Rows(I).Item(2)
                         itemid = NameSexToID(Name, Dep, Sexstring, subeventname)
                         cjgs = getcjGS(Item_name, group)
-                        StrWrite = LNG.ReadMsg(174030) & Arg & LNG.ReadMsg(193320) & group & LNG.ReadMsg(193362) & Item_name & LNG.ReadMsg(5960) & ItemType & LNG.ReadMsg(5140) & Dep & LNG.ReadMsg(5996) & itemid & LNG.ReadMsg(700)
+                        StrWrite = LNG.ReadMsg(174030) & Replace(Arg, "'", "''") & LNG.ReadMsg(193320) & Replace(group, "'", "''") & LNG.ReadMsg(193362) & Replace(Item_name, "'", "''") & LNG.ReadMsg(5960) & Replace(ItemType, "'", "''") & LNG.ReadMsg(5140) & Replace(Dep, "'", "''") & LNG.ReadMsg(5996) & Replace(itemid, "'", "''") & LNG.ReadMsg(700)
                         objExecute = New OleDbCommand(StrWrite, objExConnection)
                         objExecute.ExecuteNonQuery()
                         objExecute.Dispose()

@@ -286,21 +286,24 @@ Partial Public Class MorServer
                 If tmp.Length >= 4 Then
 
                     If Not tmp(3) = "" Then
-                        strTail = "(" & tmp(0) & ""
+                        ' A record is id@var@min@amount, as daldevia's netserver.savecj reads it: the
+                        ' amount is added to the bet of the gamelist row with that id, var and min,
+                        ' each value a parameter (an empty var or min matches '').
+                        strTail = " where id=?"
                         If tmp(1) = "" Then
-                            strTail = strTail & ",0,"
+                            strTail = strTail & " and var=''"
                         Else
-                            strTail = strTail & "," & tmp(1) & "*3,"
+                            strTail = strTail & " and var=?"
                         End If
                         If tmp(2) = "" Then
-                            strTail = strTail & "0)"
+                            strTail = strTail & " and min=''"
                         Else
-                            strTail = strTail & "" & tmp(2) & "*3)"
+                            strTail = strTail & " and min=?"
                         End If
                         If tmp(0) = "" Then
-                            strNewTaskSql = "" & tmp(3)
+                            strNewTaskSql = "update gamelist set bet=bet+?"
                         Else
-                            strNewTaskSql = "" & strTail & "," & tmp(3)
+                            strNewTaskSql = "update gamelist set bet=bet+?" & strTail
                         End If
                     End If
                 End If
@@ -309,6 +312,12 @@ Partial Public Class MorServer
                     MyConnection.Open()
                     Dim MycommandSave As New System.Data.OleDb.OleDbCommand(strNewTaskSql, MyConnection)
                     Try
+                        MycommandSave.Parameters.AddWithValue("?", CDbl(tmp(3)))
+                        If tmp(0) <> "" Then
+                            MycommandSave.Parameters.AddWithValue("?", tmp(0))
+                            If tmp(1) <> "" Then MycommandSave.Parameters.AddWithValue("?", tmp(1))
+                            If tmp(2) <> "" Then MycommandSave.Parameters.AddWithValue("?", tmp(2))
+                        End If
                         MycommandSave.ExecuteNonQuery()
                     Catch
                         MyConnection.Close()

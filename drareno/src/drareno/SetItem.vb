@@ -14,9 +14,9 @@ Public Class SetItem
   Private Const OleDBHead As String = ConnStr1
   ' 分组的列表: 第1列(隐藏)是组别与项目连成的编号, 第2~4列是组别、项目、比赛规则。
   Private Const gSql_selectGrades As String = "SELECT [IA组别] & '-' & [IB项目] AS 编号, [IA组别], [IB项目], [成绩] FROM 分组"
-  ' 按组别筛选: gSql_selectGrades1 & 组别 & gSql_selectGrades2
-  Private Const gSql_selectGrades1 As String = gSql_selectGrades & " WHERE [IA组别] = '"
-  Private Const gSql_selectGrades2 As String = "' ORDER BY [IB项目]"
+  ' 按组别筛选: gSql_selectGrades1 & gSql_selectGrades2, 组别作参数
+  Private Const gSql_selectGrades1 As String = gSql_selectGrades & " WHERE [IA组别] = ?"
+  Private Const gSql_selectGrades2 As String = " ORDER BY [IB项目]"
   ' 计分.赛制 里的赛段 (isYuSai 在 ",值1,值2," 中查找, 所以两边带逗号): 1 预赛, 2 复赛, 3 半决赛
   Private Const gSql_YuSai1 As String = ",预赛,"
   Private Const gSql_YuSai2 As String = ",复赛,"
@@ -296,15 +296,15 @@ Public Class SetItem
     If ComboBoxGroup.Text = "全部" Then
       myAccessB = gSql_selectGrades
     Else
-      ' Any other choice filters by that group, with the trimmed name placed between the two query
-      ' fragments.
-      myAccessB = gSql_selectGrades1 & Trim(ComboBoxGroup.Text) & gSql_selectGrades2
+      ' Any other choice filters by that group, the trimmed name given as the query's parameter.
+      myAccessB = gSql_selectGrades1 & gSql_selectGrades2
     End If
     myConnection.Open()
 
     ' 用 SQL 指定生成 DataAdapter 的数据源
     myDataSet = New DataSet
     myDataAdapter = New System.Data.OleDb.OleDbDataAdapter(myAccessB, myConnection)
+    If myAccessB <> gSql_selectGrades Then myDataAdapter.SelectCommand.Parameters.AddWithValue("?", Trim(ComboBoxGroup.Text))
 
     ' 生成并填充 Dataset 对象
     myDataAdapter.Fill(myDataSet, "分组")
