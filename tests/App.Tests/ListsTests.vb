@@ -130,6 +130,20 @@ Public Class ListsTests
         End Using
     End Sub
 
+    ' The toolbar's delete-column button takes the selected column off the sheet once.
+    <Fact>
+    Public Sub ToolbarDeletesTheSelectedColumn()
+        Using f As New ItemCheck
+            f.Grid1.Rows = 3
+            f.Grid1.Cols = 5
+            f.Grid1.Cell(1, 3).Text = "0102"
+            f.Grid1.Range(1, 2, 2, 2).SelectCells()
+            f.ToolStripButton15.PerformClick()
+            Assert.Equal(4, f.Grid1.Cols)
+            Assert.Equal("0102", f.Grid1.Cell(1, 2).Text)
+        End Using
+    End Sub
+
     ' Unregistered, the Excel export refuses: a message, no save dialog, no file.
     <Fact>
     Public Sub ExcelExportRefusesUnregistered()

@@ -136,6 +136,25 @@ Public Class ResultsTests
         End Try
     End Sub
 
+    ' A fun event's heat, in team mode: each value of an athlete's row in its own cell (id, name, bib,
+    ' result, team).
+    <Fact>
+    Public Sub FunEventHeatKeepsEachValueInItsCell()
+        Dim file = Meet("男子趣味")
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into info (s_id, s_name, score, id, s_item, s_group, seq, t_id, s_no, rsaId) values (?,?,?,?,?,?,?,?,?,?)", "0101", "1", "11.2", "7", "100米", "甲组", "决赛", "1", "1", "一中")
+        Dim f As New Itemprocess()
+        Try
+            f.Show()
+            f.CheckBox_team.Checked = True
+            Find(f)
+            Assert.Contains("7|张一|0101||一中", RowTexts(f.Grid1))
+        Finally
+            f.CheckBox_team.Checked = False
+            f.Hide()
+        End Try
+    End Sub
+
     ' Results entry from the main window, on a meet whose event the rounds editor added to the group:
     ' its Load lists the group's events from item, and Find lists the round and its athletes.
     <Fact>
@@ -251,6 +270,16 @@ Public Class ResultsTests
             Assert.Equal({"甲组", "100米", "决赛"}, {r(0), r(1), r(2)})
         End Using
         Assert.Equal("net_id=77,abc,甲组,100米,决赛,一中|张一|||11.2|1||", body)
+        ' An upload that ends (here a round with no rows, so nothing is posted) leaves a newer
+        ' submit's upload thread running.
+        Dim newer As New Thread(Sub() Thread.Sleep(3000))
+        newer.Start()
+        GetType(Itemprocess).GetField("t", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(f, newer)
+        ModuleMain.ItemName = "跳远"
+        Dim upload As New Thread(Sub() GetType(Itemprocess).GetMethod("result_toNet", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
+        upload.Start()
+        Assert.True(upload.Join(5000))
+        Assert.True(newer.IsAlive)
     End Sub
     ' Team points: ItemClass offers the meet's scoring schemes (fz), gives each place its points from
     ' the chosen scheme (bzfznum), tied places sharing the average when 并列均分 (CheckBox5) is on, and

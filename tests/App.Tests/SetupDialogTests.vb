@@ -352,6 +352,22 @@ Public Class SetupDialogTests
         Assert.Equal("七项全能", Rows(db, "select c2 from Items where c1=?", "01")(0)(0))
     End Sub
 
+    ' A series that cannot be saved (its row is gone from ItemBase.mdb meanwhile) keeps the dialog open.
+    <Fact>
+    Public Sub CombinedSeriesStayOpenWhenNotSaved()
+        Dim db = Beside("ItemBase.mdb")
+        NewMeet()
+        Exec(db, "insert into Items (c1, c2) values (?, ?)", "02", "全能")
+        Using f As New AllItemForm
+            f.Show()
+            f.Grid1.Cell(1, 3).Text = "十项全能"
+            Exec(db, "delete from Items")
+            Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
+            Assert.True(f.Visible)
+            Assert.NotEqual(DialogResult.OK, f.DialogResult)
+        End Using
+    End Sub
+
     ' Heats and lanes, on a round as the heats job draws it (every row has the round's itemsequence):
     ' the group's events are listed, the round is found, given lanes from the middle out (8 lanes) and
     ' saved, each lane to its own athlete.
@@ -460,7 +476,8 @@ Public Class SetupDialogTests
         Assert.Equal("春季运动会|2026-04-01", String.Join("|", Rows(file, "select * from 标准资料配置表")(0).ItemArray))
     End Sub
 
-    ' Grade standards: a grade's end point, under its own header, edited in the grid is saved to PESCOREGRAD in sports.mdb.
+    ' Grade standards: a grade's end point, under its own header, edited in the grid is saved to PESCOREGRAD in sports.mdb,
+    ' also after the student scores' tab was looked at.
     <Fact>
     Public Sub GradeStandardsAreSaved()
         Dim db = Beside("sports.mdb")
@@ -469,6 +486,8 @@ Public Class SetupDialogTests
             f.Show()
             Assert.Equal({"评分起点", "评分止点"}, {f.Grid1.Cell(0, 2).Text, f.Grid1.Cell(0, 4).Text})
             Assert.Equal("6", f.Grid1.Cell(1, 4).Text)
+            f.TabControl1.SelectedIndex = 1
+            f.TabControl1.SelectedIndex = 0
             f.Grid1.Cell(1, 4).Text = "6.5"
             Answering(DialogResult.OK, Sub() f.Button4.PerformClick())
         End Using

@@ -15,9 +15,9 @@ Public Class AllItemForm
 
     ''' <summary>
     ''' Ends the current edit, writes Items back, then reloads and restores the scroll position and
-    ''' active cell.
+    ''' active cell. False when the update fails.
     ''' </summary>
-    Private Sub savegrid1()
+    Private Function savegrid1() As Boolean
         Grid1.EndCurrentEdit()
         ' OleDbCommandBuilder derives the commands from the adapter's SELECT; update and delete
         ' need a primary key on Items.
@@ -33,7 +33,7 @@ Public Class AllItemForm
             MsgBox(myException.Message, MsgBoxStyle.Exclamation)
 
             ' On failure the dataset is kept, so the grid still holds the unsaved edits.
-            Exit Sub
+            Return False
         End Try
         Cmdbd.Dispose()
         myDataSet.Dispose()
@@ -52,8 +52,8 @@ Public Class AllItemForm
         Grid1.AutoRedraw = True
         Grid1.Refresh()
         MsgBox("修改系列套餐成功！", MsgBoxStyle.Exclamation, "提示！")
-
-    End Sub
+        Return True
+    End Function
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim row As Integer
@@ -105,8 +105,8 @@ Public Class AllItemForm
         ' Grid2 is saved before Grid1 because savegrid1 reloads through AllSyaitemlist, which
         ' resets Grid2 to two rows and eleven columns.
         If b = False Then
-            saveGrid2()
-            savegrid1()
+            ' A failed save keeps the dialog open with the edits, so the user can retry.
+            If Not saveGrid2() OrElse Not savegrid1() Then Exit Sub
             Grid1.DataSource = Nothing
             Grid2.DataSource = Nothing
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
@@ -434,9 +434,9 @@ Public Class AllItemForm
         End If
     End Sub
     ''' <summary>
-    ''' Writes Grid2's package table back to its series table.
+    ''' Writes Grid2's package table back to its series table. False when the update fails.
     ''' </summary>
-    Private Sub saveGrid2()
+    Private Function saveGrid2() As Boolean
         Dim a As String
         Try
             ' An unbound Grid2 has a null DataSource, so ToString throws and a becomes empty. That
@@ -460,12 +460,13 @@ Public Class AllItemForm
                 Cmdbd.Dispose()
                 MsgBox(myException.Message, MsgBoxStyle.Exclamation)
                 ' On failure the dataset is kept, so Grid2 still holds the unsaved edits.
-                Exit Sub
+                Return False
             End Try
             Cmdbd.Dispose()
             myDataSetF.Dispose()
             myDataAdapterF.Dispose()
         End If
-    End Sub
+        Return True
+    End Function
 End Class
 End Namespace

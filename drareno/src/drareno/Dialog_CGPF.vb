@@ -4,10 +4,9 @@ Partial Public Class Dialog_CGPF
     '等级定义库: 程序目录下的 sports.mdb (表 PESCOREGRAD, PESCOREGRAD_SCORE); Jet 连接串前缀; DataSet 中的表名
     Private Const test_record As String = "PESCOREGRAD"
     ''' <summary>
-    ''' Shared by grid1_list, grid2_list and the Save button. Save writes back through whichever
-    ''' list method last assigned these, so the adapter's SelectCommand decides which table and
-    ''' columns are saved. bzlist and ComboBox1_SelectedIndexChanged declare locals with the same
-    ''' names, so they leave these fields alone.
+    ''' Shared by grid1_list and the Save button, so Save writes back the grade grid's PESCOREGRAD
+    ''' rows. bzlist, ComboBox1_SelectedIndexChanged and grid2_list (the student scores' view)
+    ''' declare locals with the same names, so they leave these fields alone.
     ''' </summary>
     Dim MmyDataAdapter As OleDbDataAdapter
     Dim MmyDataSet As DataSet
@@ -216,6 +215,8 @@ Partial Public Class Dialog_CGPF
     End Sub
 
     Private Sub grid2_list()
+        Dim MmyDataAdapter As OleDbDataAdapter
+        Dim MmyDataSet As DataSet
         Dim MmyConnection As OleDbConnection
         Dim sConnect As String
         '/        ------------   数据库项目查询部份 ------- 

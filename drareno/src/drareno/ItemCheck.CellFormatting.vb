@@ -457,7 +457,7 @@ Partial Public Class ItemCheck
         mnuFont_Click(sender, e)
     End Sub
 
-    Private Sub ToolStripButton15_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ToolStripButton15.Click
+    Private Sub ToolStripButton15_Click(ByVal sender As Object, ByVal e As System.EventArgs)
         Grid1.Selection.DeleteByCol()
     End Sub
 

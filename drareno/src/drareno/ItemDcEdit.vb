@@ -256,7 +256,7 @@ Public Class ItemDcEdit
             Dim MyDs3 As DataSet
             Dim maxn As Integer
 
-            StrSQL = "SELECT istype,itemtypename,itemplaytouid,sportpd FROM '" + itemname + "' WHERE itemsequence=?"
+            StrSQL = "SELECT istype,itemtypename,itemplaytouid,sportpd FROM [" + itemname + "] WHERE itemsequence=?"
             myConn3.Open()
 
             MyDs3 = New DataSet

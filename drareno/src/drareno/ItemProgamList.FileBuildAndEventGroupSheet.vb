@@ -179,7 +179,7 @@ Partial Public Class ItemProgamList
         Dim flag As Integer
         flag = MsgBox("所有的操作已完成，文件已生成。点击““是””打开文件进行确认。", MsgBoxStyle.Information + MsgBoxStyle.YesNo, "赛事通")
         If flag = 6 Then
-            Shell("winword " & Chr(34) & OutPut_Files & Chr(34), AppWinStyle.MinimizedFocus)
+            Shell("excel " & Chr(34) & OutPut_Files & Chr(34), AppWinStyle.MinimizedFocus)
         Else
             MsgBox("文件已保存到：" & OutPut_Files, MsgBoxStyle.Information, "赛事通")
         End If

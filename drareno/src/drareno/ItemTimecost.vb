@@ -260,7 +260,7 @@ Public Class ItemTimecost
         Dim da As OleDbDataAdapter
         Dim ds As DataSet
         Dim sq_str As String
-        sq_str = "select * from T_Timecost  group by G_name,i_Item,I_name"
+        sq_str = "select G_name,i_Item,I_name,max(I_num) from T_Timecost  group by G_name,i_Item,I_name"
         cnn.Open()
         Try
         ds = New DataSet

@@ -227,7 +227,8 @@ Partial Public Class Itemprocess
             MsgBox("请注册后才能使用网络功能", MsgBoxStyle.Information, tis)
 
         End If
-        t.Abort()
+        ' Ends this upload's own thread; t may hold a newer submit's by now.
+        Thread.CurrentThread.Abort()
     End Sub
 
     ''' <summary>

@@ -264,7 +264,7 @@ Partial Public Class Itemprocess
                     Else
                         a3 = DataSet1.Tables("Info").Rows(j)(5)
                     End If
-                    Grid1.AddItem(String.Concat(a4, vbTab, IdToName(a1), vbTab, RsaName, "" _
+                    Grid1.AddItem(String.Concat(a4, vbTab, IdToName(a1), vbTab, RsaName, vbTab _
                                                 , a2, vbTab, a3))
 
                     If ToolStripProgressBar1.Value < ToolStripProgressBar1.Maximum Then
