@@ -53,6 +53,17 @@ Public Class MainWindowTests
         Return CBool(GetType(Control).GetField("is_visible", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(c))
     End Function
 
+    ' The goods price list (behind the registration check): each spda row fills columns 1 to 7, its
+    ' wholesale price last.
+    <Fact>
+    Public Sub PriceListShowsEachItemsPrices()
+        Dim file = NewMeet()
+        Exec(file, "insert into spda values (?, ?, ?, ?, ?, ?, ?)", "01", "排球", "5号", DBNull.Value, "30", DBNull.Value, "25")
+        Dim m = Main()
+        Run(m, "ItemREport4")
+        Assert.Equal({"01", "排球", "30", "25"}, {1, 2, 5, 7}.Select(Function(c) m.Grid1.Cell(3, c).Text).ToArray())
+    End Sub
+
     ' Started plainly, the program stops at its first gate (no companion program): exit code 0 and
     ' no unhandled exception.
     <Fact>

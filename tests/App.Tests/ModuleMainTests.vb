@@ -22,6 +22,12 @@ Public Class ModuleMainTests
         Assert.Equal("", ModuleMain.Get_ItemCJGS("100米", "乙组"))
     End Sub
 
+    ' Grade points for a result between two standards (5 m: 90, 6 m: 100) are interpolated: 5.5 m gives 95.
+    <Fact>
+    Public Sub GreadNumInterpolatesBetweenStandards()
+        Assert.Equal("95.00", ModuleMain.GreadNum(5.5, "6#5", "100#90", "", "", False, ""))
+    End Sub
+
     ' Automatic backup on opening a meet: a copy named after the meet file goes to the backup folder
     ' (none set: the user's application data folder).
     <Fact>

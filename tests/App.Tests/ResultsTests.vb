@@ -448,13 +448,16 @@ Public Class ResultsTests
         Dim f As New Itemprocess()
         Dim d As Dialog_check = Nothing
         Dim t As New Windows.Forms.Timer With {.Interval = 10}
-        AddHandler t.Tick, Sub() d = If(d, Application.OpenForms.OfType(Of Dialog_check)().FirstOrDefault())
+        ' The dialog is kept and answered here, so that no other answer closes it before it is kept.
+        AddHandler t.Tick, Sub()
+                               d = If(d, Application.OpenForms.OfType(Of Dialog_check)().FirstOrDefault(Function(x) x.Modal))
+                               If d IsNot Nothing AndAlso d.Modal Then d.DialogResult = DialogResult.OK
+                           End Sub
         Try
             f.Show()
             f.ComboBoxGroup.Text = "甲组" : f.ComboBoxItem.Text = "5000米" : f.ComboBoxItemType.Text = "决赛"
             t.Start()
-            FormDriver.Said.Clear()
-            Answering(DialogResult.OK, Sub() f.Button4.PerformClick())
+            f.Button4.PerformClick()
             t.Stop()
             Assert.Equal("甲组5000米决赛纪录", d.Text)
             Assert.Equal("甲组5000米决赛记分", d.Grid1.PageSetup.CenterHeader)
@@ -482,6 +485,30 @@ Public Class ResultsTests
         t.Dispose()
         Assert.True(opened)
         Assert.Empty(FormDriver.Said)
+    End Sub
+
+    ' Printed results of all series: the combined events' 打印 (Button4) lays out the event's one row too.
+    <Fact>
+    Public Sub PrintedAllSeriesTakeASingleRow()
+        Dim file = Meet()
+        ModuleMain.AllItem_Name = "100米"
+        ModuleMain.ItemLQMC = 8
+        Beside("设置/系统配置.ini")
+        Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
+        Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Sku_Recommend, Item_Name, Group_Name, Item_LQMC) values (?,?,?,?,?,?,?,?)",
+             "0101", "1", "一中", "11.2", "1", "100米", "甲组", "8")
+        Dim f As New AllItemFS()
+        Dim p = DefaultForm(Of ItemProPrint)()
+        Try
+            FormDriver.Said.Clear()
+            Answering(DialogResult.Cancel, Sub() GetType(AllItemFS).GetMethod("Button4_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, {f.Button4, EventArgs.Empty}))
+            Answering(DialogResult.OK, Sub() Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread))))
+            ' The row is laid out as far as the series' lead item, which this meet names none of.
+            Assert.Contains("对不起100米没有选定排头兵！", FormDriver.Said)
+        Finally
+            p.Dispose()
+            f.Dispose()
+        End Try
     End Sub
 
     ' Printed results: 打印 (Button6) opens ItemProPrint for the round, whose build thread lays out

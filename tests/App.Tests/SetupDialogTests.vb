@@ -157,6 +157,10 @@ Public Class SetupDialogTests
         Exec(plan, "insert into 計劃項目Master (運動名稱, 組別C, 組別I, 組別G, 項目名稱, 運動場地, 開始時間, 運動時間, 起跑數目, 項目序號) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)",
              "田徑", "甲", "男", "A", "100米", "主場", "14:00:00", "0:00:12", "8", "1")
         Dim file = NewMeet()
+        ' The event is there already for 男 and for 女 of 甲: only the 男 record takes the imported row.
+        For Each i In {"男", "女"}
+            Exec(file, "insert into 計劃項目記錄Master (運動名稱, 組別C, 組別I, 項目名稱, 開始時間) values (?, ?, ?, ?, ?)", "田徑", "甲", i, "跳遠", "09:00:00")
+        Next
         ' The record-number rule as opening a meet reads it from the shipped settings (0: all planned events).
         ModuleMain.RecordWay = "0"
         ' The file chosen before the dialog opens, which it then reads straight away.
@@ -166,7 +170,7 @@ Public Class SetupDialogTests
             Assert.Equal({"田徑", "14:00:00"}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(1, 7).Text})
             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         End Using
-        Assert.Equal("100米|14:00:00", String.Join("|", Rows(file, "select 項目名稱, 開始時間 from 計劃項目記錄Master")(0).ItemArray))
+        Assert.Equal("女|跳遠|09:00:00;男|100米|14:00:00", String.Join(";", Rows(file, "select 組別I, 項目名稱, 開始時間 from 計劃項目記錄Master order by 組別I").Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray))))
     End Sub
 
     ' Unit sections: each unit of the classes gets its section in part (a blank section stays empty).
@@ -223,9 +227,15 @@ Public Class SetupDialogTests
         Exec(file, "insert into group_name (item, c1, c2, c3) values (?, ?, ?, ?)", "甲组", False, True, False)
         Dim col = CStr(ModuleMain.getsexgroup("malesign", "甲组"))
         Exec(file, "create table [" & col & "] (item text)")
+        ' 跳远 is set under the group already: its cell is locked, and a double-click (answered Yes) takes it off.
+        Exec(file, "insert into [" & col & "] (item) values (?)", "跳远")
         Using f As New DiaLog_Add_Item
             Answering(DialogResult.OK, Sub() f.Show())
             Assert.Equal({"跳高", col}, {f.Grid1.Cell(1, 1).Text, f.Grid1.Cell(0, 3).Text})
+            Assert.True(f.Grid1.Cell(2, 3).Locked)
+            f.Grid1.Cell(2, 3).SetFocus()
+            Answering(DialogResult.Yes, Sub() GetType(DiaLog_Add_Item).GetMethod("Grid1_MouseDoubleClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.Grid1, Nothing}))
+            Assert.Equal(0, Rows(file, "select * from [" & col & "]").Count)
             f.Grid1.Cell(1, 3).Text = "√"
             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
         End Using
@@ -358,8 +368,23 @@ Public Class SetupDialogTests
         Dim db = Beside("ItemBase.mdb")
         NewMeet()
         Exec(db, "insert into Items (c1, c2) values (?, ?)", "02", "全能")
+        Exec(db, "insert into Items (c1, c2) values (?, ?)", "03", "七项")
+        For Each t In {"全能", "七项"}
+            Exec(db, "create table [" & t & "] (ID integer primary key, c1 text, c2 text, c3 text, c4 text, c5 text, c6 text, c7 text, c8 text, c9 text)")
+        Next
+        Exec(db, "insert into [全能] (ID, c1) values (1, '01')")
         Using f As New AllItemForm
             f.Show()
+            ' A series' packages that can't be saved stay in Grid2, edits kept, when another series is clicked.
+            For Each r In {1, 2}
+                If r = 2 Then
+                    f.Grid2.Cell(1, 2).Text = "09"
+                    Exec(db, "delete from [全能]")
+                End If
+                f.Grid1.Range(r, 1, r, 1).SelectCells()
+                Answering(DialogResult.OK, Sub() GetType(AllItemForm).GetMethod("Grid1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.Grid1, EventArgs.Empty}))
+            Next
+            Assert.Equal("09", f.Grid2.Cell(1, 2).Text)
             f.Grid1.Cell(1, 3).Text = "十项全能"
             Exec(db, "delete from Items")
             Answering(DialogResult.OK, Sub() f.OK_Button.PerformClick())
@@ -396,6 +421,12 @@ Public Class SetupDialogTests
             shown = Enumerable.Range(1, 3).Select(Function(r) f.Grid1.Cell(r, 2).Text & "|" & f.Grid1.Cell(r, 4).Text & "|" & f.Grid1.Cell(r, 5).Text).ToArray()
             Assert.Equal({"1A01|4", "1A01|5", "1A01|3"}, shown.Select(Function(x) x.Substring(x.IndexOf("|"c) + 1)))
             Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
+            ' An event that the group doesn't hold, typed with no ">>", is searched as an old library's.
+            f.ComboBoxItem.Text = "跳远"
+            Beside("model_g.mdb")
+            FormDriver.Said.Clear()
+            Answering(DialogResult.OK, Sub() f.ButtonFind.PerformClick())
+            Assert.Contains("旧版本", FormDriver.Said.FirstOrDefault())
         End Using
         Dim saved = Rows(file, "select au.name, itemplay, itemplaytouid from items inner join au on au.id = items.itemtext").Cast(Of DataRow)().Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)) & "|" & CStr(r(2)))
         Assert.Equal(shown.OrderBy(Function(x) x).ToArray(), saved.OrderBy(Function(x) x).ToArray())
@@ -500,6 +531,8 @@ Public Class SetupDialogTests
     Public Sub GradeStandardsAreImportedFromTheExportedTemplate()
         Dim db = Beside("sports.mdb")
         Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "男", "良好", 4.5, 5, "良好")
+        ' The student score imported before: the import only marks it again.
+        Exec(db, "insert into PESCOREGRAD_SCORE (体育项目, 性别, 评分等级, 评分, 标识) values (?, ?, ?, ?, ?)", "跳远", "男", "良好", "88", "未达标")
         Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")
         Try
             Using f As New Dialog_CGPF
@@ -533,7 +566,7 @@ Public Class SetupDialogTests
         End Try
         Assert.Equal(5.2, Rows(db, "select 评分止点 from PESCOREGRAD where 体育项目=?", "跳远")(0)(0))
         Assert.Equal(1.3, Rows(db, "select 评分止点 from PESCOREGRAD where 体育项目=? and 性别=? and 评分等级=?", "跳高", "女", "及格")(0)(0))
-        Assert.Equal("88|达标", String.Join("|", Rows(db, "select 评分, 标识 from PESCOREGRAD_SCORE where 体育项目=? and 性别=?", "跳远", "男")(0).ItemArray))
+        Assert.Equal("88|达标", String.Join(";", Rows(db, "select 评分, 标识 from PESCOREGRAD_SCORE where 体育项目=? and 性别=?", "跳远", "男").Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray))))
     End Sub
 
     ' Bib numbers, first step: each entry of the event gets the next number, padded to the length

@@ -25,12 +25,12 @@ Partial Public Class ItemCheck
         conn = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ModuleMain.OpenFileName)
         conn.Open()
         Try
-        da = New OleDbDataAdapter("SELECT COUNT (id_termo) FROM termo WHERE name=? AND WorkNormsGroup=?", conn)
+        da = New OleDbDataAdapter("SELECT id_termo FROM termo WHERE name=? AND WorkNormsGroup=?", conn)
         da.SelectCommand.Parameters.AddWithValue("@name", termoitem)
         da.SelectCommand.Parameters.AddWithValue("@group", termogroup)
         da.Fill(ds, "kol")
-        ' A COUNT query returns a single row, so idterm receives the count of matching termo rows,
-        ' held as text.
+        ' One row per matching termo record; idterm receives the first one's id_termo, held as
+        ' text.
         kolvotermo = ds.Tables("kol").Rows.Count
         TabControl1.SelectTab(0)
         If kolvotermo > 0 Then
@@ -45,7 +45,7 @@ Partial Public Class ItemCheck
             Dim conn_setting_xml As OleDbConnection
             conn_setting_xml = New OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & setting_XML)
             conn_setting_xml.Open()
-            da = New OleDbDataAdapter("SELECT COUNT (id_termo) FROM termo WHERE WorkNormsGroup=? AND name=?", conn_setting_xml)
+            da = New OleDbDataAdapter("SELECT id_termo FROM termo WHERE WorkNormsGroup=? AND name=?", conn_setting_xml)
             da.SelectCommand.Parameters.AddWithValue("@group", group)
             da.SelectCommand.Parameters.AddWithValue("@name", id_group)
             ' "kol" already exists in ds, so Fill appends to that table instead of replacing it.

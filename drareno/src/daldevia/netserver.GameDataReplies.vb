@@ -57,7 +57,7 @@ Partial Public Class netserver
             Adp.Fill(ds, "app")
             sCount = ds.Tables("app").Rows.Count
             If sCount > 0 Then
-                ItemLQMC = ds.Tables("app").Rows(0).Item(2)
+                ItemLQMC = ds.Tables("app").Rows(0).Item(0)
             End If
             ds.Clear()
         End If

@@ -331,10 +331,9 @@ Public Class AllItemForm
                         Exit For
                     End If
                 Next
-                ' A duplicate package name blocks both the save and the switch, so Grid2 keeps the
-                ' previous series' table.
-                If chk_b = False Then
-                    saveGrid2()
+                ' A duplicate package name, or a save that fails, blocks the switch, so Grid2 keeps
+                ' the previous series' table and its edits.
+                If chk_b = False AndAlso saveGrid2() Then
                     Dim myConnection As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection
                     Dim constr As String = "provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & dbPath
                     myConnection.ConnectionString = constr

@@ -440,12 +440,12 @@ Public Class DiaLog_Add_Item
         ' 6 is MsgBoxResult.Yes.
         If mr = 6 Then
           Dim strsql As String
-          ' The table name comes from the row's column 1 and the item from the column header.
-          strsql = "delete * from [" & group_name & "] where item=?"
+          ' As Item_select reads it: the table is the column header and the item the row's column 1.
+          strsql = "delete * from [" & item_name & "] where item=?"
           Dim DBtest As New OleDb.OleDbConnection("provider=Microsoft.Jet.OLEDB.4.0;data source=" & OpenFileName)
           DBtest.Open()
           Dim daconnect0 As New OleDb.OleDbCommand(strsql, DBtest)
-          daconnect0.Parameters.AddWithValue("?", item_name)
+          daconnect0.Parameters.AddWithValue("?", group_name)
           daconnect0.ExecuteNonQuery()
           daconnect0.Dispose()
           DBtest.Close()

@@ -582,7 +582,7 @@ Partial Public Class Dialog_CGPF
                                 MmyCommand.ExecuteNonQuery()
                             End If
                             MmyDataSet.Clear()
-                            sSelect = "SELECT 评分等级, 体育项目, 姓名, 班级, 性别,评分,标识 FROM PESCOREGRAD_SCORE where 评分等级= ? and 体育项目 = ? and 性别= ? and 评分起点= ?"
+                            sSelect = "SELECT 评分等级, 体育项目, 姓名, 班级, 性别,评分,标识 FROM PESCOREGRAD_SCORE where 评分等级= ? and 体育项目 = ? and 性别= ? and 评分= ?"
                             MyDataAdapter = New OleDbDataAdapter(sSelect, MmyConnection)
                             MyDataAdapter.SelectCommand.Parameters.AddWithValue("@pfdj", pfdj)
                             MyDataAdapter.SelectCommand.Parameters.AddWithValue("@xm", xm)
@@ -604,7 +604,7 @@ Partial Public Class Dialog_CGPF
                                 MmyCommand.Parameters.AddWithValue("@bj", bj)
                                 MmyCommand.ExecuteNonQuery()
                             Else
-                                sSelect = "update PESCOREGRAD_SCORE set 标识 = ? where 评分等级= ? and 体育项目 = ? and 性别= ? and 评分起点= ?"
+                                sSelect = "update PESCOREGRAD_SCORE set 标识 = ? where 评分等级= ? and 体育项目 = ? and 性别= ? and 评分= ?"
                                 MmyCommand = New OleDbCommand(sSelect, MmyConnection)
                                 MmyCommand.Parameters.AddWithValue("@bj", bj)
                                 MmyCommand.Parameters.AddWithValue("@pfdj", pfdj)

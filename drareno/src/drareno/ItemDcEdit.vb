@@ -249,7 +249,7 @@ Public Class ItemDcEdit
             Dim myConn3 As OleDb.OleDbConnection
             myConn3 = New OleDb.OleDbConnection(ADOConnectionSTRB + filename)
 
-            itemname = Microsoft.VisualBasic.Left(ModuleMain.ItemName, pos - 1)
+            itemname = Microsoft.VisualBasic.Left(ModuleMain.ItemName, Math.Max(pos - 1, 0))
             iid = Microsoft.VisualBasic.Right(ModuleMain.ItemName, ModuleMain.ItemName.Length - pos)
 
             Dim MyAdapter3 As OleDb.OleDbDataAdapter

@@ -664,7 +664,7 @@ Public Class ItemProPrint
         narr = Split(ComboBox1.Text, "、")
         rowss = 0
         strs = 0
-        If ml > 0 Then
+        If ml >= 0 Then
 
             strs = 0
             ' Column 0 is the row header. Columns 1–3 take 品号, 品名 and 品牌. Columns 4–6 take

@@ -123,7 +123,7 @@ Partial Public Class ItemProgamList
         WriteINI("用户参数", "ItemTypeOut", CheckItemList.Checked, inifile)
         WriteINI("用户参数", "SexItempar", RadioStyle1.Checked, inifile)
         WriteINI("用户参数", "SexItempar2", RadioStyle2.Checked, inifile)
-        WriteINI("用户参数", "SexItempar2", RadioStyle3.Checked, inifile)
+        WriteINI("用户参数", "SexItempar3", RadioStyle3.Checked, inifile)
         WriteINI("用户参数", "RadioButton3", RadioButton3.Checked, inifile)
         WriteINI("用户参数", "RadioButton4", RadioButton4.Checked, inifile)
         WriteINI("用户参数", "BLeader", BLeader.Checked, inifile)

@@ -1080,6 +1080,7 @@ Module ModuleMain
         iks = Right(TimeStr, TimeStr.Length - InStr(TimeStr, "秒"))
 
         iks = "." & iks
+        TimeStr = Left(TimeStr, InStr(TimeStr, "秒") - 1) & If(TimeStr.Contains("."), "", iks)
 
         Dim as1, as2 As String
         Dim Ks() As String

@@ -90,9 +90,7 @@ Public Class ProRecordIn
                     ' an empty string.
                     strs = CBool(Grid1.Cell(j1, 1).Text <> "" And Grid1.Cell(j1, 2).Text <> "" And Grid1.Cell(j1, 3).Text <> "" And Grid1.Cell(j1, 4).Text <> "" And Grid1.Cell(j1, 5).Text <> "" And Grid1.Cell(j1, 6).Text <> "" And Grid1.Cell(j1, 7).Text <> "" And Grid1.Cell(j1, 8).Text <> "")
                     If strs Then
-                        ' The lookup matches 運動名稱, 組別C and 組別I, but the update below matches only
-                        ' 運動名稱 and 組別C, so it rewrites every record with that name and 組別C
-                        ' whatever their 組別I.
+                        ' The lookup and the update below both match 運動名稱, 組別C and 組別I.
                         SQL = "select * from 計劃項目記錄Master where 運動名稱='" & SqlText(Grid1.Cell(j1, 1).Text) & "' and 組別C='" & SqlText(Grid1.Cell(j1, 2).Text) & "'  and 組別I='" & SqlText(Grid1.Cell(j1, 3).Text) & "'"
                         ' Opening an already open OleDbConnection throws, so each Open here must
                         ' be matched by the Close at the end of this branch before the next row.
@@ -105,7 +103,7 @@ Public Class ProRecordIn
                             cmd = New System.Data.OleDb.OleDbCommand(sql1, dbConnection)
                             cmd.ExecuteNonQuery()
                         Else
-                            sqlstr = "update 計劃項目記錄Master set 組別I='" & SqlText(Grid1.Cell(j1, 3).Text) & "',組別G='" & SqlText(Grid1.Cell(j1, 4).Text) & "',項目名稱='" & SqlText(Grid1.Cell(j1, 5).Text) & "',運動場地='" & SqlText(Grid1.Cell(j1, 6).Text) & "',開始時間='" & SqlText(Grid1.Cell(j1, 7).Text) & "',運動時間='" & SqlText(Grid1.Cell(j1, 8).Text) & "',起跑數目='" & SqlText(Grid1.Cell(j1, 9).Text) & "' where 運動名稱='" & SqlText(Grid1.Cell(j1, 1).Text) & "' and 組別C='" & SqlText(Grid1.Cell(j1, 2).Text) & "'"
+                            sqlstr = "update 計劃項目記錄Master set 組別I='" & SqlText(Grid1.Cell(j1, 3).Text) & "',組別G='" & SqlText(Grid1.Cell(j1, 4).Text) & "',項目名稱='" & SqlText(Grid1.Cell(j1, 5).Text) & "',運動場地='" & SqlText(Grid1.Cell(j1, 6).Text) & "',開始時間='" & SqlText(Grid1.Cell(j1, 7).Text) & "',運動時間='" & SqlText(Grid1.Cell(j1, 8).Text) & "',起跑數目='" & SqlText(Grid1.Cell(j1, 9).Text) & "' where 運動名稱='" & SqlText(Grid1.Cell(j1, 1).Text) & "' and 組別C='" & SqlText(Grid1.Cell(j1, 2).Text) & "' and 組別I='" & SqlText(Grid1.Cell(j1, 3).Text) & "'"
                             cmd1 = New System.Data.OleDb.OleDbCommand(sqlstr, dbConnection)
                             cmd1.ExecuteNonQuery()
                         End If
@@ -134,7 +132,7 @@ Public Class ProRecordIn
                             cmd = New System.Data.OleDb.OleDbCommand(sql1, dbConnection)
                             cmd.ExecuteNonQuery()
                         Else
-                            sqlstr = "update 計劃項目記錄Master set 組別I='" & SqlText(Grid2.Cell(j1, 3).Text) & "',組別G='" & SqlText(Grid2.Cell(j1, 4).Text) & "',項目名稱='" & SqlText(Grid2.Cell(j1, 5).Text) & "',運動場地='" & SqlText(Grid2.Cell(j1, 6).Text) & "',開始時間='" & SqlText(Grid2.Cell(j1, 7).Text) & "',運動時間='" & SqlText(Grid2.Cell(j1, 8).Text) & "',起跑數目='" & SqlText(Grid2.Cell(j1, 9).Text) & "' where 運動名稱='" & SqlText(Grid2.Cell(j1, 1).Text) & "' and 組別C='" & SqlText(Grid2.Cell(j1, 2).Text) & "'"
+                            sqlstr = "update 計劃項目記錄Master set 組別I='" & SqlText(Grid2.Cell(j1, 3).Text) & "',組別G='" & SqlText(Grid2.Cell(j1, 4).Text) & "',項目名稱='" & SqlText(Grid2.Cell(j1, 5).Text) & "',運動場地='" & SqlText(Grid2.Cell(j1, 6).Text) & "',開始時間='" & SqlText(Grid2.Cell(j1, 7).Text) & "',運動時間='" & SqlText(Grid2.Cell(j1, 8).Text) & "',起跑數目='" & SqlText(Grid2.Cell(j1, 9).Text) & "' where 運動名稱='" & SqlText(Grid2.Cell(j1, 1).Text) & "' and 組別C='" & SqlText(Grid2.Cell(j1, 2).Text) & "' and 組別I='" & SqlText(Grid2.Cell(j1, 3).Text) & "'"
                             cmd1 = New System.Data.OleDb.OleDbCommand(sqlstr, dbConnection)
                             cmd1.ExecuteNonQuery()
                         End If

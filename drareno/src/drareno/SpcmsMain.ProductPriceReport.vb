@@ -73,8 +73,6 @@ Partial Public Class SpcmsMain
             Grid1.Cell(2, 6).Text = "会员价"
             Grid1.Cell(2, 7).Text = "批发价"
 
-            tmp_price_cj = Sportifo
-
             ' Each spda row becomes one grid row. A null field shows as an empty cell instead of
             ' failing the string assignment.
             For chl_num As Integer = 0 To thedst.Tables("myin").Rows.Count - 1
@@ -117,6 +115,12 @@ Partial Public Class SpcmsMain
                     n6 = ""
                 Else
                     n6 = dec_cj_num(price_cj, thedst.Tables("myin").Rows(chl_num).Item(5), True)
+                End If
+
+                If IsDBNull(thedst.Tables("myin").Rows(chl_num).Item(6)) Then
+                    tmp_price_cj = ""
+                Else
+                    tmp_price_cj = thedst.Tables("myin").Rows(chl_num).Item(6)
                 End If
 
                 ' The values fill columns 1 to 7 in order, matching the headers in row 2.

@@ -133,7 +133,7 @@ CREATE TABLE "sinText" ("c0" TEXT, "c1" TEXT);
 CREATE TABLE "sp_game" ("team1" TEXT, "team2" TEXT, "iresult" TEXT, "ihalfdpl" TEXT, "id" TEXT, "id2" TEXT, "gtype" TEXT, "iname" TEXT, "itype" TEXT, "gdate" TEXT, "gtime" TEXT, "team" TEXT);
 CREATE TABLE "sp_game_his" ("gtype" TEXT, "gdate" TEXT, "gtime" TEXT, "team1" TEXT, "team2" TEXT, "iremark1" TEXT, "iremark2" TEXT, "iresult" TEXT, "ihalfdpl" TEXT, "iname" TEXT, "itype" TEXT);
 CREATE TABLE "spcms" ("IName" TEXT, "GroupNo" TEXT, "IDNo" TEXT, "codeg" TEXT, "order1" INTEGER);
-CREATE TABLE "spda" ("ids" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT);
+CREATE TABLE "spda" ("ids" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT);
 CREATE TABLE "SPORT_REC" ("SPORT_ITEMID" TEXT, "sport_nom" DOUBLE, "id_no" TEXT, "SPORT_REL" TEXT, "COEFFICIENT" TEXT, "SPORT_LAP" TEXT, "SPORT_GROUP" TEXT);
 CREATE TABLE "sportifo" ("Sportifo" TEXT, "flock" BOOLEAN, "Password" TEXT, "sportpd" TEXT, "sportwd" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT, "c8" TEXT, "c9" TEXT, "sporttype" TEXT, "SportCD" TEXT, "SportJFFS" TEXT);
 CREATE TABLE "sportinfo" ("c0" TEXT, "c1" TEXT, "c2" TEXT, "c3" TEXT, "c4" TEXT, "c5" TEXT, "c6" TEXT, "c7" TEXT);
