@@ -376,14 +376,14 @@ Public Class SetupDialogTests
         Using f As New AllItemForm
             f.Show()
             ' A series' packages that can't be saved stay in Grid2, edits kept, when another series is clicked.
-            For Each r In {1, 2}
-                If r = 2 Then
-                    f.Grid2.Cell(1, 2).Text = "09"
-                    Exec(db, "delete from [全能]")
-                End If
-                f.Grid1.Range(r, 1, r, 1).SelectCells()
-                Answering(DialogResult.OK, Sub() GetType(AllItemForm).GetMethod("Grid1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.Grid1, EventArgs.Empty}))
-            Next
+            Dim clickSeries = Sub(r As Integer)
+                                  f.Grid1.Range(r, 1, r, 1).SelectCells()
+                                  Answering(DialogResult.OK, Sub() GetType(AllItemForm).GetMethod("Grid1_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, {f.Grid1, EventArgs.Empty}))
+                              End Sub
+            clickSeries(1)
+            f.Grid2.Cell(1, 2).Text = "09"
+            Exec(db, "delete from [全能]")
+            clickSeries(2)
             Assert.Equal("09", f.Grid2.Cell(1, 2).Text)
             f.Grid1.Cell(1, 3).Text = "十项全能"
             Exec(db, "delete from Items")
