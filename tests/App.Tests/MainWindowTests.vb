@@ -551,7 +551,8 @@ Public Class MainWindowTests
     End Sub
 
     ' Entry check of an athletes row: each unit in the list is looked up by its name; a unit
-    ' with no athletes in the group is reported, and no other.
+    ' with no athletes in the group is reported, and no other. A check that fails (here on a row
+    ' with no group) is reported too, not passed.
     <Fact>
     Public Sub AthleteUnitsAreChecked()
         Dim m = Main()
@@ -572,6 +573,14 @@ Public Class MainWindowTests
         FormDriver.Said.Clear()
         Answering(DialogResult.OK, Sub() m.Grid1.Cell(2, 7).SetFocus())
         Assert.Equal({"单位  二中  的代表队项目与运动员不匹配！"}, FormDriver.Said)
+        ModuleMain.ItemName_LF = False
+        m.Grid1.Cell(2, 4).Text = "男"
+        m.Grid1.Cell(2, 7).Text = "一中"
+        Run(m, "Grid1_CellChange", m.Grid1, Nothing)
+        FormDriver.Said.Clear()
+        Answering(DialogResult.OK, Sub() m.Grid1.Cell(1, 7).SetFocus())
+        Assert.Single(FormDriver.Said)
+        Assert.Equal(Color.Red, m.Grid1.Cell(2, 7).ForeColor)
     End Sub
 
     ' Records grid: a record edited in the grid reaches the meet file.

@@ -281,6 +281,20 @@ Public Class ResultsTests
         Assert.True(upload.Join(5000))
         Assert.True(newer.IsAlive)
     End Sub
+
+    ' A group's event list: an event named "_Select" is offered once per type that data.mdb holds for
+    ' it, as "event_type".
+    <Fact>
+    Public Sub SelectEventsAreListedWithEachType()
+        Dim file = Meet()
+        Exec(file, "insert into item (item, itemgroup) values (?,?)", "_Select", "甲组")
+        Exec(Beside("data.mdb"), "insert into ItemType (ItemType, Itemname) values (?,?)", "成人", "_Select")
+        Using f As New Itemprocess()
+            f.ComboBoxGroup.Text = "甲组"
+            Answering(DialogResult.OK, Sub() GetType(Itemprocess).GetMethod("LoadListItem", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(f, Nothing))
+            Assert.Equal({"_Select_成人"}, f.ComboBoxItem.Items.Cast(Of String)())
+        End Using
+    End Sub
     ' Team points: ItemClass offers the meet's scoring schemes (fz), gives each place its points from
     ' the chosen scheme (bzfznum), tied places sharing the average when 并列均分 (CheckBox5) is on, and
     ' OK saves them to AllItem_cj under each athlete's id, found by name, unit and bib.

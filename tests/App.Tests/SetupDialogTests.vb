@@ -423,10 +423,16 @@ Public Class SetupDialogTests
             Answering(DialogResult.OK, Sub() f.Buttonsave.PerformClick())
             ' An event that the group doesn't hold, typed with no ">>", is searched as an old library's.
             f.ComboBoxItem.Text = "跳远"
-            Beside("model_g.mdb")
+            Dim library = Beside("model_g.mdb")
             FormDriver.Said.Clear()
             Answering(DialogResult.OK, Sub() f.ButtonFind.PerformClick())
             Assert.Contains("旧版本", FormDriver.Said.FirstOrDefault())
+            ' A sequence event ("name>>sequence") is looked up by its sequence in the library's table.
+            Exec(library, "create table [接力] (istype TEXT, itemtypename TEXT, itemsequence TEXT, itemplaytouid TEXT, sportpd TEXT)")
+            Exec(library, "insert into [接力] (itemtypename, itemsequence) values (?, ?)", "田赛", "1")
+            f.ComboBoxItem.Text = "接力>>1"
+            Answering(DialogResult.OK, Sub() f.ButtonFind.PerformClick())
+            Assert.Equal("田赛", ModuleMain.ItemType)
         End Using
         Dim saved = Rows(file, "select au.name, itemplay, itemplaytouid from items inner join au on au.id = items.itemtext").Cast(Of DataRow)().Select(Function(r) CStr(r(0)) & "|" & CStr(r(1)) & "|" & CStr(r(2)))
         Assert.Equal(shown.OrderBy(Function(x) x).ToArray(), saved.OrderBy(Function(x) x).ToArray())
@@ -449,13 +455,16 @@ Public Class SetupDialogTests
         Assert.Equal({4, 2}, {grid.ActiveCell.Row, grid.ActiveCell.Col})
     End Sub
 
-    ' Lane order from the lane count: middle lanes first, then outwards, never past the last lane.
+    ' Lane order from the lane count: middle lanes first, then outwards, never past the last lane; the heat
+    ' draw's default lane mode gives the same order.
     <Theory>
     <InlineData(8, "4#5#3#6#2#7#1#8#")>
     <InlineData(7, "4#5#3#6#2#7#1#")>
     <InlineData(6, "3#4#2#5#1#6#")>
     Public Sub LaneOrderFromTheLaneCount(ByVal lanes As Integer, ByVal order As String)
         Assert.Equal(order, ModuleMain.PaoDao(lanes))
+        ModuleMain.js_paodao = 1
+        Assert.Equal(order, ModuleMain.JSPaoDao(lanes))
     End Sub
 
     ' Age limits: the summary the main window stores for a group, in the fields its cell reader takes (the
@@ -512,7 +521,7 @@ Public Class SetupDialogTests
     <Fact>
     Public Sub GradeStandardsAreSaved()
         Dim db = Beside("sports.mdb")
-        Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "女", "优秀", 5.5, 6, "优秀")
+        Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点) values (?, ?, ?, ?, ?)", "跳远", "女", "优秀", 5.5, 6)
         Using f As New Dialog_CGPF
             f.Show()
             Assert.Equal({"评分起点", "评分止点"}, {f.Grid1.Cell(0, 2).Text, f.Grid1.Cell(0, 4).Text})
@@ -530,7 +539,7 @@ Public Class SetupDialogTests
     <Fact>
     Public Sub GradeStandardsAreImportedFromTheExportedTemplate()
         Dim db = Beside("sports.mdb")
-        Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点, 评分方式) values (?, ?, ?, ?, ?, ?)", "跳远", "男", "良好", 4.5, 5, "良好")
+        Exec(db, "insert into PESCOREGRAD (体育项目, 性别, 评分等级, 评分起点, 评分止点) values (?, ?, ?, ?, ?)", "跳远", "男", "良好", 4.5, 5)
         ' The student score imported before: the import only marks it again.
         Exec(db, "insert into PESCOREGRAD_SCORE (体育项目, 性别, 评分等级, 评分, 标识) values (?, ?, ?, ?, ?)", "跳远", "男", "良好", "88", "未达标")
         Dim xls = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".xls")

@@ -39,7 +39,7 @@ Public Class Error_Box
             Label2.Visible = False
             OleDbadapter0 = New OleDb.OleDbConnection("Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & OpenFileName)
             Dim ds As New DataSet, ds1 As New DataSet
-            txtsql = "SELECT count(*) AS PlCountNumb from RunNumber"
+            txtsql = "SELECT * from RunNumber"
 
             Dim str, str1 As String
             str1 = ""
@@ -57,7 +57,7 @@ Public Class Error_Box
 
             ds.Clear()
 
-            txtsql = "SELECT ID and TrackName from RunList "
+            txtsql = "SELECT * from RunList "
 
             daadapter0 = New OleDb.OleDbDataAdapter(txtsql, OleDbadapter0)
 

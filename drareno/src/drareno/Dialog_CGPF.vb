@@ -107,7 +107,7 @@ Partial Public Class Dialog_CGPF
         Dim str As String
         str = ""
         MmyConnection.Open()
-        sSelect = "SELECT  评分方式 as 方式  FROM PESCOREGRAD  where 体育项目= ?"
+        sSelect = "SELECT  评分等级 as 方式  FROM PESCOREGRAD  where 体育项目= ?"
         MmyDataAdapter = New OleDbDataAdapter(sSelect, MmyConnection)
         ' OLE DB binds parameters by position, not by name, so the "@xm" name is ignored. The
         ' AddWithValue calls must follow the order of the ? marks in the SQL.
@@ -129,8 +129,7 @@ Partial Public Class Dialog_CGPF
             Items = MmyDataSet.Tables(test_record).Rows(i)(0)
             ' Each value is wrapped in commas before the search, so "A" does not match inside
             ' "AB". Example: after "A" and "AB", str is ",A,,AB,", and a second "A" is found and
-            ' skipped. The query has no DISTINCT, so this loop is what removes repeated scoring
-            ' methods.
+            ' skipped. The query has no DISTINCT, so this loop is what removes repeated grades.
             If InStr(str, "," & Items & ",") < 1 Then
                 str = str & "," & Items & ","
                 ComboBox2.Items.Add(Items)
@@ -729,7 +728,7 @@ Partial Public Class Dialog_CGPF
             MmyConnection.Close()
             MmyConnection.Dispose()
 
-            ' Reloads the scoring-method list, because the deleted one may no longer exist for
+            ' Reloads the grade list, because the deleted one may no longer exist for
             ' this sport.
             ComboBox1_SelectedIndexChanged(sender, e)
         End If

@@ -76,7 +76,7 @@ Partial Public Class ItemCheck
                     Next
                 Next
                 bbb = bbb & "|"
-                bbb = Replace(bbb, "|#@$3**@$|", "")
+                bbb = Replace(Replace(bbb, "|#@$3**@$|", ""), "|", "#")
 
                 tablehightstr = "|#@$3**@$"
                 ' Heights are taken from row 1 up to tarow. They cover the title rows as well as
@@ -137,7 +137,7 @@ Partial Public Class ItemCheck
                 Next
 
                 ss222 = ss222 & "|"
-                ss222 = Replace(ss222, "|#@$3**@$|", "")
+                ss222 = Replace(Replace(ss222, "|#@$3**@$|", ""), "|", "#")
 
                 s1 = Split(tablewidthstr, "|")
                 s2 = Split(tablehightstr, "|")

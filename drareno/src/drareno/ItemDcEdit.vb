@@ -250,7 +250,7 @@ Public Class ItemDcEdit
             myConn3 = New OleDb.OleDbConnection(ADOConnectionSTRB + filename)
 
             itemname = Microsoft.VisualBasic.Left(ModuleMain.ItemName, Math.Max(pos - 1, 0))
-            iid = Microsoft.VisualBasic.Right(ModuleMain.ItemName, ModuleMain.ItemName.Length - pos)
+            iid = Microsoft.VisualBasic.Right(ModuleMain.ItemName, Math.Max(ModuleMain.ItemName.Length - pos - 1, 0))
 
             Dim MyAdapter3 As OleDb.OleDbDataAdapter
             Dim MyDs3 As DataSet

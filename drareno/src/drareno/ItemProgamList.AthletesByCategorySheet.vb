@@ -223,9 +223,9 @@ Partial Public Class ItemProgamList
                 ' mode. Otherwise rows are ordered by the text length of itemorder, then by itemorder,
                 ' so "9" comes before "10".
                 If Me.CheckBoxSex.Checked = True And BSort.Text = "组:" Then
-                    t_sql = "SELECT itemgroup,itemorder,sex  FROM ItemList where item=? and sex=? Order BY itemgroup,itemorder"
+                    t_sql = "SELECT * FROM ItemList where item=? and sex=? Order BY itemgroup,itemorder"
                 Else
-                    t_sql = "SELECT itemgroup,itemorder,sex  FROM ItemList where item=? and sex=? Order By LEN(itemorder+''),itemorder"
+                    t_sql = "SELECT * FROM ItemList where item=? and sex=? Order By LEN(itemorder+''),itemorder"
                 End If
                 oleAdapt = New OleDbDataAdapter(t_sql, conn)
                 oleAdapt.SelectCommand.Parameters.AddWithValue("@item", Y_list)

@@ -51,10 +51,10 @@ Partial Public Class Itemprocess
                     For j = 0 To ds_ShopAcess1.Tables("ItemType").Rows.Count - 1
                         ' Entries here combine item and type as "item_type", e.g. item "Pool" with
                         ' type "Adult" gives "Pool_Adult".
-                        ComboBoxItem.Items.Add(ds_ShopAcess.Tables("Item").Rows(i).Item(0) + "_" + ds_ShopAcess1.Tables("ItemType").Rows(j).Item(2))
+                        ComboBoxItem.Items.Add(ds_ShopAcess.Tables("Item").Rows(i).Item(0) + "_" + ds_ShopAcess1.Tables("ItemType").Rows(j).Item(0))
                         ' Old_itemname is compared against the same combined form, so a combined
                         ' entry can be restored.
-                        If ds_ShopAcess.Tables("Item").Rows(i).Item(0) + "_" + ds_ShopAcess1.Tables("ItemType").Rows(j).Item(2) = Old_itemname Then ContainItem = True
+                        If ds_ShopAcess.Tables("Item").Rows(i).Item(0) + "_" + ds_ShopAcess1.Tables("ItemType").Rows(j).Item(0) = Old_itemname Then ContainItem = True
                     Next j
                     ds_ShopAcess1.Dispose()
                     rs_shopAcessAdapt1.Dispose()

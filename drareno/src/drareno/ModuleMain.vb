@@ -802,7 +802,7 @@ Module ModuleMain
                 If cci1 >= 1 Then
                     JSPaoDao = JSPaoDao & cci1 & "#"
                 End If
-                If cci1 <= Int(AllPaoDao) Then
+                If ddd1 <= Int(AllPaoDao) Then
                     JSPaoDao = JSPaoDao & ddd1 & "#"
                 End If
                 cci1 = cci1 - 1

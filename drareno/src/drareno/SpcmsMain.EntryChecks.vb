@@ -61,7 +61,7 @@ Partial Public Class SpcmsMain
     End Function
     ''' <summary>
     ''' Checks one comma-separated list of units, xm. "" means no problem; otherwise the messages
-    ''' found are joined. Any exception also returns "", so a failed check looks like a passed one.
+    ''' found are joined. Any exception returns its message, so a failed check is reported, not passed.
     ''' </summary>
     Private Function checkitem(ByVal xm As String, ByVal xb As String, ByVal fz As String) As String
         Try
@@ -185,7 +185,7 @@ Partial Public Class SpcmsMain
                 End If
             End If
         Catch ex As Exception
-            Return ""
+            Return ex.Message
         End Try
     End Function
 
