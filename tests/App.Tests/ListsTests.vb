@@ -355,8 +355,8 @@ Public Class ListsTests
 
     ' The program book in Word, with its Load's defaults (the leader's column on, the entry list in timetable
     ' order): the number list heads each unit's block with its athletes' numbers (UserInfo read by position:
-    ' No first, SchoolName last), the entry list heads each ItemProgam group (read by position) and the
-    ' timetable lists the races by day and start time, each table under its category (an empty one is filled
+    ' No first, SchoolName last), the entry list heads each ItemProgam group (read by position; an all-members
+    ' group's event with no "(" in its name is its own type) and the timetable lists the races by day and start time, each table under its category (an empty one is filled
     ' in as ذكور) and header row; then the same book in Excel.
     <Fact>
     Public Sub ProgramBookInWordListsNumbersAndTimetable()
@@ -365,7 +365,7 @@ Public Class ListsTests
         Exec(meet, "insert into ItemResult (schoolname, Sex, class, No, c5) values (?, ?, ?, ?, ?)", "一中", "男", "初一", 7, "100米")
         Exec(meet, "insert into Programe (ProgFrom, DayNumber) values (?, ?)", "P1", "1")
         Exec(meet, "insert into TimeList (c0, c1, c2, c3, c5, c6, TimeFrom, c9, ProgScatherNo, TimeList) values (?, ?, ?, ?, ?, ?, ?, ?, ?, ?)", "径赛", "甲组", "1", "第一天", "100", "1", "09:00", "奖", "P1", "100米")
-        Exec(meet, "insert into ItemProgam (Article_num, Item_num, c2, c3, Start_Time, tz_Num, c7, c8, c9) values (?, ?, ?, ?, ?, ?, ?, ?, ?)", "1", "100米", "男子", "径赛", "09:00", "8", "第一天", "甲组", "预赛")
+        Exec(meet, "insert into ItemProgam (Article_num, Item_num, c2, c3, Start_Time, tz_Num, c7, c8, c9) values (?, ?, ?, ?, ?, ?, ?, ?, ?)", "1", "100米", "男子", "径赛", "09:00", "8", "第一天", "全体人员", "预赛")
         Dim file = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName() & ".docx")
         ' A meet opened in the by-unit layout (as File>Open sets it for such a file).
         ModuleMain.ProUnitItem = False
@@ -390,7 +390,7 @@ Public Class ListsTests
         Using s = IO.File.OpenRead(file)
             Dim d = New NPOI.XWPF.UserModel.XWPFDocument(s)
             Dim text = String.Join("|", d.BodyElements.Select(Function(x) If(TypeOf x Is NPOI.XWPF.UserModel.XWPFTable, CType(x, NPOI.XWPF.UserModel.XWPFTable).Text, CType(x, NPOI.XWPF.UserModel.XWPFParagraph).Text)))
-            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中   7", "7号选手1个项目成绩：", String.Join(vbTab, {"一中", "男", "初一", "100米"}), "", "项目：" & ModuleMain.Sportifo & "分类编排表组别1：径赛（第一天甲组", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
+            Assert.EndsWith(String.Join("|", {"参赛人员名单", "一中   7", "7号选手1个项目成绩：", String.Join(vbTab, {"一中", "男", "初一", "100米"}), "", "项目：" & ModuleMain.Sportifo & "分类编排表组别1：径赛（第一天全体人员", ModuleMain.Sportifo & "قائمة بأوقات السباقات",
                                               "موعد السباق  ..  第一天  09:00", "ذكور", String.Join(vbTab, {"السباق", "نوع", "الفئة", "رقم", "مرحلة", "المجموعة ", "المسافة", "الجائزة"}),
                                               String.Join(vbTab, {"1", "径赛", "甲组", "1", "100 م", "1", "ذكور", "奖"}), ""}), text.Replace(vbCr, "").Replace(vbLf, "|"))
         End Using

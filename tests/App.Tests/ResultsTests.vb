@@ -526,13 +526,15 @@ Public Class ResultsTests
     End Sub
 
     ' Printed results: 打印 (Button6) opens ItemProPrint for the round, whose build thread lays out
-    ' the round's 单品明细表 rows; OK previews the grid.
+    ' the round's 单品明细表 rows; OK previews the grid. Rebuilt (Button1) one column per record and
+    ' printed continuously on a page shorter than a block, each block and its gap row fill whole pages.
     <Fact>
     Public Sub PrintedResultsLayOutTheRound()
         Dim file = Meet()
         ModuleMain.ItemSequence = "决赛"
         ModuleMain.ItemLQMC = 8
-        Beside("设置/系统配置.ini")
+        Dim ini = Beside("设置/系统配置.ini")
+        ModuleMain.WriteINI("PaperSize", "height", "400", ini)
         Exec(file, "insert into au (name, id) values (?, ?)", "张一", "1")
         Exec(file, "insert into 单品明细表 (Item_Sku_no, Item_Sku_TradeName, Item_Sku_Brand_Goods_Name, Item_Sku_Retail_Price, Item_Sku_Recommend, Item_Name, Group_Name, Item_LQMC, Item_Sequence) values (?,?,?,?,?,?,?,?,?)",
              "0101", "1", "一中", "11.2", "1", "100米", "甲组", "8", "决赛")
@@ -544,6 +546,12 @@ Public Class ResultsTests
             Answering(DialogResult.Cancel, Sub() f.Button6.PerformClick())
             Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
             Assert.Contains("0101|张一|一中|11.2||1", RowTexts(p.Grid1))
+            p.RadioButton2.Checked = True
+            p.page_printing.Checked = True
+            GetType(ItemProPrint).GetMethod("Button1_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.Button1, EventArgs.Empty})
+            Assert.True(Finished(CType(GetType(ItemProPrint).GetField("ptt", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p), Thread)))
+            Dim page = CInt(GetType(ItemProPrint).GetField("all_A4_px", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(p))
+            Assert.Equal(0, Enumerable.Range(1, p.Grid1.Rows - 1).Sum(Function(r) p.Grid1.Row(r).Height) Mod page)
             ' The dialog has closed: its OK handler is raised on it as the button would.
             Previews(Sub() GetType(ItemProPrint).GetMethod("OK_Button_Click", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(p, {p.OK_Button, EventArgs.Empty}))
         Finally

@@ -383,6 +383,13 @@ Public Class TimingTests
         Assert.False(tv.Grid1.Cell(1, 7).MergeCell)
         Assert.True(tv.Grid1.Cell(1, 6).MergeCell)
         Assert.Equal("08:00-09:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
+
+        ' A booking that ends in the last column is not extended past the grid.
+        Book(tv, Booking, tv.Grid1.Cols - 2, tv.Grid1.Cols - 1)
+        FormDriver.Said.Clear()
+        FormDriver.Answering(DialogResult.OK, Sub() Run(tv, "Tool_Edit_A_Click", Nothing, EventArgs.Empty))
+        Assert.Equal({"超行无法交换"}, FormDriver.Said)
+        Assert.Equal("08:00-09:00", Rows(meet, "SELECT value_time FROM folder_qx")(0)(0))
     End Sub
 
     <Fact>

@@ -214,9 +214,9 @@ Partial Public Class netserver
         oda.Fill(DsADD, "Item")
         ItemList = ""
         For i = 0 To DsADD.Tables("Item").Rows.Count - 1
-            ' Items of type 跳远 are expanded into one entry per class from 类型项目表, written as
+            ' The item 跳远 is expanded into one entry per class from 类型项目表, written as
             ' "item[class".
-            If DsADD.Tables("Item").Rows(i)(1) <> "跳远" Then
+            If DsADD.Tables("Item").Rows(i)(0) <> "跳远" Then
                 ItemList = ItemList & vbTab & DsADD.Tables("Item").Rows(i)(0)
             Else
                 ' If 参战队员.mdb is missing, the expanded entries are skipped after the message box,

@@ -214,7 +214,7 @@ Public Class ItemClass
             tmpitemsj = mydatasetchecking.Tables("mytabname").Rows(maxrownum).Item(9)
             tmpName = ","
             For i = 0 To maxrownum
-                If Not IsDBNull(mydatasetchecking.Tables("mytabname").Rows(i).Item(1)) Then tmpName = tmpName & "," & mydatasetchecking.Tables("mytabname").Rows(i).Item(1) & "'"
+                If Not IsDBNull(mydatasetchecking.Tables("mytabname").Rows(i).Item(1)) Then tmpName = tmpName & ",'" & mydatasetchecking.Tables("mytabname").Rows(i).Item(1) & "'"
             Next i
             tmpName = tmpName.Replace(",,", "")
             '接力项目单位不同，要加上 ，及时处理

@@ -308,12 +308,17 @@ Public Class ItemProPrint
 
 
                     arrayIndex += 1
-                    ' Continuous printing pads each block to exactly one page. The gap is 25 +
+                    ' Continuous printing pads each block to whole pages. The gap is 25 +
                     ' (all_A4_px - rowss), and rowss already includes those 25, so block plus gap
-                    ' equals all_A4_px.
+                    ' equals all_A4_px; a block taller than a page is padded by its remainder, as
+                    ' below.
                     If page_printing.Checked = True Then
                         '连续打印
-                        cols = all_A4_px - rowss
+                        If rowss > all_A4_px Then
+                            cols = all_A4_px - rowss Mod all_A4_px
+                        Else
+                            cols = all_A4_px - rowss
+                        End If
                         strs = 0
                         Grid1.AddItem("", True)
                         Grid1.Row(Grid1.Rows - 1).Height = 25 + cols
@@ -923,7 +928,11 @@ Public Class ItemProPrint
 
                 If page_printing.Checked = True Then
 
-                    cols = all_A4_px - rowss
+                    If rowss > all_A4_px Then
+                        cols = all_A4_px - rowss Mod all_A4_px
+                    Else
+                        cols = all_A4_px - rowss
+                    End If
                     strs = 0
                     Grid1.AddItem("", True)
                     Grid1.Row(Grid1.Rows - 1).Height = 25 + cols

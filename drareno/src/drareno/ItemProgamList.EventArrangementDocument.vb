@@ -140,10 +140,10 @@ Partial Public Class ItemProgamList
 
                 '-----获取项目类型
                 If InStr(Group_name, "全体人员") > 0 Then
-                    ' The value must contain "(": InStr returns 0 otherwise, and Strings.Left with
-                    ' length -1 raises an exception. For example, "AB(C)" gives 3, so the type is
-                    ' "AB".
+                    ' The type is the name up to "(": "AB(C)" gives 3, so the type is "AB". A name
+                    ' with no "(" is its own type.
                     pzp_line = InStr(Item_name, "(")
+                    If pzp_line = 0 Then pzp_line = Len(Item_name) + 1
                     w_type = Strings.Left(Item_name, pzp_line - 1)
                 Else
                     w_type = Item_name

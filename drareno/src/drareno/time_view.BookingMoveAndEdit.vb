@@ -436,17 +436,18 @@ Partial Public Class time_view
 
                 '进行项目时间延长
                 move_item_str = Grid1.Cell(select_row1, select_col1).Text
-                ' Extending adds one column. The next column must be empty and not LightGray, and
-                ' it must not be the last column.
-                If Grid1.Cell(select_row1, select_col2 + 1).Text <> "" Then
+                ' Extending adds one column. It must not reach the last column (checked first, so
+                ' no cell past the grid is read), and the next column must be empty and not
+                ' LightGray.
+                If select_col2 + 1 >= Grid1.Cols - 1 Then
+
+                    MsgBox("超行无法交换", MsgBoxStyle.Information, soft_name)
+                ElseIf Grid1.Cell(select_row1, select_col2 + 1).Text <> "" Then
 
                     MsgBox("正在使用，无法替换", MsgBoxStyle.Information, soft_name)
                 ElseIf Grid1.Cell(select_row1, select_col2 + 1).BackColor = Color.LightGray Then
 
                     MsgBox("已经到规定时间段.无法向后延长", MsgBoxStyle.Information, soft_name)
-                ElseIf select_col2 + 1 = Grid1.Cols - 1 Then
-
-                    MsgBox("超行无法交换", MsgBoxStyle.Information, soft_name)
                 Else
                     '存储数据库，进行交换 
 
