@@ -356,8 +356,9 @@ Public Class ListsTests
     ' The program book in Word, with its Load's defaults (the leader's column on, the entry list in timetable
     ' order): the number list heads each unit's block with its athletes' numbers (UserInfo read by position:
     ' No first, SchoolName last), the entry list heads each ItemProgam group (read by position; an all-members
-    ' group's event with no "(" in its name is its own type) and the timetable lists the races by day and start time, each table under its category (an empty one is filled
-    ' in as ذكور) and header row; then the same book in Excel.
+    ' group's event with no "(" in its name is its own type) and the timetable lists the races by day and
+    ' start time, each table under its category (an empty one is filled in as ذكور) and header row; then the
+    ' same book in Excel.
     <Fact>
     Public Sub ProgramBookInWordListsNumbersAndTimetable()
         Dim meet = NewMeet()
